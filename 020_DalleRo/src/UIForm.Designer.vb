@@ -1,0 +1,51 @@
+Partial Class UIForm
+    Inherits System.Windows.Forms.Form
+
+    Public WithEvents txtSpurThickness As System.Windows.Forms.TextBox
+    Public WithEvents lblSpurThickness As System.Windows.Forms.Label
+    Public WithEvents lblSpurBoreRadius As System.Windows.Forms.Label
+    Public WithEvents frameSpurSizeProperties As System.Windows.Forms.GroupBox
+    Public WithEvents cboSpurToothProfile As System.Windows.Forms.ComboBox
+    Public WithEvents chkSpurFilletTeeth As System.Windows.Forms.CheckBox
+    Public WithEvents txtSpurNumberTeeth As System.Windows.Forms.TextBox
+    Public WithEvents cboSpurPressureAngle As System.Windows.Forms.ComboBox
+    Public WithEvents lblSpurDeg As System.Windows.Forms.Label
+    Public WithEvents lblSpurNumberTeeth As System.Windows.Forms.Label
+    Public WithEvents lblSpurPressureAngle As System.Windows.Forms.Label
+    Public WithEvents lblSpurToothProfile As System.Windows.Forms.Label
+    Public WithEvents frameSpurTeethProperties As System.Windows.Forms.GroupBox
+    Public WithEvents chkSpurInternal As System.Windows.Forms.CheckBox
+    Public WithEvents PictureBoxSpur As System.Windows.Forms.PictureBox
+    Public WithEvents _ctlTab_TabPage0 As System.Windows.Forms.TabPage
+    Public WithEvents PictureBoxHelical As System.Windows.Forms.PictureBox
+    Public WithEvents txtHelicalThickness As System.Windows.Forms.TextBox
+    Public WithEvents txtHelicalRadiusType As System.Windows.Forms.TextBox
+    Public WithEvents cboHelicalRadiusType As System.Windows.Forms.ComboBox
+    Public WithEvents txtHelicalBoreRadius As System.Windows.Forms.TextBox
+    Public WithEvents lblHelicalBoreRadius As System.Windows.Forms.Label
+    Public WithEvents lblHelicalThickness As System.Windows.Forms.Label
+    Public WithEvents frameHelicalSizeProperties As System.Windows.Forms.GroupBox
+    Public WithEvents txtHelicalHelixAngle As System.Windows.Forms.TextBox
+    Public WithEvents cboHelicalPressureAngle As System.Windows.Forms.ComboBox
+    Public WithEvents txtHelicalNumberTeeth As System.Windows.Forms.TextBox
+    Public WithEvents chkHelicalFilletTeeth As System.Windows.Forms.CheckBox
+    Public WithEvents cboHelicalToothProfile As System.Windows.Forms.ComboBox
+    Public WithEvents lblHelicalDeg2 As System.Windows.Forms.Label
+    Public WithEvents lblHelicalDeg1 As System.Windows.Forms.Label
+    Public WithEvents lblHelicalHelixAngle As System.Windows.Forms.Label
+    Public WithEvents lblHelicalToothProfile As System.Windows.Forms.Label
+    Public WithEvents lblHelicalPressureAngle As System.Windows.Forms.Label
+    Public WithEvents lblHelicalNumberTeeth As System.Windows.Forms.Label
+    Public WithEvents frameHelicalTeethProperties As System.Windows.Forms.GroupBox
+    Public WithEvents chkHelicalInternal As System.Windows.Forms.CheckBox
+    Public WithEvents cboHelicalType As System.Windows.Forms.ComboBox
+    Public WithEvents txtHelicalGrooveWidth As System.Windows.Forms.TextBox
+    Public WithEvents txtHelicalStaggerRatio As System.Windows.Forms.TextBox
+    Public WithEvents lblHelicalGrooveWidth As System.Windows.Forms.Label
+    Public WithEvents lblHelicalStaggerRatio As System.Windows.Forms.Label
+    Public WithEvents lblHelicalStaggerRatioLimits As System.Windows.Forms.Label
+    Public WithEvents frameHelicalType As System.Windows.Forms.GroupBox
+    Public WithEvents _ctlTab_TabPage1 As System.Windows.Forms.TabPage
+    Public WithEvents PictureBoxBevel As System.Windows.Forms.PictureBox
+    Public WithEvents txtBevelThickness As System.Windows.Forms.TextBox
+End Class

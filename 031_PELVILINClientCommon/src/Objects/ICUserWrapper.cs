@@ -1,0 +1,54 @@
+using PELVILIN.Client.Common.Utils;
+using PELVILIN.Common.DM.Objects;
+
+namespace PELVILIN.Client.Common.Objects
+{  
+    /// <summary>
+    /// Works out edit and view rights once from the user's type and rights.
+    /// </summary>
+    internal class ICUserWrapper
+    {
+        public ICUserWrapper(DocUser user)
+        {
+            InnerUser = user;
+            // CanEdit must be set before CanViewEx runs, because view rights include edit rights.
+            this.CanEdit = CanEditEx();
+            this.CanView = CanViewEx();
+        }
+
+        public DocUser InnerUser { get; private set; }
+        
+        public bool CanEdit { get; private set; }
+        
+        public bool CanView { get; private set; }
+
+        private bool CanEditEx()
+        {
+            if (InnerUser != null)
+            {
+                // User types 3 and below can edit whatever their rights list holds.
+                if (InnerUser.UserType <= 3)
+                    return true;
+                if (ListUtil.ListContains(InnerUser.Rights, 1))
+                    return true;
+                if (ListUtil.ListContains(InnerUser.Rights, 14))
+                    return true;
+            }
+            return false;
+        }
+
+        private bool CanViewEx()
+        {
+            if (InnerUser != null)
+            {
+                if (CanEdit)
+                    return true;
+                if (ListUtil.ListContains(InnerUser.Rights, 2))
+                    return true;
+                if (ListUtil.ListContains(InnerUser.Rights, 15))
+                    return true;
+            }
+            return false;
+        }
+    }
+}

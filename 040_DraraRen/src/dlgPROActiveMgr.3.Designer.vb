@@ -1,0 +1,50 @@
+Partial Class dlgPROActiveMgr
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents TreeMaterial As Infragistics.Win.UltraWinTree.UltraTree
+    Friend WithEvents ImageListMaterial As System.Windows.Forms.ImageList
+    Friend WithEvents btnSelectNextPart As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnSearchPrevPart As System.Windows.Forms.ToolStripButton
+    Friend WithEvents TabBOM As Infragistics.Win.UltraWinTabControl.UltraTabControl
+    Friend WithEvents UltraTabSharedControlsPage3 As Infragistics.Win.UltraWinTabControl.UltraTabSharedControlsPage
+    Friend WithEvents UltraTabPageControl9 As Infragistics.Win.UltraWinTabControl.UltraTabPageControl
+    Friend WithEvents UltraTabPageControl10 As Infragistics.Win.UltraWinTabControl.UltraTabPageControl
+    Friend WithEvents tsBtnPreviewPrint As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsBtnPrint As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsBtnExport As System.Windows.Forms.ToolStripSplitButton
+    Friend WithEvents tsExportToMSExcel As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsExportToPDF As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsExportToXPS As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsExportToWord As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsExportToCSV As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsBtnClose As System.Windows.Forms.ToolStripButton
+    Friend WithEvents UltraTabPageControl11 As Infragistics.Win.UltraWinTabControl.UltraTabPageControl
+    Friend WithEvents tsBtnSelectRowsInBOMGrid As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripNaming As System.Windows.Forms.ToolStrip
+    Friend WithEvents tsSetPartNameAsPartNumber As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsSetPartNameAsDescrition As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsSetPartNumberAsPartName As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsSetDescriptionAsPartName As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsSetPartNameUsingCustomSchema As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsSetAllPartsNameUsingCustomSchema As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsSetCustomSchema As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsBtnSuppressMgr As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsBtnCreateConfig As System.Windows.Forms.ToolStripButton
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents LstConfig As System.Windows.Forms.ListBox
+    Friend WithEvents ToggleConfigStoreFeatureSuppression As System.Windows.Forms.CheckBox
+    Friend WithEvents ToggleConfigDefaultSuppState As System.Windows.Forms.CheckBox
+    Friend WithEvents ToggleConfigStorePosition As System.Windows.Forms.CheckBox
+    Friend WithEvents btnSuppressSelection As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnUnsuppressSelection As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator9 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btnNewConfig As System.Windows.Forms.Button
+    Friend WithEvents txtConfigName As System.Windows.Forms.TextBox
+    Friend WithEvents btnDeleteConfig As System.Windows.Forms.Button
+    Friend WithEvents btnRenameConfig As System.Windows.Forms.Button
+    Friend WithEvents tsBtnExportToTrend As System.Windows.Forms.ToolStripButton
+End Class

@@ -1,0 +1,52 @@
+Partial Class dlgPROActiveMgr
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents btnTDAConnect As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnTDANoteLav As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator10 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents UltraTabPageControl12 As Infragistics.Win.UltraWinTabControl.UltraTabPageControl
+    Friend WithEvents TabControl8 As System.Windows.Forms.TabControl
+    Friend WithEvents TabPage8 As System.Windows.Forms.TabPage
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents ToolStripSearchOptions As System.Windows.Forms.ToolStrip
+    Friend WithEvents tsOptSearchAssembly As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsOptSearchPart As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsOptSearchSM As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator11 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsOptCaseSensitive As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsAddCondition As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsRemoveCondition As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator12 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btnSearch As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator13 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btnSaveSearch As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnDeleteSearch As System.Windows.Forms.ToolStripButton
+    Friend WithEvents UltraTabPageControl13 As Infragistics.Win.UltraWinTabControl.UltraTabPageControl
+    Friend WithEvents ComboSavedSearch As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents ComboSearchField As System.Windows.Forms.ComboBox
+    Friend WithEvents ComboSearchCondition As System.Windows.Forms.ComboBox
+    Friend WithEvents ImageListSearch As System.Windows.Forms.ImageList
+    Friend WithEvents lblSearchStatus As System.Windows.Forms.Label
+    Friend WithEvents TreeSearch As Infragistics.Win.UltraWinTree.UltraTree
+    Friend WithEvents btnApplySettingSearch As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator14 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsBtnRenameChildren As System.Windows.Forms.ToolStripButton
+    Friend WithEvents SplitContainerBOM As System.Windows.Forms.SplitContainer
+    Friend WithEvents TreeBOM As Infragistics.Win.UltraWinTree.UltraTree
+    Friend WithEvents TreeNotInBOM As Infragistics.Win.UltraWinTree.UltraTree
+    Friend WithEvents SaveFileDialog As System.Windows.Forms.SaveFileDialog
+    Friend WithEvents ImageListIcons As System.Windows.Forms.ImageList
+    Friend WithEvents ComboBOMType As System.Windows.Forms.ComboBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents GridSceneInfo As System.Windows.Forms.DataGridView
+    Friend WithEvents GridExtLinkInfo As System.Windows.Forms.DataGridView
+    Friend WithEvents GridBOM As System.Windows.Forms.DataGridView
+    Friend WithEvents GridElementInfo As System.Windows.Forms.DataGridView
+    Friend WithEvents GridSizeBoxPosition As System.Windows.Forms.DataGridView
+    Friend WithEvents GridMaterial As System.Windows.Forms.DataGridView
+    Friend WithEvents GridCOG As System.Windows.Forms.DataGridView
+    Friend WithEvents GridGeneral As System.Windows.Forms.DataGridView
+    Friend WithEvents GridSearch As System.Windows.Forms.DataGridView
+End Class

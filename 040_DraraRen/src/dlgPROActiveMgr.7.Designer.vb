@@ -1,0 +1,59 @@
+Partial Class dlgPROActiveMgr
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents tsHideElements As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents tsMenuHideSelected As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsMenuHideUnselected As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsMenuShowAll As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsMenuShowSelected As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PicPreviewElm As System.Windows.Forms.PictureBox
+    Friend WithEvents ToggleElmPreview As System.Windows.Forms.CheckBox
+    Friend WithEvents TreeColor As Infragistics.Win.UltraWinTree.UltraTree
+    Friend WithEvents txtColor As Infragistics.Win.UltraWinEditors.UltraTextEditor
+    Friend WithEvents btnEditCategories As System.Windows.Forms.Button
+    Friend WithEvents ComboCategory As System.Windows.Forms.ComboBox
+    Friend WithEvents tsBtnPopulateChildernCustoms As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbtnClearChildrenCustoms As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsSepPopulateChildrend As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsMenuSetCategoryFilters As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsComboCategoryConfig As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents ToolStripBOMGrid As System.Windows.Forms.ToolStrip
+    Friend WithEvents btnCalculateSBox As System.Windows.Forms.Button
+    Friend WithEvents UltraProgressBar As Infragistics.Win.UltraWinProgressBar.UltraProgressBar
+    Friend WithEvents tsBtnZoomOnElement As System.Windows.Forms.ToolStripButton
+    Friend WithEvents MenuZoomOnSelectedItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btnInfo As System.Windows.Forms.Button
+    Friend WithEvents tsToggleTransparency As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator21 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsSort As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents TSMenuItemSortAscending As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TSMenuItemSortDescending As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TSMenuItemSortNone As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TabPage10 As System.Windows.Forms.TabPage
+    Friend WithEvents ToolStripRevision As System.Windows.Forms.ToolStrip
+    Friend WithEvents tsAddNewRevision As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsEditRevision As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsRemoveAllRevisions As System.Windows.Forms.ToolStripButton
+    Friend WithEvents TabRevision As Infragistics.Win.UltraWinTabControl.UltraTabControl
+    Friend WithEvents UltraTabSharedControlsPage4 As Infragistics.Win.UltraWinTabControl.UltraTabSharedControlsPage
+    Friend WithEvents txtDate As System.Windows.Forms.TextBox
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents txtNote As System.Windows.Forms.TextBox
+    Friend WithEvents txtRevDescr As System.Windows.Forms.TextBox
+    Friend WithEvents txtUser As System.Windows.Forms.TextBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents txtRevision As System.Windows.Forms.TextBox
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents PicPreview As System.Windows.Forms.PictureBox
+    Friend WithEvents tsRemoveRevision As System.Windows.Forms.ToolStripButton
+    Friend WithEvents PicMirrored As System.Windows.Forms.PictureBox
+    Friend WithEvents LabelLicenseExpired As System.Windows.Forms.Label
+    Friend WithEvents tsClearTreeView As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsSearch As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents tsSearchMaterial As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsSearchCategories As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsSearchSettings As System.Windows.Forms.ToolStripMenuItem
+
+End Class
