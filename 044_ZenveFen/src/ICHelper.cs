@@ -95,6 +95,7 @@ namespace ZenveFen
             {
                 // Reaching here means neither the local executable nor the registry entry gave a
                 // path.
+                LogErrorMessage("Error in StartDalraRel, message = " + Properties.Resources.IDS_MSG_ERROR_DALRAREL_NOT_FOUND);
                 ShowMessage(Properties.Resources.IDS_MSG_ERROR_DALRAREL_NOT_FOUND);
             }
         }
