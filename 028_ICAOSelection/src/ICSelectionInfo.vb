@@ -24,6 +24,7 @@ Public Class ICSelectionInfo
     ''' </summary>
     Enum ICSelectedObjectTypes
         ICSelectedObject_Face = 1
+        ICObject_Face = ICSelectedObject_Face
         ICSelectedObject_Shape = 2
         ICSelectedObject_SolidFaces = 4
         ICSelectedObject_SolidEdges = 8
@@ -37,6 +38,7 @@ Public Class ICSelectionInfo
     ''' </summary>
     Enum ICSelectedShapeTypes
         ICSelectedShape_Profile = 1
+        ICShape_ClosedProfile = ICSelectedShape_Profile
         ICSelectedShape_Extrude = 2
         ICSelectedShape_Spin = 4
         ICSelectedShape_Sweep = 8
