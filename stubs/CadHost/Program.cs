@@ -22,7 +22,8 @@ options:
                    else the catalog item's drop makes a new shape
   --parent NAME    the parent for Create and for the dropped shape (else the scene root)
   --hit NAME       the shape under the drop (drag-drop hook, second shape of DroppedOn)
-  --point X,Y,Z    the drop point (the hook's hit point; X and Y go to Drop and DblClick)";
+  --point X,Y,Z    the drop point (the hook's hit point; X and Y go to Drop and DblClick)
+  --select NAME    select this shape of the scene before the events";
 
         [STAThread]
         public static int Main(string[] args)
@@ -48,6 +49,7 @@ options:
                 context.ParentShape = Find(app, opts, "parent");
                 context.HitShape = Find(app, opts, "hit");
                 if (opts.ContainsKey("shape")) context.Shape = Find(app, opts, "shape");
+                if (opts.ContainsKey("select")) app.ActivePage.SelectItem(Find(app, opts, "select"));
                 if (opts.TryGetValue("point", out var point))
                 {
                     context.Point = point.Split(',').Select(p => double.Parse(p, CultureInfo.InvariantCulture)).Concat(new double[3]).Take(3).ToArray();
@@ -58,6 +60,12 @@ options:
             catch (Exception e) { Console.Error.WriteLine(e.Message); return 2; }
 
             int rc = words[0] == "addin" ? Addin(app, words[1], words.Skip(2)) : Events(context, words[0], words.Skip(1));
+            // A modeless window that the events left open (a selection prompt) is served as the host would.
+            while (System.Windows.Forms.Application.OpenForms.Count > 0)
+            {
+                System.Windows.Forms.Application.DoEvents();
+                System.Threading.Thread.Sleep(10);
+            }
 
             Console.WriteLine();
             SceneFile.Write(app.ActivePage, Console.Out);
