@@ -135,6 +135,7 @@ namespace SYDATO.EB.Interop
         ICxDocument GetDocument();
     }
 
+#if false // ICxDocument is built from 033's fuller copy (SYDATO/EB/Interop/PELVILIN.CD.Interop.cs)
     [ComImport]
     [Guid("a8536cda-381a-415e-bd34-b5a52cdc4b62")]
     public interface ICxDocument
@@ -149,6 +150,7 @@ namespace SYDATO.EB.Interop
         [return: MarshalAs(UnmanagedType.BStr)]
         string GetPathName();
     }
+#endif
     [ComImport]
     [Guid("ed02c059-23ec-47ec-b49d-67875fde3794")]
     public interface ICxDraftModuleAPI
@@ -291,6 +293,7 @@ namespace SYDATO.EB.Interop
         [DispId(536805379)]
         void RemoveInnerReactor();
     }
+#if false // ICxServer is built from 033's fuller copy (SYDATO/EB/Interop/PELVILIN.CD.Interop.cs)
     [ComImport]
     [Guid("4e35fc5e-7273-4de7-a271-a765e3b575f6")]
     public interface ICxServer
@@ -300,6 +303,7 @@ namespace SYDATO.EB.Interop
         [return: MarshalAs(UnmanagedType.Interface)]
         ICxPathMng GetPathMng();
     }
+#endif
     /// <summary>
     /// Targets form a tree through Parent and Register/UnregisterChild; a child should be
     /// unregistered from the same parent it was registered with.

@@ -4,11 +4,8 @@ using System.Runtime.InteropServices;
 
 namespace interop.ValvaVik {
     /// <summary>
-    /// TypeIdentifier with a scope GUID and full name makes this local copy type-equivalent to the
-    /// same enum in the CAD interop library, so values pass across without that assembly; both
-    /// strings must match exactly.
+    /// The element types of the CAD interop library.
     /// </summary>
-    [TypeIdentifier("0C40AF17-BFB7-4746-B9E6-AE387A3FDDEF", "interop.ValvaVik.eZElementType")]
     public enum eZElementType {
         /// <summary>
         /// Values are fixed by the COM type library, so members must keep these numbers; inserting
@@ -67,7 +64,6 @@ namespace interop.ValvaVik {
         Z_ELEMENT_SHEETMETAL_SKETCHBEND = 50,
         Z_ELEMENT_FEATURE_SWEEP_CUSTOMHOLE = 51,
     }
-    [TypeIdentifier("0C40AF17-BFB7-4746-B9E6-AE387A3FDDEF", "interop.ValvaVik.eZLightType")]
     public enum eZLightType {
         /// <summary>
         /// Numbering starts at 1 with no zero member, so a default-initialized eZLightType matches
@@ -82,11 +78,10 @@ namespace interop.ValvaVik {
 
 namespace stdole {
     /// <summary>
-    /// Declared locally as an embedded interop type; the GUID must stay the standard picture
-    /// interface identifier for casts of returned pictures to succeed.
+    /// The GUID must stay the standard picture interface identifier for casts of returned
+    /// pictures to succeed.
     /// </summary>
     [ComImport]
-    [TypeIdentifier]
     [Guid("7BF80981-BF32-101A-8BBB-00AA00300CAB")]
     [DefaultMember("Handle")]
     [InterfaceType(ComInterfaceType.InterfaceIsIDispatch)]

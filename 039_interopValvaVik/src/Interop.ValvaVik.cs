@@ -226,6 +226,15 @@ namespace interop.ValvaVik
 		[System.Runtime.InteropServices.DispId(13)]
 		[return: System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.Interface)]
 		public virtual extern ZControlBar GetStandardToolbar();
+
+		/// <summary>
+		/// The environment's type, which the parts read; no copy gives its DispId.
+		/// </summary>
+		public virtual extern eZEnvType EnvType
+		{
+			[System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+			get;
+		}
 	}
 	
 	[System.Runtime.InteropServices.ComImport()]
@@ -242,5 +251,23 @@ namespace interop.ValvaVik
 		[System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
 		[System.Runtime.InteropServices.DispId(4)]
 		public virtual extern void ResetCommandBars();
+
+		/// <summary>
+		/// The active environment and the environment of a type, which the parts read; no copy
+		/// gives their DispIds.
+		/// </summary>
+		public virtual extern ZEnvironment ActiveEnvironment
+		{
+			[System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+			[return: System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.Interface)]
+			get;
+		}
+
+		public virtual extern ZEnvironment this[eZEnvType eEnvType]
+		{
+			[System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+			[return: System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.Interface)]
+			get;
+		}
 	}
 }

@@ -42,5 +42,21 @@ namespace interop.ValvaVik
 			[MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
 			get;
 		}
+
+		/// <summary>
+		/// The layer's name: DispId 1 of IZTDLayer, as IZTDStyle.Name is DispId 1 of IZTDStyle.
+		/// </summary>
+		extern string IZTDLayer.Name
+		{
+			[DispId(1)]
+			[MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
+			[return: MarshalAs(UnmanagedType.BStr)]
+			get;
+			[DispId(1)]
+			[MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
+			[param: MarshalAs(UnmanagedType.BStr)]
+			[param: In]
+			set;
+		}
 	}
 }

@@ -1,5 +1,7 @@
 using System.Runtime.CompilerServices;
 using System.Runtime.InteropServices;
+// eZStyleType is the type library's name for the style-type enum that MIDL numbered 0531_0012.
+using eZStyleType = interop.ValvaVik.__MIDL___MIDL_itf_ValvaVik_0001_0531_0012;
 
 namespace interop.ValvaVik
 {

@@ -1,10 +1,8 @@
 namespace interop.ValvaVik
 {
 /// <summary>
-/// Embedded COM interop type matched to the library by this GUID and name, so the numeric values
-/// must stay exactly as the CAD application defines them.
+/// The numeric values must stay exactly as the CAD application defines them.
 /// </summary>
-[global::System.Runtime.InteropServices.TypeIdentifier("0C40AF17-BFB7-4746-B9E6-AE387A3FDDEF", "interop.ValvaVik.eZExportDrawingType")]
 public enum eZExportDrawingType
 {
 	/// <summary>
@@ -42,7 +40,6 @@ public enum eZExportDrawingType
 	Z_TD_EXPORT_DWG_R2018 = 28,
 	Z_TD_EXPORT_DXF_R2018 = 29
 }
-[global::System.Runtime.InteropServices.TypeIdentifier("0C40AF17-BFB7-4746-B9E6-AE387A3FDDEF", "interop.ValvaVik.eZLengthUnit")]
 public enum eZLengthUnit
 {
 	/// <summary>

@@ -10,7 +10,6 @@ namespace interop.ValvaVik
     /// </summary>
     [ComImport()]
     [Guid("2c08d687-3532-4f9b-812d-a381306d53a1")]
-    [TypeIdentifier()]
     [InterfaceType(ComInterfaceType.InterfaceIsIUnknown)]
     public interface IZAddinServer
     {
@@ -25,14 +24,20 @@ namespace interop.ValvaVik
     }
 
     /// <summary>
-    /// TypeIdentifier lets this local declaration stand in for the program's interop type, so the
-    /// Guid has to stay unchanged for casts to work.
+    /// The Guid is the program's interface id, so it has to stay unchanged for casts to work.
     /// </summary>
     [ComImport()]
     [Guid("a5b9af7d-228b-4ed1-ba42-d51318f7ea20")]
-    [TypeIdentifier()]
     public interface IZBaseApp
     {
+        /// <summary>
+        /// Returns the open document with the matching name (from 033's copy).
+        /// </summary>
+        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
+        [DispId(3)]
+        [return: MarshalAs(UnmanagedType.Interface)]
+        IZDoc GetOpenDocByName([In, MarshalAs(UnmanagedType.BStr)] System.String bstrName);
+
         [DispId(5)]
         IZDoc ActiveDoc
         {
@@ -55,6 +60,23 @@ namespace interop.ValvaVik
             [return: MarshalAs(UnmanagedType.Interface)]
             get;
         }
+
+        /// <summary>
+        /// Opens the file and returns its document (from 033's copy). When pbAlreadyOpen yields true,
+        /// the return is the document that was already open.
+        /// </summary>
+        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
+        [DispId(23)]
+        [return: MarshalAs(UnmanagedType.Interface)]
+        IZDoc OpenFile2([In, MarshalAs(UnmanagedType.BStr)] System.String bstrFileName, [In] System.Boolean vbAsReadOnly, [In] System.Boolean vbVisible, out System.Boolean pbAlreadyOpen);
+
+        /// <summary>
+        /// All open documents as a VARIANT array (from 033's copy).
+        /// </summary>
+        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
+        [DispId(38)]
+        [return: MarshalAs(UnmanagedType.Struct)]
+        System.Object GetAllOpenDocs();
     
         /// <summary>
         /// The stock names and thicknesses come back as VARIANT arrays inside object, with plCount
@@ -63,21 +85,37 @@ namespace interop.ValvaVik
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
         [DispId(80)]
         void ExportStockTable(out int plCount, [MarshalAs(UnmanagedType.Struct)] out System.Object pvarStockNames, [MarshalAs(UnmanagedType.Struct)] out System.Object pvarStockThickness);
+
+        /// <summary>
+        /// The parts call the members below and no copy declares them, so they carry no DispId.
+        /// </summary>
+        ZFrame Frame { get; }
+
+        ZAttributeMgr AttributeMgr { get; }
+
+        System.Int32 GetProcessID();
+
+        System.String ApiVersion { get; }
+
+        System.Int32 GetElementIconIdx(IZElement piElement, System.Boolean vbOption);
     }
 
     [ComImport()]
     [Guid("7affa1e0-f43d-47da-9aa2-9fc9c7f587d7")]
-    [TypeIdentifier()]
     public interface IZConfiguration
     {
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
         [DispId(9)]
         void Activate([In] bool bUpdateAllConfigsFirst);
+
+        /// <summary>
+        /// Called by the parts and declared by no copy, so it carries no DispId.
+        /// </summary>
+        System.Boolean IsDefault { get; }
     }
 
     [ComImport()]
     [Guid("4fda96c8-058e-4977-8a1f-fa2ccdbff315")]
-    [TypeIdentifier()]
     public interface IZConfigurationMgr
     {
         [DispId(7)]
@@ -92,9 +130,19 @@ namespace interop.ValvaVik
 
     [ComImport()]
     [Guid("408f2326-f171-443b-a9ef-4ab250a2b1a8")]
-    [TypeIdentifier()]
     public interface IZDoc
     {
+        /// <summary>
+        /// Save, SaveAs, Modified and Close2 come from 033's copy.
+        /// </summary>
+        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
+        [DispId(3)]
+        void Save();
+
+        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
+        [DispId(4)]
+        void SaveAs([In, MarshalAs(UnmanagedType.BStr)] System.String bstrFileName);
+
         [DispId(5)]
         System.String Name
         {
@@ -103,11 +151,31 @@ namespace interop.ValvaVik
             [return: MarshalAs(UnmanagedType.BStr)]
             get;
         }
+
+        [DispId(10)]
+        System.Boolean Modified
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
+            [DispId(10)]
+            get;
+        }
+
+        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
+        [DispId(17)]
+        void Close2([In] System.Boolean vbCloseImmediately);
+
+        /// <summary>
+        /// The parts call the members below and no copy declares them, so they carry no DispId.
+        /// </summary>
+        eZDocType Type { get; }
+
+        void SetModifiedFlag(System.Boolean vbModified);
+
+        IZCustomDocPropertiesMgr CustomDocPropertiesMgr { get; }
     }
 
     [ComImport()]
     [Guid("69ef5583-a26d-4913-a2f6-dbff73e1b8a3")]
-    [TypeIdentifier()]
     public interface IZElement
     {
         /// <summary>
@@ -161,8 +229,45 @@ namespace interop.ValvaVik
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
         [DispId(10)]
         System.Boolean GetStateStatus([In] eZElementState eStateType);
+
+        /// <summary>
+        /// The parts call the members below and no copy declares them, so they carry no DispId.
+        /// The custom property manager is reached five ways: CustomPropertiesMgr(True),
+        /// CustomProperties(True), CustomPropMgr, CustomData and the default member Item(True).
+        /// </summary>
+        IZBaseApp Application { get; }
+
+        IZDoc OwningDoc { get; }
+
+        ZAttributeMgr AttributeMgr { get; }
+
+        IZCustomPropMgr CustomPropertiesMgr(System.Boolean vbCreate);
+
+        IZCustomPropMgr CustomProperties(System.Boolean vbCreate);
+
+        IZCustomPropMgr CustomPropMgr { get; }
+
+        IZCustomPropMgr CustomData { get; }
+
+        [IndexerName("Item")]
+        IZCustomPropMgr this[System.Boolean vbCreate] { get; }
+
+        IZElement GetFirstChild();
+
+        IZElement GetNextChild();
+
+        System.Int32 GetChildrenCount();
+
+        IZArray GetChildrenZArray();
+
+        void SetDirtyFlag(eZDirtyFlag eFlag);
+
+        void Remove();
+
+        void RemoveEx(System.Boolean vbOption = false);
     }
 
+#if false // IZSceneDoc is built from 038's copy (interop.ValvaVik project)
     [ComImport()]
     [Guid("3845c6da-89d6-43f7-8b10-4be36e0e758b")]
     [TypeIdentifier()]
@@ -191,10 +296,10 @@ namespace interop.ValvaVik
             get;
         }
     }
+#endif
 
     [ComImport()]
     [Guid("63ac94cb-6f77-4640-8442-6891c61d006b")]
-    [TypeIdentifier()]
     public interface IZSceneDocProperty
     {
         [DispId(1)]
@@ -208,8 +313,16 @@ namespace interop.ValvaVik
             [param: In]
             set;
         }
+
+        /// <summary>
+        /// The parts call the members below and no copy declares them, so they carry no DispId.
+        /// </summary>
+        eZMassUnit DensityMassUnit { get; }
+
+        eZLengthUnit DensityLengthUnit { get; }
     }
 
+#if false // IZSceneElement is built from 038's copy (interop.ValvaVik project)
     [ComImport()]
     [Guid("75dcda23-5d9e-4d01-8049-2cfc7a1d40f9")]
     [TypeIdentifier()]
@@ -236,21 +349,41 @@ namespace interop.ValvaVik
         [DispId(30)]
         void ExportSelfBOM(out int plCount, [MarshalAs(UnmanagedType.Struct)] out System.Object pvarArrLabel, [MarshalAs(UnmanagedType.Struct)] out System.Object pvarArrValue, [MarshalAs(UnmanagedType.Struct)] out System.Object pvarArrType, [MarshalAs(UnmanagedType.Struct)] out System.Object pvarArrUnit);
     }
+#endif
 
     [ComImport()]
     [Guid("3ef4ad5f-be10-4a79-868b-ccffbb2405b8")]
-    [TypeIdentifier()]
     public interface IZSelectionMgr
     {
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
         [DispId(3)]
         [return: MarshalAs(UnmanagedType.Struct)]
         System.Object GetSelectedElements();
+
+        /// <summary>
+        /// The parts call the members below and no copy declares them, so they carry no DispId.
+        /// </summary>
+        void AddElementToSelection(IZElement piElement, System.Boolean vbAppend = false);
+
+        void RemoveElementFromSelection(IZElement piElement);
+
+        void RemoveAllFromSelection();
+
+        void SelectAllTopLevelElements();
+
+        IZArray GetSelectedElementsZArray();
+
+        System.Boolean SelectionsAvailable { get; }
+
+        void HideSelectedElements();
+
+        void UnhideAllElements();
+
+        CZInteractor CreateInteractor();
     }
 
     [ComImport()]
     [Guid("05667879-65cd-4417-afb8-16e09a669d06")]
-    [TypeIdentifier()]
     public interface IZSheetMetalPart
     {
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
@@ -276,11 +409,19 @@ namespace interop.ValvaVik
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
         [DispId(8)]
         void GetStockProperties([MarshalAs(UnmanagedType.BStr)] out System.String strName, [MarshalAs(UnmanagedType.BStr)] out System.String strCode, out System.Double pfWeight, out System.Int32 plGauge, out System.Double pdThickness, out System.Double pdKfactor, out System.Double pdMinBendRadius);
+
+        /// <summary>
+        /// The parts call the members below and no copy declares them, so they carry no DispId.
+        /// </summary>
+        System.Double Thickness { get; }
+
+        IZElement GetFlatPart();
+
+        void Refold();
     }
 
     [ComImport()]
     [Guid("48e2de8a-2705-42c2-a7a2-b4d63c8ccc0e")]
-    [TypeIdentifier()]
     public interface IZTDLayer
     {
         [DispId(1)]
@@ -300,7 +441,6 @@ namespace interop.ValvaVik
 
     [ComImport()]
     [Guid("f73c75dd-4639-41ba-93fe-bf357a802a02")]
-    [TypeIdentifier()]
     public interface IZTDLayerMgr
     {
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
@@ -309,6 +449,7 @@ namespace interop.ValvaVik
         System.Object GetLayers();
     }
 
+#if false // these are built from 038's copies (interop.ValvaVik project)
     /// <summary>
     /// These delegates and enums are matched to the program's type library by the identifier and
     /// full name given in each attribute.
@@ -391,4 +532,5 @@ namespace interop.ValvaVik
         /// </summary>
         Z_ELEMENT_FEATURE_SWEEP_CUSTOMHOLE = 51,
     }
+#endif
 }
