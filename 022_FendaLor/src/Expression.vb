@@ -1514,7 +1514,7 @@ Continue2:
         End Select
         ' A token index must be a whole number within the stack's count. A '!' typed by the
         ' user is read the same way and fails here when out of range.
-        If lIndex >= 0 And lIndex < c.Numbers Then
+        If lIndex >= 1 And lIndex <= c.Numbers Then
             'ok
             GetStackValue = c.GetNumber(lIndex)
         Else

@@ -17,6 +17,30 @@ Public Class ExpressionServer
     Public Enum EFieldFlags
         CExpServerFieldFlag_None = 0
         CExpServerFieldFlag_NoExpressionsTo = 1
+        ' The callers' spellings of the same flag.
+        FLD_INACTIVE = 1
+        eEFFlags_NoEdit = 1
+        efIsInput = 1
+        FIELD_READONLY = 1
+        FF_Disabled = 1
+        fvMustBeIndependent = 1
+        EFIELD_DISABLED = 1
+    End Enum
+
+    ''' <summary>
+    ''' User IDs of the rib dialog's fields, in the order they are evaluated.
+    ''' </summary>
+    Public Enum EFieldEvalOrder
+        FEO_First = 1
+        FEO_Second = 2
+        FEO_Third = 3
+    End Enum
+
+    ''' <summary>
+    ''' User IDs of dimension fields.
+    ''' </summary>
+    Public Enum Dimension
+        IC_LENGTH = 1
     End Enum
 
 #End Region
@@ -195,7 +219,7 @@ Public Class ExpressionServer
 
                 ' Only valid for constants
                 ' No need to change preset values array
-                m_cExpressions(lFieldIndex).b = Value
+                m_cExpressions(lFieldIndex).Expression = Value
 
                 ' The field becomes a plain constant, so its old references are cleared before its
                 ' dependents are recalculated.
@@ -485,7 +509,7 @@ Public Class ExpressionServer
                 ' Each dependent is rebuilt from its stored expression text, so the new values of
                 ' the fields it references are picked up.
                 m_cExpressions(lDependents(lIndex)) = New Expression
-                m_cExpressions(lDependents(lIndex)).b = m_szExpressions(lDependents(lIndex))
+                m_cExpressions(lDependents(lIndex)).Expression = m_szExpressions(lDependents(lIndex))
 
                 ' Replace the dependend expression
                 ReplaceFieldDependencies((lDependents(lIndex)))
@@ -647,7 +671,7 @@ Public Class ExpressionServer
     Private Function ScanForEasterEgg(ByVal pExpression As Expression) As Boolean
         Dim szExpression As String
 
-        szExpression = Trim(LCase(pExpression.b))
+        szExpression = Trim(LCase(pExpression.Expression))
 
         If szExpression = "revolutionary" Then
             Dim frmRevolution As New frmEasterEgg
@@ -690,7 +714,7 @@ Public Class ExpressionServer
 
                     ' Only valid for constants
                     ' No need to change preset values array
-                    m_cExpressions(lFieldIndex).b = m_objFields(lFieldIndex).Text
+                    m_cExpressions(lFieldIndex).Expression = m_objFields(lFieldIndex).Text
                     m_szExpressions(lFieldIndex) = (CStr(m_objFields(lFieldIndex).Text))
                     m_dFieldValues(lFieldIndex) = 0
                     m_bEnabled = True
@@ -713,7 +737,7 @@ Public Class ExpressionServer
 
                     ' Only valid for constants
                     ' No need to change preset values array
-                    m_cExpressions(lFieldIndex).b = m_objFields(lFieldIndex).Text
+                    m_cExpressions(lFieldIndex).Expression = m_objFields(lFieldIndex).Text
                     m_szExpressions(lFieldIndex) = (CStr(m_objFields(lFieldIndex).Text))
                 End If
             Else
@@ -721,7 +745,7 @@ Public Class ExpressionServer
 
                 ' Only valid for constants
                 ' No need to change preset values array
-                m_cExpressions(lFieldIndex).b = m_objFields(lFieldIndex).Text
+                m_cExpressions(lFieldIndex).Expression = m_objFields(lFieldIndex).Text
                 m_szExpressions(lFieldIndex) = (CStr(m_objFields(lFieldIndex).Text))
 
 
@@ -1004,7 +1028,7 @@ Public Class ExpressionServer
 
         ' Convert to lowercase since we cannot be sure of the case the user likes to write
         ' For example, VH<-varA should considered same as VH<-VARA
-        szExpression = LCase(m_cExpressions(lSearchField).b)
+        szExpression = LCase(m_cExpressions(lSearchField).Expression)
 
         ' Locate the position of the field.
         szField = m_szNames(lFieldToFind)
@@ -1137,7 +1161,7 @@ Public Class ExpressionServer
 
         ' Create the expression object. 
         m_cExpressions(m_lFields - 1) = New Expression
-        m_cExpressions(m_lFields - 1).b = CStr(m_objFields(m_lFields - 1).Text)
+        m_cExpressions(m_lFields - 1).Expression = CStr(m_objFields(m_lFields - 1).Text)
 
         ' Initialize the values for the expression
         m_szExpressions(m_lFields - 1) = CStr(m_objFields(m_lFields - 1).Text)
@@ -1166,6 +1190,33 @@ Public Class ExpressionServer
         Return m_lFields
 
     End Function
+
+    ''' <summary>
+    ''' Gives a field a new name. With UpdateDependents, the expressions of the fields that refer
+    ''' to it are rewritten to the new name, so they keep referring to the same field.
+    ''' </summary>
+    Sub RedefineFieldName(ByVal UserID As Integer, ByVal Name As String, ByVal UpdateDependents As Boolean)
+        Dim lFieldIndex As Integer
+        Dim lIndex As Integer
+        Dim szOldName As String
+
+        lFieldIndex = GetFieldIndexFromUserID(UserID)
+        szOldName = m_szNames(lFieldIndex)
+        m_szNames(lFieldIndex) = (Trim(LCase(Name)))
+
+        If UpdateDependents Then
+            For lIndex = 0 To (m_lFields - 1)
+                If m_bDependencies(lIndex, lFieldIndex) Then
+                    m_cExpressions(lIndex) = New Expression
+                    m_cExpressions(lIndex).Expression = m_szExpressions(lIndex)
+                    m_cExpressions(lIndex).Replace_Renamed(szOldName, m_szNames(lFieldIndex), _
+                        Expression.CExpressionReplacements.CExpReplace_Variable)
+                    m_szExpressions(lIndex) = m_cExpressions(lIndex).Expression
+                End If
+            Next
+        End If
+
+    End Sub
 
 #End Region
 

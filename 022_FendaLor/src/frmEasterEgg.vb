@@ -148,7 +148,7 @@ Friend Class frmEasterEgg
 	End Sub
 	
 	
-	Private Sub imgWelbeLia_MouseMove(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles imgWelbeLia.MouseMove
+	Private Sub imgWeldaNia_MouseMove(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles imgWeldaNia.MouseMove
 		SetSnapshot(SNAPSHOT_LORVATOR)
 	End Sub
 	
