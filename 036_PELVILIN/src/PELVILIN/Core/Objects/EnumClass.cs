@@ -195,6 +195,8 @@ namespace PELVILIN.Core.Objects
         Viewable = 3,
         Image = 4,
         Attachment = 5,
+        RELATED = 6,        // a link a user makes between two documents (035 DocumentControl)
+        Normal = External,  // a link found in a CAD file to the file it loads (033)
     }
 
     public enum RightItem
@@ -382,6 +384,15 @@ namespace VELVEVO.Common.Objects
         CheckedOutByOthers,  // this file is checked out by other users
         Release,    // this file revisions are released
         Obsolete,      // this file revisions has been obsoleted
+        NotInDoc,      // the document is in no state to be checked out (released or obsolete)
+        // Names the callers (031, 033) use for the states above.
+        Unknown = NotInVault,
+        ReadyToCheckOut = NotCheckedOut,
+        CheckedOutByMe = CheckedOut,
+        cosCheckedIn = NotCheckedOut,
+        cosCheckedInSameUser = CheckedOut,
+        cosCheckedInDifferentUser = CheckedOutByOthers,
+        cosNotInCCP = NotInDoc,
     }
 
     /// <summary>
@@ -406,6 +417,15 @@ namespace VELVEVO.Common.Objects
         Design,
         Release,
         Obsolete,
+        // Names the callers (031, 033, 036) use for Design; a checked-out document is Design with
+        // a lock user.
+        InWork = Design,
+        Standard = Design,
+        Inital = Design,
+        Normal = Design,
+        NORMAL = Design,
+        ACTIVE = Design,
+        CheckedOut = Design,
     }
 
     public enum ICDataType
@@ -454,6 +474,23 @@ namespace VELVEVO.Common.Objects
         E_PART_FAIL = 2,
         E_CANCEL = 3,
         E_NO_RESULT = 4,
+        // Names the callers (031, 033, 035) use for the values above.
+        GOOD = S_OK,
+        S = S_OK,
+        Success = S_OK,
+        FAILURE = E_FAIL,
+        Failure = E_FAIL,
+        FAIL = E_FAIL,
+        E = E_FAIL,
+        ERROR = E_FAIL,
+        Error = E_FAIL,
+        Partial = E_PART_FAIL,
+        TOLERATE = E_PART_FAIL,
+        SUCCESS_EXCEPTION = E_PART_FAIL,
+        Warning = E_PART_FAIL,
+        Info = E_PART_FAIL,
+        CANCEL = E_CANCEL,
+        Unknown = E_NO_RESULT,
     }
 
     public enum TriSelect

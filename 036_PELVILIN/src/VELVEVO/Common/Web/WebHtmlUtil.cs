@@ -1,4 +1,5 @@
 using VELVEVO.Common.Objects;
+using VELVEVO.Common.Utils;
 using System.Data;
 using System.Text;
 using System.Web;
