@@ -2,6 +2,8 @@ using System;
 using System.Collections.Generic;
 using System.Data;
 using System.Windows.Forms;
+using PELVILIN.Core.Objects;
+using VELVEVO.Common.Web;
 namespace SLManager
 {
     public partial class OnlineForm : Form
@@ -363,10 +365,6 @@ namespace SLManager
                 DeviceName = System.Environment.MachineName,
                 OperationType = type
             };
-            // The static base URL is set before any dialog is shown. A cancelled check-out has
-            // therefore already changed it, and the next save stores it as the licence server.
-            HttpRequestUtils.BaseURL = this.txtServer.Text.Trim();
-
             if (info != null)
             {
                 request.LicenseName = info.Name;
@@ -397,6 +395,9 @@ namespace SLManager
                     return null;
                 }
             }
+            // The static base URL is set only once the request is complete, so a cancelled check-out
+            // leaves it, and the licence server the next save stores, unchanged.
+            HttpRequestUtils.BaseURL = this.txtServer.Text.Trim();
             return request;
         }
 

@@ -2,6 +2,8 @@ using System;
 using System.Runtime.InteropServices;
 using System.Diagnostics;
 using System.IO;
+using PELVILIN.Core.Objects;
+using VELVEVO.Common.Web;
 
 namespace SLManager
 {
