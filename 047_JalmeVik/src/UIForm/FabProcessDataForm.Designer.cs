@@ -322,6 +322,7 @@ namespace JalmeVik.UIForm
             this.menuItemDeleteRow.Name = "menuItemDeleteRow";
             this.menuItemDeleteRow.Size = new System.Drawing.Size(100, 22);
             this.menuItemDeleteRow.Text = "删除";
+            this.menuItemDeleteRow.Click += new System.EventHandler(this.menuItemDeleteRow_Click);
             // 
             // FabProcessDataForm
             // 

@@ -178,9 +178,7 @@ namespace JalmeVik.UIForm
 						ultraGrid5.DisplayLayout.Bands[0].Columns[4].Hidden = true;
 						ultraGrid5.DisplayLayout.Bands[0].Columns[5].Hidden = true;
 
-						// ultraGrid5 colours band 1 rather than band 0, so this colour only shows
-						// up if the step tooling table has a child relation.
-						ultraGrid5.DisplayLayout.Bands[1].Override.RowAppearance.BackColor = _StepToolBackColor;
+						ultraGrid5.DisplayLayout.Bands[0].Override.RowAppearance.BackColor = _StepToolBackColor;
                     }
                 }
 
@@ -1022,6 +1020,18 @@ namespace JalmeVik.UIForm
 
         private void menuItemInsertRow_Click(object sender, EventArgs e)
         {
+        }
+
+        private void menuItemDeleteRow_Click(object sender, EventArgs e)
+        {
+			UltraGridRow tRow = ultraGrid2.ActiveRow;
+
+			if (tRow == null)
+            {
+				return ;
+            }
+
+			tRow.Delete();
         }
 
         private void ultraGrid2_MouseUp(object sender, MouseEventArgs e)
