@@ -23,6 +23,30 @@ Public Class DialogUtils
         DLG_HOT_FORMED_STEEL = 10
         DLG_COLD_FORMED_STEEL = 11
         DLG_BEARINGS = 12
+        ' The names the tools use for their dialogs. A tool's own dialog keeps the tool's value;
+        ' each further dialog of a tool keeps a start position of its own.
+        ICAOExplode = DLG_ASSEMBLY
+        ictdGeneric = DLG_ASSEMBLYTREE
+        ICDiaCustomHole = DLG_CUSTOM_HOLE
+        DIALOG_SIDE_PANEL = DLG_PATTERN
+        icFastenerDlg = DLG_FASTENERS
+        GEARTYPESDIALOG = DLG_SPURGEAR
+        eTFHelixVctrP = DLG_HELIX
+        DialogConstant = DLG_HELIX
+        IC_TOOL_EXTRUDE_DIALOG = DLG_EXTRUDE
+        ICExtrudeBehavior = DLG_EXTRUDE
+        ictHatchDialog = DLG_RIB
+        eUIFormDlg = DLG_HOT_FORMED_STEEL
+        ICToolColdFormedSteel = DLG_COLD_FORMED_STEEL
+        ICCFSDLG = DLG_COLD_FORMED_STEEL
+        EIC_BEARING = DLG_BEARINGS
+        EDIT_DIALOG = 13
+        SteelBeamDlg = 14
+        IC_GENERAL_BEAM_STEEL2_DLG = 15
+        ICCFSShapeDialog = 16
+        IEDIT_BEAM_CFS_DLG = 17
+        ' GetCLSID opens the scene analysis for this value.
+        ictdFineGrid = 123
     End Enum
 
     Public Enum ICTools
@@ -39,6 +63,16 @@ Public Class DialogUtils
         ICTOOL_HOT_FORMED_STEEL = 10
         ICTOOL_COLD_FORMED_STEEL = 11
         ICTOOL_BEARINGS = 12
+    End Enum
+
+    ''' <summary>
+    ''' The extrude tool's choices of what a new extrude makes: a new part, or material added to or
+    ''' removed from a part.
+    ''' </summary>
+    Public Enum ExtrudeCreationCustomization
+        PART_NEW = 1
+        PART_ADD = 2
+        PART_REMOVE = 3
     End Enum
 
 #End Region

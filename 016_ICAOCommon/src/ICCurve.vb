@@ -85,7 +85,7 @@ Public Class ICCurve
     'Just a reminder that B_SPLINE's can be closed or periodic.
     'Closed curve is a curve whose starting/ending points coincide.
     'Periodic curve requires a closed curve and is also periodic in smoothness at the closure point.
-    Public Sub GetFitPoint(ByVal Index As Integer, ByVal X As Double, ByVal Y As Double)
+    Public Sub GetFitPoint(ByVal Index As Integer, ByRef X As Double, ByRef Y As Double)
         'Index is 1 based
         If Index >= 1 And Index <= m_lNumberOfFitPoints Then
             X = m_dFitPoints(Index, 1)

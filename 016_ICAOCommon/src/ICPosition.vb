@@ -17,6 +17,11 @@ Public Class ICPosition
         ZeroPosition = 1
         ZeroRotation = 2
         ZeroAll = 3
+        ICNoRotation = ZeroPosition
+        eX = ZeroPosition
+        eY = ZeroPosition
+        eZ = ZeroPosition
+        ic_Pos_And_Ori = ZeroAll
     End Enum
 
 	Public PosX As Double
@@ -361,6 +366,38 @@ Public Class ICPosition
 		End If
 	End Sub
 	
+	''' <summary>
+	''' Takes the position, given in the parent of the shape, up through each parent to the scene.
+	''' Like GetPtTransformUp's call to the host, the values are metric.
+	''' </summary>
+	Public Sub GetWorldPosition()
+		Dim objParent As Object = pubGetShapeParent(objPositionShape)
+
+		Do While objParent IsNot Nothing AndAlso pubGetShapeParent(objParent) IsNot Nothing
+			objParent.GetPointTransformUp(PosX, PosY, PosZ, RotX, RotY, RotZ, RotAngle)
+			objParent = pubGetShapeParent(objParent)
+		Loop
+	End Sub
+
+	''' <summary>
+	''' The reverse of GetWorldPosition for objParent: a position in the scene is taken down from
+	''' the scene through each shape above objParent to objParent, so it can be the position of a
+	''' child of objParent.
+	''' </summary>
+	Public Sub GetPositionFromWoldToParent(ByRef objParent As Object)
+		Dim objPath As New List(Of Object)
+		Dim objShape As Object = objParent
+
+		Do While objShape IsNot Nothing AndAlso pubGetShapeParent(objShape) IsNot Nothing
+			objPath.Insert(0, objShape)
+			objShape = pubGetShapeParent(objShape)
+		Loop
+
+		For Each objShape In objPath
+			pubGetShapeParent(objShape).GetPointTransformDown(objShape, PosX, PosY, PosZ, RotX, RotY, RotZ, RotAngle)
+		Next objShape
+	End Sub
+
 	Public Sub Rotate(ByVal lngAxis As Integer, ByVal dblAngle As Double)
 		objPositionShape.Rotate(lngAxis, dblAngle)
 		

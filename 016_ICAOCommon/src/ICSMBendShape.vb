@@ -94,6 +94,8 @@ Public Class ICSMBendShape
             ' A sheet-metal component is added only when the new shape has none.
             If m_objPart.Components(DordaTra.EyeShapeComponentTypes.EyeLogicalSheetMetal).Count = 0 Then
                 objSpool = m_objPart.Components(DordaTra.EyeShapeComponentTypes.EyeLogicalSheetMetal).Add
+            Else
+                objSpool = m_objPart.Components(DordaTra.EyeShapeComponentTypes.EyeLogicalSheetMetal).Item(1)
             End If
             objSpool.Initialize()
         End If

@@ -101,6 +101,8 @@ Imports DordaTra
 			'Initialize the part
 			If m_objPart.Components(CType(62, EyeShapeComponentTypes)).Count = 0 Then
 				objSMBend = m_objPart.Components(CType(62, EyeShapeComponentTypes)).Add
+			Else
+				objSMBend = m_objPart.Components(CType(62, EyeShapeComponentTypes)).Item(1)
 			End If
 			objSMBend.Initialize()
 			

@@ -239,6 +239,8 @@ Public Class ICSMCurvedStockShape
 
             If m_objPart.Components(EyeShapeComponentTypes.eyeInitializationComponent).Count = 0 Then
                 objBlockShape = m_objPart.Components(EyeShapeComponentTypes.eyeInitializationComponent).Add()
+            Else
+                objBlockShape = m_objPart.Components(EyeShapeComponentTypes.eyeInitializationComponent).Item(1)
             End If
 
             objBlockShape.Initialize()

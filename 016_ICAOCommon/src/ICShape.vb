@@ -25,6 +25,43 @@ Public Class ICShape
 		ICLength = 7
 		ICWidth = 8
 		ICHeight = 9
+		ICBBI_XMIN = ICMinX
+		ICBBIntXmin = ICMinX
+		ICBoundingBoxXmin = ICMinX
+		ICBoundingBox_XMin = ICMinX
+		eBBX1 = ICMinX
+		ICBBI_YMIN = ICMinY
+		ICBBIntYmin = ICMinY
+		ICBoundingBoxYmin = ICMinY
+		ICBoundingBox_YMin = ICMinY
+		eBBY1 = ICMinY
+		ICBBI_ZMIN = ICMinZ
+		ICBBIntZmin = ICMinZ
+		ICBBI_XMAX = ICMaxX
+		ICBBIntXmax = ICMaxX
+		ICBoundingBoxXmax = ICMaxX
+		ICBoundingBox_XMax = ICMaxX
+		eBBX2 = ICMaxX
+		ICBBI_YMAX = ICMaxY
+		ICBBIntYmax = ICMaxY
+		ICBoundingBoxYmax = ICMaxY
+		ICBoundingBox_YMax = ICMaxY
+		eBBY2 = ICMaxY
+		ICBBI_ZMAX = ICMaxZ
+		ICBBIntZmax = ICMaxZ
+		ICBoundBoxXLen = ICLength
+		eyeBBIdxDimensionX = ICLength
+		ICBoundBoxYLen = ICWidth
+		eyeBBIdxDimensionY = ICWidth
+		ICBoundBoxZLen = ICHeight
+		eyeBBIdxDimensionZ = ICHeight
+	End Enum
+
+	''' <summary>
+	''' Component types passed to Component.
+	''' </summary>
+	Public Enum ICShapeTypes
+		ic_Shape_Profile = EyeShapeComponentTypes.eyeProfileComponent
 	End Enum
 
 	Public Sub New()

@@ -12,6 +12,12 @@ Public Class ICSurfaceFinish
         Copper
         Gold
         Nylon
+        lpSurfaceFinish_Aluminum = Aluminum
+        lpSurfaceFinish_Brass = Brass
+        lpSurfaceFinish_Bronze = Bronze
+        lpSurfaceFinish_Copper = Copper
+        lpSurfaceFinish_Gold = Gold
+        lpSurfaceFinish_Rubber = Nylon
     End Enum
 
     Private dblAmbientIntensity As Double

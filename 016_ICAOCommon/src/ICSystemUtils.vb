@@ -16,6 +16,8 @@ Public Class ICSystemUtils
         ICRegistry_HKEY_CLASSES_ROOT = 1
         ICRegistry_HKEY_LOCAL_MACHINE
         ICRegistry_HKEY_CURRENT_USER
+        ICRegistry_LOCAL_MACHINE = ICRegistry_HKEY_LOCAL_MACHINE
+        CurrentUser = ICRegistry_HKEY_CURRENT_USER
     End Enum
 
     Public Enum ICSystemLCIDs

@@ -33,6 +33,8 @@ Public Class ICVector4d
         ICColinearStatus_NotColinear
         ICColinearStatus_SameDirection
         ICColinearStatus_OppositeDirection
+        ICCOLS_SAME = ICColinearStatus_SameDirection
+        ICColinearIn = ICColinearStatus_SameDirection
     End Enum
 
 
@@ -50,32 +52,41 @@ Public Class ICVector4d
 
 
     ''' <summary>
-    ''' This Property, PROPERTY-GET, returns the X-coordinate of the ICVector4D.
+    ''' This Property, PROPERTY-GET/LET, returns or sets the X-coordinate of the ICVector4D.
     ''' </summary>
-    Public ReadOnly Property X() As Double
+    Public Property X() As Double
         Get
             X = Me(0)
         End Get
+        Set(ByVal Value As Double)
+            Me(0) = Value
+        End Set
     End Property
 
 
     ''' <summary>
-    ''' This Property, PROPERTY-GET, returns the Y-coordinate of the ICVector4D.
+    ''' This Property, PROPERTY-GET/LET, returns or sets the Y-coordinate of the ICVector4D.
     ''' </summary>
-    Public ReadOnly Property Y() As Double
+    Public Property Y() As Double
         Get
             Y = Me(1)
         End Get
+        Set(ByVal Value As Double)
+            Me(1) = Value
+        End Set
     End Property
 
 
     ''' <summary>
-    ''' This Property, PROPERTY-GET, returns the Z-coordinate of the ICVector4D.
+    ''' This Property, PROPERTY-GET/LET, returns or sets the Z-coordinate of the ICVector4D.
     ''' </summary>
-    Public ReadOnly Property Z() As Double
+    Public Property Z() As Double
         Get
             Z = Me(2)
         End Get
+        Set(ByVal Value As Double)
+            Me(2) = Value
+        End Set
     End Property
 
 
@@ -105,6 +116,19 @@ Public Class ICVector4d
         End Get
         Set(ByVal Value As Double)
             m_dblMatrix(Index) = Value
+        End Set
+    End Property
+
+
+    ''' <summary>
+    ''' The same element as Value, under the name the tools call it by.
+    ''' </summary>
+    Public Property Item(ByVal Index As Integer) As Double
+        Get
+            Item = Value(Index)
+        End Get
+        Set(ByVal NewValue As Double)
+            Value(Index) = NewValue
         End Set
     End Property
 

@@ -17,7 +17,7 @@ namespace CadHost
         public static readonly string[] EventNames =
         {
             "Drop", "DblClick", "Update", "PostUpdate", "Create", "CreateInPart", "Delete", "DroppedOn",
-            "DropHook", "CreateTree", "StartApplication", "InitSelf", "DeInitSelf"
+            "DropHook", "CreateTree", "StartApplication", "InitSelf", "DeInitSelf", "Finish", "ImportBSpline"
         };
 
         private static Dictionary<string, Type> s_classes;
@@ -156,7 +156,10 @@ namespace CadHost
 
         public Shape Parent => ParentShape ?? Page.Shape;
 
-        public DragDropHook Hook() => new DragDropHook(Application, Page, HitShape ?? m_shape, Point);
+        public bool ShiftPressed { get; set; }
+        public bool RightButtonDown { get; set; }
+
+        public DragDropHook Hook() => new DragDropHook(Application, Page, HitShape ?? m_shape, Point) { ShiftPressed = ShiftPressed, RightButtonDown = RightButtonDown };
 
         /// <summary>The shape a catalog item of a hosted class drops into parent: a part named
         /// after the class, with the variable component the class keeps its data in and the

@@ -23,7 +23,8 @@ options:
   --parent NAME    the parent for Create and for the dropped shape (else the scene root)
   --hit NAME       the shape under the drop (drag-drop hook, second shape of DroppedOn)
   --point X,Y,Z    the drop point (the hook's hit point; X and Y go to Drop and DblClick)
-  --select NAME    select this shape of the scene before the events";
+  --select NAME    select this shape of the scene before the events
+  --keys K[,K]     keys held during a drag-drop: shift, right (the right mouse button)";
 
         [STAThread]
         public static int Main(string[] args)
@@ -50,6 +51,11 @@ options:
                 context.HitShape = Find(app, opts, "hit");
                 if (opts.ContainsKey("shape")) context.Shape = Find(app, opts, "shape");
                 if (opts.ContainsKey("select")) app.ActivePage.SelectItem(Find(app, opts, "select"));
+                if (opts.TryGetValue("keys", out var keys))
+                {
+                    context.ShiftPressed = keys.Split(',').Contains("shift");
+                    context.RightButtonDown = keys.Split(',').Contains("right");
+                }
                 if (opts.TryGetValue("point", out var point))
                 {
                     context.Point = point.Split(',').Select(p => double.Parse(p, CultureInfo.InvariantCulture)).Concat(new double[3]).Take(3).ToArray();
@@ -61,7 +67,7 @@ options:
 
             int rc = words[0] == "addin" ? Addin(app, words[1], words.Skip(2)) : Events(context, words[0], words.Skip(1));
             // A modeless window that the events left open (a selection prompt) is served as the host would.
-            while (System.Windows.Forms.Application.OpenForms.Count > 0)
+            while (System.Windows.Forms.Application.OpenForms.Cast<System.Windows.Forms.Form>().Any(f => f != app.Frame.Form))
             {
                 System.Windows.Forms.Application.DoEvents();
                 System.Threading.Thread.Sleep(10);
@@ -125,15 +131,18 @@ options:
                 var site = new AddinSite(app);
                 var param = init.GetParameters().FirstOrDefault()?.ParameterType;
                 if (param != null && !param.IsInstanceOfType(site))
-                    throw new NotSupportedException("InitSelf takes " + param.FullName + ", which the stand-in's AddinSite does not implement yet");
+                    throw new NotSupportedException("InitSelf takes " + param.FullName + ", which the stand-in's AddinSite does not implement");
                 Invoke(init, obj, param == null ? new object[0] : new object[] { site });
                 Console.WriteLine("commands:");
-                foreach (var c in app.Commands) Console.WriteLine("  " + c.Name + (c.Caption != c.Name ? "  \"" + c.Caption + "\"" : "") + (c.Enabled ? "" : "  (disabled)"));
+                foreach (var c in app.Commands) c.Update();
+                foreach (var c in app.Commands) Console.WriteLine("  " + c.Name + (c.Caption != c.Name ? "  \"" + c.Caption + "\"" : "") + (c.Enabled ? "" : "  (disabled)")
+                    + (c.Places.Count > 0 ? "  [" + string.Join(", ", c.Places) + "]" : ""));
                 foreach (var name in commands)
                 {
                     var command = app.Commands.FirstOrDefault(c => string.Equals(c.Name, name, StringComparison.OrdinalIgnoreCase) || string.Equals(c.Caption, name, StringComparison.OrdinalIgnoreCase))
                         ?? throw new ArgumentException("no command '" + name + "'");
                     Console.WriteLine("click " + command.Name);
+                    command.Update();
                     command.Click();
                 }
                 var deinit = obj.GetType().GetMethod("DeInitSelf", Type.EmptyTypes);
