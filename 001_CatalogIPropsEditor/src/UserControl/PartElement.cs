@@ -46,6 +46,8 @@ namespace CatalogIPropsEditor.UserControl
             StackPanel panel = mainWindow.PropPanel;
 
             mainWindow.clearProperties();
+            // DataContext is this element, or for a row's header its description row, the one that is saved.
+            PartElement data = (PartElement)DataContext;
 
             panel.Children.Add(new TextBlock() { Text = name, FontSize = 24 });
 
@@ -53,7 +55,7 @@ namespace CatalogIPropsEditor.UserControl
             //Description
             TextBox descriptionBox = new TextBox()
             {
-                Text = description,
+                Text = data.description,
                 AcceptsReturn = true,
                 Height = 100,
                 TextWrapping = TextWrapping.Wrap
@@ -62,7 +64,7 @@ namespace CatalogIPropsEditor.UserControl
             panel.Children.Add(descriptionBox);
             descriptionBox.TextChanged += (s, ev) =>
             {
-                description = descriptionBox.Text;
+                data.description = descriptionBox.Text;
             };
         }
 

@@ -24,6 +24,7 @@ namespace CatalogIPropsEditor.UserControl
             this.index = index;
             myHeader = new PartElement(jsonelement);
             PartPropertiesListView.Items.Add(new PartElement(jsonelement, "description"));
+            myHeader.DataContext = PartPropertiesListView.Items[0];
 
             Header = myHeader;
 
