@@ -15,7 +15,9 @@ namespace CadHost
         {
             Application = app;
             Name = name;
-            Shape = new Shape(this, 0, name);
+            // The root is an assembly whose group component holds the top-level shapes, as in the host.
+            Shape = new Shape(this, (int)DordaTra.EyeShapeTypes.eyeShapeAssembly, name);
+            Shape.AddHostComponents();
             // A new scene is drawn in millimetres and degrees (meters and radians per unit).
             SetUnitsScale(DordaTra.EyeUnitTypes.eyeUTLength, 0.001);
             SetUnitsScale(DordaTra.EyeUnitTypes.eyeUTAngle, Math.PI / 180);

@@ -91,7 +91,7 @@ namespace CadHost
         {
             int t = type != null ? Keys.Int(type) : m_type ?? 0;
             var shape = new Shape(m_owner.Page, t, "Shape" + (m_owner.Page.AllShapes().Count() + 1));
-            m_owner.Adopt(shape, m_holder);
+            m_owner.Adopt(shape, m_holder ?? (m_owner.Type == (int)DordaTra.EyeShapeTypes.eyeShapeAssembly ? (int)DordaTra.EyeShapeComponentTypes.eyeComponentGroup : (int?)null));
             shape.AddHostComponents();
             return shape;
         }

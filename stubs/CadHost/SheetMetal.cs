@@ -63,6 +63,9 @@ namespace CadHost
         {
             switch (Type)
             {
+                case (int)DordaTra.EyeShapeTypes.eyeShapeAssembly:
+                    Components(DordaTra.EyeShapeComponentTypes.eyeComponentGroup).Add();
+                    break;
                 case (int)DordaTra.EyeShapeTypes.EyeSheetMetalBendType:
                     Components(DordaTra.EyeShapeComponentTypes.EyeSheetMetalBendComponent).Add();
                     break;
