@@ -618,7 +618,7 @@ namespace PELVILIN.Client.Common.Utils
 
         private static string GetPath()
         {
-            var folder = FileUtil.GetAppDataFolder("DALRARELSYNERGY");
+            var folder = FileUtil.GetAppDataFolder(ICServerInfo.APPDATA_FOLDER_NAME);
             return FileUtil.CombinePaths(folder, "FileList.json");
         }
 

@@ -117,7 +117,7 @@ namespace PELVILIN.Client.Common.Utils
         /// </summary>
         private static string GetOptionPath(bool forSave = false)
         {
-            string appDataFolder = FileUtil.GetAppDataFolder("DALRARELSYNERGY");
+            string appDataFolder = FileUtil.GetAppDataFolder(ICServerInfo.APPDATA_FOLDER_NAME);
             if (forSave)
             {
                 FileUtil.CreateFolder(appDataFolder);

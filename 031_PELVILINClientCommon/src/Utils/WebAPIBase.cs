@@ -61,6 +61,9 @@ namespace PELVILIN.Client.Common.Utils
         /// </summary>
         public static Uri GetBaseURI()
         {
+            // Until a login sets it, the server URL is the one saved in the options ("URL").
+            if (StringUtil.EmptyString(ICServerInfo.ServerURL))
+                ICServerInfo.ServerURL = OptionUtil.GetOptionByName(ICOptions.OPTION_NAME_SERVER_URL);
             string baseURL = ICServerInfo.ServerURL;
             if (StringUtil.RealString(ICServerInfo.ServerURL))
             {
