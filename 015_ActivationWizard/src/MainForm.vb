@@ -1004,7 +1004,7 @@ Friend Class MainForm
         Try
 		    If chkCIDKey.CheckState = System.Windows.Forms.CheckState.Checked Then
 			    txtMachineid.Text = ""
-			    txtMachineid.Text = ""
+			    txtMachineid2.Text = ""
 		    End If
 
             strXMLData = My.Resources.IDS_XML_BEGIN & "<serial>" & txtSerial1.Text & "-" & txtSerial2.Text & "</serial>" & "<codeword>" & txtCodeword1.Text & " " & txtCodeword2.Text & " " & txtCodeword3.Text & " " & txtCodeword4.Text & "</codeword>" & "<comments>" & txtComments.Text & "</comments>" & "<machineid>" & txtMachineid.Text & "</machineid>" & "<machineid2>" & txtMachineid2.Text & "</machineid2>"
@@ -1220,7 +1220,7 @@ ErrorHandle:
 		'Application
         If chkCIDKey.CheckState = System.Windows.Forms.CheckState.Checked Then
             txtMachineid.Text = ""
-            txtMachineid.Text = ""
+            txtMachineid2.Text = ""
             PostFields = vbCrLf & "Serial Number: " & txtSerial1.Text & "-" & txtSerial2.Text & vbCrLf & "Codeword: " & txtCodeword1.Text & " " & txtCodeword2.Text & " " & txtCodeword3.Text & " " & txtCodeword4.Text & vbCrLf & "Comments: " & txtComments.Text & vbCrLf & "MachineID: " & txtMachineid.Text & vbCrLf & "MachineID2: " & txtMachineid2.Text & vbCrLf & "Use stored Hardware Key ID" & vbCrLf
         Else
             PostFields = vbCrLf & "Serial Number: " & txtSerial1.Text & "-" & txtSerial2.Text & vbCrLf & "Codeword: " & txtCodeword1.Text & " " & txtCodeword2.Text & " " & txtCodeword3.Text & " " & txtCodeword4.Text & vbCrLf & "Comments: " & txtComments.Text & vbCrLf & "MachineID: " & txtMachineid.Text & vbCrLf & "MachineID2: " & txtMachineid2.Text & vbCrLf
