@@ -65,18 +65,10 @@ namespace Uninstall.Utilities
 							package.Buttons.Add(GetButtonFromXmlNode(elementButton));
 						}
 
-						// self
-						string xPath = XML_NODE_NAME_SELF;
-						XmlElement elementSelf = XMLUtils.GetXmlElemet(pParent, xPath);
-						if (elementSelf != null)
-						{
-							package.Uninstaller = GetProductFromXmlNode(elementSelf, package);
-						}
-
 						// ComponentProducts
-						xPath = XMLUtils.GetXPathByNames(XML_NODE_NAME_COMPONENT_PRODUCTS, 
+						string xPath = XMLUtils.GetXPathByNames(XML_NODE_NAME_COMPONENT_PRODUCTS, 
 							XML_NODE_NAME_PRODUCT);
-						// Components must be filled before Products are read.
+						// Components must be filled before Self and Products are read.
 						// GetProductFromXmlNode resolves prerequisite names through
 						// package.Components, so a product read earlier finds none of them.
 						foreach (XmlElement element in XMLUtils.GetXmlNodeList(pParent, xPath))
@@ -86,6 +78,14 @@ namespace Uninstall.Utilities
 							{
 								package.Components.Add(product);
 							}
+						}
+
+						// self
+						xPath = XML_NODE_NAME_SELF;
+						XmlElement elementSelf = XMLUtils.GetXmlElemet(pParent, xPath);
+						if (elementSelf != null)
+						{
+							package.Uninstaller = GetProductFromXmlNode(elementSelf, package);
 						}
 
 						// Products

@@ -4,7 +4,7 @@ namespace Uninstall.Utilities
 {
 	public static class StringUtils
 	{
-		public static bool StringValid(string input)
+		public static bool StringValid(this string input)
 		{
 			return (!String.IsNullOrWhiteSpace(input));
 		}
