@@ -4,7 +4,7 @@ Option Explicit On
 Imports System.ComponentModel
 Imports ICAOCommon.DialogUtils
 Imports ICAOCommon.ICSystemUtils
-Imports ICAOExpression.ExpressionServer.EFieldFlags
+Imports FendaLor.ExpressionServer.EFieldFlags
 
 ''' <summary>
 ''' Dialog for one extrusion. Its choices go into tExtrudeFormData, and the three text boxes hold

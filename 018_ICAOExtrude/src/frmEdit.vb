@@ -1,5 +1,5 @@
 Imports System.ComponentModel
-Imports ICAOExpression.ExpressionServer
+Imports FendaLor.ExpressionServer
 ''' <summary>
 ''' Edit dialog for the extrude feature. The distance, taper and wall thickness boxes hold
 ''' expressions that are evaluated by an ExpressionServer and identified by the IDs 1, 3 and 2.

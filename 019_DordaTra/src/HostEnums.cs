@@ -18,6 +18,7 @@ namespace DordaTra
         eyeComponentSizeBox = 1,
         eyeScmSizebox = 1,
         eyeShapeSizeboxComponent = 1,
+        eyeShapeTypeComponent = 1,
         eyeSizeBox = 1,
         eyeSizeboxComponent = 1,
         igSizeboxComponent = 1,
@@ -28,14 +29,18 @@ namespace DordaTra
         eyeComponentGroup = 2,
         eyeGroup = 2,
         eyeShapeComponentContainer = 2,
+        eyProfileComp = 2,
         triGroup = 2,
         // 3: path: one curve chain of a profile (SetStartPoint, AddLineTo, AddArcTo, AddEllipse)
+        ComponentPath = 3,
+        EyeSketchElementShapeSketchDefinedShape = 3,
         ccCurve = 3,
         eCurve = 3,
         eEyeCurveComponent = 3,
         eProfileLine = 3,
         esctClosedSketch = 3,
         esctOpenSketch = 3,
+        eShapeComponentSketch = 3,
         eSketchComponent = 3,
         esSketchComponent = 3,
         eyeAnyLineType = 3,
@@ -176,7 +181,6 @@ namespace DordaTra
         eProfile = 15,
         eProfileComponent = 15,
         eSCTProfileComponent = 15,
-        eShapeComponentSketch = 15,
         eSpinComponent = 15,
         eyeAnyProfileType = 15,
         eyeCmpSolidComplexProfile = 15,
@@ -227,9 +231,9 @@ namespace DordaTra
         CTSubParts = 23,
         eyeHistoryComponent = 23,
         eyeShapeHistoryComponent = 23,
+        eyeShapeTypeSurfaceBody = 23,
         triHistory = 23,
         // 24: sweep path: holds the path profile (.Profile) of a sweep
-        ComponentPath = 24,
         ComponentSweep = 24,
         eiShapeComponentTypeSweepPath = 24,
         eyePathComponent = 24,
@@ -277,6 +281,7 @@ namespace DordaTra
         eyeUtilityDimensionComponent = 33,
         // 34: variable (user variables)
         ComponentVariable = 34,
+        EyeShapeComponentTool = 34,
         eComponentVariables = 34,
         eyeCustomVariableComponent = 34,
         eyeScmVariables = 34,
@@ -379,7 +384,6 @@ namespace DordaTra
         EyeShapeCompCuboids = 237,
         eyeShapeComponent2D = 238,
         eyeShapeComponentParent = 239,
-        EyeShapeComponentTool = 240,
         eyeShapeCompPositionFace = 241,
         eyeShapeCompProfilesGraph = 242,
         EyeShapeCompRectangles2D = 243,
@@ -395,14 +399,10 @@ namespace DordaTra
         eyeShapeStatisticsComponent = 253,
         eyeShapeTipComponent = 254,
         eyeShapeTriblockComponent = 255,
-        eyeShapeTypeComponent = 256,
         eyeShapeTypeGroup = 257,
         eyeShapeTypeOperation = 258,
-        eyeShapeTypeSurfaceBody = 259,
-        EyeSketchElementShapeSketchDefinedShape = 260,
         eyeThreadComponent = 261,
         eyeTransformComponent = 262,
-        eyProfileComp = 263,
         eyShapeFilterOptionsComponent = 264,
         g_iEyeExtrudeCrossSection = 265,
         IC_MAT_COMPONENT = 266,
@@ -439,6 +439,7 @@ namespace DordaTra
         eyeShapeType_Part = 3,
         eyeShapeTypeMultibodyPart = 3,
         eyeShapeTypePart = 3,
+        eyeShapeTypeShape = 3,
         eyeShpPart = 3,
         eyPartType = 3,
         igPart = 3,
@@ -464,6 +465,7 @@ namespace DordaTra
         // 7: loft (section profiles in the profile group component 29)
         eyeLoftShape = 7,
         EyeShape_Loft = 7,
+        eiShapeTypeShapeWithFeatures = 7,
         triLoftShape = 7,
         // 8: brep feature
         eyeFeatureBrepShape = 8,
@@ -510,7 +512,6 @@ namespace DordaTra
         EyeSolid = 23,
         ateShp_RoundedCylinder = 30,
         ateShp_SweepRepeated = 31,
-        eiShapeTypeShapeWithFeatures = 32,
         eScene_SystemRef = 33,
         eTorusShape = 34,
         eyeBasePart = 35,
@@ -531,7 +532,6 @@ namespace DordaTra
         EyeShapeType_Ambiguous = 50,
         eyeShapeTypeInitialization = 51,
         eyeShapeTypeRectangularBeam = 52,
-        eyeShapeTypeShape = 53,
         eyeTube = 54,
         IEBaseShape = 55,
         IEVirtualComponentTreeShape = 56
@@ -693,13 +693,14 @@ namespace DordaTra
 
     public enum EyeMeasurementUnits
     {
-        eMeasurementUnit_AngleDegrees = 1,
-        eMeasurementUnit_AngleRadians = 2,
-        eMeasurementUnit_LengthMillimeters = 3,
-        eMeasurementUnit_LengthCentimeters = 4,
-        eMeasurementUnit_LengthInches = 5,
-        eMeasurementUnit_LengthFeet = 6,
-        eMeasurementUnit_LengthMeters = 7
+        // 018 compares these with the units ICAOCommon.UnitUtils.GetPage*Units returns: its ICUnit values.
+        eMeasurementUnit_AngleDegrees = 9,
+        eMeasurementUnit_AngleRadians = 10,
+        eMeasurementUnit_LengthMillimeters = 1,
+        eMeasurementUnit_LengthCentimeters = 2,
+        eMeasurementUnit_LengthInches = 4,
+        eMeasurementUnit_LengthFeet = 5,
+        eMeasurementUnit_LengthMeters = 3
     }
 
     public enum EyeMoveBehaviorTypes
@@ -1139,7 +1140,7 @@ namespace DordaTra
 
     public enum EyeShellAxialTypes
     {
-        eyeShellAxialNone = 1
+        eyeShellAxialNone = 0
     }
 
     public enum EyeSizeboxComponentVariables

@@ -17,7 +17,8 @@ namespace CadHost
         public static readonly string[] EventNames =
         {
             "Drop", "DblClick", "Update", "PostUpdate", "Create", "CreateInPart", "Delete", "DroppedOn",
-            "DropHook", "CreateTree", "StartApplication", "InitSelf", "DeInitSelf", "Finish", "ImportBSpline"
+            "DropHook", "CreateTree", "StartApplication", "InitSelf", "DeInitSelf", "Finish", "ImportBSpline",
+            "EditShape"
         };
 
         private static Dictionary<string, Type> s_classes;
