@@ -41,8 +41,8 @@ namespace CadHost
         public int SelectionContext { get; set; }
 
         /// <summary>The selected items (shapes or paths); the stand-in keeps no faces or edges, so
-        /// the item type asked for does not filter.</summary>
-        public ItemList SelectedItems(object type = null) => new ItemList(m_selection);
+        /// asked for faces (3) it gives none, and any other item type asked for does not filter.</summary>
+        public ItemList SelectedItems(object type = null) => new ItemList(type != null && Keys.Int(type) == (int)DordaTra.EyeSelectedItemsTypes.eyeSelectedFaces ? new List<object>() : m_selection);
 
         /// <summary>Selects an item: an action named ...Only replaces the selection, ...Remove or
         /// ...Deselect takes the item out, any other adds it.</summary>

@@ -55,8 +55,9 @@ namespace CadHost
 
         public void Initialize(object sheetMetalShapeType = null) => InitializedAs = sheetMetalShapeType == null ? 0 : Keys.Int(sheetMetalShapeType);
 
-        /// <summary>Fits the size box to the geometry; the stand-in has none, so it stays.</summary>
-        public void ResetSizeBox() { }
+        /// <summary>Fits the size box to the geometry; the stand-in has none but the child shapes'
+        /// boxes (Part008.cs), so without children it stays.</summary>
+        public void ResetSizeBox() => FitSizeBoxToChildren();
 
         /// <summary>The components a new shape of a feature type comes with.</summary>
         internal void AddHostComponents()
@@ -72,6 +73,7 @@ namespace CadHost
                 case (int)DordaTra.EyeShapeTypes.eyeShapeTypeSheetMetal:
                     Components(DordaTra.EyeShapeComponentTypes.eyeCurvedStockSolidComponent).Add();
                     break;
+                case (int)DordaTra.EyeShapeTypes.eyeShapeTypePart: Components(DordaTra.EyeShapeComponentTypes.eyShapeFilterOptionsComponent).Add(); break; // filter options (Part012.cs)
                 case 16: // sheet-metal conic
                     Components(DordaTra.EyeShapeComponentTypes.eSizeboxComponentType).Add();
                     break;

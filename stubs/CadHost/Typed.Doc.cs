@@ -93,9 +93,9 @@ namespace CadHost
             return result.Element;
         }
 
-        /// <summary>The stand-in has no triball, camera, lights, configurations or annotations.</summary>
+        /// <summary>The stand-in has no triball, lights, configurations or annotations; the camera is plain values.</summary>
         void IZSceneDoc.ActivateTriball(bool vbActivate) { }
-        object IZSceneDoc.CameraMgr => throw new NotSupportedException("CameraMgr: the stand-in has no camera");
+        object IZSceneDoc.CameraMgr => CameraMgr; // Part014.cs
         ZLightMgr IZSceneDoc.LightMgr => throw new NotSupportedException("LightMgr: the stand-in has no lights");
         ZConfigurationMgr IZSceneDoc.ConfigurationMgr => throw new NotSupportedException("ConfigurationMgr: the stand-in keeps no configurations");
         ZAnnotation3DMgr IZSceneDoc.Annotation3DMgr => throw new NotSupportedException("Annotation3DMgr: the stand-in keeps no annotations");

@@ -54,6 +54,7 @@ namespace CadHost
             c.BOMDescription = BOMDescription; c.IncludedInBOM = IncludedInBOM; c.UseUserSetBOMQuantity = UseUserSetBOMQuantity;
             c.UserSetBOMQuantity = UserSetBOMQuantity; c.ExpandedInBOM = ExpandedInBOM;
             c.CountParentNotIncludedInBOM = CountParentNotIncludedInBOM; c.IsHidden = IsHidden; c.ExternalLink = ExternalLink;
+            c.Material = Material; // Part014.cs
             foreach (var set in AttributeMgr.m_sets)
             {
                 var copy = c.AttributeMgr.AddAttributeSet(set.Name);
@@ -275,7 +276,7 @@ namespace CadHost
         public void RemoveExtensionObject(string bstrProgId, bool vbOption) => Shape.m_extensions.Remove(bstrProgId);
     }
 
-    public class PartElement : Element, IZPart
+    public partial class PartElement : Element, IZPart
     {
         internal PartElement(Shape shape) : base(shape) { }
 
@@ -284,7 +285,7 @@ namespace CadHost
         public void Update() => Shape.Update();
         public ZSurfaceFinish SurfaceFinish => throw new NotSupportedException("SurfaceFinish: the stand-in keeps no finishes");
         public void GetActiveBodies(bool vbForceLoad, out object pvarZBodies) => throw new NotSupportedException("GetActiveBodies: the stand-in keeps no bodies");
-        public IZBody GetBody(bool vbForceLoad) => throw new NotSupportedException("GetBody: the stand-in keeps no bodies");
+        public IZBody GetBody(bool vbForceLoad) => new Body(Shape); // Part014.cs
     }
 
     public class AssemblyElement : Element, IZAssembly

@@ -26,6 +26,7 @@ namespace CadHost
             if (bom.Count > 0) w.WriteLine("  bom " + string.Join(" ", bom));
             if (s.IsHidden) w.WriteLine("  hidden");
             if (s.ExternalLink != "") w.WriteLine("  link " + Quote(s.ExternalLink));
+            if (s.Material != "") w.WriteLine("  material " + Quote(s.Material)); // Part014.cs
             if (s.LinkGroup != null) w.WriteLine("  linkgroup " + s.LinkGroup.Number);
             WriteCustom(s.CustomProperties, w, "  ");
         }
@@ -48,6 +49,7 @@ namespace CadHost
                     return true;
                 case "hidden": shape.IsHidden = true; return true;
                 case "link": shape.ExternalLink = t[1]; return true;
+                case "material": shape.Material = t[1]; return true; // Part014.cs
                 case "linkgroup":
                     int n = int.Parse(t[1], Inv);
                     if (!groups.TryGetValue(n, out var group)) groups[n] = group = new LinkGroup();
