@@ -172,6 +172,8 @@ namespace PelvilinServer
                     response.ContentType = "application/json; charset=utf-8";
                 }
                 bytes = bytes ?? new byte[0];
+                // One request a connection: Mono's client may reuse a connection the listener has dropped.
+                response.KeepAlive = false;
                 response.ContentLength64 = bytes.Length;
                 response.OutputStream.Write(bytes, 0, bytes.Length);
             }
