@@ -62,6 +62,53 @@ Public Class BeamStandards
         Pipe = 16           'Pipe beams
         SquareTubing = 17   'Square Tubing
         RectangularTubing = 18  'Retangular Tubing
+        ' The callers' spellings of the same types (027).
+        COMBOWSHAPE = ComboWShapes
+        COMBOSSHAPE = ComboSShapes
+        COMBOCHANNELANGLELONG = ComboAngleChannelLong
+        COMBOCHANNELANGLESHORT = ComboAngleChannelShort
+        Tee = WMTees
+        SquareTee = STees
+        Angle = Angles
+        DOUBLEANGLEEQUAL = DoubleAnglesEqual
+        DOUBLEANGLELONG = DoubleAnglesLong
+        DOUBLEANGLESHORT = DoubleAnglesShort
+        eyeWShapes = WMShape
+        eySShapes = SShape
+        eyeHPShapes = HPShape
+        eyeChannels = Channel
+        eyeComboWShapes = ComboWShapes
+        eyeComboSShapes = ComboSShapes
+        eyeTwoChannels = ComboTwoChannels
+        eyeComboAngleChannelLong = ComboAngleChannelLong
+        eyeComboAngleChannelShort = ComboAngleChannelShort
+        eyeTees = WMTees
+        eySTees = STees
+        eyeAngles = Angles
+        eyeDoubleAnglesEqual = DoubleAnglesEqual
+        eyeDoubleAnglesLong = DoubleAnglesLong
+        eyeDoubleAnglesShort = DoubleAnglesShort
+        eyePipes = Pipe
+        eySquareTubing = SquareTubing
+        eyeRectangularTubing = RectangularTubing
+        WMShapes_1_W_size = WMShape
+        S_Shapes = SShape
+        HPShapes = HPShape
+        Channels1 = Channel
+        Channels2_Single = ComboTwoChannels
+        Angle_Channels_Long = ComboAngleChannelLong
+        Angle_Channels_Short = ComboAngleChannelShort
+        STees_W_M = WMTees
+        STees_S = STees
+        Double_Angles_Equal = DoubleAnglesEqual
+        Double_Angles_Long = DoubleAnglesLong
+        Double_Angles_Short = DoubleAnglesShort
+        ' 027's DrawDynamicText and label table (TextPosition) name the types by their number.
+        Type1 = 1 : Type2 = 2 : Type3 = 3 : Type4 = 4 : Type5 = 5 : Type6 = 6 : Type7 = 7 : Type8 = 8 : Type9 = 9
+        Type10 = 10 : Type11 = 11 : Type12 = 12 : Type13 = 13 : Type14 = 14 : Type15 = 15 : Type16 = 16 : Type17 = 17 : Type18 = 18
+        BeamSingleS = 1 : BeamDoubleD = 2 : BeamPythagorasD = 3 : BeamCantileverD = 4 : BeamCantileverDD = 5 : BeamCantileverSDD = 6
+        BeamCantileverSDS = 7 : BeamJSerieLD = 8 : BeamISerieA = 9 : BeamUSerieE = 10 : BeamEquaAngleF = 11 : BeamChannelU = 12
+        BeamTBeamFish = 13 : BeamTBeamFishCut = 14 : BeamTBeamWT = 15 : BeamBeamWeldA = 16 : BeamJBeamR = 17 : BeamJSerieA = 18
 
     End Enum
 
@@ -129,6 +176,13 @@ Public Class BeamStandards
         BeamThickness = 10
         BeamOutsideDiameter = 8
         BeamInsideDiameter = 9
+        ' 027's DrawDynamicText and label table (TextPosition) name the dimensions each type
+        ' shows in table order: the first shape's 2 to 6, then the second shape's (or the
+        ' single-table types') 8 to 12.
+        E = Depth : P = WebThickness : W = FlangeWidth : L = FlangeThickness : Z = Grip
+        S = Depth2 : S1 = WebThickness2 : S2 = FlangeWidth2 : Lt = FlangeThickness2 : Gmin = Grip2
+        BeamDimensionH = Depth : BeamDimensionT = WebThickness : BeamDimensionT1 = FlangeWidth : BeamDimensionT2 = FlangeThickness : BeamDimensionT3 = Grip
+        BeamDimensionL = Depth2 : BeamDimensionL1 = WebThickness2 : BeamDimensionWL0 = FlangeWidth2 : BeamDimensionK = FlangeThickness2 : BeamDimensionK1 = Grip2
     End Enum
 
 #End Region

@@ -28,6 +28,10 @@ Public Class BearingStandards
         BallBearing = 1
         RollerBearing = 2
         ThrustBearing = 3
+        ' The callers' spellings of the same types (026).
+        BALL_BEARING = BallBearing : BallBearingType = BallBearing
+        ROLLER_BEARING = RollerBearing : ROLLER = RollerBearing : RollerBearingType = RollerBearing
+        THRUST_BEARING = ThrustBearing : ThrustBearingType = ThrustBearing : SyviDorThrust = ThrustBearing
     End Enum
 
     ''' <summary>
@@ -109,6 +113,33 @@ Public Class BearingStandards
         CupThickness = 26
         ContactAngle = 27
         SID = 28
+        ' 026 names each dimension after the argument of its part builder that takes it.
+        OuterDiameter = BearingOutsideDiameter : OutSideDiameter = BearingOutsideDiameter : D_OUTSIDE_DIAMETER = BearingOutsideDiameter : D1 = BearingOutsideDiameter
+        Thickness = BearingThickness : D_THICKNESS = BearingThickness : D = BearingThickness
+        BoreChamfer = InsideOuterRing : D_ROLLER_WIDTH = InsideOuterRing
+        CornerChamfer = OutsideInnerRing : D_ROLLER_DIAMETER = OutsideInnerRing
+        Face = Radius1 : D_BALL_DIAMETER = Radius1 : W = Radius1
+        OrificeRadius = Radius3 : D_ASSEMBLY_WIDTH = Radius3 : W9 = Radius3
+        MaxEdgeRadius = BallBearingDiameter : D5 = BallBearingDiameter
+        OuterGroove = FillingSlotDiameter
+        GrooveRadius = AngularDistance : D10 = AngularDistance
+        D_PLATE_RADIUS = FlatEdgeDiameter
+        D_BORE_RADIUS = RollerHeight
+        D_FLANGE_DIAMETER = GrooveThickness
+        D_FLANGE_WIDTH = LubricationHoleDiameter
+        D_CONE_WIDTH = InsideRingThickness
+        D_CUP_WIDTH = OutsideRingThickness
+        A4_MR6 = TopRingOutsideDiameter
+        HR_DDR = BottomRingInsideDiameter
+        A8 = MiddleRingThickness
+        D7 = TopRingInsideDiameter
+        DD1 = RingThickness
+        DD2 = TopRingThickness
+        DD3 = BottomRingEdgeOffset
+        DD4 = BottomRingThickness
+        D_ROLLER_LENGTH_B = CupThickness
+        D_TWICE_ROLLER_RADIUS = ContactAngle
+        D_ROLLER_LENGTH_A = SID
     End Enum
 
 #End Region

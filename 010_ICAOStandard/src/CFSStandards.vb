@@ -43,6 +43,57 @@ Public Class CFSStandards
         EqualLegAnglesWithoutLips = 6
         HatSectionsWithoutLips = 7
         BoxTypeSections = 8
+        ' The callers' spellings of the same types (003, 011).
+        CS = CSectionsWithLips
+        CSWL = CSectionsWithoutLips
+        ZS = ZSectionsWithLips
+        ZSWL = ZSectionsWithoutLips
+        [AS] = EqualLegAnglesWithLips
+        ASWL = EqualLegAnglesWithoutLips
+        OUCS = HatSectionsWithoutLips
+        BS = BoxTypeSections
+        eyeCSectionWithLips = CSectionsWithLips
+        eyeCSectionWithoutLips = CSectionsWithoutLips
+        eyeZSectionWithLips = ZSectionsWithLips
+        eyeZSectionWithoutLips = ZSectionsWithoutLips
+        eyeEqualLegAngleWithLips = EqualLegAnglesWithLips
+        eyeEqualLegAngleWithoutLips = EqualLegAnglesWithoutLips
+        eyeHatSectionWithoutLips = HatSectionsWithoutLips
+        eyeBoxTypeSection = BoxTypeSections
+        eCFSTypeCSectionsWithLips = CSectionsWithLips
+        eCFSTypeCSectionsWithoutLips = CSectionsWithoutLips
+        eCFSTypeZSectionsWithLips = ZSectionsWithLips
+        eCFSTypeZSectionsWithoutLips = ZSectionsWithoutLips
+        eCFSTypeEqualLegAnglesWithLips = EqualLegAnglesWithLips
+        eCFSTypeEqualLegAnglesWithoutLips = EqualLegAnglesWithoutLips
+        eCFSTypeHatSectionsWithoutLips = HatSectionsWithoutLips
+        eCFSTypeBoxTypesSections = BoxTypeSections
+        C_Sect_W_lips = CSectionsWithLips
+        C_Sect_W_O_lips = CSectionsWithoutLips
+        Z_Sect_W_Lips = ZSectionsWithLips
+        Z_Sect_W_O_Lips = ZSectionsWithoutLips
+        L_Sect_W_Lips = EqualLegAnglesWithLips
+        L_Sect_WO_Lips = EqualLegAnglesWithoutLips
+        hat_section_W_O_lips = HatSectionsWithoutLips
+        Box_type_Sect = BoxTypeSections
+        CFSTypeCSection = CSectionsWithLips
+        CFSTypeCSection_NoLip = CSectionsWithoutLips
+        CFSTypeZSection = ZSectionsWithLips
+        CFSTypeZSection_NoLip = ZSectionsWithoutLips
+        CFSTypeEqualLegAngle = EqualLegAnglesWithLips
+        CFSTypeEqualLegAngle_NoLip = EqualLegAnglesWithoutLips
+        CFSTypeHatSection_NoLip = HatSectionsWithoutLips
+        CFSTypeBoxSection = BoxTypeSections
+        ' The label tables of 003 and 011 (TextPosition) name the types by their number.
+        nType1 = 1 : nType2 = 2 : nType3 = 3 : nType4 = 4 : nType5 = 5 : nType6 = 6 : nType7 = 7 : nType8 = 8
+        UChannel = 1
+        GirtChannel = 2
+        ZSection = 3
+        EAASubChannel = 4
+        EAARemainderChannel = 5
+        EAARemainderChannelWLip = 6
+        AngleTypeEast = 7
+        AngleTypeWest = 8
     End Enum
 
     ''' <summary>
@@ -56,6 +107,19 @@ Public Class CFSStandards
         CFS_FilletRadius = 4
         CFS_LipLength = 5
         CFS_LipAngle = 6
+        ' The callers' spellings of the same dimensions (011).
+        CFSDimensionHeight = CFS_Height
+        CFSDimensionOverallWidth = CFS_Width
+        CFSDimensionThickness = CFS_Thickness
+        CFSDimensionFilletRadius = CFS_FilletRadius
+        CFSDimensionLipLength = CFS_LipLength
+        CFSDimensionLipAngle = CFS_LipAngle
+        ' The label tables of 003 and 011 (TextPosition) and 003's DrawDynamicText name the
+        ' dimensions by their place in the table, 1 to 6, whatever the label reads.
+        nDimension1 = 1 : nDimension2 = 2 : nDimension3 = 3 : nDimension4 = 4 : nDimension5 = 5 : nDimension6 = 6
+        eyeCFSLength = 1 : eyeCFSHeight = 2 : eyeCFSWidth = 3 : eyeCFSThickness = 4 : eyeCFSLipLength = 5 : eyeCFSLipAngle = 6
+        Height = 1 : Flange = 2 : Lip = 3 : Radius = 4 : Thickness = 5 : FlangeOut = 2 : FlangeIn = 3
+        HeightEAA = 1 : FlangeEAA = 2 : ThicknessEAA = 3 : RadiusEAA = 4
     End Enum
 
 

@@ -119,6 +119,7 @@ Public Class FastenerStandards
         Pin
         Ring
         ScrewHead
+        cxiNut = Nut ' 005
     End Enum
     Public Enum BoltHeadObjects As Integer
         Hex = 1
@@ -212,6 +213,9 @@ Public Class FastenerStandards
     Public Enum StandardSystem As Integer
         ANSI_English = 1
         ANSI_Metric
+        ' The callers' spellings of the same systems (005).
+        icENGLISH = ANSI_English : cxiInchType = ANSI_English : ksEnglish = ANSI_English : Imperial = ANSI_English : Inch = ANSI_English : ICUnitsStandards = ANSI_English
+        icMETRIC = ANSI_Metric : cxiMetricType = ANSI_Metric : ksMetric = ANSI_Metric : Metric = ANSI_Metric : ISOStandards = ANSI_Metric
     End Enum
     ''' <summary>
     ''' Codes are stored as Short although the enums are Integer. The Select Case blocks compare

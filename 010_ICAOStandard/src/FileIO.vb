@@ -68,7 +68,7 @@ L0:
                 If iINdex < UBound(Dimensions.dblDimensionsTable, 1) Then szValue = szValue & ","
                 Print(lFile, TAB((iINdex - 1) * 20), szValue)
             Next iINdex
-            Print(lFile, Chr(13) & Chr(10))
+            PrintLine(lFile)
         Next jINdex
     End Sub
 

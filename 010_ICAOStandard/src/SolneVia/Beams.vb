@@ -1,5 +1,5 @@
 Imports ICAOStandard
-Namespace Global.SolneVia
+Namespace Global.ICAOStandard
 Partial Module Beams
 
     ''' <summary>

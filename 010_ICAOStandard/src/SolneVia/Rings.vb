@@ -6,7 +6,7 @@ Imports Microsoft.VisualBasic
 Imports System
 Imports System.math
 
-Namespace Global.SolneVia
+Namespace Global.ICAOStandard
 ''' <summary>
 ''' This module fills the one shared table, Dimensions.dblDimensionsTable, for one ring family at a
 ''' time. Each Set call rebuilds the whole table with ReDim, so the family loaded before it is gone.

@@ -3,7 +3,7 @@ Imports IronCAD
 Imports System.Runtime.InteropServices.Marshal
 Imports ZALRIDORCommon
 
-Namespace Global.SolneVia
+Namespace Global.ICAOStandard
 
     Partial Friend Module RollerBearings
 
