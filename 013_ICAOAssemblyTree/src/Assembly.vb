@@ -72,6 +72,7 @@ Module Assembly
         dtmCur = Date.Now
 
         Try
+            System.IO.Directory.CreateDirectory(System.IO.Path.GetDirectoryName(m_Assembly.strAssemblyFile))
             m_Assembly.objWriter = New System.IO.StreamWriter(m_Assembly.strAssemblyFile)
             ' The header resource holds the tokens ##NAME##, ##DAY## and ##TIME##, replaced here.
             PrintFileString(My.Resources.IDS_ASSEMBLY_STRUTURE.Replace("##NAME##", strDocName).Replace("##DAY##", dtmCur.ToShortDateString()).Replace("##TIME##", dtmCur.ToShortTimeString()))
@@ -88,7 +89,7 @@ Module Assembly
             m_Assembly.objWriter.Close()
 
         Catch excError As Exception
-            MessageBox.Show(My.Resources.IDS_MB_ERROR_WRITING_FILE & m_strAssemblyFile & Environment.NewLine & My.Resources.IDS_MB_ERROR_WRINTING_FILE_DESC & excError.Message, My.Resources.IDS_MB_ERROR_TITLE, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            MessageBox.Show(My.Resources.IDS_MB_ERROR_WRITING_FILE & m_Assembly.strAssemblyFile & Environment.NewLine & My.Resources.IDS_MB_ERROR_WRINTING_FILE_DESC & excError.Message, My.Resources.IDS_MB_ERROR_TITLE, MessageBoxButtons.OK, MessageBoxIcon.Warning)
         End Try
 
     End Sub

@@ -24,7 +24,7 @@ Public Class AssemblyTree
         m_form.ShowDialog()
 
         'Release the application object so IC will close if no models are open.
-        Marshal.ReleaseComObject(m_objApp)
+        If Marshal.IsComObject(m_objApp) Then Marshal.ReleaseComObject(m_objApp)
 
     End Sub
 

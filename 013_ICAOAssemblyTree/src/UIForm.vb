@@ -274,6 +274,9 @@ Public Class UIForm
 
     m_chkLimitDepth.Checked = False
     m_Assembly.bLimitTreeDepth = False
+    m_Assembly.bDisplaySubParts = False
+    m_Assembly.bDoFullAnalysis = False
+    m_Assembly.bPrintPartNum = False
     ' The depth group, text box and label stay disabled until m_chkLimitDepth is checked.
     m_grpTreeDepth.Enabled = False
     m_txtLevels.Enabled = False
