@@ -463,6 +463,10 @@ Public Class dlgMainRevisionMgr
         End If
     End Sub
 
+    Private Sub tsUpdateTreeView_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsUpdateTreeView.Click
+        PopulateSceneTreeView()
+    End Sub
+
     Private Sub TreeScene_BeforeExpand(ByVal sender As System.Object, ByVal e As Infragistics.Win.UltraWinTree.CancelableNodeEventArgs) Handles TreeScene.BeforeExpand
 
         Windows.Forms.Cursor.Current = Cursors.WaitCursor
@@ -2036,6 +2040,28 @@ Public Class dlgMainRevisionMgr
     End Sub
 
     Private Sub tsMenuShowSelected_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsMenuShowSelected.Click
+        Dim cActivedoc As IZSceneDoc = CType(m_cIZBaseApp.ActiveDoc, IZSceneDoc)
+
+        SelectNodesInScene()
+
+        Dim vCount As Integer = 0
+        Dim vElement As IZElement = Nothing
+        Dim cIZArray As IZArray = cActivedoc.SelectionMgr.GetSelectedElementsZArray
+        cIZArray.Count(vCount)
+
+        ' The elements selected in the tree are shown together with their ancestor assemblies.
+        For i As Integer = 0 To vCount - 1
+            cIZArray.Get(i, vElement)
+            Try
+                If vElement.Type = eZElementType.Z_ELEMENT_ASSEMBLY Then
+                    CType(vElement, IZAssembly).IsHidden = False
+                Else
+                    CType(vElement, IZPart).IsHidden = False
+                End If
+                SetParentVisibility(vElement, False)
+            Catch ex As Exception
+            End Try
+        Next
     End Sub
 
     Private Sub SelectNodesInScene()
