@@ -460,6 +460,8 @@ Module ColdFormedSteels
         dblDimensionsTable(CFS_TBL_FILLET_RADIUS, increment.Increment) = 0.108
         dblDimensionsTable(CFS_TBL_FILLET_RADIUS, increment.Increment) = 0.0938
         dblDimensionsTable(CFS_TBL_FILLET_RADIUS, increment.Increment) = 0.0938
+        ' The last four radii repeat sizes 70 to 73 and are written over them again.
+        increment.Index = 69
         dblDimensionsTable(CFS_TBL_FILLET_RADIUS, increment.Increment) = 0.136
         dblDimensionsTable(CFS_TBL_FILLET_RADIUS, increment.Increment) = 0.108
         dblDimensionsTable(CFS_TBL_FILLET_RADIUS, increment.Increment) = 0.0938

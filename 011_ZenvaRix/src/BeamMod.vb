@@ -125,6 +125,32 @@ Friend Module BeamMod
     End Sub
 
     ''' <summary>
+    ''' Builds the beam chosen in the dialog under objDropParent, at the place recorded in
+    ''' cDropPosition: the type and designation of objStandard, the length of the length field in
+    ''' inches. The designation is kept as its height, width and thickness, the three values
+    ''' MakeDesignationString turns back into the designation text.
+    ''' </summary>
+    Public Sub CreateBeam(ByRef objStandard As ICAOStandard.CFSStandards)
+        Dim objColdFormedSteel As New ColdFormedSteel
+
+        objColdFormedSteel.PosX = cDropPosition.PosX
+        objColdFormedSteel.PosY = cDropPosition.PosY
+        objColdFormedSteel.PosZ = cDropPosition.PosZ
+        objColdFormedSteel.RotX = cDropPosition.RotX
+        objColdFormedSteel.RotY = cDropPosition.RotY
+        objColdFormedSteel.RotZ = cDropPosition.RotZ
+        objColdFormedSteel.RotAngle = cDropPosition.RotAngle
+
+        objColdFormedSteel.BeamType = objStandard.CFSType
+        objColdFormedSteel.Designation(1) = objStandard.GetDimension(ICAOStandard.CFSStandards.CFSDimensionTypes.CFS_Height)
+        objColdFormedSteel.Designation(2) = objStandard.GetDimension(ICAOStandard.CFSStandards.CFSDimensionTypes.CFS_Width)
+        objColdFormedSteel.Designation(3) = objStandard.GetDimension(ICAOStandard.CFSStandards.CFSDimensionTypes.CFS_Thickness)
+        objColdFormedSteel.Length = objUIForm.GetFieldValue(FIELD_LENGTH)
+
+        Call objColdFormedSteel.Create(objDropParent)
+    End Sub
+
+    ''' <summary>
     ''' Builds the designation text from dblDesignation(1) height, (2) width and (3) thickness;
     ''' element 0 is never read. A type not listed below yields an empty string.
     ''' </summary>

@@ -247,8 +247,8 @@ Public Class ColdFormedSteel
         objPosition.RotAngle = RotAngle
         objPosition.SetShapePosition()
 
-        ' Table dimensions and the length are taken as inches and converted to centimetres before
-        ' the geometry is built. For example, 6 inches becomes 15.24 cm.
+        ' Table dimensions and the length are taken as inches and converted to system length units
+        ' (metres, eCm) before the geometry is built. For example, 6 inches becomes 0.1524.
         Select Case intBeamType
             Case CFSStandards.CFSTypes.C_Sect_W_lips
                 dblWeight = objCFSStandards.GetDimension(1)

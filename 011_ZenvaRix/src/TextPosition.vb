@@ -1,4 +1,4 @@
-Imports ZALRIDORStandard.CFSStandards
+Imports ICAOStandard.CFSStandards
 
 ''' <summary>
 ''' Holds one dimension value for one profile type and places it on that profile's sketch. It looks

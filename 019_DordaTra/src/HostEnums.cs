@@ -170,6 +170,8 @@ namespace DordaTra
         eyeShapeSolidComponent = 14,
         eyeShapeSolidComponentType = 14,
         eyeShapeSolidMainComponent = 14,
+        eyeShapeLoftComponents = 14,
+        eyeCompSolidTranslation = 14,
         eyeShapeTypeSolidBody = 14,
         eyeSolid = 14,
         EyeSolidComponent = 14,
@@ -210,6 +212,7 @@ namespace DordaTra
         eyeShapeProfileSketch = 15,
         eyeShapeSketcherComponent = 15,
         eyeShapeSolidMainComponentProfile = 15,
+        eyeCompPrimitiveRoot = 15,
         eyeShapeSpinComponent = 15,
         eyeShapeTypeExtrude = 15,
         eyQuikProfileComponent = 15,
@@ -276,7 +279,6 @@ namespace DordaTra
         // 30: loft (InsertSection)
         eyeLoftComponent = 30,
         eyeLoftComponentType = 30,
-        eyeShapeLoftComponents = 30,
         // 31: loft section
         eyeLoftSectionComponent = 31,
         // 32: shelling
@@ -367,8 +369,6 @@ namespace DordaTra
         eyeComponentExtrude = 219,
         eyeComponentFormulaParts = 220,
         eyeCompPartFile = 221,
-        eyeCompPrimitiveRoot = 222,
-        eyeCompSolidTranslation = 223,
         eyeCompUserData = 224,
         eyeCrossSection = 225,
         eyeCylinder = 226,
@@ -454,6 +454,8 @@ namespace DordaTra
         eyeExtrudeShape = 5,
         eyeShapeExtrude = 5,
         eyeShapeExtrusion = 5,
+        eyeShapeSolid = 5,
+        eyeShapeSolidMain = 5,
         eyeShapeTypeExtrude = 5,
         triExtrudeShape = 5,
         // 6: spin (turn, lathe)
@@ -508,7 +510,6 @@ namespace DordaTra
         icBoxShape = 22,
         // 23: solid
         eShapeSolid = 23,
-        eyeShapeSolid = 23,
         EyeSolid = 23,
         ateShp_RoundedCylinder = 30,
         ateShp_SweepRepeated = 31,
@@ -528,10 +529,9 @@ namespace DordaTra
         eyeShapeComponent = 46,
         eyeShapeFast = 47,
         eyeShapeInstance = 48,
-        eyeShapeSolidMain = 49,
         EyeShapeType_Ambiguous = 50,
         eyeShapeTypeInitialization = 51,
-        eyeShapeTypeRectangularBeam = 52,
+        eyeShapeTypeRectangularBeam = 23,
         eyeTube = 54,
         IEBaseShape = 55,
         IEVirtualComponentTreeShape = 56

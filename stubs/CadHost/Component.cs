@@ -82,7 +82,7 @@ namespace CadHost
 
         public object Value
         {
-            get => m_value;
+            get => ValueOfExpression() ?? m_value; // an expression the stand-in reads (Part011.cs) gives the value
             set { m_value = value is Enum ? Convert.ChangeType(value, Enum.GetUnderlyingType(value.GetType())) : value; Attach(); }
         }
 
