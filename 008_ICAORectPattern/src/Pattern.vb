@@ -2,8 +2,8 @@
 ' All patterns operate at the component level, and not at the shape level.
 Imports DordaTra
 Imports ICAOCommon
-Imports ICAOCommon.GlobalUtils
-Imports ICAOCommon.Units
+Imports ICAORectPattern.GlobalUtils
+Imports ICAORectPattern.Units
 ''' <summary>
 ''' Shared state for the pattern being edited. The routines here read and write these module-level
 ''' fields instead of taking them as arguments.

@@ -12,6 +12,19 @@ Friend Class UIForm
     ''' skip UpdateDirectionArrows; the constructor clears it afterwards.
     ''' </summary>
     Private m_bInitialzing As Boolean = True
+    ''' <summary>
+    ''' WinForms gives UserClosing both for the X box and for Close, so Close marks its own closes
+    ''' (VB6's Unload from code); a Close made while closing (the X box's roll-back) adds nothing.
+    ''' </summary>
+    Private m_bClosedByCode As Boolean
+    Private m_bClosing As Boolean
+
+    Public Shadows Sub Close()
+        If m_bClosing Then Exit Sub
+        m_bClosedByCode = True
+        MyBase.Close()
+        m_bClosedByCode = False
+    End Sub
 	
     ''' <summary>
     ''' Must run before any field gets focus or is validated, and before GetFieldValue or
@@ -148,10 +161,13 @@ Friend Class UIForm
         ' receives only the close reason. This handler therefore never changes whether the close
         ' goes ahead.
         Dim Cancel As Boolean = eventArgs.Cancel
-        ' CloseReason is passed as its numeric enum value.
-        Dim UnloadMode As Short = eventArgs.CloseReason
+        ' QueryUnload takes a VB6 unload mode: the X box (UserClosing, not from Close) is 0, a close
+        ' from code 1; other reasons are passed as their numeric enum value.
+        m_bClosing = True
+        Dim UnloadMode As Short = IIf(eventArgs.CloseReason = CloseReason.UserClosing, IIf(m_bClosedByCode, 1, 0), eventArgs.CloseReason)
 
         Call QueryUnload(UnloadMode)
+        m_bClosing = False
 
         eventArgs.Cancel = Cancel
 

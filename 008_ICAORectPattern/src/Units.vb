@@ -26,7 +26,7 @@ Module Units
         ' and its 1 maps to UNIT_MM (4). The result is stored in intUnits.
         If Not (tIronCAD.objPage Is Nothing) Then
             objUtils.Page = tIronCAD.objPage
-            Select Case objUtils.GetPageLengthUnits
+            Select Case objUtils.GetPageLengthUnits(tIronCAD.objPage)
                 Case 2
                     intUnits = UNIT_CM
                 Case 5

@@ -6,7 +6,7 @@ Module Update
 
     ''' <summary>
     ''' Acts only when the child lies under the parent, meaning the child's path starts with the
-    ''' parent's path followed by its name. Other children are ignored.
+    ''' parent's path (which ends with its name) followed by a separator. Other children are ignored.
     ''' </summary>
     Sub DispatchUpdateShape(ByRef objParentShape As Object, ByRef objChildShape As Object)
         objSceneUtils = New ICAOCommon.SceneUtils
@@ -14,7 +14,7 @@ Module Update
         Dim strParentPath As String
 
         strChildPath = objSceneUtils.GetShapePath(objChildShape)
-        strParentPath = objSceneUtils.GetShapePath(objParentShape) & objParentShape.Name
+        strParentPath = objSceneUtils.GetShapePath(objParentShape) & "\"
 
         If (Left(strChildPath, Len(strParentPath)) = strParentPath) Then
 
