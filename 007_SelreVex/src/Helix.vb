@@ -1,5 +1,3 @@
-Imports CX_ICAOSelection.ICAOSubD
-
 ''' <summary>
 ''' Rebuilds a helix shape after its settings change by comparing the new CHelixData with the old,
 ''' for both the loft form (ShapeWithFeatures) and the sweep form.

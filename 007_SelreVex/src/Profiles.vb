@@ -19,7 +19,7 @@ Module Profiles
     ''' <summary>
     ''' Writes X, Y and Z to component iComponent of every link and then to the size box anchor.
     ''' </summary>
-    Public Sub SetAnchorPosition(ByRef pHelix As Object, ByRef iComponent As Integer, ByRef X As Double, ByRef Y As Double, ByRef Z As Double)
+    Public Sub SetAnchorPosition(ByVal pHelix As Object, ByRef iComponent As Integer, ByRef X As Double, ByRef Y As Double, ByRef Z As Double)
         If Not pHelix Is Nothing Then
             Dim pLinks As Object
             Dim pLink As Object
@@ -329,9 +329,9 @@ Module Profiles
             dblTMX = GetXPos(dblRadius, dblAngle)
             dblOffsetZ = GetZPos(dblRadius, dblAngle, cData.DirectionReversed)
 
-            tmpComponent.Variable(CType(1, EyePositionAndAnchorComponentVariables)).Value = dblStartPosX + dblTMX + cData.ProfileOffset(1) 'add offsets to base values
-            tmpComponent.Variable(CType(2, EyePositionAndAnchorComponentVariables)).Value = dblStartPosY + dblHeight + cData.ProfileOffset(2)
-            tmpComponent.Variable(CType(3, EyePositionAndAnchorComponentVariables)).Value = dblStartPosZ + dblOffsetZ + cData.ProfileOffset(3)
+            tmpComponent.Variable(CType(1, EyePositionAndAnchorComponentVariables)).Value = dblStartPosX + dblTMX + cData.PositionShift(1) 'add offsets to base values
+            tmpComponent.Variable(CType(2, EyePositionAndAnchorComponentVariables)).Value = dblStartPosY + dblHeight + cData.PositionShift(2)
+            tmpComponent.Variable(CType(3, EyePositionAndAnchorComponentVariables)).Value = dblStartPosZ + dblOffsetZ + cData.PositionShift(3)
             tmpComponent.Variable(CType(4, EyePositionAndAnchorComponentVariables)).Value = 0
             tmpComponent.Variable(CType(6, EyePositionAndAnchorComponentVariables)).Value = 0
             tmpComponent.Variable(CType(5, EyePositionAndAnchorComponentVariables)).Value = 1
@@ -617,9 +617,9 @@ Module Profiles
         dblTMX = GetXPos(dblRadius, dblAngle)
         dblOffsetZ = GetZPos(dblRadius, dblAngle, cData.DirectionReversed)
 
-        tmpComponent.Variable(CType(1, EyePositionAndAnchorComponentVariables)).Value = dblStartPosX + dblTMX + cData.ProfileOffset(1) 'add offsets to base values
-        tmpComponent.Variable(CType(2, EyePositionAndAnchorComponentVariables)).Value = dblStartPosY + dblHeight + cData.ProfileOffset(2)
-        tmpComponent.Variable(CType(3, EyePositionAndAnchorComponentVariables)).Value = dblStartPosZ + dblOffsetZ + cData.ProfileOffset(3)
+        tmpComponent.Variable(CType(1, EyePositionAndAnchorComponentVariables)).Value = dblStartPosX + dblTMX + cData.PositionShift(1) 'add offsets to base values
+        tmpComponent.Variable(CType(2, EyePositionAndAnchorComponentVariables)).Value = dblStartPosY + dblHeight + cData.PositionShift(2)
+        tmpComponent.Variable(CType(3, EyePositionAndAnchorComponentVariables)).Value = dblStartPosZ + dblOffsetZ + cData.PositionShift(3)
         tmpComponent.Variable(CType(4, EyePositionAndAnchorComponentVariables)).Value = 0
         tmpComponent.Variable(CType(6, EyePositionAndAnchorComponentVariables)).Value = 0
         tmpComponent.Variable(CType(5, EyePositionAndAnchorComponentVariables)).Value = 1

@@ -2,7 +2,7 @@
 // a profile): a start point and a chain of curves. The numbers are kept as the component's
 // variables, as the parts read them: Variable(1, 0)/(2, 0) the start point, Variable(v, i) the
 // values of curve i (1 X, 2 Y, 3 C, 4 D, 5 E, 6 F, 8 Theta, 9 S1, 10 S2). Curve types are those of
-// DordaTra.EyeCurveTypes (1 line, 2 arc, 3 ellipse, 4 Bezier, 5 B-spline; 0 a fillet). The
+// DordaTra.EyeCurveTypes (1 line, 2 arc, 3 Bezier, 4 ellipse, 5 B-spline; 0 a fillet). The
 // stand-in computes no geometry: a fillet keeps its corner and radius, a B-spline its definition.
 using System;
 using System.Collections.Generic;
