@@ -95,7 +95,7 @@ Friend Class GbColdSteelbarForm1
 		End Select
 		ls3dimage = ls3dimage & str
 		' FromFile keeps the image file open while the Image object lives.
-		Picture1.Image = System.Drawing.Image.FromFile(ls3dimage)
+		Picture1.Image = System.Drawing.Image.FromFile(ls3dimage.Replace("\"c, IO.Path.DirectorySeparatorChar))
 		myAppUtils = Nothing
    '-----------------------------------------------------------------------------
 	End Sub

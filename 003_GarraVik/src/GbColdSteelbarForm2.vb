@@ -310,7 +310,7 @@ exit_sub:
             FileName = "coldbar2dbox4.jpg"
         End If
         FilePath = FilePath & FileName
-        Picture1.Image = System.Drawing.Image.FromFile(Filepath)
+        Picture1.Image = System.Drawing.Image.FromFile(Filepath.Replace("\"c, IO.Path.DirectorySeparatorChar))
 
         AppUtils = Nothing
     End Sub

@@ -408,7 +408,7 @@ namespace DordaTra
         IC_MAT_COMPONENT = 266,
         IC_POSITION_PROFILE_COMPONENT = 267,
         IC_TRANSFORMATION_COMPONENT = 268,
-        IEBaseParametricSolidInstance = 269,
+        IEBaseParametricSolidInstance = 14,
         ISCT_Control = 270,
         ISCT_Edge = 271,
         triAssemblyFeat = 272,
@@ -533,7 +533,7 @@ namespace DordaTra
         eyeShapeTypeInitialization = 51,
         eyeShapeTypeRectangularBeam = 23,
         eyeTube = 54,
-        IEBaseShape = 55,
+        IEBaseShape = 5,
         IEVirtualComponentTreeShape = 56
     }
 

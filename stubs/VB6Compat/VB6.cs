@@ -21,7 +21,11 @@ namespace Microsoft.VisualBasic.Compatibility.VB6
         public static void ShowForm(Form Form, FormShowConstants Modal = FormShowConstants.Modeless, Form OwnerForm = null)
         {
             if (Modal == FormShowConstants.Modal)
+            {
                 Form.ShowDialog(OwnerForm);
+                // Mono leaves the owner disabled when a modal form ends by being hidden; Windows does not.
+                if (OwnerForm != null) OwnerForm.Enabled = true;
+            }
             else
                 Form.Show(OwnerForm);
         }
