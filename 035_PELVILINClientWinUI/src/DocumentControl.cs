@@ -325,7 +325,7 @@ namespace PELVILIN.Client.WinUI
 
             if (processR.Good == true)
             {
-                ICDocument d = processR.ProcessObject as ICDocument;
+                ICDocument d = (processR.ProcessObject as ICPackage)?.FirstDocument;
 
                 // The response is applied only if it still matches the shown document, since
                 // Document may have been replaced while awaiting.

@@ -19,7 +19,7 @@ namespace PELVILIN.Client.WinUI.Dialogs
         {
             this.components = new System.ComponentModel.Container();
             System.ComponentModel.ComponentResourceManager resources = new System.ComponentModel.ComponentResourceManager(typeof(FolderTreeDialog));
-            this.uctrFolderTree = new PELVILIN.Client.WinUI.UserControls.FolderTreeControl();
+            this.uctrFolderTree = new PELVILIN.Client.WinUI.FolderTreeControl();
             this.btnOK = new System.Windows.Forms.Button();
             this.btnCancel = new System.Windows.Forms.Button();
             this.treeImgList = new System.Windows.Forms.ImageList(this.components);
@@ -89,7 +89,7 @@ namespace PELVILIN.Client.WinUI.Dialogs
 
         #endregion
 
-        private PELVILIN.Client.WinUI.UserControls.FolderTreeControl uctrFolderTree;
+        private PELVILIN.Client.WinUI.FolderTreeControl uctrFolderTree;
         private System.Windows.Forms.Button btnOK;
         private System.Windows.Forms.Button btnCancel;
         private System.Windows.Forms.ImageList treeImgList;

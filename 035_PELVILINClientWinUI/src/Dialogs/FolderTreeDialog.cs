@@ -19,8 +19,10 @@ namespace PELVILIN.Client.WinUI.Dialogs
 
         #region Properties
 
-        public long SelectedFolderId { get { return this.uctrFolderTree.SelectedFolderId; } }
-        public ICFolder SelectedFolder { get { return this.uctrFolderTree.SelectedFolder; } }
+        public long SelectedFolderId { get { return this.SelectedFolder != null ? this.SelectedFolder.Id : 0; } }
+        // Kept when OK is pressed: the tree's selection does not outlive the window's handle,
+        // which Mono destroys when the dialog closes.
+        public ICFolder SelectedFolder { get; private set; }
         public Boolean ForEdit { get; set; }
         
         #endregion Properties
@@ -47,6 +49,7 @@ namespace PELVILIN.Client.WinUI.Dialogs
             // nothing.
             if(folder != null && !folder.Root && folder.Id > 0)
             {
+                this.SelectedFolder = folder;
                 this.DialogResult = DialogResult.OK;
                 this.Close();
             }
