@@ -4,7 +4,7 @@ Option Explicit On
 Imports System.Runtime.InteropServices.Marshal
 Imports System.Math
 Imports System.Runtime.InteropServices.RuntimeInformation
-Imports CX_ICAOCommon.ICAOCommon
+Imports ICAOCommon
 Imports IronCAD
 Imports System.Windows.Forms
 Imports System.Runtime.CompilerServices

@@ -84,7 +84,7 @@ Public Class Hole
         If CanUpdate(pShape) Then
             IncrementUpdateLocks()
             m_pHoleData = New HoleData
-            If m_pHoleData.LoadFromShape(pShape, NoFailOnEndcutErrors:=False) Then
+            If m_pHoleData.LoadFromShape(pShape, bCanApplyVersioning:=False) Then
                 Call m_pHoleData.UpdateThreadTexture()
             End If
             m_pHoleData = Nothing
@@ -100,7 +100,7 @@ Public Class Hole
         'Get our data and recalculate the new height - the same as
         'the 2D projection mechanism now does...
         m_pHoleData = New HoleData
-        m_pHoleData.LoadFromShape(pShape, NoFailOnEndcutErrors:=True)
+        m_pHoleData.LoadFromShape(pShape, bCanApplyVersioning:=True)
         m_pHoleData.CalcNewHeight()
         m_pHoleData = Nothing
     End Sub

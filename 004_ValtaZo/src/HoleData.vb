@@ -251,7 +251,7 @@ Public Class HoleData
             ' ThreadType + 1.
             If (Shapetype = EHoleTypes.HT_TaperThread) Then
                 If (bHasInitTaperThreadData = False) Then
-                    Call GetTaperThreadData()
+                    Call GetTaperThreadData(0)
                 End If
                 sDesignation = My.Resources.IDS_TAPER_THREAD_PREFIX & _
                         TaperThreadTypes(ThreadType + 1)

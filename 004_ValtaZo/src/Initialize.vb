@@ -301,9 +301,9 @@ Exit_Sub:
             If Not pCancelData Is Nothing Then
                 ' A non-empty entry means the value was replaced in the missing parameter dialog;
                 ' the box is tinted and its tooltip shows that value.
-                If "" <> pCancelData.Value(index) Then
+                If "" <> pCancelData.CancelExpression(index) Then
                     cbox.BackColor = System.Drawing.Color.FromArgb(128, 164, 128)
-                    SetToolTip(cbox, pCancelData.Value(index))
+                    SetToolTip(cbox, pCancelData.CancelExpression(index))
                 End If
             End If
         Next counter

@@ -15,16 +15,16 @@ Friend Class SettingsForm
 		'--- signal the user canceled
 		bOK = False
 		
-		'--- hide this dialog
-		Me.Hide()
+		'--- close this dialog (closed, a modal dialog is not disposed)
+		Me.Close()
 	End Sub
 	
 	Private Sub cmdOK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdOK.Click
 		'--- signal the user selected OK
 		bOK = True
 		
-		'--- hide this dialog
-		Me.Hide()
+		'--- close this dialog (closed, a modal dialog is not disposed)
+		Me.Close()
 	End Sub
 	
 	Private Sub SettingsForm_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated
@@ -48,7 +48,7 @@ Friend Class SettingsForm
 		
 		ShowDialog()
 		
-		' Read after ShowDialog returns; Hide ends the modal loop without disposing, so the text
+		' Read after ShowDialog returns; Close ends the modal loop without disposing, so the text
 		' box is still readable.
 		strSettingName = txtSettingName.Text
 		

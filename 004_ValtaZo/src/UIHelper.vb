@@ -746,7 +746,7 @@ Module UIHelper
 
             ' With errors, OK is disabled and the method returns before RefreshValues. Values are
             ' refreshed only once the input is error-free.
-            If SetShape.Errors(pDlg) > 0 Then
+            If SetShape.Errors(pDlg) <> 0 Then
                 pDlg.cmdOK.Enabled = False
                 Exit Sub
             Else

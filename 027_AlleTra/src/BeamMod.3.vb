@@ -88,12 +88,12 @@ Partial Module BeamMod
 				End If
 		End Select
 		
-		objSynapseBeam.Data(1) = dblData1
-		objSynapseBeam.Data(2) = dblData2
-		objSynapseBeam.Data(3) = dblData3
-		objSynapseBeam.Data(4) = dblData4
-		objSynapseBeam.Data(5) = dblData5
-		objSynapseBeam.Data(6) = dblData6
+		objSynapseBeam.Designation(1) = dblData1
+		objSynapseBeam.Designation(2) = dblData2
+		objSynapseBeam.Designation(3) = dblData3
+		objSynapseBeam.Designation(4) = dblData4
+		objSynapseBeam.Designation(5) = dblData5
+		objSynapseBeam.Designation(6) = dblData6
 		
 		' Indices 1 to 6 are written and index 0 is left unused, so dblCurData needs an upper
 		' bound of at least 6.

@@ -1,16 +1,12 @@
 Option Strict Off
 Option Explicit On
 
-Imports AlleTra.ICAOCommon
-Imports AlleTra.ICAOStandard
+Imports ICAOCommon
+Imports ICAOStandard
 
 Partial Module BeamMod
 
-	''' <summary>
-	''' Passed to every ConvertUnits call below.
-	''' </summary>
-	Public objPage As Object
-	Public Const PI As Double = 3.14159265358979
+	' objPage (passed to every ConvertUnits call below) and PI are declared in BeamMod.vb.
 
 	''' <summary>
 	''' The profile has its web back at x = -web/2, is centered on y = 0, and has flanges toward +X.

@@ -107,7 +107,7 @@ Friend Class GBHotFormedSteel1
 		End If
 		sFilePath = sFilePath + sFileName
 		' Image.FromFile keeps the jpg open for as long as this Image lives.
-		Picture1.Image = Image.FromFile(sFilePath)
+		Picture1.Image = Image.FromFile(sFilePath.Replace("\"c, IO.Path.DirectorySeparatorChar))
 		objAppUtils = Nothing
 
 	End Sub

@@ -401,7 +401,7 @@ End Sub
             Debug.Assert(False)
         End If
         strPath = strPath & strFile
-        Picture1.Image = System.Drawing.Image.FromFile(strPath)
+        Picture1.Image = System.Drawing.Image.FromFile(strPath.Replace("\"c, IO.Path.DirectorySeparatorChar))
 
         fs = Nothing
 

@@ -8,7 +8,7 @@ Imports System.Drawing
 ''' current Value there. Set BeamType and BeamDimensionType before reading XPos or YPos or
 ''' calling DrawText, because both positions are looked up from these fields on every read.
 ''' </summary>
-Friend Class TextPosition
+Partial Friend Class TextPosition
 
     Private m_lngBeamType As BeamStandards.BeamTypes
     Private m_lngBeamDimension As BeamStandards.BeamDimensionTypes
@@ -17,12 +17,12 @@ Friend Class TextPosition
 
 
     ''' <summary>
-    ''' The default dimension, BeamDimensionWL, appears in no case of either table. A fresh
+    ''' The default dimension, FilletRadius, appears in no case of either table. A fresh
     ''' instance therefore reports XPos = 0 and YPos = 0 until BeamDimensionType is set.
     ''' </summary>
     Public Sub New()
         m_lngBeamType = BeamStandards.BeamTypes.BeamSingleS
-        m_lngBeamDimension = BeamStandards.BeamDimensionTypes.BeamDimensionWL
+        m_lngBeamDimension = BeamStandards.BeamDimensionTypes.FilletRadius
         ' With Value left at 0, DrawText draws the text "0".
         m_dblValue = 0
     End Sub

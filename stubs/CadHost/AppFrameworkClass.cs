@@ -18,9 +18,9 @@ namespace DordaTra
         public string SysAppDataDir =>
             Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData), ProductName);
 
-        // The user's own data: the roaming application-data folder.
+        // The user's own data: the roaming application-data folder (the host makes it, 004 writes there).
         public string UserAppDataDir =>
-            Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), ProductName);
+            Directory.CreateDirectory(Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), ProductName)).FullName;
 
         public string CurrentLangName => "en-US";
 

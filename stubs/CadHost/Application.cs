@@ -11,6 +11,7 @@ namespace CadHost
         {
             Pages = new PageList(this);
             Pages.Add();
+            Running = this; // Part041.cs
         }
 
         public PageList Pages { get; }
@@ -40,6 +41,7 @@ namespace CadHost
 
         public Page Add(string name = null)
         {
+            if (TryOpen(name, out var opened)) return opened;
             var page = new Page(m_app, name ?? "Scene" + (m_pages.Count + 1));
             m_pages.Add(page);
             m_app.ActivePage = page;

@@ -48,6 +48,7 @@ namespace CadHost
 
         public Component Add()
         {
+            if (m_type == null && m_shape.Type == 9) return new ComponentList(m_shape, 3).Add(); // a sketch adds a path (026)
             if (m_type == null) throw new InvalidOperationException("Components().Add needs a component type.");
             var c = new Component(m_shape, m_type.Value);
             m_shape.m_components.Add(c);

@@ -74,8 +74,8 @@ options:
             }
 
             Console.WriteLine();
-            SceneFile.Write(app.ActivePage, Console.Out);
-            if (opts.TryGetValue("save", out var save)) SceneFile.Save(app.ActivePage, save);
+            if (app.ActivePage != null) SceneFile.Write(app.ActivePage, Console.Out);   // an add-in may close the last document
+            if (app.ActivePage != null && opts.TryGetValue("save", out var save)) SceneFile.Save(app.ActivePage, save);
             return rc;
         }
 
@@ -144,6 +144,7 @@ options:
                     Console.WriteLine("click " + command.Name);
                     command.Update();
                     command.Click();
+                    while (System.Windows.Forms.Application.OpenForms.Cast<System.Windows.Forms.Form>().Any(f => f.Visible)) { System.Windows.Forms.Application.DoEvents(); System.Threading.Thread.Sleep(20); }   // the host's loop runs while a window the click opened (a wait dialog, a modeless form) is open
                 }
                 var deinit = obj.GetType().GetMethod("DeInitSelf", Type.EmptyTypes);
                 if (deinit != null) Invoke(deinit, obj, new object[0]);

@@ -16,6 +16,7 @@ namespace CadHost
         {
             get
             {
+                if (Page != null && Page.Shape == this) return 0; // the scene's root: the walks up the parents stop there (017)
                 if (m_systemID == 0) m_systemID = Interlocked.Increment(ref s_lastSystemID);
                 return m_systemID;
             }

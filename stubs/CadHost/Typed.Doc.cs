@@ -18,7 +18,7 @@ namespace CadHost
         public CustomProperties CustomProperties { get; } = new CustomProperties();
 
         // IZDoc
-        string IZDoc.Name => Name;
+        string IZDoc.Name => FullName != "" ? FullName : Name;   // a saved document is named by its file
         eZDocType IZDoc.Type => eZDocType.Z_SCENE;
         bool IZDoc.Modified => m_modified;
         void IZDoc.SetModifiedFlag(bool vbModified) => m_modified = vbModified;
@@ -93,11 +93,11 @@ namespace CadHost
             return result.Element;
         }
 
-        /// <summary>The stand-in has no triball, lights, configurations or annotations; the camera is plain values.</summary>
+        /// <summary>The stand-in has no triball, lights or annotations, and one configuration (Part041.cs); the camera is plain values.</summary>
         void IZSceneDoc.ActivateTriball(bool vbActivate) { }
         object IZSceneDoc.CameraMgr => CameraMgr; // Part014.cs
         ZLightMgr IZSceneDoc.LightMgr => throw new NotSupportedException("LightMgr: the stand-in has no lights");
-        ZConfigurationMgr IZSceneDoc.ConfigurationMgr => throw new NotSupportedException("ConfigurationMgr: the stand-in keeps no configurations");
+        ZConfigurationMgr IZSceneDoc.ConfigurationMgr => new ConfigurationMgr(); // Part041.cs
         ZAnnotation3DMgr IZSceneDoc.Annotation3DMgr => throw new NotSupportedException("Annotation3DMgr: the stand-in keeps no annotations");
 
         // IZSceneDocUtility
@@ -106,8 +106,8 @@ namespace CadHost
 
         IZArray IZSceneDocUtility.RayTest(ZRayTestContext piContext) => throw new NotSupportedException("RayTest: the stand-in has no geometry");
 
-        /// <summary>The stand-in keeps no parameters linked to workbooks, so there is nothing to update.</summary>
-        void IZSceneDocUtility.UpdateExcel() { }
+        /// <summary>Parameters whose expressions name a workbook cell read it again (Part041.cs).</summary>
+        void IZSceneDocUtility.UpdateExcel() => UpdateExcelParameters();
     }
 
     /// <summary>The typed selection of a page: the same list as the page's SelectedItems.</summary>

@@ -29,6 +29,7 @@ namespace CadHost
             if (s.Material != "") w.WriteLine("  material " + Quote(s.Material)); // Part014.cs
             if (s.LinkGroup != null) w.WriteLine("  linkgroup " + s.LinkGroup.Number);
             WriteCustom(s.CustomProperties, w, "  ");
+            WriteExtensionObjects(s, w); // Part041.cs
         }
 
         /// <summary>Reads a line of the typed API's kinds; false for any other kind.</summary>
@@ -50,6 +51,7 @@ namespace CadHost
                 case "hidden": shape.IsHidden = true; return true;
                 case "link": shape.ExternalLink = t[1]; return true;
                 case "material": shape.Material = t[1]; return true; // Part014.cs
+                case "edo": ReadExtensionObject(shape, t[1]); return true; // Part041.cs
                 case "linkgroup":
                     int n = int.Parse(t[1], Inv);
                     if (!groups.TryGetValue(n, out var group)) groups[n] = group = new LinkGroup();
