@@ -179,6 +179,7 @@ Partial Class DialogBOM
         '
         'GridBomList
         '
+        Me.GridBomList.AllowUserToAddRows = False
         Me.GridBomList.ColumnHeadersVisible = False
         Me.GridBomList.ContextMenuStrip = Me.RightBtn
         DataGridViewCellStyle2.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft

@@ -297,11 +297,11 @@ Partial Friend Class DialogBOM
         Me.Cursor = Cursors.Default
 
     End Sub
-    Public Sub MenuExport_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Public Sub MenuExport_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MenuExport.Click
         ' Export BOM
         UIHelper.exportBOM()
     End Sub
-    Public Sub MenuFitColumn_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Public Sub MenuFitColumn_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MenuFitColumn.Click
 
         Dim iCol As Short = (Me.GridBomList.CurrentCell.ColumnIndex)
         If (Me.enableBOM) Then
@@ -309,7 +309,7 @@ Partial Friend Class DialogBOM
         End If
 
     End Sub
-    Public Sub MenuSelectPart_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Public Sub MenuSelectPart_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MenuSelectPart.Click
         UIHelper.selectPartUsingBOM()
     End Sub
     ''' <summary>
@@ -317,7 +317,7 @@ Partial Friend Class DialogBOM
     ''' last row of every column so stale totals do not remain. Checking computes totals only while
     ''' the BOM is enabled, yet the mark is set either way.
     ''' </summary>
-    Public Sub MenuSumColumn_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Public Sub MenuSumColumn_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MenuSumColumn.Click
         'Change the state of checkbox
         If (Me.MenuSumColumn.Checked) Then
             Me.MenuSumColumn.Checked = False
@@ -458,7 +458,7 @@ Partial Friend Class DialogBOM
                     bBOMDataChanged = True
 
                     If (ToolbarButton.Checked) Then ' User can not change part number if pro i-set is not visible
-                        Me.ToolbarBOM.Items(5).Enabled = True
+                        Me.ToolbarBOM.Items(6).Enabled = True
                         Me.GridBOM.Enabled = True
                         Me.GridBOM.Focus()
                         Me.GridBOM.BackColor = System.Drawing.ColorTranslator.FromOle(-2147483643)
@@ -623,7 +623,7 @@ Partial Friend Class DialogBOM
         nTempNo = GetGridRowData(Me.GridBomList, Me.GridBomList.CurrentCell.RowIndex)
         If (nTempNo <= 0) Then Exit Sub
 
-        temp = objTreeShape.Item(nTempNo)
+        temp = objTreeShape(nTempNo)
         If temp IsNot Nothing Then
             Me.StatusBar.Items(0).Text = GetShapeNamePath(temp.InstanceShape)
         End If

@@ -1,0 +1,208 @@
+Imports System.IO
+Imports System.Reflection
+Imports Xunit
+
+''' <summary>The BOM and properties editor as the host runs it: the scene data/frame.scene is saved
+''' to a folder of its own and loaded, the class is created by its ProgId and its drag-drop hook is
+''' called; a timer started before does what a person does in the dialog and closes it.</summary>
+Public Class BOMEditorTests
+    Implements IDisposable
+
+    ''' <summary>The folder of a test's files, removed after it.</summary>
+    Private ReadOnly m_folder As String = Path.Combine(Path.GetTempPath(), "LanbeNor." & Guid.NewGuid().ToString("N"))
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Directory.Delete(m_folder, True)
+    End Sub
+
+    Private Shared Function OpenForm(name As String) As Form
+        Return Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Name = name OrElse f.GetType().Name = name)
+    End Function
+
+    ''' <summary>Runs action on each tick until it returns True.</summary>
+    Private Shared Sub Script(action As Func(Of Boolean))
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               If action() Then t.Stop()
+                           End Sub
+        t.Start()
+    End Sub
+
+    Private Shared Function Find(Of T As Control)(form As Form, name As String) As T
+        Return DirectCast(form.Controls.Find(name, True)(0), T)
+    End Function
+
+    ''' <summary>A click of a person on a tree node, in the order of the host's platform: the node is
+    ''' selected, then NodeMouseClick is raised (Mono raises it before selecting).</summary>
+    Private Shared Sub ClickNode(form As Form, text As String)
+        Dim tree = Find(Of TreeView)(form, "AssemblyTree")
+        Dim node = AllNodes(tree.Nodes).First(Function(n) n.Text = text)
+        tree.SelectedNode = node
+        GetType(TreeView).GetMethod("OnNodeMouseClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(tree, {New TreeNodeMouseClickEventArgs(node, MouseButtons.Left, 1, 0, 0)})
+    End Sub
+
+    Private Shared Function AllNodes(nodes As TreeNodeCollection) As IEnumerable(Of TreeNode)
+        Return nodes.Cast(Of TreeNode)().SelectMany(Function(n) {n}.Concat(AllNodes(n.Nodes)))
+    End Function
+
+    ''' <summary>A click on the button at index of a tool strip (separators count); a disabled
+    ''' button takes no click (Mono's PerformClick would run it).</summary>
+    Private Shared Sub ClickTool(form As Form, strip As String, index As Integer)
+        Dim item = Find(Of ToolStrip)(form, strip).Items(index)
+        If item.Enabled Then item.PerformClick()
+    End Sub
+
+    ''' <summary>A right click on the BOM list, then a click on an item of its menu.</summary>
+    Private Shared Sub MenuClick(form As Form, item As String)
+        Dim grid = Find(Of DataGridView)(form, "GridBomList")
+        grid.ContextMenuStrip.Show(grid, New Drawing.Point(10, 10))
+        grid.ContextMenuStrip.Items(item).PerformClick()
+    End Sub
+
+    ''' <summary>The rows of the BOM list, each as its cells joined by tabs.</summary>
+    Private Shared Function BomList(form As Form) As String()
+        Dim grid = Find(Of DataGridView)(form, "GridBomList")
+        Return grid.Rows.Cast(Of DataGridViewRow)().Select(Function(r) String.Join(vbTab, r.Cells.Cast(Of DataGridViewCell)().Select(Function(c) Convert.ToString(c.Value)))).ToArray()
+    End Function
+
+    ''' <summary>Copies the scene files to the test's folder, saves frame.scene there as Frame.ics
+    ''' (so the page has a file, as a saved page has) and opens the editor on it with drive.</summary>
+    Private Function RunEditor(drive As Action(Of Form, CadHost.Page)) As CadHost.Page
+        Directory.CreateDirectory(m_folder)
+        For Each f In Directory.GetFiles(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "data"))
+            File.Copy(f, Path.Combine(m_folder, Path.GetFileName(f)))
+        Next
+        Dim app As New CadHost.Application()
+        Dim page = CadHost.SceneFile.Load(app, Path.Combine(m_folder, "frame.scene"))
+        page.FindShape("Bracket").ExternalLink = Path.Combine(m_folder, "bracket.scene")
+        page.FullName = Path.Combine(m_folder, "Frame.ics")
+        CadHost.SceneFile.Save(page, page.FullName)
+
+        Script(Function()
+                   Dim form = OpenForm("DialogBOM")
+                   If form Is Nothing OrElse Not form.Visible Then Return False
+                   drive(form, page)
+                   form.Close()
+                   Return True
+               End Function)
+        CadHost.Hosted.Call(CadHost.Hosted.CreateObject("LanbeNor.BOMEditor"), "OnDragDropStartApplication", New CadHost.EventContext(app))
+        Return page
+    End Function
+
+    Private Shared Function Props(list As CadHost.CustomProperties) As String()
+        Return Enumerable.Range(0, list.Count).Select(Function(i)
+                                                          Dim name As String = Nothing, value As Object = Nothing
+                                                          list.GetAt(i, name, value)
+                                                          Return name & "=" & Convert.ToString(value)
+                                                      End Function).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub EditPartNumberDescriptionAndCustomData_WritesThemToTheShape()
+        Dim selected As Object = Nothing
+        Dim shownPartNumber As String = Nothing
+        Dim page = RunEditor(Sub(form, scene)
+                                 ClickNode(form, "Base")
+                                 selected = scene.SelectedItems().Item(1)
+                                 Dim grid = Find(Of DataGridView)(form, "GridBOM")
+                                 shownPartNumber = Convert.ToString(grid(1, 0).Value)
+                                 Dim txt = Find(Of TextBox)(form, "TxtBOM")
+                                 grid.CurrentCell = grid(1, 0)
+                                 txt.Text = "P-101"
+                                 grid.CurrentCell = grid(1, 1)
+                                 txt.Text = "Base plate, 20 mm"
+                                 Dim custom = Find(Of DataGridView)(form, "GridCustomData")
+                                 custom.CurrentCell = custom(1, 1)
+                                 Find(Of TextBox)(form, "TxtCustom").Text = "Galvanized"
+                             End Sub)
+        Dim base = page.FindShape("Base")
+        Assert.Same(base, selected)
+        Assert.Equal("P-100", shownPartNumber)
+        Assert.Equal("P-101", base.BOMPartNo)
+        Assert.Equal("Base plate, 20 mm", base.BOMDescription)
+        Assert.Equal({"Material=S235", "Finish=Galvanized"}, Props(base.CustomProperties))
+    End Sub
+
+    ''' <summary>Unchecking "In BOM" disables "User qty"; checking it again enables it, so that a
+    ''' quantity can be set.</summary>
+    <Fact>
+    Public Sub IncludeInBOMOffAndOn_ThenUserQuantity_IsSaved()
+        Dim page = RunEditor(Sub(form, scene)
+                                 ClickNode(form, "Column A")
+                                 ClickTool(form, "ToolbarBOM", 5)
+                                 ClickTool(form, "ToolbarBOM", 5)
+                                 ClickTool(form, "ToolbarBOM", 6)
+                                 Find(Of TextBox)(form, "TxtBOM").Text = "3"
+                             End Sub)
+        Dim column = page.FindShape("Column A")
+        Assert.True(column.IncludedInBOM)
+        Assert.True(column.UseUserSetBOMQuantity)
+        Assert.Equal(3.0, column.UserSetBOMQuantity)
+    End Sub
+
+    ''' <summary>The document properties of a linked part's file are saved to that file when another
+    ''' node is chosen.</summary>
+    <Fact>
+    Public Sub EditDocPropertiesOfALinkedPage_SavesItsFile()
+        RunEditor(Sub(form, scene)
+                      ClickNode(form, Path.Combine(m_folder, "bracket.scene"))
+                      Dim grid = Find(Of DataGridView)(form, "GridDocProperty")
+                      Dim txt = Find(Of TextBox)(form, "TxtDocProperty")
+                      grid.CurrentCell = grid(1, 0)
+                      txt.Text = "C"
+                      grid.CurrentCell = grid(0, 1)
+                      txt.Text = "Checked by"
+                      grid.CurrentCell = grid(1, 1)
+                      txt.Text = "A. Rossi"
+                      ClickNode(form, "Frame")
+                  End Sub)
+        Dim linked = CadHost.SceneFile.Load(New CadHost.Application(), Path.Combine(m_folder, "bracket.scene"))
+        Assert.Equal({"Revision=C", "Checked by=A. Rossi"}, Props(linked.CustomProperties))
+    End Sub
+
+    <Fact>
+    Public Sub IndentedBOMList_CountsEachPartNumberPerLevel_WithTotals()
+        Dim rows As String() = Nothing
+        RunEditor(Sub(form, scene)
+                      ClickNode(form, "Frame")
+                      ClickTool(form, "ToolbarCMD", 6)      ' indented list
+                      ClickTool(form, "ToolbarCMD", 2)      ' show the BOM list
+                      MenuClick(form, "MenuSumColumn")
+                      rows = BomList(form)
+                  End Sub)
+        Assert.Equal({"Part number" & vbTab & "Part number" & vbTab & "Qty" & vbTab & "Description",
+                      "P-100" & vbTab & vbTab & "1" & vbTab & "Base plate",
+                      "P-200" & vbTab & vbTab & "2" & vbTab & "Column",
+                      "A-300" & vbTab & vbTab & "1" & vbTab & "Head",
+                      vbTab & "P-310" & vbTab & "1" & vbTab & "Beam",
+                      vbTab & "P-320" & vbTab & "2" & vbTab & "Bolt M8",
+                      "P-500" & vbTab & vbTab & "1" & vbTab & "Bracket",
+                      vbTab & vbTab & "8" & vbTab}, rows)
+    End Sub
+
+    <Fact>
+    Public Sub ExportPartsOnlyWithCustomData_WritesTabSeparatedLines()
+        RunEditor(Sub(form, scene)
+                      ClickNode(form, "Frame")
+                      ClickTool(form, "ToolbarCMD", 5)      ' parts only: the assembly Head is expanded
+                      ClickTool(form, "ToolbarCMD", 8)      ' custom data columns
+                      ClickTool(form, "ToolbarCMD", 2)      ' show the BOM list
+                      Script(Function()
+                                 Dim dlg = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Text = "Save As" AndAlso f.Visible)
+                                 If dlg Is Nothing Then Return False
+                                 dlg.Controls.OfType(Of Button)().First(Function(b) b.Text = "Save").PerformClick()
+                                 Return True
+                             End Function)
+                      ClickTool(form, "ToolbarCMD", 10)     ' export, to the name offered: FrameBOM.xls
+                  End Sub)
+        Dim lines = File.ReadAllLines(Path.Combine(m_folder, "FrameBOM.xls"))
+        Assert.Equal({"Part number" & vbTab & "Qty" & vbTab & "Description" & vbTab & "Material" & vbTab & "Finish" & vbTab,
+                      "P-100" & vbTab & "1" & vbTab & "Base plate" & vbTab & "S235" & vbTab & "Painted" & vbTab,
+                      "P-200" & vbTab & "2" & vbTab & "Column" & vbTab & vbTab & vbTab,
+                      "P-310" & vbTab & "1" & vbTab & "Beam" & vbTab & vbTab & vbTab,
+                      "P-320" & vbTab & "2" & vbTab & "Bolt M8" & vbTab & vbTab & vbTab,
+                      "P-500" & vbTab & "1" & vbTab & "Bracket" & vbTab & vbTab & vbTab,
+                      vbTab & vbTab & vbTab & vbTab & vbTab}, lines)
+    End Sub
+
+End Class
