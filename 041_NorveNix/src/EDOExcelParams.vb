@@ -123,11 +123,11 @@ Public Class EDOExcelParams
     ''' reference it was given.
     ''' </summary>
     Sub Load(ByVal pstm As interop.ValvaVik.IStream) Implements interop.ValvaVik.IPersistStream.Load
-        System.Runtime.InteropServices.Marshal.ReleaseComObject(pstm)
+        If System.Runtime.InteropServices.Marshal.IsComObject(pstm) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(pstm)
     End Sub
 
     Sub Save(ByVal pstm As interop.ValvaVik.IStream, ByVal fClearDirty As Integer) Implements interop.ValvaVik.IPersistStream.Save
-        System.Runtime.InteropServices.Marshal.ReleaseComObject(pstm)
+        If System.Runtime.InteropServices.Marshal.IsComObject(pstm) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(pstm)
     End Sub
 #End Region
 

@@ -172,7 +172,7 @@ Imports interop.ValvaVik
     ''' Name match is case-insensitive through ToUpper: "Drill_8" and "#hwdrill1" match,
     ''' "MyDrill" does not. The shape must also be an extrude, turn, loft or general sweep.
     ''' </summary>
-    Private Function isShapeADrill(ByVal objTreeShape As Object) As Boolean
+    Friend Shared Function isShapeADrill(ByVal objTreeShape As Object) As Boolean
         Dim bRet As Boolean = False
         Dim strName As String = objTreeShape.InstanceShape.Name.ToString.ToUpper
         If strName.StartsWith("HWDRILL") Or strName.StartsWith("DRILL") Or strName.StartsWith("#HWDRILL") Or strName.StartsWith("#DRILL") Then
@@ -210,11 +210,11 @@ Imports interop.ValvaVik
     End Sub
 
     Sub Load(ByVal pstm As interop.ValvaVik.IStream) Implements interop.ValvaVik.IPersistStream.Load
-        System.Runtime.InteropServices.Marshal.ReleaseComObject(pstm)
+        If System.Runtime.InteropServices.Marshal.IsComObject(pstm) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(pstm)
     End Sub
 
     Sub Save(ByVal pstm As interop.ValvaVik.IStream, ByVal fClearDirty As Integer) Implements interop.ValvaVik.IPersistStream.Save
-        System.Runtime.InteropServices.Marshal.ReleaseComObject(pstm)
+        If System.Runtime.InteropServices.Marshal.IsComObject(pstm) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(pstm)
     End Sub
 #End Region
 

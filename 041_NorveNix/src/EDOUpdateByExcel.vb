@@ -55,11 +55,9 @@ Public Class EDOUpdateByExcel
     End Sub
 
     Sub OnInitialized(piElement As interop.ValvaVik.IZElement) Implements interop.ValvaVik.IZExtensionDataObject.OnInitialized
-        Throw New NotImplementedException
     End Sub
 
     Sub OnLoadCompleted(piElement As interop.ValvaVik.IZElement) Implements interop.ValvaVik.IZExtensionDataObject.OnLoadCompleted
-        Throw New NotImplementedException
     End Sub
 
     Sub OnSelect(piElement As interop.ValvaVik.IZElement, ByRef pvbOverride As Boolean) Implements interop.ValvaVik.IZEDOSelectionCallback.OnSelect
@@ -74,11 +72,11 @@ Public Class EDOUpdateByExcel
 
     ' IPersistStream Interface implementation
     Sub Load(ByVal pstm As interop.ValvaVik.IStream) Implements interop.ValvaVik.IPersistStream.Load
-        System.Runtime.InteropServices.Marshal.ReleaseComObject(pstm)
+        If System.Runtime.InteropServices.Marshal.IsComObject(pstm) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(pstm)
     End Sub
 
     Sub Save(ByVal pstm As interop.ValvaVik.IStream, ByVal fClearDirty As Integer) Implements interop.ValvaVik.IPersistStream.Save
-        System.Runtime.InteropServices.Marshal.ReleaseComObject(pstm)
+        If System.Runtime.InteropServices.Marshal.IsComObject(pstm) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(pstm)
     End Sub
 
     ''' <summary>
@@ -167,7 +165,7 @@ Public Class EDOUpdateByExcel
     ''' <summary>
     ''' Get list of Excel Files from Parameters Expressions
     ''' </summary>
-    Private Function GetExcelFilesInParameters(ByVal cIZElement As IZElement) As String()
+    Friend Shared Function GetExcelFilesInParameters(ByVal cIZElement As IZElement) As String()
         Dim astrExcelFiles As String() = Nothing
 
         Dim oIZSceneElement As IZSceneElement

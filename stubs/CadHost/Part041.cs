@@ -2,7 +2,8 @@
 // the extension data objects (EDOs) of 041: an EDO whose callbacks the start calls is attached to
 // the event's shape (GetExtensionObject, then OnInitialized); its callbacks get the element, a popup
 // menu that shows the entries put in it, the shape selection kind, the frame's handle and, for a
-// drop, the hit (--hit: a feature and its part, or a part alone). Before OnPostTriballCopy the host
+// drop, the hit (--hit: a feature and its part, or a part alone); the menu command chosen is the
+// first integer, as for every event (--point 100 chooses entry 100). Before OnPostTriballCopy the host
 // copies the shape (moved by --point, in page units) and selects the copy; before
 // OnPostTriballMove it moves the shape by --point and selects it (a scene has one configuration,
 // the default). A scene file keeps each EDO of a shape ("edo" line; saved and loaded through its
