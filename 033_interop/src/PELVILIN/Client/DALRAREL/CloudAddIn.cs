@@ -3,7 +3,7 @@ using System.Collections.Generic;
 using System.Runtime.InteropServices;
 
 using interop.ValvaVik;
-using IronCAD2Types;
+using interop.ValvaVik;
 
 using VELVEVO.Common.Objects;
 using VELVEVO.Common.Utils;
@@ -56,19 +56,19 @@ namespace PELVILIN.Client.DALRAREL
             WebAPIBase.ServerErrorMessage = Properties.Resources.IDS_MSG_CLOUD_ERROR;
 
             // Rename the settings folder
-            string appFolder = FileUtil.GetAppDataFolder("IRONCADCLOUD");
+            string appFolder = FileUtil.GetAppDataFolder(ICServerInfo.APPDATA_FOLDER_NAME_OLD);
             // Settings from the older folder name are moved once at start-up. The option file is
             // renamed before the folder, because its path is built inside the old folder. When the
             // old folder is absent the step is skipped, so later starts do nothing.
             if (FileUtil.FolderExists(appFolder))
             {
                 // Rename the option file
-                string oldOpFile = FileUtil.CombinePaths(appFolder, "ICCOptions.dat");
+                string oldOpFile = FileUtil.CombinePaths(appFolder, ICServerInfo.OPTION_FILE_NAME_OLD);
                 if (FileUtil.FileExists(oldOpFile))
-                    FileUtil.RenameFile(oldOpFile, "SynergyOptions.dat");
+                    FileUtil.RenameFile(oldOpFile, ICServerInfo.OPTION_FILE_NAME);
 
                 // Rename the folder
-                FileUtil.RenameFolder(appFolder, "IRONCADSYNERGY");
+                FileUtil.RenameFolder(appFolder, ICServerInfo.APPDATA_FOLDER_NAME);
             }
 
             // Fix URL 

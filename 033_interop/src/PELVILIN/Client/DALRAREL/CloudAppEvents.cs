@@ -3,7 +3,7 @@ using Microsoft.Win32;
 using System.Windows.Forms;
 
 using interop.ValvaVik;
-using IronCAD2Types;
+using interop.ValvaVik;
 using PELVILIN.Client.DALRAREL.Utils;
 
 namespace PELVILIN.Client.DALRAREL
@@ -12,9 +12,9 @@ namespace PELVILIN.Client.DALRAREL
     /// Tracks one CloudDocEvents per open document, so each document's selection events are hooked
     /// exactly once.
     /// </summary>
-    internal class CloudAppEvents
+    internal partial class CloudAppEvents
     {
-        private ZIronCADApp m_zIronCADApp;
+        private IZBaseApp m_zIronCADApp;
         private Dictionary<IZDoc, CloudDocEvents> m_mapDocToEvent;
             
         internal CloudAppEvents()
@@ -95,7 +95,7 @@ namespace PELVILIN.Client.DALRAREL
     /// Handles one document's events. On selection it asks the user about editing a linked part
     /// that is managed by the service.
     /// </summary>
-    internal class CloudDocEvents
+    internal partial class CloudDocEvents
     {
         public CloudDocEvents()
         {

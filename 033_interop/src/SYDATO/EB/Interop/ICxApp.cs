@@ -17,7 +17,6 @@ namespace SYDATO.EB.Interop
     /// Provides the direct interface to execute commands and receive results by third party programs.
     /// </summary>
     [Guid("CEA53B4E-7B04-41F0-825B-F8847A559DED")]
-    [TypeIdentifier]
     [ComImport]
     public interface ICxApp
     {

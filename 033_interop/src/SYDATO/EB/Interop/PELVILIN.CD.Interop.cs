@@ -19,7 +19,6 @@ namespace SYDATO.EB.Interop
     /// expects for generating the PIA for the TLB correctly.
     /// </summary>
     [Guid("79634281-B854-4361-BD35-B7AFDE719383")]
-    [TypeIdentifier("F78D1745-A368-4A9F-8BC0-DEB4F0368AF5", "SYDATO.EB.Interop.CX_TRIGGER_TYPE")]
     public enum CX_TRIGGER_TYPE
     {
         /// <summary>
@@ -46,7 +45,6 @@ namespace SYDATO.EB.Interop
     /// expects for generating the PIA for the TLB correctly.
     /// </summary>
     [Guid("5C87E563-A82D-4873-B3C0-D20999E3EDE9")]
-    [TypeIdentifier]
     [ComImport]
     public interface ICxAttribute
     {
@@ -79,7 +77,6 @@ namespace SYDATO.EB.Interop
     /// expects for generating the PIA for the TLB correctly.
     /// </summary>
     [Guid("5DC1CDCC-0AD6-4580-A87E-1001B93CD907")]
-    [TypeIdentifier]
     [ComImport]
     public interface ICxDataBase
     {
@@ -110,7 +107,6 @@ namespace SYDATO.EB.Interop
     /// Defines the specification object for ICxDbBlkReference.
     /// </summary>
     [Guid("7403580E-CB2F-4A11-B3F6-F649F277562E")]
-    [TypeIdentifier]
     [ComImport]
     public interface ICxDbBlkReference
     {
@@ -135,7 +131,6 @@ namespace SYDATO.EB.Interop
     /// Definition for ICxDbDictItem.
     /// </summary>
     [Guid("3868D900-6105-4471-899E-5A6080A83C6F")]
-    [TypeIdentifier]
     [ComImport]
     [DefaultMember("Name")]
     public interface ICxDbDictItem
@@ -166,7 +161,6 @@ namespace SYDATO.EB.Interop
     /// Definition for the ICxDbDictionary interface.
     /// </summary>
     [Guid("51E07381-B6E6-4BA2-9885-72F1A447C992")]
-    [TypeIdentifier]
     [ComImport]
     public interface ICxDbDictionary
     {
@@ -191,7 +185,6 @@ namespace SYDATO.EB.Interop
     /// Defines the specification object for ICxDbDraft.
     /// </summary>
     [Guid("2FBCDF75-3CFD-4D41-B424-111E41BDD3A2")]
-    [TypeIdentifier]
     [ComImport]
     public interface ICxDbDraft : ICxDataBase
     {
@@ -211,7 +204,6 @@ namespace SYDATO.EB.Interop
     /// Definition for the ICxDbObjColl interface.
     /// </summary>
     [Guid("6D06D42B-0B15-4A9B-A960-E3FD6EC554D3")]
-    [TypeIdentifier]
     [ComImport]
     public interface ICxDbObjColl
     {
@@ -256,7 +248,6 @@ namespace SYDATO.EB.Interop
     /// Defines the specification for ICxDbPaper.
     /// </summary>
     [Guid("35F0DC00-3C1A-4522-852F-75E6D22533C8")]
-    [TypeIdentifier]
     [ComImport]
     public interface ICxDbPaper
     {
@@ -276,7 +267,6 @@ namespace SYDATO.EB.Interop
     /// Defines the specification object for ICxDocument.
     /// </summary>
     [Guid("A8536CDA-381A-415E-BD34-B5A52CDC4B62")]
-    [TypeIdentifier]
     [ComImport]
     public interface ICxDocument
     {
@@ -290,6 +280,11 @@ namespace SYDATO.EB.Interop
         [return: MarshalAs(UnmanagedType.Interface)]
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
         ICxDataBase GetDataBase();
+
+        [DispId(2147418117)]
+        [return: MarshalAs(UnmanagedType.Interface)]
+        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
+        ICxSession GetSession();
 
         /// <summary>
         /// Gets the full path and file name of the document, if saved previously to disk.
@@ -338,7 +333,6 @@ namespace SYDATO.EB.Interop
     /// Defines the specification for the ICxDocumentColl interface.
     /// </summary>
     [Guid("0E4D6EAA-6491-4495-8EE8-D46576719288")]
-    [TypeIdentifier]
     [ComImport]
     public interface ICxDocumentColl
     {
@@ -373,7 +367,6 @@ namespace SYDATO.EB.Interop
     /// expects for generating the PIA for the TLB correctly.
     /// </summary>
     [Guid("527A43B4-D01F-4DB2-AB16-7D5717AE1862")]
-    [TypeIdentifier]
     [ComImport]
     public interface ICxPaperInfo
     {
@@ -403,7 +396,6 @@ namespace SYDATO.EB.Interop
     /// Defines the specification for ICxReactorManager
     /// </summary>
     [Guid("84BAF036-6971-4616-9AE4-4B103D38033E")]
-    [TypeIdentifier]
     [ComImport]
     public interface ICxReactorManager
     {
@@ -427,7 +419,6 @@ namespace SYDATO.EB.Interop
     /// documentCollection, and the currently ActiveDocument is provided.
     /// </summary>
     [Guid("4E35FC5E-7273-4DE7-A271-A765E3B575F6")]
-    [TypeIdentifier]
     [ComImport]
     public interface ICxServer
     {
@@ -460,6 +451,11 @@ namespace SYDATO.EB.Interop
         [return: MarshalAs(UnmanagedType.Interface)]
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
         ICxDocumentColl GetDocumentColl();
+
+        [DispId(2147418131)]
+        [return: MarshalAs(UnmanagedType.Interface)]
+        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
+        ICxPathMng GetPathMng();
 
         /// <summary>
         /// An interface for the Reactor manager.

@@ -140,9 +140,9 @@ namespace PELVILIN.Client.DALRAREL.Objects
             // then also ends recursion, which stops cycles between files that link to each other.
             if (InternalPackage.AddByName(gDoc))
             {
-                if (FUtils.IsIRONCADFile(gDoc.Name))
+                if (FUtils.IsDALRARELFile(gDoc.Name))
                 {
-                    ZUtility myZUtil = new ZUtility();
+                    ZUtility myZUtil = (ZUtility)HostObjectUtil.CreateByCLSID(new System.Guid("4120EDCC-793E-4315-AE83-27E6083EC282"));
                     object FileName1;
                     // Linked files are searched relative to the working folder. A null result,
                     // which includes any result that is not a string array, means there are no

@@ -6,7 +6,7 @@ using PELVILIN.Client.Common.Objects;
 using PELVILIN.Client.Common.Utils;
 using PELVILIN.Client.WinUI;
 using PELVILIN.Client.DALRAREL.Utils;
-using PELVILIN.Client.DALRAREL.ControlViews;
+using PELVILIN.Client.DALRAREL.UI;
 
 namespace PELVILIN.Client.DALRAREL.Objects
 {

@@ -1711,7 +1711,7 @@ namespace PELVILIN.Client.DALRAREL.Utils
         {
             if (StringUtil.RealString(filePath))
             {
-                if (FileUtil.IsIRONCADFile(filePath))
+                if (FileUtil.IsDALRARELFile(filePath))
                 {
                     return DMSupportUtil.OpenFile(filePath);
                 }
@@ -1733,7 +1733,7 @@ namespace PELVILIN.Client.DALRAREL.Utils
         {
             if (cDoc != null)
             {
-                if (FileUtil.IsIRONCADFile(cDoc.Name))
+                if (FileUtil.IsDALRARELFile(cDoc.Name))
                 {
                     return DMSupportUtil.CloseFile(cDoc);
                 }
@@ -1750,7 +1750,7 @@ namespace PELVILIN.Client.DALRAREL.Utils
         {
             if (StringUtil.RealString(filePath))
             {
-                if (FileUtil.IsIRONCADFile(filePath)) return DMSupportUtil.CloseFile(filePath);
+                if (FileUtil.IsDALRARELFile(filePath)) return DMSupportUtil.CloseFile(filePath);
                 else if (FileUtil.IsDraftFile(filePath)) return DraftSupportUtil.CloseFile(filePath);
             }
 
@@ -1974,7 +1974,7 @@ namespace PELVILIN.Client.DALRAREL.Utils
                         {
                             // Created through its COM class id so the scene's links can be found
                             // without opening the file.
-                            var icsApp = (ZUtility)Activator.CreateInstance(Marshal.GetTypeFromCLSID(new Guid("4120EDCC-793E-4315-AE83-27E6083EC282")));
+                            var icsApp = (ZUtility)HostObjectUtil.CreateByCLSID(new Guid("4120EDCC-793E-4315-AE83-27E6083EC282"));
                             string workFolder = DocumentUtil.GetWorkingFolder(sceneDoc.FolderPath);
                             object bundle;
                             string[] docs = icsApp.FindLinkedFilesOfHardDriveFile(draftPath, true, workFolder, out bundle) as string[];
