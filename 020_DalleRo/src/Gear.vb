@@ -54,6 +54,10 @@ Public Class Gear
         SkewTeeth
         ZerolTeeth
         SpiralTeeth
+        StraightBevelGear = StraightTeeth
+        SkewBevelGear = SkewTeeth
+        ZerolBevelGear = ZerolTeeth
+        SpiralBevelGear = SpiralTeeth
     End Enum
 
     Public Enum HelicalGearTypes

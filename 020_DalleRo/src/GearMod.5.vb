@@ -61,10 +61,10 @@ Partial Module GearMod
         objShape = objSceneUtils.GetShapeHistory(objParent).Shapes(EyeShapeTypes.eyeShapeAssembly).Add
 
         objShape.Name = StrDef.IDS_SN_RACK_GEAR
-        If objShape.Components(EyeShapeComponentTypes.eyeAnyComponentType).count = 0 Then
-            objShape.Components(EyeShapeComponentTypes.eyeAnyComponentType).Add()
+        If objShape.Components(EyeShapeComponentTypes.eyeAnySizeboxType).count = 0 Then
+            objShape.Components(EyeShapeComponentTypes.eyeAnySizeboxType).Add()
         Else
-            objShape.Components(EyeShapeComponentTypes.eyeAnyComponentType).Item(1)
+            objShape.Components(EyeShapeComponentTypes.eyeAnySizeboxType).Item(1)
         End If
         objShape.Components(EyeShapeComponentTypes.eyeAnySizeboxType).Item(1).Variable(EyeSizeboxComponentVariables.eyeSizeboxXLength).Value = dblRackLength
         objShape.Components(EyeShapeComponentTypes.eyeAnySizeboxType).Item(1).Variable(EyeSizeboxComponentVariables.eyeSizeboxYLength).Value = dblBaseHeight
@@ -78,7 +78,7 @@ Partial Module GearMod
         objICPosition.AnchorPosY = 0
         objICPosition.AnchorPosZ = dblRackThickness / 2
         objICPosition.AnchorRotX = 1
-        objICPosition.AnchorRotAngle = objUnitUtils.ConvertUnits(objPage, -90, eyeUnitDegree, eyeUnitRadian)
+        objICPosition.AnchorRotAngle = objUnitUtils.ConvertUnits(objPage, -90, eyeUnitDegrees, eyeUnitRadians)
         objICPosition.SetAnchorPosition()
         objICPosition.SetShapePosition()
 

@@ -262,6 +262,7 @@ Partial Friend Class UIForm
 		cboWormPressureAngle.Items.Item(1) = CStr(14.5)
 		cboRackPressureAngle.Items.Item(1) = CStr(14.5)
 		
+		GearMod.SetTextOnControls()
 		' Runs after the position and list entries are set, so the tab order is set up last.
 		InitializeThisForm()
 	End Sub
