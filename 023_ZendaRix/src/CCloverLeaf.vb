@@ -188,4 +188,47 @@ Imports FendaLor
             DisplayEvaluationError(strError)
         End If
     End Sub
+    Public Overrides Function ISMExtrude_OnUpdate(ByRef Shape As Object) As Integer
+        m_cPunch = New CPunch
+
+        If m_cPunch.InitializeUpdate(Shape) Then
+            m_cPunch.FieldUsesPageLengthUnits(FIELD_RADIUS) = True
+            m_cPunch.FieldUsesPageLengthUnits(FIELD_TOTAL_WIDTH) = True
+            m_cPunch.FieldUsesPageLengthUnits(FIELD_SLOT_WIDTH) = True
+            m_cPunch.FieldUsesPageAngleUnits(FIELD_ANGLE) = True
+            m_cPunch.Update()
+        End If
+        m_cPunch.CleanupObjects()
+    End Function
+
+    Public Overrides Function ISMExtrude_OnEdit(ByRef Shape As Object) As Integer
+        m_cPunch = New CPunch
+
+        If m_cPunch.InitializeEdit(Shape) Then
+            m_cPunch.FieldUsesPageLengthUnits(FIELD_RADIUS) = True
+            m_cPunch.FieldUsesPageLengthUnits(FIELD_TOTAL_WIDTH) = True
+            m_cPunch.FieldUsesPageLengthUnits(FIELD_SLOT_WIDTH) = True
+            m_cPunch.FieldUsesPageAngleUnits(FIELD_ANGLE) = True
+
+            m_cPunch.FieldUserName(FIELD_RADIUS) = My.Resources.RESOURCE_RADIUS
+            m_cPunch.FieldUserName(FIELD_TOTAL_WIDTH) = My.Resources.RESOURCE_TOTAL_WIDTH
+            m_cPunch.FieldUserName(FIELD_SLOT_WIDTH) = My.Resources.RESOURCE_SLOT_WIDTH
+            m_cPunch.FieldUserName(FIELD_ANGLE) = My.Resources.RESOURCE_ANGLE
+
+            m_cPunch.FieldVariableName(FIELD_RADIUS) = My.Resources.RESOURCE_R
+            m_cPunch.FieldVariableName(FIELD_TOTAL_WIDTH) = My.Resources.RESOURCE_TW
+            m_cPunch.FieldVariableName(FIELD_SLOT_WIDTH) = My.Resources.RESOURCE_SW
+            m_cPunch.FieldVariableName(FIELD_ANGLE) = My.Resources.RESOURCE_A
+
+            m_cPunch.FieldDescription(FIELD_RADIUS) = My.Resources.RESOURCE_DESCR_CLOVERLEAF_R
+            m_cPunch.FieldDescription(FIELD_TOTAL_WIDTH) = My.Resources.RESOURCE_DESCR_CLOVERLEAF_TW
+            m_cPunch.FieldDescription(FIELD_SLOT_WIDTH) = My.Resources.RESOURCE_DESCR_CLOVERLEAF_SW
+            m_cPunch.FieldDescription(FIELD_ANGLE) = My.Resources.RESOURCE_DESCR_CLOVERLEAF_A
+
+            Return m_cPunch.Edit()
+        Else
+            DisplayInitializationError()
+            Return 1
+        End If
+    End Function
 End Class

@@ -3,8 +3,8 @@ Option Explicit On
 Imports System.Runtime.InteropServices
 Imports System.Windows.Forms
 Imports SelroRo
-Imports ZALRIDORExpression
-Imports ZALRIDORCommon
+Imports FendaLor
+Imports ICAOCommon
 
 ''' <summary>
 ''' COM-visible punch feature that cuts a grid of rectangles. Each OnUpdate or OnEdit call builds

@@ -2,7 +2,7 @@ Option Strict Off
 Option Explicit On
 
 Imports System.Runtime.InteropServices
-Imports ZALRIDORExpression
+Imports FendaLor
 Imports SelroRo
 ''' <summary>
 ''' Round counterpart of CClusterRectangle. It has a single diameter field, so every field number

@@ -6,7 +6,7 @@ Imports System.Runtime.InteropServices
 ClassInterface(ClassInterfaceType.None),
 ProgId("ZendaRix.CCustomEmboss")>
 Public Class CCustomEmboss
-    Implements SelroRo.ISMForm
+    Inherits SelroRo.ISMForm
 
     ''' <summary>
     ''' Field numbers serve as the dialog field keys and as the column indices read from row 1 of
@@ -190,7 +190,7 @@ Public Class CCustomEmboss
     ''' If initialization fails, the error is shown, the form's objects are cleaned up and the
     ''' function returns 0.
     ''' </summary>
-    Public Function ISMForm_OnEdit(ByRef Shape As Object) As Integer Implements SelroRo.ISMForm.OnEdit
+    Public Overrides Function ISMForm_OnEdit(ByRef Shape As Object) As Integer
 
         m_cForm = New CForm
         If m_cForm.InitializeEdit(Shape) Then
@@ -222,7 +222,7 @@ Public Class CCustomEmboss
         End If
     End Function
 
-    Public Function ISMForm_OnUpdate(ByRef Shape As Object) As Integer Implements SelroRo.ISMForm.OnUpdate
+    Public Overrides Function ISMForm_OnUpdate(ByRef Shape As Object) As Integer
         m_cForm = New CForm
         If m_cForm.InitializeUpdate(Shape) Then
             InitializeUnits()
@@ -233,7 +233,7 @@ Public Class CCustomEmboss
         m_cForm.CleanupObjects()
     End Function
 
-    Public Function ISMForm_OnUpdateThickness(ByRef Shape As Object, ByRef Dimensions As SelroRo.CDimensionTable, ByVal SheetThickness As Double) As Integer Implements SelroRo.ISMForm.OnUpdateThickness
+    Public Overrides Function ISMForm_OnUpdateThickness(ByRef Shape As Object, ByRef Dimensions As SelroRo.CDimensionTable, ByVal SheetThickness As Double) As Integer
         m_cForm = New CForm
         If m_cForm.InitializeUpdateThickness(Shape, Dimensions, SheetThickness) Then
             InitializeUnits()

@@ -1,6 +1,6 @@
 Imports System.Runtime.InteropServices
 Imports SelroRo
-Imports ZALRIDORExpression
+Imports FendaLor
 
 ''' <summary>
 ''' The host finds this class by its Guid and ProgId, so changing them changes its COM identity.

@@ -8,7 +8,7 @@ Imports DordaTra
 ''' creates a new CForm, and the WithEvents field routes that form's events to the handlers below.
 ''' </summary>
 <Runtime.InteropServices.ProgId("ZendaRix.CExtrudedFlange"), Runtime.InteropServices.ClassInterface(Runtime.InteropServices.ClassInterfaceType.None), Runtime.InteropServices.Guid("25B2E9E2-31AB-4C91-A58B-8651AB800BEB")> Public Class CExtrudedFlange
-	Implements SelroRo.ISMForm
+	Inherits SelroRo.ISMForm
 	
 	'Parameters
 	Private Const FIELD_HOLE_DIAMETER As Short = 1
@@ -163,7 +163,7 @@ Imports DordaTra
     ''' Returns the result of CForm.Edit. If initialization fails, only the error is shown and the
     ''' function returns 0. CleanupObjects runs on both paths.
     ''' </summary>
-    Public Function ISMForm_OnEdit(ByRef Shape As Object) As Integer Implements SelroRo.ISMForm.OnEdit
+    Public Overrides Function ISMForm_OnEdit(ByRef Shape As Object) As Integer
 
         m_cForm = New CForm
 
@@ -188,7 +188,7 @@ Imports DordaTra
     ''' <summary>
     ''' The return value is never assigned, so this always returns 0.
     ''' </summary>
-    Public Function ISMForm_OnUpdate(ByRef Shape As Object) As Integer Implements SelroRo.ISMForm.OnUpdate
+    Public Overrides Function ISMForm_OnUpdate(ByRef Shape As Object) As Integer
 
         m_cForm = New CForm
 
@@ -207,7 +207,7 @@ Imports DordaTra
     ''' <summary>
     ''' The return value is never assigned, so this always returns 0.
     ''' </summary>
-    Public Function ISMForm_OnUpdateThickness(ByRef Shape As Object, ByRef Dimensions As SelroRo.CDimensionTable, ByVal SheetThickness As Double) As Integer Implements SelroRo.ISMForm.OnUpdateThickness
+    Public Overrides Function ISMForm_OnUpdateThickness(ByRef Shape As Object, ByRef Dimensions As SelroRo.CDimensionTable, ByVal SheetThickness As Double) As Integer
 
         m_cForm = New CForm
 

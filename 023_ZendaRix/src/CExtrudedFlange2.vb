@@ -8,7 +8,7 @@ Imports DordaTra
 ''' point creates a new CForm that the handlers below listen to through the WithEvents field.
 ''' </summary>
 <Runtime.InteropServices.ProgId("ZendaRix.CExtrudedFlange2"), Runtime.InteropServices.ClassInterface(Runtime.InteropServices.ClassInterfaceType.None), Runtime.InteropServices.Guid("25B2E9E4-31AB-4C91-A58B-8651AB800BEB")> Public Class CExtrudedFlange2
-	Implements SelroRo.ISMForm
+	Inherits SelroRo.ISMForm
 	
 	'Parameters
 	Private Const FIELD_INSIDE_DIAMETER As Short = 1
@@ -185,7 +185,7 @@ Imports DordaTra
     ''' If initialization fails, only the error is shown and the function returns 0. CleanupObjects
     ''' runs on both paths.
     ''' </summary>
-    Public Function ISMForm_OnEdit(ByRef Shape As Object) As Integer Implements SelroRo.ISMForm.OnEdit
+    Public Overrides Function ISMForm_OnEdit(ByRef Shape As Object) As Integer
 
         m_cForm = New CForm
 
@@ -216,7 +216,7 @@ Imports DordaTra
     ''' <summary>
     ''' The return value is never assigned, so this always returns 0.
     ''' </summary>
-    Public Function ISMForm_OnUpdate(ByRef Shape As Object) As Integer Implements SelroRo.ISMForm.OnUpdate
+    Public Overrides Function ISMForm_OnUpdate(ByRef Shape As Object) As Integer
 
         m_cForm = New CForm
 
@@ -235,7 +235,7 @@ Imports DordaTra
     ''' <summary>
     ''' The return value is never assigned, so this always returns 0.
     ''' </summary>
-    Public Function ISMForm_OnUpdateThickness(ByRef Shape As Object, ByRef Dimensions As SelroRo.CDimensionTable, ByVal SheetThickness As Double) As Integer Implements SelroRo.ISMForm.OnUpdateThickness
+    Public Overrides Function ISMForm_OnUpdateThickness(ByRef Shape As Object, ByRef Dimensions As SelroRo.CDimensionTable, ByVal SheetThickness As Double) As Integer
 
         m_cForm = New CForm
 

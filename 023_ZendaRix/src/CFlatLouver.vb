@@ -1,8 +1,8 @@
 Imports System.Drawing
 Imports System.Runtime.InteropServices
 Imports SelroRo
-Imports ZALRIDORExpression
-Imports ZALRIDORCommon
+Imports FendaLor
+Imports ICAOCommon
 Imports DordaTra
 
 

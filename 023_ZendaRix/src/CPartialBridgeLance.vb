@@ -2,7 +2,7 @@ Option Explicit On
 
 Imports System.Math
 Imports System.Runtime.InteropServices
-Imports ZALRIDORExpression
+Imports FendaLor
 Imports SelroRo
 
 <ProgId("ZendaRix.CPartialBridgeLance"), _

@@ -2,7 +2,7 @@ Option Strict Off
 Option Explicit On
 
 Imports SelroRo
-Imports ZALRIDORExpression
+Imports FendaLor
 Imports System.Runtime.InteropServices
 Imports System.Math
 

@@ -1,5 +1,5 @@
 Imports SelroRo
-Imports ZALRIDORExpression
+Imports FendaLor
 Imports System.Math
 Imports System.Drawing
 Imports System.Runtime.InteropServices

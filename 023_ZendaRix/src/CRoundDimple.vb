@@ -51,7 +51,7 @@ Public Class CRoundDimple
         '/// Get the dimension of this shape.
 
         dDiameter = Dimensions.GetValue(FIELD_DIAMETER, 1)
-        dHeight = Dimensions.GetValue(FIELD_HEIGHT, 1)
+        dHeight = Dimensions.GetValue(1, FIELD_HEIGHT)
 
         '/// Compute radius ratio
 

@@ -3,7 +3,7 @@ Option Explicit On
 Imports System.Runtime.InteropServices
 Imports DordaTra
 Imports SelroRo
-Imports ZALRIDORExpression
+Imports FendaLor
 Imports System.Math
 
 <Guid("25B2EA08-31AB-4C91-A58B-8651AB800BEB")> _

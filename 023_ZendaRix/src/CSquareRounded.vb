@@ -17,7 +17,7 @@ Imports SelroRo
 <ClassInterface(ClassInterfaceType.None)>
 <ProgId("ZendaRix.CSquareRounded")>
 Public Class CSquareRounded
-    Implements ISMExtrude
+    Inherits ISMExtrude
 
     '-------------------------------------------------------------------
     ' Constants
@@ -150,7 +150,7 @@ Public Class CSquareRounded
     '
     ' Update.
     '
-    Public Function ISMExtrude_OnUpdate(ByRef Shape As Object) As Integer Implements ISMExtrude.OnUpdate
+    Public Overrides Function ISMExtrude_OnUpdate(ByRef Shape As Object) As Integer
         ' A new CPunch is created on every call. Assigning it to the WithEvents field rebinds
         ' the handlers above to this instance.
         m_cPunch = New CPunch()
@@ -167,7 +167,7 @@ Public Class CSquareRounded
     '
     ' Edit.
     '
-    Public Function ISMExtrude_OnEdit(ByRef Shape As Object) As Integer Implements ISMExtrude.OnEdit
+    Public Overrides Function ISMExtrude_OnEdit(ByRef Shape As Object) As Integer
         Dim iReturnCode As Integer
 
         m_cPunch = New CPunch()

@@ -18,7 +18,7 @@ Imports SelroRo
 <ClassInterface(ClassInterfaceType.None)>
 <ProgId("ZendaRix.CTrapezoid")>
 Public Class CTrapezoid
-    Implements ISMExtrude
+    Inherits ISMExtrude
 
     '-------------------------------------------------------------------
     ' Constants
@@ -145,7 +145,7 @@ Public Class CTrapezoid
     '
     ' Update.
     '
-    Public Function ISMExtrude_OnUpdate(ByRef Shape As Object) As Integer Implements ISMExtrude.OnUpdate
+    Public Overrides Function ISMExtrude_OnUpdate(ByRef Shape As Object) As Integer
         m_cPunch = New CPunch()
 
         If m_cPunch.InitializeUpdate(Shape) Then
@@ -160,7 +160,7 @@ Public Class CTrapezoid
     '
     ' Edit.
     '
-    Public Function ISMExtrude_OnEdit(ByRef Shape As Object) As Integer Implements ISMExtrude.OnEdit
+    Public Overrides Function ISMExtrude_OnEdit(ByRef Shape As Object) As Integer
         Dim iReturnCode As Integer
 
         m_cPunch = New CPunch()
@@ -172,7 +172,7 @@ Public Class CTrapezoid
             m_cPunch.FieldUsesPageLengthUnits(3) = True
             ' Field 4 takes angle units. ValidateField scales it by AngleToDegreeRatio before
             ' the 0–90 check.
-            m_cPunch.FieldUsesAngleUnits(4) = True
+            m_cPunch.FieldUsesPageAngleUnits(4) = True
 
             m_cPunch.FieldUserName(1) = My.Resources.RESOURCE_LENGTH
             m_cPunch.FieldUserName(2) = My.Resources.RESOURCE_HEIGHT

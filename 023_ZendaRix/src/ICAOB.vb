@@ -1,14 +1,14 @@
 Option Strict Off
 Option Explicit On
 Imports SelroRo
-Imports ZALRIDORExpression
-Imports ZALRIDORCommon
+Imports FendaLor
+Imports ICAOCommon
 ''' <summary>
 ''' Lance form feature. It keeps two forming shapes: a rectangular removal cut through the sheet,
 ''' and an added profile extruded across the width that forms the raised lance.
 ''' </summary>
 <System.Runtime.InteropServices.Guid("25B2E9F0-31AB-4C91-A58B-8651AB800BEB"), System.Runtime.InteropServices.ClassInterface(System.Runtime.InteropServices.ClassInterfaceType.None), System.Runtime.InteropServices.ProgId("ZendaRix.CLance")> Public Class CLance
-	Implements ISMForm
+	Inherits ISMForm
 	
 	''' <summary>
 	''' Indices into FormingShapeArray. UpdateProfileGeometry also uses them to choose which profile
@@ -230,7 +230,7 @@ Imports ZALRIDORCommon
 	''' A fresh CForm is created for each call, and CleanupObjects runs on both the success and the
 	''' failure path.
 	''' </summary>
-	Private Function ISMForm_OnEdit(ByRef Shape As Object) As Integer Implements ISMForm.OnEdit
+	Public Overrides Function ISMForm_OnEdit(ByRef Shape As Object) As Integer
 		m_cForm = New CForm
 		
 		If m_cForm.InitializeEdit(Shape) Then
@@ -265,7 +265,7 @@ Imports ZALRIDORCommon
 		m_cForm.CleanupObjects()
 	End Function
 	
-	Private Function ISMForm_OnUpdate(ByRef Shape As Object) As Integer Implements ISMForm.OnUpdate
+	Public Overrides Function ISMForm_OnUpdate(ByRef Shape As Object) As Integer
 		m_cForm = New CForm
 		
 		If m_cForm.InitializeUpdate(Shape) Then
@@ -279,7 +279,7 @@ Imports ZALRIDORCommon
 	End Function
 	
 	
-	Private Function ISMForm_OnUpdateThickness(ByRef Shape As Object, ByRef Dimensions As CDimensionTable, ByVal SheetThickness As Double) As Integer Implements ISMForm.OnUpdateThickness
+	Public Overrides Function ISMForm_OnUpdateThickness(ByRef Shape As Object, ByRef Dimensions As CDimensionTable, ByVal SheetThickness As Double) As Integer
 		m_cForm = New CForm
 		
 		If m_cForm.InitializeUpdateThickness(Shape, Dimensions, SheetThickness) Then

@@ -2,13 +2,13 @@ Option Strict Off
 Option Explicit On
 
 Imports SelroRo
-Imports ZALRIDORExpression
+Imports FendaLor
 ''' <summary>
 ''' Obround punch. Its outline is two straight edges joined by half-circle ends, drawn about the
 ''' origin.
 ''' </summary>
 <System.Runtime.InteropServices.Guid("25B2E9F2-31AB-4C91-A58B-8651AB800BEB"), System.Runtime.InteropServices.ClassInterface(System.Runtime.InteropServices.ClassInterfaceType.None), System.Runtime.InteropServices.ProgId("ZendaRix.CObround")> Public Class CObround
-	Implements ISMExtrude
+	Inherits ISMExtrude
 	
 	Private Const FIELD_LENGTH As Short = 1
 	Private Const FIELD_WIDTH As Short = 2
@@ -69,7 +69,7 @@ Imports ZALRIDORExpression
 		If Not ValueOK Then DisplayEvaluationError(sError)
 	End Sub
 	
-	Private Function ISMExtrude_OnUpdate(ByRef Shape As Object) As Integer Implements ISMExtrude.OnUpdate
+	Public Overrides Function ISMExtrude_OnUpdate(ByRef Shape As Object) As Integer
 		m_cPunch = New CPunch
 		
 		' When initialization fails, nothing is drawn and no error is shown. The function returns
@@ -84,7 +84,7 @@ Imports ZALRIDORExpression
 		m_cPunch.CleanupObjects()
 	End Function
 	
-	Private Function ISMExtrude_OnEdit(ByRef Shape As Object) As Integer Implements ISMExtrude.OnEdit
+	Public Overrides Function ISMExtrude_OnEdit(ByRef Shape As Object) As Integer
 		m_cPunch = New CPunch
 		
 		If m_cPunch.InitializeEdit(Shape) Then

@@ -23,6 +23,10 @@ Module Utils
     Public Const TRANSACTION_FLAG_UNDO_NEEDED As Short = 0
     Public Const TRANSACTION_FLAG_UNDO_NOT_NEEDED As Short = 1
 
+    ' Return code of an OnEdit whose initialization failed (its error already shown).
+    Public Const ercErrorReportedStay As Integer = 1
+    Public Const POUNCH_ERROR As Integer = 1
+
     Public Function IsValueInRangeWithinTol(ByRef Value As Double, ByRef Lower As Double, ByRef Upper As Double) As Boolean
 
         ' Both bounds are inclusive and widened by DLG_TOLERANCE.

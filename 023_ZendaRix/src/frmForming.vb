@@ -1,9 +1,9 @@
 Option Strict Off
 Option Explicit On
 Imports VB = Microsoft.VisualBasic
-Imports ZALRIDORExpression
+Imports FendaLor
 Imports SelroRo
-Imports ZALRIDORCommon
+Imports ICAOCommon
 Imports System.Windows.Forms.Form
 Imports System.ComponentModel
 Friend Class frmForming
@@ -205,7 +205,7 @@ Friend Class frmForming
 
 			optCustom.Checked = True
 			For lFieldIndex = 1 To m_lFields
-				dValue = m_cFormShape.Field(lFieldIndex)
+				dValue = m_cFormShape.Custom(lFieldIndex)
 				m_ExpressionServer.FieldValue(lFieldIndex) = dValue
 			Next lFieldIndex
 
@@ -377,7 +377,7 @@ Friend Class frmForming
 						bChanged = False
 						For lFieldIndex = 1 To m_lFields
 
-							If Not IsZeroWithinTol(m_cFormShape.Field(lFieldIndex) - m_ExpressionServer.FieldValue(lFieldIndex)) Then
+							If Not IsZeroWithinTol(m_cFormShape.Custom(lFieldIndex) - m_ExpressionServer.FieldValue(lFieldIndex)) Then
 								bChanged = True
 								Exit For
 							End If

@@ -1704,5 +1704,71 @@ Namespace My.Resources
                 Return ResourceManager.GetString("RESOURCE_Y", resourceCulture)
             End Get
         End Property
+        Friend ReadOnly Property RESOURCE_T() As String
+            Get
+                Return ResourceManager.GetString("RESOURCE_T", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property RESOURCE_B() As String
+            Get
+                Return ResourceManager.GetString("RESOURCE_B", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property RESOURCE_LEFT_ANGLE() As String
+            Get
+                Return ResourceManager.GetString("RESOURCE_LEFT_ANGLE", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property RESOURCE_DESCR_LENGTH_L() As String
+            Get
+                Return ResourceManager.GetString("RESOURCE_DESCR_LENGTH_L", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property RESOURCE_DESCR_HEIGHT_L() As String
+            Get
+                Return ResourceManager.GetString("RESOURCE_DESCR_HEIGHT_L", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property RESOURCE_DESCR_LEFT_ANGLE() As String
+            Get
+                Return ResourceManager.GetString("RESOURCE_DESCR_LEFT_ANGLE", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property RESOURCE_DESCR_HOLE_DIAMETER_KWAY_IN() As String
+            Get
+                Return ResourceManager.GetString("RESOURCE_DESCR_HOLE_DIAMETER_KWAY_IN", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property RESOURCE_DESCR_KEY_WIDTH() As String
+            Get
+                Return ResourceManager.GetString("RESOURCE_DESCR_KEY_WIDTH", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property RESOURCE_DESCR_DEPTH_TO_FLAT_TANGENT_PT() As String
+            Get
+                Return ResourceManager.GetString("RESOURCE_DESCR_DEPTH_TO_FLAT_TANGENT_PT", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property RESOURCE_DESCR_TAPER() As String
+            Get
+                Return ResourceManager.GetString("RESOURCE_DESCR_TAPER", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property RESOURCE_DESCR_DIAMETER() As String
+            Get
+                Return ResourceManager.GetString("RESOURCE_DESCR_DIAMETER", resourceCulture)
+            End Get
+        End Property
+        
     End Module
 End Namespace
