@@ -235,6 +235,96 @@ Public Sub CreateTP(ByRef Parent As Object, ByRef dblBoreDiameter As Double, _
 End Sub
 
 ''' <summary>
+''' Spherical roller thrust bearing: a top ring whose conical raceway runs from its shoulder over the
+''' bottom ring's bore up to its rim, a bottom ring whose raceway is an arc of radius
+''' dblAngularDistance one roller diameter further out, and one row of barrel rollers between them
+''' whose sides are arcs of the same radius.
+''' </summary>
+Public Sub CreateTS(ByRef Parent As Object, ByRef dblBoreDiameter As Double, ByRef dblOutsideDiameter As Double, ByRef dblHeight As Double, _
+    ByRef dblBottomRingInsideDiameter As Double, ByRef dblTopRingOutsideDiameter As Double, ByRef dblTopRingThickness As Double, _
+    ByRef dblBottomRingEdgeOffset As Double, ByRef dblBottomRingThickness As Double, ByRef dblRadius1 As Double, ByRef dblAngularDistance As Double)
+
+    Dim udtProf As tSpinShapeData
+    Dim i As Integer
+    Dim tShoulder As tPoint
+    Dim tRim As tPoint
+    Dim tRacewayInner As tPoint
+    Dim tRacewayOuter As tPoint
+    Dim tRollerBase As tPoint
+    Dim tRaceway As tSlopeEquation
+    Dim tBottomRaceway As tSlopeEquation
+    Dim dblRacewayLength As Double
+    Dim dblRollerDiameter As Double
+    Dim dblRollerLength As Double
+    Dim dblRollerRatio As Double
+    Dim dblRacewayRatio As Double
+
+    ' The top ring's raceway: from the shoulder at the bottom ring's bore, dblTopRingThickness below
+    ' the top, up to the rim at the top ring's outside diameter, dblBottomRingEdgeOffset above the base.
+    tShoulder.X = dblBottomRingInsideDiameter / 2
+    tShoulder.Y = dblHeight - dblTopRingThickness
+    tRim.X = dblTopRingOutsideDiameter / 2
+    tRim.Y = dblBottomRingEdgeOffset
+    tRaceway = GetLineEquationForTwoPoints(tShoulder, tRim)
+    dblRacewayLength = GetPointDistance(tShoulder, tRim)
+    ' Rollers are 60% of the bottom ring's radial width thick and 80% of the raceway long.
+    dblRollerDiameter = GetRollerDiameter(dblBottomRingInsideDiameter, dblOutsideDiameter)
+    dblRollerLength = dblRacewayLength * 0.8
+
+    ' The bottom ring's raceway lies one roller diameter out from the top ring's, down to where it
+    ' meets the bottom ring's top face.
+    tRacewayInner = MovePointAlongLineByDistance(tShoulder, InverseEquationAboutPoint(tShoulder, tRaceway), dblRollerDiameter)
+    tBottomRaceway = GetEquationFromPointAndSlope(tRacewayInner, tRaceway.M)
+    tRacewayOuter.Y = dblBottomRingThickness
+    tRacewayOuter.X = (dblBottomRingThickness - tBottomRaceway.b) / tBottomRaceway.M
+    dblRacewayRatio = GetEllipticalRatioFromSegmentLength(GetPointDistance(tRacewayOuter, tRacewayInner), dblAngularDistance)
+
+    'create bottom ring
+    udtProf = AddSpinShape(Parent)
+    udtProf.cPart.Shape.Name = My.Resources.IDS_SN_BOTTOM_RING
+    With udtProf.objPath
+        .SetStartPoint(dblBottomRingInsideDiameter / 2, 0)
+        .AddLineTo(dblOutsideDiameter / 2, 0)
+        .AddLineTo(dblOutsideDiameter / 2, dblBottomRingThickness)
+        .AddLineTo(tRacewayOuter.X, tRacewayOuter.Y)
+        .AddArcTo(tRacewayInner.X, tRacewayInner.Y, dblRacewayRatio)
+        .AddLineTo(dblBottomRingInsideDiameter / 2, tRacewayInner.Y)
+        .AddLineTo(dblBottomRingInsideDiameter / 2, 0)
+        .AddFilletAt(1, dblRadius1)
+        .AddFilletAt(3, dblRadius1)
+    End With
+    Call UpdateSpinShape(udtProf)
+
+    'create top ring
+    udtProf = AddSpinShape(Parent)
+    udtProf.cPart.Shape.Name = My.Resources.IDS_SN_TOP_RING
+    With udtProf.objPath
+        .SetStartPoint(dblBoreDiameter / 2, dblHeight)
+        .AddLineTo(dblTopRingOutsideDiameter / 2, dblHeight)
+        .AddLineTo(tRim.X, tRim.Y)
+        .AddLineTo(tShoulder.X, tShoulder.Y)
+        .AddLineTo(dblBoreDiameter / 2, tShoulder.Y)
+        .AddLineTo(dblBoreDiameter / 2, dblHeight)
+        .AddFilletAt(1, dblRadius1)
+        .AddFilletAt(3, dblRadius1)
+    End With
+    Call UpdateSpinShape(udtProf)
+
+    ' Each roller stands on the line midway between the raceways, as far in from the shoulder as
+    ' its far end stays in from the rim, tilted to lie along the raceway. Its sides bulge to the
+    ' bottom raceway's radius, so its ends are narrower than its middle.
+    tRollerBase = MovePointAlongLineByDistance(tShoulder, tRaceway, (dblRacewayLength - dblRollerLength) / 2)
+    tRollerBase = MovePointAlongLineByDistance(tRollerBase, InverseEquationAboutPoint(tRollerBase, tRaceway), dblRollerDiameter / 2)
+    dblRollerRatio = GetEllipticalRatioFromSegmentLength(dblRollerLength, dblAngularDistance)
+    i = GetRollerBearingCount(dblRollerDiameter, tRollerBase.X * 2)
+    Call CreateThrustBearings(Parent, i, tRollerBase.Y, 0, tRollerBase.X * 2, False, True, 0, 0, _
+                              dblRollerDiameter - 2 * dblRollerRatio * dblRollerLength, dblRollerDiameter - 2 * dblRollerRatio * dblRollerLength, _
+                              dblRollerLength, dblRollerRatio, Math.Atan(1 / tRaceway.M))
+    Call DestructSpinShapeData(udtProf)
+
+End Sub
+
+''' <summary>
 ''' Builds a child shell holding one extruded ball or roller profile, then spreads lngNumber copies
 ''' evenly around dblBearingDiameter. Cylindrical wins if both roller flags are set.
 ''' </summary>

@@ -195,7 +195,7 @@ Imports ICAOStandard
                 ' The explicit count matches index 9, the highest index filled for TS_ROLLER; TDO
                 ' passes 6 for the same reason.
                 ConverArrayFromMMToScene(dblDimensions, dblNewDimensions, 9)
-                CreateTS(m_objAssembly, dblNewDimensions(1), dblNewDimensions(2), dblNewDimensions(3), _
+                BearingsRoller.CreateTS(m_objAssembly, dblNewDimensions(1), dblNewDimensions(2), dblNewDimensions(3), _
                          dblNewDimensions(4), dblNewDimensions(5), dblNewDimensions(6), dblNewDimensions(7), _
                          dblNewDimensions(8), dblNewDimensions(9))
                 strECName = "TS"

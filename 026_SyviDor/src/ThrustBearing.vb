@@ -162,7 +162,7 @@ Imports ICAOStandard
                 cBearingStandard.Bearing = 4
                 Call GetBearingDimensions(dblDimensions, cBearingStandard)
                 Call ConverArrayFromMMToScene(dblDimensions, dblSceneDimensions)
-                Call CreateTS(m_objAssembly, dblSceneDimensions(1), dblSceneDimensions(2), dblSceneDimensions(3), dblSceneDimensions(4), dblSceneDimensions(5), dblSceneDimensions(6), dblSceneDimensions(7), dblSceneDimensions(8), dblSceneDimensions(9), dblSceneDimensions(10))
+                Call BearingsThrust.CreateTS(m_objAssembly, dblSceneDimensions(1), dblSceneDimensions(2), dblSceneDimensions(3), dblSceneDimensions(4), dblSceneDimensions(5), dblSceneDimensions(6), dblSceneDimensions(7), dblSceneDimensions(8), dblSceneDimensions(9), dblSceneDimensions(10))
                 strSize = "TS"
         End Select
 

@@ -20,6 +20,28 @@ Friend Class UIForm
     ''' states set by designer code.
     ''' </summary>
     Dim m_bInitialzing As Boolean
+
+    ''' <summary>
+    ''' Indexes of the bearing options in optBallBearing, optRollerBearing and optThrustBearing.
+    ''' </summary>
+    Public Const BALL_BEARING_BC As Short = 0
+    Public Const BALL_BEARING_BL As Short = 1
+    Public Const BALL_BEARING_BA As Short = 2
+    Public Const BALL_BEARING_BZ As Short = 3
+    Public Const BALL_BEARING_BK As Short = 4
+    Public Const BALL_BEARING_BG As Short = 5
+    Public Const BALL_BEARING_BS As Short = 6
+    Public Const ROLLER_BEARING_RU As Short = 0
+    Public Const ROLLER_BEARING_RN As Short = 1
+    Public Const ROLLER_BEARING_RJ As Short = 2
+    Public Const ROLLER_BEARING_RT As Short = 3
+    Public Const ROLLER_BEARING_SL As Short = 4
+    Public Const ROLLER_BEARING_TS As Short = 5
+    Public Const ROLLER_BEARING_TDO As Short = 6
+    Public Const THRUST_BEARING_TA As Short = 0
+    Public Const THRUST_BEARING_TDA As Short = 1
+    Public Const THRUST_BEARING_TP As Short = 2
+    Public Const THRUST_BEARING_TS As Short = 3
 	
 	''' <summary>
 	''' Must run before any field gets focus or is validated; the Enter and Validating handlers use

@@ -114,7 +114,7 @@ Module UIHelper
         ' started is removed so no half-built shape is left behind.
         If Err.Number <> 0 Then
             Dim objShape As Object
-            objShape = objBearing.Assembly
+            objShape = objBearing.Assembly_Renamed
             Dim objUtils As New ICAOCommon.SceneUtils
             objUtils.DeleteShape(objShape)
             objUtils = Nothing

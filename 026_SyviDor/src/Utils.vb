@@ -161,7 +161,7 @@ Module Utils
         ' The factor is requested on every call, so a change to the document units is picked up.
         ' cPageUnits and objPage are Nothing until SetApplicationObjects runs, and objPage is
         ' Nothing again after CleanupObjects.
-        dblMMConversion = cPageUnits.ConvertUnits(objPage, 1, Millimetre, eDocUnits)
+        dblMMConversion = cPageUnits.ConvertUnits(objPage, 1, UNIT_MILLIMETERS, UNIT_PAGEUNITS)
 
         ConvertMMtoScene = Value * dblMMConversion
 
