@@ -297,7 +297,7 @@ Imports DralaNor.Shapes
         ' cleared tBoltPosition, so only a lone bolt part is placed here. After the reset, the
         ' body and head are built at the part's own origin.
         If Not blnAssemblyCreated Then
-            SetPosition(objShape, tBoltPosition)
+            Shapes.SetPosition(objShape, tBoltPosition)
             ResetPositionInfo()
         End If
 
@@ -505,7 +505,7 @@ Imports DralaNor.Shapes
             dblLength = m_BoltData.m_TotlLen - m_BoltData.m_LenFst - m_BoltData.m_LenEnd
         End If
 
-        If lngHeadType = Fastener.HeadTypes.Wrenst_High_Strength Then
+        If lngHeadType = Fastener.HeadTypes.WrenstHighStrengthHead Then
             ' Wrenst heads take the first extra body's cone off the threaded length. Math.Atan(PI
             ' / 3) is about 0.808, so DiaEnd 10 and ChamferLen3 6 remove 4 / 0.808 / 2 ≈ 2.47. The
             ' thread-length code for drawings removes the same amount, and the Wrenst naming
@@ -526,7 +526,7 @@ Imports DralaNor.Shapes
 
         objShape = objBoltBody.Profile
 
-        SetPosition(objBolt, tOrigin)
+        Shapes.SetPosition(objBolt, tOrigin)
 
         tempx = objShape.Components(EyeShapeComponentTypes.eyeScmPaths).Add
 
@@ -755,7 +755,7 @@ Imports DralaNor.Shapes
         objBolt.ResetSizeBox()
 
         ' A U-shaped head gets a second body
-        If lngHeadType = Fastener.HeadTypes.U_shape_head Then
+        If lngHeadType = Fastener.HeadTypes.UShapeHead Then
             Dim objBoltBody2 As Object
             objBoltBody2 = objBolt.Copy(True)
             objBoltBody2.Name = My.Resources.Resources.IDS_SN_BOLT_BODY_TWO
@@ -764,13 +764,13 @@ Imports DralaNor.Shapes
             ' The second leg sits Dia + 2 × HeadDia along X, so Dia 10 and HeadDia 8 put it 26 to
             ' the side.
             tOrigin2.dblXPos = tOrigin2.dblXPos + m_BoltData.m_Dia + 2 * m_BoltData.m_HeadDia
-            SetPosition(objBoltBody2, tOrigin2)
+            Shapes.SetPosition(objBoltBody2, tOrigin2)
             objBoltBody2.Update()
             objBoltBody2.ResetSizeBox()
         End If
 
         'This code creates the lightening hole for the drilled hole head.
-        If lngHeadType = Fastener.HeadTypes.T_shape_head Then
+        If lngHeadType = Fastener.HeadTypes.TShapeHead Then
             Dim HoleDia, HoleDepth, HoleWidth2 As Double
             Dim tPos As typShapeOrientation
             Dim objScrewShape As Object
@@ -789,7 +789,7 @@ Imports DralaNor.Shapes
         End If
 
         'This code create the Grid Joint head hole.
-        If lngHeadType = Fastener.HeadTypes.Grid_joint_or_Special_washer_head Then
+        If lngHeadType = Fastener.HeadTypes.GridJointHead Then
             Dim HoleDia, HoleDepth, HoleWidth, HoleDia2, HoleAngle, Chamfer, dblIndent As Double
             Dim tPos1, tPos2 As typShapeOrientation
             HoleDia = m_BoltData.m_DiaMid
@@ -810,7 +810,7 @@ Imports DralaNor.Shapes
         End If
 
         'this part of the code creates the body for a wrenst head fastener
-        If lngHeadType = Fastener.HeadTypes.Wrenst_High_Strength Then
+        If lngHeadType = Fastener.HeadTypes.WrenstHighStrengthHead Then
             Dim ChamferLen1, ChamferLen2, HoleDepth, HoleDia, ChamferLen3, DiaFst As Double
             Dim PosWrenst1, PosWrenst2 As typShapeOrientation
             ChamferLen1 = m_BoltData.m_ChamferLen1
@@ -885,7 +885,7 @@ Imports DralaNor.Shapes
         Select Case lngHeadType
 
             Case Fastener.HeadTypes.Hex
-                objBolts.ObjectType = Fastener.BoltHeadTypes.Hex
+                objBolts.ObjectType = ICAOStandard.FastenerStandards.BoltHeadObjects.Hex
                 objBolts.SetDimensionsTable()
 
                 dblHeadDiameter = m_BoltData.m_HeadDia
@@ -894,11 +894,11 @@ Imports DralaNor.Shapes
                 SetNamingConvention(objParent, dblBoltLength, dblNominalSize, My.Resources.Resources.IDS_SN_BOLT_HEX, _
                                         Metric)
 
-                CreateHex(objParent, dblHeadDiameter, dblHeadHeight, tPosition, False)
+                Heads.CreateHex(objParent, dblHeadDiameter, dblHeadHeight, tPosition, False)
 
 
-            Case Fastener.HeadTypes.Hex_Structural
-                objBolts.ObjectType = Fastener.BoltHeadTypes.Hex_Structural
+            Case Fastener.HeadTypes.HexStruct
+                objBolts.ObjectType = ICAOStandard.FastenerStandards.BoltHeadObjects.HexStruct
                 objBolts.SetDimensionsTable()
 
                 dblHeadDiameter = m_BoltData.m_HeadDia
@@ -910,7 +910,7 @@ Imports DralaNor.Shapes
                 CreateHexStruct(objParent, dblHeadDiameter, dblHeadHeight, tPosition)
 
             Case Fastener.HeadTypes.Square
-                objBolts.ObjectType = Fastener.BoltHeadTypes.Square
+                objBolts.ObjectType = ICAOStandard.FastenerStandards.BoltHeadObjects.Square
                 objBolts.SetDimensionsTable()
 
                 dblHeadDiameter = m_BoltData.m_HeadDia
@@ -919,10 +919,10 @@ Imports DralaNor.Shapes
                 SetNamingConvention(objParent, dblBoltLength, dblNominalSize, My.Resources.Resources.IDS_SN_BOLT_SQUARE, _
                                         Metric)
 
-                CreateSquare(objParent, dblHeadDiameter, dblHeadHeight, tPosition)
+                Heads.CreateSquare(objParent, dblHeadDiameter, dblHeadHeight, tPosition)
 
-            Case Fastener.HeadTypes.Truss_dome
-                objBolts.ObjectType = Fastener.BoltHeadTypes.Truss
+            Case Fastener.HeadTypes.THead
+                objBolts.ObjectType = ICAOStandard.FastenerStandards.BoltHeadObjects.THead
                 objBolts.SetDimensionsTable()
 
                 dblShankDiameter = m_BoltData.m_HoleLen
@@ -937,7 +937,7 @@ Imports DralaNor.Shapes
                 CreateTHead(objParent, dblShankDiameter, dblHeadDiameter, dblHeadHeight, dblNeckDiameter, tPosition)
 
             Case Fastener.HeadTypes.Round
-                objBolts.ObjectType = Fastener.BoltHeadTypes.Round
+                objBolts.ObjectType = ICAOStandard.FastenerStandards.BoltHeadObjects.Round
                 objBolts.SetDimensionsTable()
 
                 ' Values from GetDimension are converted with InchesToPageUnits. The m_BoltData
@@ -953,8 +953,8 @@ Imports DralaNor.Shapes
 
                 CreateRound(objParent, dblHeadDiameter, dblHeadHeight, tPosition)
 
-            Case Fastener.HeadTypes.Round_Square
-                objBolts.ObjectType = Fastener.BoltHeadTypes.Round_Square
+            Case Fastener.HeadTypes.RoundSquare
+                objBolts.ObjectType = ICAOStandard.FastenerStandards.BoltHeadObjects.RoundSquare
                 objBolts.SetDimensionsTable()
 
                 dblThreadLength = objBolts.GetDimension(11)
@@ -972,7 +972,7 @@ Imports DralaNor.Shapes
 
             Case Fastener.HeadTypes.Countersunk
 
-                objBolts.ObjectType = Fastener.BoltHeadTypes.Countersunk
+                objBolts.ObjectType = ICAOStandard.FastenerStandards.BoltHeadObjects.Countersunk
                 objBolts.SetDimensionsTable()
 
                 dblHeadHeight = objBolts.GetDimension(2)
@@ -989,7 +989,7 @@ Imports DralaNor.Shapes
                 CreateCountersunk(objParent, dblHeadHeight, dblShankDiameter, dblChamferAngle, tPosition)
 
             Case Fastener.HeadTypes.Round_Washer_head_NAS6604
-                objBolts.ObjectType = Fastener.BoltHeadTypes.Fin_and_round
+                objBolts.ObjectType = ICAOStandard.FastenerStandards.BoltHeadObjects.RoundFin
                 objBolts.SetDimensionsTable()
 
                 dblHeadDiameter = objBolts.GetDimension(7)
@@ -1025,7 +1025,7 @@ Imports DralaNor.Shapes
 
                 CreateHexRoundSink(objParent, dblHeadDiameter, dblHeadHeight, tPosition)
 
-            Case Fastener.HeadTypes.Slotted_Hex
+            Case Fastener.HeadTypes.HexSlot
                 dblHeadDiameter = m_BoltData.m_HeadDia
                 dblHeadHeight = m_BoltData.m_HeadHeight
 
@@ -1034,7 +1034,7 @@ Imports DralaNor.Shapes
 
                 CreateHexSlotSink(objParent, dblHeadDiameter, dblHeadHeight, tPosition)
 
-            Case Fastener.HeadTypes.Two_hole
+            Case Fastener.HeadTypes.HexTwoHole
                 dblHeadDiameter = m_BoltData.m_HeadDia
                 dblHeadHeight = m_BoltData.m_HeadHeight
 
@@ -1043,7 +1043,7 @@ Imports DralaNor.Shapes
 
                 CreateHexTwoHole(objParent, dblHeadDiameter, dblHeadHeight, tPosition)
 
-            Case Fastener.HeadTypes.Hex_Flange_head_round_sunk
+            Case Fastener.HeadTypes.HexFlangeRoundSunk
                 dblHeadDiameter = m_BoltData.m_HeadDia
                 dblHeadHeight = m_BoltData.m_HeadHeight
 
@@ -1052,7 +1052,7 @@ Imports DralaNor.Shapes
 
                 CreateHexFlangeRoundSink(objParent, dblHeadDiameter, dblHeadHeight, tPosition)
 
-            Case Fastener.HeadTypes.Neck_Countersunk_Square
+            Case Fastener.HeadTypes.CounterSunkSquareNeck
                 dblHeadDiameter = m_BoltData.m_HeadDia
                 dblHeadHeight = m_BoltData.m_HeadHeight
 
@@ -1088,7 +1088,7 @@ Imports DralaNor.Shapes
 
                 CreateHemiRoundSquareNeck(objParent, dblHeadDiameter, dblHeadHeight, tPosition)
 
-            Case Fastener.HeadTypes.Hemiround_Square_neck
+            Case Fastener.HeadTypes.HemiRoundSquareNeck
                 dblHeadDiameter = m_BoltData.m_HeadDia
                 dblHeadHeight = m_BoltData.m_HeadHeight
 
@@ -1108,7 +1108,7 @@ Imports DralaNor.Shapes
 
                 CreateHemiRoundWithNib(objParent, dblHeadDiameter, dblHeadHeight, tPosition)
 
-            Case Fastener.HeadTypes.Eye_Head
+            Case Fastener.HeadTypes.EyeHead
                 dblHeadDiameter = m_BoltData.m_HeadDia
                 dblHeadHeight = m_BoltData.m_HeadHeight
 
@@ -1117,7 +1117,7 @@ Imports DralaNor.Shapes
 
                 CreateEyeHead(objParent, dblHeadDiameter, dblHeadHeight, tPosition)
 
-            Case Fastener.HeadTypes.Countersunk_with_twonib_DTD601
+            Case Fastener.HeadTypes.CounterSunkWithTwoNibs
                 dblHeadDiameter = m_BoltData.m_HeadDia
                 dblHeadHeight = m_BoltData.m_HeadHeight
 
@@ -1129,7 +1129,7 @@ Imports DralaNor.Shapes
                 CreateCounterSunkWithTwoNibs(objParent, dblHeadDiameter, dblHeadHeight, tPosition)
 
 
-            Case Fastener.HeadTypes.Small_Hemiround_LowSquareneck
+            Case Fastener.HeadTypes.SmallHemiRoundLowSquareNeck
                 dblHeadDiameter = m_BoltData.m_HeadDia
                 dblHeadHeight = m_BoltData.m_HeadHeight
 
@@ -1140,7 +1140,7 @@ Imports DralaNor.Shapes
 
                 CreateSmallHemiRoundLowSquareNeck(objParent, dblHeadDiameter, dblHeadHeight, tPosition)
 
-            Case Fastener.HeadTypes.Strength_Hemiround_squarenecked_HAF229
+            Case Fastener.HeadTypes.StrengthHemiRoundSquareNeck
                 dblHeadDiameter = m_BoltData.m_HeadDia
                 dblHeadHeight = m_BoltData.m_HeadHeight
 
@@ -1151,7 +1151,7 @@ Imports DralaNor.Shapes
 
                 CreateStrengthHemiRoundSquareNeck(objParent, dblHeadDiameter, dblHeadHeight, tPosition)
 
-            Case Fastener.HeadTypes.Orthogonal_eyelet
+            Case Fastener.HeadTypes.OrthogonalEyelet
                 dblHeadDiameter = m_BoltData.m_HeadDia
                 dblHeadHeight = m_BoltData.m_HeadHeight
 
@@ -1173,7 +1173,7 @@ Imports DralaNor.Shapes
 
                 CreateEyelet(objParent, dblHeadDiameter, dblHeadHeight, tPosition)
 
-            Case Fastener.HeadTypes.U_shape_head
+            Case Fastener.HeadTypes.UShapeHead
                 dblHeadDiameter = m_BoltData.m_HeadDia
                 dblHeadHeight = m_BoltData.m_HeadHeight
 
@@ -1183,7 +1183,7 @@ Imports DralaNor.Shapes
 
                 CreateUShapeHead(objParent, dblHeadDiameter, dblHeadHeight, tPosition)
 
-            Case Fastener.HeadTypes.T_shape_head
+            Case Fastener.HeadTypes.TShapeHead
                 dblHeadDiameter = m_BoltData.m_HeadDia
                 dblHeadHeight = m_BoltData.m_HeadHeight
 
@@ -1192,7 +1192,7 @@ Imports DralaNor.Shapes
 
                 CreateTShapeHead(objParent, dblHeadDiameter, dblHeadHeight, tPosition)
 
-            Case Fastener.HeadTypes.Grid_joint_or_Special_washer_head
+            Case Fastener.HeadTypes.GridJointHead
                 dblHeadDiameter = m_BoltData.m_HeadDia
                 dblHeadHeight = m_BoltData.m_HeadHeight
                 dblChamferLen1 = m_BoltData.m_ChamferLen1
@@ -1202,7 +1202,7 @@ Imports DralaNor.Shapes
 
                 CreateGridJointHead(objParent, dblHeadDiameter, dblHeadHeight, dblChamferLen1, tPosition)
 
-            Case Fastener.HeadTypes.Wrenst_High_Strength
+            Case Fastener.HeadTypes.WrenstHighStrengthHead
                 dblHeadDiameter = m_BoltData.m_HeadDia
                 dblHeadHeight = m_BoltData.m_HeadHeight
                 dblBodyDia = m_BoltData.m_DiaMid
@@ -1216,7 +1216,7 @@ Imports DralaNor.Shapes
 
                 CreateWrenstHighStrengthHead(objParent, dblHeadDiameter, dblHeadHeight, dblBodyDia, tPosition)
 
-            Case Fastener.HeadTypes.Large_oblate_squarenecked
+            Case Fastener.HeadTypes.OblateSquareNeck
                 dblHeadDiameter = m_BoltData.m_HeadDia
                 dblHeadHeight = m_BoltData.m_HeadHeight
 
@@ -1227,7 +1227,7 @@ Imports DralaNor.Shapes
 
                 CreateLargeHemiRoundSquareNeck(objParent, dblHeadDiameter, dblHeadHeight, tPosition)
 
-            Case Fastener.HeadTypes.Round_nibbed
+            Case Fastener.HeadTypes.RoundWithNib
                 dblHeadDiameter = m_BoltData.m_HeadDia
                 dblHeadHeight = m_BoltData.m_HeadHeight
 
@@ -1320,7 +1320,7 @@ Imports DralaNor.Shapes
             objParentHistory = objSceneUtils.GetShapeHistory(objParent)
             objAssy = objParentHistory.Shapes(EyeShapeTypes.eyeShpAssembly).Add
             objAssy.Name = My.Resources.Resources.IDS_SN_BOLT_ASSEMBLY
-            SetPosition(objAssy, tBoltPosition)
+            Shapes.SetPosition(objAssy, tBoltPosition)
 
             ' The assembly carries the position, so the bolt part inside it stays at the assembly
             ' origin.
@@ -1720,7 +1720,7 @@ Imports DralaNor.Shapes
 
         End If
 
-        If lngHeadType = Fastener.HeadTypes.Wrenst_High_Strength Then
+        If lngHeadType = Fastener.HeadTypes.WrenstHighStrengthHead Then
             dblThreadLength -= (m_BoltData.m_DiaEnd - m_BoltData.m_ChamferLen3) / Math.Atan(PI / 3) / 2
         ElseIf lngHeadType = Fastener.HeadTypes.Countersunk_withnib_NAS6604 Then
             ' When LenFst and LenEnd together exceed the total, the thread is cut to the total
@@ -1865,7 +1865,7 @@ Imports DralaNor.Shapes
         End If
 
         objProfile = objShape2.Profile
-        SetPosition(objBoltBody1, tOrigin)
+        Shapes.SetPosition(objBoltBody1, tOrigin)
 
         objPath1 = objProfile.Components(EyeShapeComponentTypes.eyeScmPaths).Add
 

@@ -29,6 +29,30 @@ Public Class Fastener
     ''' The values are explicit integer codes, and 31 is not assigned. Renumbering a member changes
     ''' the integer it maps to for every caller.
     ''' </summary>
+    ''' <summary>
+    ''' Fastener codes of the dialog tabs, Edit.DispatchEditProcess and Utils.GetClassID.
+    ''' </summary>
+    Public Enum FastenerParts
+        BOLT = 0
+        SCREW = 1
+        NUT = 2
+        WASHER = 3
+        PIN = 4
+        RING = 5
+    End Enum
+
+    Public Enum ClassCodes
+        rcPin = FastenerParts.PIN
+    End Enum
+
+    Public Enum EditTypes
+        EDIT_WASHER = FastenerParts.WASHER
+    End Enum
+
+    Public Enum ObjectTypes
+        WASHER = FastenerParts.WASHER
+    End Enum
+
     Public Enum HeadTypes
         Hex = 1
         HexWasher = 2

@@ -64,7 +64,7 @@ Partial Module Heads
         objProfile = objProfileComponent.Profile
 
         '-- set the position to which ever side the user wishes. Then update the profile location if female tapped hole or clearance
-        SetPosition(objShape, tPosition)
+        Shapes.SetPosition(objShape, tPosition)
 
         objCircleProfile = objProfile.Components(ShapeComponentTypes.sdPathComponent).Add
 
@@ -79,7 +79,7 @@ Partial Module Heads
         ' Lifts the recess from the base of the head by the head height less the sink depth. For a
         ' head height of 0.2 and a sink of 0.05, Z rises by 0.15.
         tOrientation.dblZpos = tOrientation.dblZpos + dblHeadHeight - dblSinkHeight
-        SetPosition(objShape, tOrientation)
+        Shapes.SetPosition(objShape, tOrientation)
 
         ' Update has to run before ResetSizeBox so the size box matches the new geometry.
         objShape.Update()
@@ -129,7 +129,7 @@ Partial Module Heads
         SetPositionsEqual(tOrientation, tPosition)
         '-- move the pos to the bottom of the shoulder
         tOrientation.dblZpos = tPosition.dblZpos
-        SetPosition(objShape, tOrientation)
+        Shapes.SetPosition(objShape, tOrientation)
 
         objPath = objProfile.Components(ShapeComponentTypes.sdPathComponent).Add
 
@@ -206,7 +206,7 @@ Partial Module Heads
         '-- set the position of the spin component to whatever the user chooses
         SetPositionsEqual(tOrientation, tPosition)
         tOrientation.dblZpos = tPosition.dblZpos
-        SetPosition(objShape, tOrientation)
+        Shapes.SetPosition(objShape, tOrientation)
 
         objPath = objProfile.Components(ShapeComponentTypes.sdPathComponent).Add
 
@@ -280,7 +280,7 @@ Partial Module Heads
         ' The shape origin is placed at the top of the head, so the profile below is drawn
         ' downward with negative Y values.
         tOrientation.dblZpos = tPosition.dblZpos + dblHeadHeight
-        SetPosition(objShape, tOrientation)
+        Shapes.SetPosition(objShape, tOrientation)
 
         objPath = objProfile.Components(ShapeComponentTypes.sdPathComponent).Add
 

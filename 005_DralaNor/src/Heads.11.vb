@@ -66,7 +66,7 @@ Partial Module Heads
 
 		setPositionsEqual(tNewPosition, tHolePosition)
 
-		SetPosition(oCylinderSolid, tNewPosition)
+		Shapes.SetPosition(oCylinderSolid, tNewPosition)
 
 
 		' Both callers in this file pass 0.
@@ -112,7 +112,7 @@ Partial Module Heads
 		' The profile origin sits at the top of the head, so the outline below is drawn downward
 		' along negative Y.
 		tNewPosition.dblZpos = tPosition.dblZpos + dblHeadHeight
-		SetPosition(objProfile, tNewPosition)
+		Shapes.SetPosition(objProfile, tNewPosition)
 
 
 		' Create the ellipse component
@@ -200,7 +200,7 @@ Partial Module Heads
 
 		setPositionsEqual(tNewPosition, tPosition)
 		tNewPosition.dblZpos = tPosition.dblZpos + dblHeadHeight
-		SetPosition(objProfile, tNewPosition)
+		Shapes.SetPosition(objProfile, tNewPosition)
 
 
 		' Create the ellipse component

@@ -40,7 +40,7 @@ Partial Module Heads
         Dim lineProfile As Object
         lineProfile = face.Profile
         'shape to be drawn.
-        SetPosition(ShapePart, tPosition)
+        Shapes.SetPosition(ShapePart, tPosition)
 
         Dim arc As Object
         arc = lineProfile.Components(CType(3, EyeShapeComponentTypes)).Add
@@ -56,7 +56,7 @@ Partial Module Heads
         ' tPosition is the caller's ByRef value.
         Dim tLocalPos As New typShapeOrientation
         SetPositionsEqual(tLocalPos, tPosition)
-        SetPosition(ShapePart, tLocalPos)
+        Shapes.SetPosition(ShapePart, tLocalPos)
 
         ' Update regenerates the shape before ResetSizeBox, so the size box fits the new geometry.
         ShapePart.Update()
@@ -133,7 +133,7 @@ Partial Module Heads
         lineProfile = face.Profile
 
         'shape to be drawn.
-        SetPosition(ShapePart, tPosition)
+        Shapes.SetPosition(ShapePart, tPosition)
 
         Dim polyLine As Object
         polyLine = lineProfile.Components(CType(3, EyeShapeComponentTypes)).Add
@@ -148,7 +148,7 @@ Partial Module Heads
 
         Dim tLocalPos As New typShapeOrientation
         SetPositionsEqual(tLocalPos, tPosition)
-        SetPosition(ShapePart, tLocalPos)
+        Shapes.SetPosition(ShapePart, tLocalPos)
 
         ShapePart.Update()
         ShapePart.ResetSizeBox()
@@ -192,7 +192,7 @@ Partial Module Heads
 
         'shape to be drawn.
 
-        SetPosition(ShapePart, tPosition)
+        Shapes.SetPosition(ShapePart, tPosition)
 
         Dim polyLine As Object
         polyLine = lineProfile.Components(CType(3, EyeShapeComponentTypes)).Add

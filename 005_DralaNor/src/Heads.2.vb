@@ -49,7 +49,7 @@ Partial Module Heads
 
         Dim objPolyline As Object = objStructShapeProfile01.Profile
 
-        SetPosition(objHeadCombined, tPosition)
+        Shapes.SetPosition(objHeadCombined, tPosition)
 
         Dim objEllipsePart As Object
         objEllipsePart = objPolyline.Components(EyeShapeComponentTypes.eyeLineComponent).Add
@@ -90,7 +90,7 @@ Partial Module Heads
         End If
 
 
-		SetPosition(objHeadShape, tPosition)
+		Shapes.SetPosition(objHeadShape, tPosition)
 		
         Dim objCylinder As Object
 		objCylinder = objProfile.Components(EyeShapeComponentTypes.eyeLineComponent).Add
@@ -142,7 +142,7 @@ Partial Module Heads
 		objProfile = objSection.Profile
 
 
-		SetPosition(objHeadShape, tPosition)
+		Shapes.SetPosition(objHeadShape, tPosition)
         Dim objCylinder As Object
 		objCylinder = objProfile.Components(EyeShapeComponentTypes.eyeLineComponent).Add
         Dim dblArcSideRatio As Double
@@ -186,7 +186,7 @@ Partial Module Heads
 		objProfile = objSection.Profile
 
 		
-		SetPosition(objHeadShape, tPosition)
+		Shapes.SetPosition(objHeadShape, tPosition)
 		
 		Dim objCylinder As Object
 		Dim dblArcSideRatio As Double

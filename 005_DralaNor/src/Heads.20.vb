@@ -56,7 +56,7 @@ Partial Module Heads
 		objPosition = objProfileComponents.Add
 
 
-		setPosition(objExtrudeProfile, dblLocationX, dblLocationY, dblLocationZ, 0, 0)
+		Utils.setPosition(objExtrudeProfile, dblLocationX, dblLocationY, dblLocationZ, 0, 0)
 		objPosition.SetStartPoint(0, 0)
 		objPosition.AddEllipse(0, 0, dblDiameter / 2)
 
@@ -173,7 +173,7 @@ Partial Module Heads
 		objPosition = objProfileComponents.Add
 
 
-		setPosition(objExtrudeProfile, dblLocationX, dblLocationY, dblLocationZ, 0, 0)
+		Utils.setPosition(objExtrudeProfile, dblLocationX, dblLocationY, dblLocationZ, 0, 0)
 
 		' UIHelper.m_BoltData must be filled before this call, or the circle is drawn with
 		' whatever diameter it holds.

@@ -11,7 +11,7 @@ Imports ICAOStandard
 Imports ICAOStandard.Units
 Imports ICAOStandard.ASMEShapes
 Imports Util = ICAOCommon.Utilities
-Imports Shapes = ICAOCommon.Shapes
+Imports Shapes = DralaNor.Shapes
 Imports ComponentIDs = ICAOCommon.ComponentIDs
 Imports CompProperties = ICAOCommon.Utilities.ComponentProperties
 Imports ICADInteractions = ICAOStandard.Interactions
@@ -73,7 +73,7 @@ Partial Module Heads
         End If
         objExtrudeComponent = objProfile.Profile
 
-        Call ICAOCommon.Shapes.SetPositionsEqual(tOrientation, tPosition)
+        Call Shapes.SetPositionsEqual(tOrientation, tPosition)
 
         'Creating the head. 
 
@@ -91,7 +91,7 @@ Partial Module Heads
         Call objSolid.AddLineTo(-UIHelper.m_BoltData.m_DiaMid / 2, 0)
         Call objSolid.AddLineTo(UIHelper.m_BoltData.m_DiaMid / 2, 0)
 
-        Call ICAOCommon.Shapes.SetPositionsEqual(tOrientation, tPosition)
+        Call Shapes.SetPositionsEqual(tOrientation, tPosition)
         tOrientation.dblXPos = tOrientation.dblXPos
         ' The shift is half of dblFlatWidth, which is the extrusion length set on the solid above.
         tOrientation.dblYPos = tOrientation.dblYPos + dblFlatWidth / 2

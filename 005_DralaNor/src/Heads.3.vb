@@ -27,7 +27,7 @@ Partial Module Heads
         Dim tHeadData As typHeadData
 
         ' Position iron
-        SetPosition(objSpin, tPosition)
+        Shapes.SetPosition(objSpin, tPosition)
 
         'draw circle seg base outline
         With objBaseBoss.Components(EyeShapeComponentTypes.eyeCurveComponent).Add
@@ -70,7 +70,7 @@ Partial Module Heads
         Dim dEllipseCurvature As Double
 
         ' Position iron
-        SetPosition(objSpin, tPosition)
+        Shapes.SetPosition(objSpin, tPosition)
 
         'draw circle seg base outline
         With objBaseBoss.Components(EyeShapeComponentTypes.eyeCurveComponent).Add

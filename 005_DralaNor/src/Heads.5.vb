@@ -75,7 +75,7 @@ Partial Module Heads
         Dim objProfile As Object
         objProfile = objSketch.Profile
 
-        Call SetPosition(objSquare, tPosition)
+        Call Shapes.SetPosition(objSquare, tPosition)
 
         'Now add the image to the sketch collection
         Dim objSketchLine As Object
@@ -182,7 +182,7 @@ Partial Module Heads
         ' because the rotation field takes radians.
         tmpPosition.dblXRot = 1
         tmpPosition.dblRotAngle = objUnits.ConvertUnits(objPage, 90, UnitUtils.ICUnit.eIC_DEG, UnitUtils.ICUnit.eIC_RAD)
-        Call SetPosition(objTHead, tmpPosition)
+        Call Shapes.SetPosition(objTHead, tmpPosition)
         objSketchLine = objProfile.Components(CType(3, EyeShapeComponentTypes)).Add
 
         'Now draw the section profile
@@ -246,7 +246,7 @@ Partial Module Heads
         'The component returns a sketch, add profile functions to it
         objProfile = objSketch.Profile
 
-        Call SetPosition(objRound, tPosition)
+        Call Shapes.SetPosition(objRound, tPosition)
 
         'Now add the image to the sketch collection
         objSketchArc = objProfile.Components(CType(3, EyeShapeComponentTypes)).Add

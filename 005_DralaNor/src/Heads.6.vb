@@ -73,7 +73,7 @@ Partial Module Heads
             tShape.dblZpos = tPosition.dblZpos - dblSquareDepth
         End If
 
-        SetPosition(objShape, tShape)
+        Shapes.SetPosition(objShape, tShape)
 
         ' Half the diagonal of a square whose side equals the body diameter, (d/2)·√2. For d = 10
         ' it is about 7.071, so the diamond below has vertices 7.071 from the center and sides of

@@ -116,7 +116,7 @@ Module Heads
         End If
         objProfile = objComponent.Profile
 
-        Call SetPosition(objExtrude, tPosition)
+        Call Shapes.SetPosition(objExtrude, tPosition)
 
         objLine = objProfile.Components(EyeProfileComponentTypes.eyePrfCompLine).Add()
 
@@ -145,7 +145,7 @@ Module Heads
         dblOtherFinAngle = objUnitUtils.ConvertUnits(objPage, dblOtherFinAngle, objUnitUtils.conAngle180, objUnitUtils.conAngle360)
         tTempPosition.dblRotAngle = dblOtherFinAngle
 
-        SetPosition(objExtrude, tTempPosition)
+        Shapes.SetPosition(objExtrude, tTempPosition)
 
         ' The second fin sits on the opposite side of the body, with the mirrored tilt below.
         tOtherTempPosition.dblXPos = tPosition.dblXPos - dblBodyDiameter / 2
@@ -155,7 +155,7 @@ Module Heads
         dblOtherFinAngle = objUnitUtils.ConvertUnits(objPage, dblOtherFinAngle, objUnitUtils.conAngle180, objUnitUtils.conAngle360)
         tOtherTempPosition.dblRotAngle = dblOtherFinAngle
 
-        SetPosition(objOtherFinExtrude, tOtherTempPosition)
+        Shapes.SetPosition(objOtherFinExtrude, tOtherTempPosition)
 
         ' A half turn about Z makes the second fin point away from the first.
         objOtherFinExtrude.Rotate(EyePositionAndAnchorComponentVariables.eyePositionZ, PI)

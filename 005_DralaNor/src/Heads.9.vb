@@ -25,7 +25,7 @@ Partial Module Heads
 		objProfile = objProfile.Profile
 		SetPositionsEqual(typPosition, tPosition)
 		typPosition.dblZpos = tPosition.dblZpos
-		SetPosition(objSpin, typPosition)
+		Shapes.SetPosition(objSpin, typPosition)
 
 		objLine1 = objProfile.Components(EyeShapeComponentTypes.EyeShapeLineComponent2D).Add
 		objLine1.SetStartPoint(0, 0)
@@ -76,7 +76,7 @@ Partial Module Heads
 		' The spin's origin is raised to the top of the head because the profile below is drawn
 		' downward with negative Y from there.
 		typPosition.dblZpos = typPosition.dblZpos + dblHeadHeight + dblSideHeight
-		SetPosition(objSpin, typPosition)
+		Shapes.SetPosition(objSpin, typPosition)
 
 		objLine1 = objProfile.Components(EyeShapeComponentTypes.EyeShapeLineComponent2D).Add
 		' GetRadiusOfOval returns Object, so CDbl converts it. For example, diameter 10, head
@@ -234,7 +234,7 @@ Partial Module Heads
 		End If
 
 		objProfile = objProfile.Profile
-		SetPosition(objSpin, tPosition)
+		Shapes.SetPosition(objSpin, tPosition)
 		objLine1 = objProfile.Components(EyeShapeComponentTypes.EyeShapeLineComponent2D).Add
 		objLine1.SetStartPoint(0, 0)
 		objLine1.AddLineTo(0, dblFlangeHeight)

@@ -35,7 +35,7 @@ Partial Module Heads
             objTmpCylProfile = objHeadExt.Components(DordaTra.EyeShapeComponentTypes.eyeShapeComponentPrimitiveSketch2d).Item(1)
         End If
         objTmpSketch = objTmpCylProfile.Profile
-        SetPosition(objHeadExt, tPosition)
+        Shapes.SetPosition(objHeadExt, tPosition)
         objTmpCirProfile = objTmpSketch.Components(CType(3, DordaTra.EyeShapeComponentTypes)).Add()
         ' Despite the name this is the corner radius, half the across-flats width divided by cos
         ' 30°. For example, F = 10 gives 5 / 0.866 = 5.7735.
@@ -97,7 +97,7 @@ Partial Module Heads
             objTmpCylProfile = objHeadExt.Components(DordaTra.EyeShapeComponentTypes.eyeShapeComponentPrimitiveSketch2d).Item(1)
         End If
         objTmpSketch = objTmpCylProfile.Profile
-        SetPosition(objHeadExt, tPosition)
+        Shapes.SetPosition(objHeadExt, tPosition)
         objTmpCirProfile = objTmpSketch.Components(CType(3, DordaTra.EyeShapeComponentTypes)).Add()
         'Create circular washer
         objTmpCirProfile.SetStartPoint(0, 0)
@@ -133,7 +133,7 @@ Partial Module Heads
             objTmpCylProfile = objHeadExt.Components(DordaTra.EyeShapeComponentTypes.eyeShapeComponentPrimitiveSketch2d).Item(1)
         End If
         objTmpSketch = objTmpCylProfile.Profile
-        SetPosition(objHeadExt, tPosition)
+        Shapes.SetPosition(objHeadExt, tPosition)
         objTmpCirProfile = objTmpSketch.Components(CType(3, DordaTra.EyeShapeComponentTypes)).Add()
         'Calculate depth on flange outer edge
         dblCalcFlangeWidth = (dblFlangeDiameter - dblFlatWidth) / 2

@@ -113,7 +113,7 @@ Module Hole
         ' dblRotAngle is taken in radians; converting from degrees keeps the -90 readable.
         tHolePos.dblRotAngle = objUnitUtils.ConvertUnits(objPage, -90, UnitUtils.ICUnit.icDegrees, UnitUtils.ICUnit.icRadians)
         'Set the position and size of the child shape.
-        Call SetPosition(objExtrude, tHolePos)
+        Call Shapes.SetPosition(objExtrude, tHolePos)
 
         'Update() will tell the shape that calculations are completed
         '   so the shape can record the current information
@@ -227,7 +227,7 @@ Module Hole
         tHolePos.dblYRot = 1 'ZCOS
         tHolePos.dblRotAngle = objUnitUtils.ConvertUnits(objPage, -90, UnitUtils.ICUnit.icDegrees, UnitUtils.ICUnit.icRadians)
         'Set the position and size of the first child shape.
-        Call SetPosition(objExtrude, tHolePos)
+        Call Shapes.SetPosition(objExtrude, tHolePos)
 
         'SetPosition for second Extrude Component
         '----------------------------------
@@ -243,7 +243,7 @@ Module Hole
         ' together, or the hole stops lining up with its position on the rim.
         tHolePos2.dblRotAngle = objUnitUtils.ConvertUnits(objPage, 60, UnitUtils.ICUnit.icDegrees, UnitUtils.ICUnit.icRadians)
         'Set the position and size of the child shape.
-        Call SetPosition(objHole2, tHolePos2)
+        Call Shapes.SetPosition(objHole2, tHolePos2)
         ' Rotate extrude hole
         objHole2.Rotate(EyePositionAndAnchorComponentVariables.eyeCompPositionAnchorYVar, -(Math.PI / 2))
         objHole2.Update()
@@ -345,7 +345,7 @@ Module Hole
         'SetPosition for Extrude Component
         '----------------------------------
         'Set the position and size of the child shape.
-        Call SetPosition(objExtrude, tHolePos)
+        Call Shapes.SetPosition(objExtrude, tHolePos)
 
         'Update() will tell the shape that calculations are completed
         '   so the shape can record the current information
@@ -461,7 +461,7 @@ Module Hole
         tBodyPos.dblXRot = 1 'ZCOS
         tBodyPos.dblRotAngle = objUnitUtils.ConvertUnits(objPage, 90, UnitUtils.ICUnit.icDegrees, UnitUtils.ICUnit.icRadians)
         'Set the position and size of the child shape.
-        Call SetPosition(objExtrude, tBodyPos)
+        Call Shapes.SetPosition(objExtrude, tBodyPos)
         'Update() will tell the shape that calculations are completed
         '   so the shape can record the current information
         objExtrude.Update()
@@ -572,7 +572,7 @@ Module Hole
         tBodyPos.dblXRot = 1 'ZCOS
         tBodyPos.dblRotAngle = objUnitUtils.ConvertUnits(objPage, 90, UnitUtils.ICUnit.icDegrees, UnitUtils.ICUnit.icRadians)
         'Set the position and size of the child shape.
-        Call SetPosition(objExtrude, tBodyPos)
+        Call Shapes.SetPosition(objExtrude, tBodyPos)
 
         'Update() will tell the shape that calculations are completed
         '   so the shape can record the current information

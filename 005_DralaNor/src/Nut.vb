@@ -51,8 +51,8 @@ Partial Public Class Nut
     ' The defaults describe a normal 1/4-inch nut at 18 threads per inch. No shape is attached
     ' until CreateInPart or GetNutData sets objNut.
     dblThreadsPerInch = 18
-    lngNutType = NutTypes.cxiNut
-    lngNutSize = NutSizes.cxiNormalNut
+    lngNutType = NutTypes.Standard
+    lngNutSize = NutSizes.Standard
     dblPositionHeight = 0
     strMaterialName = My.Resources.IDS_DG_CBO_MATERIAL_STAINLESS_STEEL
     blnPositionAtTop = False
@@ -269,11 +269,11 @@ Partial Public Class Nut
     ' Thin, normal and thick map to relative sizes 1, 2 and 3. Any other size leaves RelativeSize
     ' unset here.
     Select Case lngNutSize
-      Case NutSizes.cxiNormalNut
+      Case NutSizes.Standard
         objNutStd.RelativeSize = 2
-      Case NutSizes.cxiThinNut
+      Case NutSizes.Jam
         objNutStd.RelativeSize = 1
-      Case NutSizes.cxiThickNut
+      Case NutSizes.Heavy
         objNutStd.RelativeSize = 3
     End Select
 
@@ -298,9 +298,9 @@ Partial Public Class Nut
     'Create the shape using global functions (standard nut general call)
     Select Case lngNutType
 
-      Case NutTypes.cxiNut  'Regular Nut CUSTOMIZED
+      Case NutTypes.Standard  'Regular Nut CUSTOMIZED
 
-        objNutStd.ObjectType = ConnectorShapes.cxiRegularNut
+        objNutStd.ObjectType = NutObjects.Standard
         objNutStd.SetDimensionsTable()
 
         InsideDia = objNutStd.GetDimension(1)
@@ -318,9 +318,9 @@ Partial Public Class Nut
         'Create default nut shape
         Nuts.CreateStandard(pPart, InsideDia, NutHeight, NominalSize, dblThreadsPerInch, tNutPosition, m_szSurfaceFinish)
 
-      Case NutTypes.cxiWasherFaceNut  'Nut with washer face CUSTOMIZED
+      Case NutTypes.WasherFace  'Nut with washer face CUSTOMIZED
 
-        objNutStd.ObjectType = ConnectorShapes.cxiWasherFaceNut
+        objNutStd.ObjectType = NutObjects.WasherFace
         objNutStd.SetDimensionsTable()
 
         InsideDia = objNutStd.GetDimension(1)
@@ -362,9 +362,9 @@ Partial Public Class Nut
         'Create nut with deep washer face shape
         Nuts.CreateInsertLocking(pPart, InsideDia, NutHeight, NominalSize, dblThreadsPerInch, WasherHeight, tNutPosition, m_szSurfaceFinish)
 
-      Case NutTypes.cxiSelfLockingNut ' Self locking nut
+      Case NutTypes.SelfLocking ' Self locking nut
 
-        objNutStd.ObjectType = ConnectorShapes.cxiSelfLockingNut
+        objNutStd.ObjectType = NutObjects.SelfLocking
         objNutStd.SetDimensionsTable()
 
         InsideDia = objNutStd.GetDimension(1)
@@ -384,9 +384,9 @@ Partial Public Class Nut
         'Create self locking nut shape
         Nuts.CreateSelfLocking(pPart, InsideDia, NutHeight, NominalSize, dblThreadsPerInch, H2, Additional, tNutPosition, m_szSurfaceFinish)
 
-      Case NutTypes.cxiSquareNut  'Square nut CUSTOMIZED
+      Case NutTypes.Square  'Square nut CUSTOMIZED
 
-        objNutStd.ObjectType = ConnectorShapes.cxiSquareNut
+        objNutStd.ObjectType = NutObjects.Square
 
         objNutStd.SetDimensionsTable()
         InsideDia = m_NutData.m_DiaOfNut
@@ -398,9 +398,9 @@ Partial Public Class Nut
         'Create square nut shape
         Nuts.CreateSquare(pPart, InsideDia, NutHeight, NominalSize, dblThreadsPerInch, tNutPosition, m_szSurfaceFinish)
 
-      Case NutTypes.cxiSlottedCastleNut 'Slotted Castle nut CUSTOMIZED
+      Case NutTypes.SlottedCastle 'Slotted Castle nut CUSTOMIZED
 
-        objNutStd.ObjectType = ConnectorShapes.cxiSlottedCastleNut
+        objNutStd.ObjectType = NutObjects.SlottedCastle
         objNutStd.SetDimensionsTable()
 
         InsideDia = m_NutData.m_DiaOfNut
@@ -414,9 +414,9 @@ Partial Public Class Nut
         'Creates slotted castle nut type
         Nuts.CreateSlottedCastle(pPart, InsideDia, NutHeight, NominalSize, dblThreadsPerInch, dblM, Additional, tNutPosition, m_szSurfaceFinish)
 
-      Case NutTypes.cxiDomeNut 'Dome nut CUSTOMIZED
+      Case NutTypes.Dome 'Dome nut CUSTOMIZED
 
-        objNutStd.ObjectType = ConnectorShapes.cxiDomeNut
+        objNutStd.ObjectType = NutObjects.Dome
         Dim dblD3 As Double
         objNutStd.SetDimensionsTable()
 
@@ -435,10 +435,10 @@ Partial Public Class Nut
         'create the shape
         Nuts.CreateDome(pPart, InsideDia, dblD3, NutHeight, NominalSize, dblThreadsPerInch, dblW, dblS, tNutPosition, m_szSurfaceFinish)
 
-      Case NutTypes.cxiWingNut 'Wing nut  'CUSTOMIZED
+      Case NutTypes.Wing 'Wing nut  'CUSTOMIZED
 
 
-        objNutStd.ObjectType = ConnectorShapes.cxiWingNut
+        objNutStd.ObjectType = NutObjects.Wing
         objNutStd.SetDimensionsTable()
 
         'Get system units for arguments
@@ -467,9 +467,9 @@ Partial Public Class Nut
         'Create wing nut shape
         Nuts.CreateWing(pPart, dblA, NutHeight, dblN, dblW, dblT, dblReallyH, NominalSize, dblThreadsPerInch, tNutPosition, m_szSurfaceFinish)
 
-      Case NutTypes.cxiNofilletNut 'Nofillet nut  CUSTOMIZED
+      Case NutTypes.NoFillet 'Nofillet nut  CUSTOMIZED
 
-        objNutStd.ObjectType = ConnectorShapes.cxiNofilletNut
+        objNutStd.ObjectType = NutObjects.NoFillet
 
         InsideDia = m_NutData.m_DiaOfNut
         NutHeight = m_NutData.m_Height
@@ -480,9 +480,9 @@ Partial Public Class Nut
         'Create nut with no fillet
         Nuts.CreateNoFillet(pPart, InsideDia, NutHeight, NominalSize, dblThreadsPerInch, tNutPosition, m_szSurfaceFinish)
 
-      Case NutTypes.cxiFlangeNut 'Flange nut  CUSTOMIZED
+      Case NutTypes.Flange 'Flange nut  CUSTOMIZED
 
-        objNutStd.ObjectType = ConnectorShapes.cxiFlangeNut
+        objNutStd.ObjectType = NutObjects.Flange
 
         InsideDia = m_NutData.m_DiaOfNut
         NutHeight = m_NutData.m_Height
@@ -495,9 +495,9 @@ Partial Public Class Nut
         'Create nut with flange
         Nuts.CreateFlange(pPart, InsideDia, NutHeight, dblA, dblN, NominalSize, dblThreadsPerInch, tNutPosition, m_szSurfaceFinish)
 
-      Case NutTypes.cxiQuadNut 'Quad nut  CUSTOMIZED
+      Case NutTypes.Quad 'Quad nut  CUSTOMIZED
 
-        objNutStd.ObjectType = ConnectorShapes.cxiQuadNut
+        objNutStd.ObjectType = NutObjects.Quad
 
         InsideDia = m_NutData.m_DiaOfNut
         NutHeight = m_NutData.m_Height
@@ -511,9 +511,9 @@ Partial Public Class Nut
         Dim L As Double = NutThick - NutHeight
         Nuts.CreateQuad(pPart, InsideDia, NutHeight, NominalSize, dblThreadsPerInch, L, tNutPosition, m_szSurfaceFinish)
 
-      Case NutTypes.cxiQuadandFlangeNut 'Quad and flange nut  CUSTOMIZED
+      Case NutTypes.QuadAndFlange 'Quad and flange nut  CUSTOMIZED
 
-        objNutStd.ObjectType = ConnectorShapes.cxiQuadandFlangeNut
+        objNutStd.ObjectType = NutObjects.QuadAndFlange
 
         InsideDia = m_NutData.m_DiaOfNut
         NutHeight = m_NutData.m_Height  'A value in nut height
@@ -529,9 +529,9 @@ Partial Public Class Nut
         'Create nut with flange
         Nuts.CreateQuadAndFlange(pPart, InsideDia, NutHeight, dblA, dblN, NominalSize, dblThreadsPerInch, L, tNutPosition, m_szSurfaceFinish)
 
-      Case NutTypes.cxiInsertRoundNutA 'Insert nut type A  CUSTOMIZED
+      Case NutTypes.InsertRoundA 'Insert nut type A  CUSTOMIZED
 
-        objNutStd.ObjectType = ConnectorShapes.cxiInsertRoundNutA
+        objNutStd.ObjectType = NutObjects.InsertRoundA
 
         InsideDia = m_NutData.m_DiaOfNut
         NutHeight = m_NutData.m_Height
@@ -545,9 +545,9 @@ Partial Public Class Nut
         ' m_NutData values.
         Nuts.CreateStandardRound(pPart, InsideDia, NutHeight, dblA, dblN, dblW, NominalSize, dblThreadsPerInch, tNutPosition, TypeOfNut, m_szSurfaceFinish)
 
-      Case NutTypes.cxiInsertRoundNutB 'Insert nut type B   CUSTOMIZED
+      Case NutTypes.InsertRoundB 'Insert nut type B   CUSTOMIZED
 
-        objNutStd.ObjectType = ConnectorShapes.cxiInsertRoundNutB
+        objNutStd.ObjectType = NutObjects.InsertRoundB
 
         InsideDia = m_NutData.m_DiaOfNut
         NutHeight = m_NutData.m_Height
@@ -559,9 +559,9 @@ Partial Public Class Nut
         SetNamingConvention(pPart, NutHeight / 25.4, dblNominalSize, My.Resources.IDS_SN_NUT_INSERTROUNDB, Metric)
         Nuts.CreateStandardRound(pPart, InsideDia, NutHeight, dblA, dblN, dblW, NominalSize, dblThreadsPerInch, tNutPosition, TypeOfNut, m_szSurfaceFinish)
 
-      Case NutTypes.cxiSmallRoundNut 'Small round headed nut  CUSTOMIZED
+      Case NutTypes.SmallRound 'Small round headed nut  CUSTOMIZED
 
-        objNutStd.ObjectType = ConnectorShapes.cxiSmallRoundNut
+        objNutStd.ObjectType = NutObjects.SmallRound
 
         InsideDia = m_NutData.m_DiaOfNut
         NutHeight = m_NutData.m_Height
@@ -573,9 +573,9 @@ Partial Public Class Nut
         SetNamingConvention(pPart, NutHeight / 25.4, dblNominalSize, My.Resources.IDS_SN_NUT_SMALLROUND, Metric)
         Nuts.CreateStandardRound(pPart, InsideDia, NutHeight, dblA, dblN, dblW, NominalSize, dblThreadsPerInch, tNutPosition, TypeOfNut, m_szSurfaceFinish)
 
-      Case NutTypes.cxiRoundNut 'Round headed nut  CUSTOMIZED
+      Case NutTypes.Round 'Round headed nut  CUSTOMIZED
 
-        objNutStd.ObjectType = ConnectorShapes.cxiRoundNut
+        objNutStd.ObjectType = NutObjects.Round
 
         InsideDia = m_NutData.m_DiaOfNut
         NutHeight = m_NutData.m_Height
@@ -587,9 +587,9 @@ Partial Public Class Nut
         SetNamingConvention(pPart, NutHeight / 25.4, dblNominalSize, My.Resources.IDS_SN_NUT_ROUND, Metric)
         Nuts.CreateStandardRound(pPart, InsideDia, NutHeight, dblA, dblN, dblW, NominalSize, dblThreadsPerInch, tNutPosition, TypeOfNut, m_szSurfaceFinish)
 
-      Case NutTypes.cxiDrilledHoleInOneFaceNutTypeA 'A nut with a drilled hole on top or bottom face, one thread  CUSTOMIZED
+      Case NutTypes.DrilledHoleInOneFaceA 'A nut with a drilled hole on top or bottom face, one thread  CUSTOMIZED
 
-        objNutStd.ObjectType = ConnectorShapes.cxiDrilledHoleInOneFaceNutTypeA
+        objNutStd.ObjectType = NutObjects.DrilledHoleInOneFaceA
 
         InsideDia = m_NutData.m_DiaOfNut
         NutHeight = m_NutData.m_Height
@@ -602,9 +602,9 @@ Partial Public Class Nut
         SetNamingConvention(pPart, NutHeight / 25.4, dblNominalSize, My.Resources.IDS_SN_NUT_DRILLEDHOLEINONEFACEA, Metric)
         Nuts.CreateStandardRound(pPart, InsideDia, NutHeight, dblA, dblN, dblW, NominalSize, dblThreadsPerInch, tNutPosition, TypeOfNut, m_szSurfaceFinish)
 
-      Case NutTypes.cxiDrilledHoleInOneFaceNutTypeB 'A nut with a drilled hole on top or bottom face, multiple threads  CUSTOMIZED
+      Case NutTypes.DrilledHoleInOneFaceB 'A nut with a drilled hole on top or bottom face, multiple threads  CUSTOMIZED
 
-        objNutStd.ObjectType = ConnectorShapes.cxiDrilledHoleInOneFaceNutTypeB
+        objNutStd.ObjectType = NutObjects.DrilledHoleInOneFaceB
 
         InsideDia = m_NutData.m_DiaOfNut
         NutHeight = m_NutData.m_Height
@@ -616,9 +616,9 @@ Partial Public Class Nut
         SetNamingConvention(pPart, NutHeight / 25.4, dblNominalSize, My.Resources.IDS_SN_NUT_DRILLEDHOLEINONEFACEB, Metric)
         Nuts.CreateStandardRound(pPart, InsideDia, NutHeight, dblA, dblN, dblW, NominalSize, dblThreadsPerInch, tNutPosition, TypeOfNut, m_szSurfaceFinish)
 
-      Case NutTypes.cxiPinHoleInsideNut 'A nut with a pin hole on inside face,  CUSTOMIZED
+      Case NutTypes.PinHoleInSide 'A nut with a pin hole on inside face,  CUSTOMIZED
 
-        objNutStd.ObjectType = ConnectorShapes.cxiPinHoleInsideNut
+        objNutStd.ObjectType = NutObjects.PinHoleInSide
 
         InsideDia = m_NutData.m_DiaOfNut
         NutHeight = m_NutData.m_Height
@@ -630,9 +630,9 @@ Partial Public Class Nut
         SetNamingConvention(pPart, NutHeight / 25.4, dblNominalSize, My.Resources.IDS_SN_NUT_PINHOLEINSIDE, Metric)
         Nuts.CreateStandardRound(pPart, InsideDia, NutHeight, dblA, dblN, dblW, NominalSize, dblThreadsPerInch, tNutPosition, TypeOfNut, m_szSurfaceFinish)
 
-      Case NutTypes.cxiSlottedRoundNutTypeA ' Slotted round headed nut (type A)  CUSTOMIZED
+      Case NutTypes.SlottedRoundA ' Slotted round headed nut (type A)  CUSTOMIZED
 
-        objNutStd.ObjectType = ConnectorShapes.cxiSlottedRoundNutTypeA
+        objNutStd.ObjectType = NutObjects.SlottedRoundA
 
         InsideDia = m_NutData.m_DiaOfNut
         NutHeight = m_NutData.m_Height
@@ -644,9 +644,9 @@ Partial Public Class Nut
         SetNamingConvention(pPart, NutHeight / 25.4, dblNominalSize, My.Resources.IDS_SN_NUT_SLOTTEDROUNDA, Metric)
         Nuts.CreateStandardRound(pPart, InsideDia, NutHeight, dblA, dblN, dblW, NominalSize, dblThreadsPerInch, tNutPosition, TypeOfNut, m_szSurfaceFinish)
 
-      Case NutTypes.cxiSlottedRoundNutTypeB ' Slotted round headed nut (type B)  CUSTOMIZED
+      Case NutTypes.SlottedRoundB ' Slotted round headed nut (type B)  CUSTOMIZED
 
-        objNutStd.ObjectType = ConnectorShapes.cxiSlottedRoundNutTypeB
+        objNutStd.ObjectType = NutObjects.SlottedRoundB
 
         InsideDia = m_NutData.m_DiaOfNut
         NutHeight = m_NutData.m_Height
@@ -658,9 +658,9 @@ Partial Public Class Nut
         SetNamingConvention(pPart, NutHeight / 25.4, dblNominalSize, My.Resources.IDS_SN_NUT_SLOTTEDROUNDB, Metric)
         Nuts.CreateStandardRound(pPart, InsideDia, NutHeight, dblA, dblN, dblW, NominalSize, dblThreadsPerInch, tNutPosition, TypeOfNut, m_szSurfaceFinish)
 
-      Case NutTypes.cxiKnurlledNut ' Knurlled Nut
+      Case NutTypes.Knurlled ' Knurlled Nut
 
-        objNutStd.ObjectType = ConnectorShapes.cxiSlottedRoundNutTypeB
+        objNutStd.ObjectType = NutObjects.SlottedRoundB
 
         InsideDia = m_NutData.m_DiaOfNut
         NutHeight = m_NutData.m_Height
@@ -675,9 +675,9 @@ Partial Public Class Nut
         Nuts.CreateKnurlled(pPart, InsideDia, NutHeight, dblA, dblN, dblW, dblH, dblS, NominalSize, dblThreadsPerInch, tNutPosition, TypeOfNut, m_szSurfaceFinish)
 
 
-      Case NutTypes.cxiWingsNut ' Wings Nut
+      Case NutTypes.Wings ' Wings Nut
 
-        objNutStd.ObjectType = ConnectorShapes.cxiWingsNut
+        objNutStd.ObjectType = NutObjects.Wings
 
         Aa = m_NutData.m_A
         Ab = m_NutData.m_N
@@ -707,9 +707,9 @@ Partial Public Class Nut
 
         Nuts.CreateWings(pPart, Aa, Ab, Ac, Ad, InsideDia, NutHeight, NominalSize, dblThreadsPerInch, dblH, dblS, tNutPosition, m_szSurfaceFinish)
 
-      Case NutTypes.cxiLiftingNut 'Lifting Nut
+      Case NutTypes.Lifting 'Lifting Nut
 
-        objNutStd.ObjectType = ConnectorShapes.cxiLiftingNut
+        objNutStd.ObjectType = NutObjects.Lifting
 
         InsideDia = m_NutData.m_DiaOfNut
         NutHeight = m_NutData.m_Height
@@ -725,9 +725,9 @@ Partial Public Class Nut
         Nuts.CreateLifting1(pPart, InsideDia, NutHeight, NominalSize, Aa, Ab, Ac, dblH, dblS, dblThreadsPerInch, tNutPosition, m_szSurfaceFinish)
         Nuts.CreateLifting2(pPart, InsideDia, NutHeight, NominalSize, Aa, Ab, Ac, dblH, dblS, dblThreadsPerInch, tNutPosition, m_szSurfaceFinish)
 
-      Case NutTypes.cxiTightNut 'Tight Nut
+      Case NutTypes.Tight 'Tight Nut
 
-        objNutStd.ObjectType = ConnectorShapes.cxiTightNut
+        objNutStd.ObjectType = NutObjects.Tight
 
         InsideDia = m_NutData.m_DiaOfNut
         NutHeight = m_NutData.m_Height
@@ -738,9 +738,9 @@ Partial Public Class Nut
         SetNamingConvention(pPart, NutHeight / 25.4, dblNominalSize, My.Resources.IDS_SN_TIGHT_NUT, Metric)
         Nuts.CreateTight(pPart, InsideDia, NutHeight, NominalSize, Aa, Ab, dblThreadsPerInch, tNutPosition, m_szSurfaceFinish)
 
-      Case NutTypes.cxiSquareWeldNut  ' SquareWeld Nut
+      Case NutTypes.SquareWeld  ' SquareWeld Nut
 
-        objNutStd.ObjectType = ConnectorShapes.cxiSquareWeldNut
+        objNutStd.ObjectType = NutObjects.SquareWeld
 
         InsideDia = m_NutData.m_DiaOfNut
         NutHeight = m_NutData.m_Height
@@ -751,9 +751,9 @@ Partial Public Class Nut
         SetNamingConvention(pPart, NutHeight / 25.4, dblNominalSize, My.Resources.IDS_SN_SQUAREWELD_NUT, Metric)
         Nuts.CreateSquareWeld(pPart, InsideDia, NutHeight, NominalSize, Aa, Ab, dblThreadsPerInch, tNutPosition, m_szSurfaceFinish)
 
-      Case NutTypes.cxiHexWeldNut ' HexWeld Nut
+      Case NutTypes.HexWeld ' HexWeld Nut
 
-        objNutStd.ObjectType = ConnectorShapes.cxiHexWeldNut
+        objNutStd.ObjectType = NutObjects.HexWeld
 
         InsideDia = m_NutData.m_DiaOfNut
         NutHeight = m_NutData.m_Height
@@ -766,9 +766,9 @@ Partial Public Class Nut
         SetNamingConvention(pPart, NutHeight / 25.4, dblNominalSize, My.Resources.IDS_SN_HEXWELD_NUT, Metric)
         Nuts.CreateHexWeld(pPart, InsideDia, NutHeight, NominalSize, Aa, Ab, Ac, dblH, dblThreadsPerInch, tNutPosition, m_szSurfaceFinish)
 
-      Case NutTypes.cxiFlatHeadRivetedNut ' FlatHeadRiveted Nut
+      Case NutTypes.FlatHeadRiveted ' FlatHeadRiveted Nut
 
-        objNutStd.ObjectType = ConnectorShapes.cxiFlatHeadRivetedNut
+        objNutStd.ObjectType = NutObjects.FlatHeadRiveted
 
         InsideDia = m_NutData.m_DiaOfNut
         NutHeight = m_NutData.m_Height
@@ -782,9 +782,9 @@ Partial Public Class Nut
         SetNamingConvention(pPart, NutHeight / 25.4, dblNominalSize, My.Resources.IDS_SN_FLATHEADRIVETED_NUT, Metric)
         Nuts.CreateFlatHeadRiveted(pPart, InsideDia, NutHeight, NominalSize, Aa, Ab, Ac, dblH, dblS, dblThreadsPerInch, tNutPosition, m_szSurfaceFinish)
 
-      Case NutTypes.cxiCountersunkHeadRivetedNut  'CountersunkHeadRiveted Nut
+      Case NutTypes.CountersunkHeadRiveted  'CountersunkHeadRiveted Nut
 
-        objNutStd.ObjectType = ConnectorShapes.cxiCountersunkHeadRivetedNut
+        objNutStd.ObjectType = NutObjects.CountersunkHeadRiveted
 
         InsideDia = m_NutData.m_DiaOfNut
         NutHeight = m_NutData.m_Height
@@ -798,9 +798,9 @@ Partial Public Class Nut
         SetNamingConvention(pPart, NutHeight / 25.4, dblNominalSize, My.Resources.IDS_SN_COUNTERSUNKHEADRIVETED_NUT, Metric)
         Nuts.CreateCountersunkHeadRiveted(pPart, InsideDia, NutHeight, NominalSize, Aa, Ab, Ac, dblH, dblS, dblThreadsPerInch, tNutPosition, m_szSurfaceFinish)
 
-      Case NutTypes.cxiSmallCountersunkHeadRivetedNut 'SmallCountersunkHeadRiveted Nut
+      Case NutTypes.SmallCountersunkHeadRiveted 'SmallCountersunkHeadRiveted Nut
 
-        objNutStd.ObjectType = ConnectorShapes.cxiSmallCountersunkHeadRivetedNut
+        objNutStd.ObjectType = NutObjects.SmallCountersunkHeadRiveted
 
         InsideDia = m_NutData.m_DiaOfNut
         NutHeight = m_NutData.m_Height
@@ -814,8 +814,8 @@ Partial Public Class Nut
         SetNamingConvention(pPart, NutHeight / 25.4, dblNominalSize, My.Resources.IDS_SN_SMALLCOUNTERSUNKHEADRIVETED_NUT, Metric)
         Nuts.CreateSmallCountersunkHeadRiveted(pPart, InsideDia, NutHeight, NominalSize, Aa, Ab, Ac, dblH, dblS, dblThreadsPerInch, tNutPosition, m_szSurfaceFinish)
 
-      Case NutTypes.cxiSmallCountersunkHeadRivetedNut120Degree 'SmallCountersunkHeadRiveted Nut 120 degree
-        objNutStd.ObjectType = ConnectorShapes.cxiSmallCountersunkHeadRivetedNut120Degree
+      Case NutTypes.SmallCountersunkHeadRiveted120Degree 'SmallCountersunkHeadRiveted Nut 120 degree
+        objNutStd.ObjectType = NutObjects.SmallCountersunkHeadRiveted120Degree
 
         InsideDia = m_NutData.m_DiaOfNut
         NutHeight = m_NutData.m_Height
@@ -829,9 +829,9 @@ Partial Public Class Nut
         SetNamingConvention(pPart, NutHeight / 25.4, dblNominalSize, My.Resources.IDS_SN_SMALLCOUNTERSUNKHEADRIVETED120DEGREE_NUT, Metric)
         Nuts.CreateSmallCountersunkHeadRiveted120Degree(pPart, InsideDia, NutHeight, NominalSize, Aa, Ab, Ac, dblH, dblS, dblThreadsPerInch, tNutPosition, m_szSurfaceFinish)
 
-      Case NutTypes.cxiFlatHeadHexagonRivetedNut 'FlatHeadHexagonRiveted Nut
+      Case NutTypes.FlatHeadHexagonRiveted 'FlatHeadHexagonRiveted Nut
 
-        objNutStd.ObjectType = ConnectorShapes.cxiFlatHeadHexagonRivetedNut
+        objNutStd.ObjectType = NutObjects.FlatHeadHexagonRiveted
 
         InsideDia = m_NutData.m_DiaOfNut
         NutHeight = m_NutData.m_Height
@@ -913,7 +913,7 @@ Partial Public Class Nut
     ' The offset is always computed but applied only when PositionAtTop is set. The part is then
     ' raised along Z by the nut thickness, so Z 10 with thickness 9 gives Z 19.
     If blnPositionAtTop Then
-      SetPosition(objParent, typPosition)
+      Shapes.SetPosition(objParent, typPosition)
     End If
 
   End Sub
@@ -1218,6 +1218,15 @@ Partial Public Class Nut
 
     angle = 0 ' for a Nut, radial size does not vary along the direction of the thread
 
+    Return True
+
+  End Function
+
+  Public Overrides Function IC2DProjectedThreads_GetPositionInformation(ByRef Length As Double, _
+                                                                        ByRef OffsetDistance As Double) As Boolean
+    ' The thread runs through the whole nut thickness from its base.
+    Length = dblPositionHeight
+    OffsetDistance = 0
     Return True
 
   End Function

@@ -48,7 +48,7 @@ Partial Module Nuts
             objWing1Spin_Line = objWing1Spin.Components(EyeShapeComponentTypes.eyeProfileComponentType).Item(1)
         End If
         objWing1Profile = objWing1Spin_Line.Profile
-        SetPosition(objWing1Spin, tPosition)
+        Shapes.SetPosition(objWing1Spin, tPosition)
 
         objSpinLine = objWing1Profile.Components(EyeShapeComponentTypes.eyeLineComponentType).Add
         ' Closed outline from the hole edge (half the nominal size) out to the boss and back, so
@@ -99,7 +99,7 @@ Partial Module Nuts
         tWingPos1.dblYPos = tWingPos1.dblYPos + CDbl(dblWingThickness / 2)
         tWingPos1.dblXRot = 1
         tWingPos1.dblRotAngle = objUnit.ConvertUnits(objPage, 90, UnitUtils.ICUnit.icDegrees Or UnitUtils.ICUnit.icAngle, UnitUtils.ICUnit.icRadians Or UnitUtils.ICUnit.icAngle)
-        SetPosition(objWing1Extrude, tWingPos1)
+        Shapes.SetPosition(objWing1Extrude, tWingPos1)
 
         ' Upper wing edge: tangent from the boss top corner (dblBetweenWings/2, dblBossHeight) to
         ' the tip circle. Squared distance from that corner to the circle centre.
@@ -193,7 +193,7 @@ Partial Module Nuts
         tWingPos2.dblYPos = tWingPos2.dblYPos + CDbl(dblWingThickness / 2)
         tWingPos2.dblXRot = 1
         tWingPos2.dblRotAngle = objUnit.ConvertUnits(objPage, 90, UnitUtils.ICUnit.icDegrees Or UnitUtils.ICUnit.icAngle, UnitUtils.ICUnit.icRadians Or UnitUtils.ICUnit.icAngle)
-        SetPosition(objWing2Extrude, tWingPos2)
+        Shapes.SetPosition(objWing2Extrude, tWingPos2)
 
         objTip1Line = objWing1Profile.Components(EyeShapeComponentTypes.eyeLineComponentType).Add
         ' The centre is inset by the radius from dblWingSpread/2 and dblWingHeight, so the tip
@@ -245,7 +245,7 @@ Partial Module Nuts
             tWingPos3.dblYPos = tWingPos3.dblYPos + CDbl(dblWingThickness / 2)
             tWingPos3.dblXRot = 1
             tWingPos3.dblRotAngle = objUnit.ConvertUnits(objPage, 90, UnitUtils.ICUnit.icDegrees Or UnitUtils.ICUnit.icAngle, UnitUtils.ICUnit.icRadians Or UnitUtils.ICUnit.icAngle)
-            SetPosition(objWing3Extrude, tWingPos3)
+            Shapes.SetPosition(objWing3Extrude, tWingPos3)
 
             objTip3Line = objWing1Profile.Components(EyeShapeComponentTypes.eyeLineComponentType).Add
             ' Same centres as the main tips, so the extra material is concentric with them.

@@ -166,7 +166,7 @@ Partial Module Nuts
         ' position. The 90° turn about Y is given in radians.
         tShapePosition.dblXPos = tShapePosition.dblXPos + dNutData2 - dblHeight - dNutData3 / 2
         tShapePosition.dblRotAngle = vbICConv.ConvertUnits(objPage, 90, ICUnit.icuDegree, ICUnit.icuRadian)
-        SetPosition(objShape, tShapePosition)
+        Shapes.SetPosition(objShape, tShapePosition)
 
         objRect = objProfile.Components(DordaTra.EyeShapeComponentTypes.EyeEllipseComponent).Add
 
@@ -206,7 +206,7 @@ Partial Module Nuts
         ' profile runs from 0 to -dblHeight in its own sketch.
         tShapePosition.dblXPos = tShapePosition.dblXPos + dNutData2 - dNutData3 / 2
         tShapePosition.dblRotAngle = vbICConv.ConvertUnits(objPage, 90, ICUnit.icuDegree, ICUnit.icuRadian)
-        SetPosition(objShape, tShapePosition)
+        Shapes.SetPosition(objShape, tShapePosition)
 
         objChild = objProfile.Components(DordaTra.EyeShapeComponentTypes.EyeEllipseComponent).Add
 

@@ -59,7 +59,7 @@ Partial Module Nuts
 
         objProfile = objRadialAnalog.Profile
 
-        SetPosition(objExtrude, tPosition)
+        Shapes.SetPosition(objExtrude, tPosition)
 
         objCirclearc = objProfile.Components(EyeShapeComponentTypes.eyeSketchComponent).Add
         ' The distance from the center to a hex corner is half the flat width divided by cos 30°.
@@ -111,7 +111,7 @@ Partial Module Nuts
         ' intended side of the hex.
         tPosSpin.dblXRot = 1
         tPosSpin.dblRotAngle = objUtility.ConvertUnits(objPage, 180, ICAOCommon.UnitUtils.ICUnit.siUnitCodeDegre, ICAOCommon.UnitUtils.ICUnit.siUnitCodeMilliMeter)
-        SetPosition(objSpin, tPosSpin)
+        Shapes.SetPosition(objSpin, tPosSpin)
 
         objSupportShape = objProfile.Components(EyeShapeComponentTypes.eyeSketchComponent).Add
         ' This closed rectangle runs from the bore-edge radius out to dNutData4 beyond the hex

@@ -43,7 +43,7 @@ Partial Module Nuts
         'Get the profile for the ShapeSketchCurve
         objShapeCurve = objShapeSketchs1.Profile
 
-        Call SetPosition(objNut, tPosition)
+        Call Shapes.SetPosition(objNut, tPosition)
 
         objShapeCyl1 = objShapeCurve.Components(IronCAD.EyeShapeComponentTypes.eyeShapeLines).Add()
         ' The profile is a closed loop that starts and ends at (dNutData2 / 2, 0), with X as the
@@ -124,7 +124,7 @@ Partial Module Nuts
         ' This raises the hexagon prism by dNutData4 so it starts where the spun profile steps out
         ' to the radius across corners.
         tPos.dblZpos = tPos.dblZpos + dNutData4
-        Call SetPosition(objNutCreated, tPos)
+        Call Shapes.SetPosition(objNutCreated, tPos)
 
         'Add a ShapeHexagon Curve to the ShapeCurve
         objShapeCyl1 = objShapeCurve.Components(IronCAD.EyeShapeComponentTypes.eyeShapeLines).Add()

@@ -68,7 +68,7 @@ Partial Module Nuts
 
         oLayer = oSketch.Profile   'set active profile for bottom layer
 
-        Call SetPosition(oParent, tPosition)
+        Call Shapes.SetPosition(oParent, tPosition)
 
 
         ' halfFlatW * 2 below is just dblFlatWidth again, and halfFlatW / 2 is a quarter of the

@@ -61,7 +61,7 @@ Partial Module Nuts
 
         'Put shape in IronCAD part relative position and orientation based on
         'Position object
-        SetPosition(objWasher, tPosition)
+        Shapes.SetPosition(objWasher, tPosition)
 
         '// *** Inner Profile
         'Add a primitive to form the inner area
@@ -126,7 +126,7 @@ Partial Module Nuts
 
         'Put shape in IronCAD part relative position and orientation based on
         'Position object
-        SetPosition(objSpin, tPosition)
+        Shapes.SetPosition(objSpin, tPosition)
 
         '// *** Top Section of shape;
         ' Add a primitive of the same diameter as the outer shape
@@ -225,7 +225,7 @@ Partial Module Nuts
         Dim objSketch
         'Put shape in IronCAD part relative position and orientation based on 
         'Position object
-        SetPosition(objSlotCutter, tPosition)
+        Shapes.SetPosition(objSlotCutter, tPosition)
 
         '// *** Slot Profile
         ' Add a primitive to form the cross-shaped slot area

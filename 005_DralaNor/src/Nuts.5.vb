@@ -58,7 +58,7 @@ Partial Module Nuts
         ' The dome sits on top of the hex nut built by CreateStandard, so it is raised by
         ' dblHexHeight.
         dblTemp.dblZpos = dblTemp.dblZpos + dblHexHeight
-        SetPosition(objNut, dblTemp)
+        Shapes.SetPosition(objNut, dblTemp)
 
         'Create the start of the spun solid
         objComp = objCompProf.Components(CType(3, DordaTra.EyeShapeComponentTypes)).Add
@@ -130,7 +130,7 @@ Partial Module Nuts
         objCompProf = objComps.Profile
 
         ' Unlike the dome, the base is placed directly at tPosition, with Z = 0 at the nut base.
-        SetPosition(objNut, tPosition)
+        Shapes.SetPosition(objNut, tPosition)
 
         'Create the start of the spun solid
         objComp = objCompProf.Components(CType(3, DordaTra.EyeShapeComponentTypes)).Add
@@ -193,7 +193,7 @@ Partial Module Nuts
                                                    ICAOCommon.UnitUtils.ICUnit.icDegrees, _
                                                    ICAOCommon.UnitUtils.ICUnit.icRadians)
 
-        SetPosition(objExtrude, dblTemp)
+        Shapes.SetPosition(objExtrude, dblTemp)
 
         Dim objWingComp As Object
         Dim dblPerpIntersect As Double

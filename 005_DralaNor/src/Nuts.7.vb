@@ -47,7 +47,7 @@ Partial Module Nuts
         objProfile = objProfileComponent.Profile
 
         'Standard workplane
-        SetPosition(objShape, tPosition)
+        Shapes.SetPosition(objShape, tPosition)
 
         'Big circle
         objWorkPlane = objProfile.Components(IECWorkplane).Add()
@@ -130,7 +130,7 @@ Partial Module Nuts
         objProfile = objProfileComponent.Profile
 
         'Standard workplane
-        SetPosition(objShape, tPosition)
+        Shapes.SetPosition(objShape, tPosition)
         'Big circle
         objWorkPlane = objProfile.Components(IECWorkplane).Add()
         objWorkPlane.SetStartPoint(0, 0)
@@ -210,7 +210,7 @@ Partial Module Nuts
         End If
         objProfile = objComponent.Profile
         'Set standard 2D position
-        SetPosition(objShape, tPosition)
+        Shapes.SetPosition(objShape, tPosition)
         'Add workplanes
         objWorkPlane = objProfile.Components(IECWorkplane).Add()
         ' Closed rectangle in the radial plane: inner edge at half of dRoundData1, outer edge one

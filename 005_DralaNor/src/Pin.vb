@@ -11,8 +11,8 @@ Public Class Pin
 
     Private dblNominalSize As Double = 0.25
     Private dblLength As Double = 1.0
-    Private lngPinType As Integer = Fastener.PinTypes.rcParallel
-    Private tPinPosition As ICAOCommon.typShapeOrientation
+    Private lngPinType As Integer = Fastener.PinTypes.Parallel
+    Private tPinPosition As Globals_Renamed.typShapeOrientation
     Private objPin As Object
     Private strMaterialName As String = My.Resources.IDS_DG_CBO_MATERIAL_STAINLESS_STEEL
 
@@ -173,8 +173,8 @@ Public Class Pin
         Dim surfaceFinish As Short = Utils.GetSurfaceFinishFromMaterialName(Material)
 
         Select Case lngPinType
-            Case Fastener.PinTypes.rcParallel
-                objStd.ObjectType = Fastener.PinTypes.rcParallel
+            Case Fastener.PinTypes.Parallel
+                objStd.ObjectType = Fastener.PinTypes.Parallel
                 ' The table is loaded after StandardType, FastenerObject, NominalSize and
                 ' ObjectType are set; the GetDimension calls read from it.
                 objStd.SetDimensionsTable()
@@ -191,8 +191,8 @@ Public Class Pin
 
                 Utils.SetSurfaceFinish(objPinToCreate, surfaceFinish)
 
-            Case Fastener.PinTypes.rcCotter
-                objStd.ObjectType = Fastener.PinTypes.rcCotter
+            Case Fastener.PinTypes.Cotter
+                objStd.ObjectType = Fastener.PinTypes.Cotter
                 objStd.SetDimensionsTable()
 
                 dblSlitWidth = objStd.GetDimension(4S)
@@ -209,8 +209,8 @@ Public Class Pin
 
                 Utils.SetSurfaceFinish(objPinToCreate, surfaceFinish)
 
-            Case Fastener.PinTypes.rcTaper
-                objStd.ObjectType = Fastener.PinTypes.rcTaper
+            Case Fastener.PinTypes.Taper
+                objStd.ObjectType = Fastener.PinTypes.Taper
                 objStd.SetDimensionsTable()
 
                 dblSlitWidth = objStd.GetDimension(2S)
@@ -226,8 +226,8 @@ Public Class Pin
 
                 Utils.SetSurfaceFinish(objPinToCreate, surfaceFinish)
 
-            Case Fastener.PinTypes.rcSpring
-                objStd.ObjectType = Fastener.PinTypes.rcSpring
+            Case Fastener.PinTypes.SpringTension
+                objStd.ObjectType = Fastener.PinTypes.SpringTension
                 objStd.SetDimensionsTable()
 
                 ' Spring pins replace the radius taken from the nominal size with table dimension
@@ -250,8 +250,8 @@ Public Class Pin
 
                 Utils.SetSurfaceFinish(objPinToCreate, surfaceFinish)
 
-            Case Fastener.PinTypes.rcGroove
-                objStd.ObjectType = Fastener.PinTypes.rcGroove
+            Case Fastener.PinTypes.Grooved
+                objStd.ObjectType = Fastener.PinTypes.Grooved
                 objStd.SetDimensionsTable()
 
                 dblMajorDiameter = objStd.GetDimension(6S)
@@ -317,7 +317,7 @@ Public Class Pin
     ''' </summary>
     Public Sub DblClick(ByRef CShape As Object, ByRef X As Integer, ByRef Y As Integer)
         '   Run the standard pre processing
-        ICAOCommon.Initialize.IncrementGlobalObjectCount()
+        Initialize.IncrementGlobalObjectCount()
 
         objApp = CShape.Application
 
@@ -330,15 +330,15 @@ Public Class Pin
 
         Diameter = 0
 
-        ICAOCommon.Edit.DispatchEditProcess(Fastener.ClassCodes.rcPin, CShape)
+        Edit.DispatchEditProcess(Fastener.ClassCodes.rcPin, CShape)
 
         'Call the post processing
-        ICAOCommon.Initialize.DecrementGlobalObjectCount()
+        Initialize.DecrementGlobalObjectCount()
 
         ' Releases the shape reference once editing finishes.
         objPin = Nothing
 
-        ICAOCommon.Globals_Renamed.CleanupObjects()
+        Globals_Renamed.CleanupObjects()
 
     End Sub
 

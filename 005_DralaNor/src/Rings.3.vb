@@ -48,7 +48,7 @@ Partial Module Rings
         objprofile = objShapeComponent.Profile 'Recover background profile
 
         'Set internal ring position
-        SetPosition(objShape, tPosition)
+        Shapes.SetPosition(objShape, tPosition)
 
         'Initial Values
         Dim dblEndX, dblEndY, dblBulge As Double

@@ -33,7 +33,7 @@ Partial Module Rings
 
         objProfileSketch = objSweepComp.Profile
 
-        SetPosition(objSweepFeat, tPosition)
+        Shapes.SetPosition(objSweepFeat, tPosition)
 
         '!!!! --> PROVIDING SOME USEFUL INFORMATION
         ' SweepProfile component ALWAYS lays on the PLANE perpendicular
@@ -74,7 +74,7 @@ Partial Module Rings
                 pPosition.dblYPos = (dblInsideDiameter / 2) - RemoveFeatOffet + m_RingData.m_d3
             End If
             pPosition.dblZpos = -m_RingData.m_d3 / 2
-            SetPosition(objRemoveFeature, pPosition)
+            Shapes.SetPosition(objRemoveFeature, pPosition)
             objRemoveFeature.Update()
             objRemoveFeature.ResetSizeBox()
 
@@ -113,7 +113,7 @@ Partial Module Rings
                 objRemoveFeature = CreateRemoveShape(objParent, m_RingData.m_d3, m_RingData.m_d3, dblThickness, tPosition, 1)
                 SetPositionsEqual(pPosition, tPosition)
                 pPosition.dblYPos = m_RingData.m_L
-                SetPosition(objRemoveFeature, pPosition)
+                Shapes.SetPosition(objRemoveFeature, pPosition)
                 objRemoveFeature.Update()
                 objRemoveFeature.ResetSizeBox()
             End If

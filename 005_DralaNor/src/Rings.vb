@@ -47,7 +47,7 @@ Partial Module Rings
 		objProfile = objProfileComponent.Profile
 
 		'Position it
-		SetPosition(objExternal, tPosition)
+		Shapes.SetPosition(objExternal, tPosition)
 
 		Dim objProfileElement As Object ' IjciProfileElement
 		Dim dblX, dblY As Double

@@ -330,27 +330,27 @@ Partial Friend Class UIForm
     Private Sub imgBBodyReducedBody_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles imgBBodyReducedBody.Click
 		' The body picture and the thread picture of a body style select the same type, so each
 		' pair keeps one value.
-		UIHelper.SetBoltBodyType(CAOGeneratorConstants.eBBodyType.eBolt_Body_Reduced)
+		UIHelper.SetBoltBodyType(Fastener.BoltBodyTypes.Reduced)
 	End Sub
 	
     Private Sub imgBBodyReducedThread_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles imgBBodyReducedThread.Click
-		UIHelper.SetBoltBodyType(CAOGeneratorConstants.eBBodyType.eBolt_Body_Reduced)
+		UIHelper.SetBoltBodyType(Fastener.BoltBodyTypes.Reduced)
 	End Sub
 	
     Private Sub imgBBodyShoulderBody_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles imgBBodyShoulderBody.Click
-		UIHelper.SetBoltBodyType(CAOGeneratorConstants.eBBodyType.eBolt_Body_Shoulder)
+		UIHelper.SetBoltBodyType(Fastener.BoltBodyTypes.Shoulder)
 	End Sub
 	
     Private Sub imgBBodyShoulderThread_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles imgBBodyShoulderThread.Click
-		UIHelper.SetBoltBodyType(CAOGeneratorConstants.eBBodyType.eBolt_Body_Shoulder)
+		UIHelper.SetBoltBodyType(Fastener.BoltBodyTypes.Shoulder)
 	End Sub
 	
     Private Sub imgBBodyStandBody_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles imgBBodyStandBody.Click
-		UIHelper.SetBoltBodyType(CAOGeneratorConstants.eBBodyType.eBolt_Body_Standard)
+		UIHelper.SetBoltBodyType(Fastener.BoltBodyTypes.Standard)
 	End Sub
 	
     Private Sub imgBBodyStandThread_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles imgBBodyStandThread.Click
-		UIHelper.SetBoltBodyType(CAOGeneratorConstants.eBBodyType.eBolt_Body_Standard)
+		UIHelper.SetBoltBodyType(Fastener.BoltBodyTypes.Standard)
 	End Sub
 	
 	'Nut images
@@ -372,32 +372,32 @@ Partial Friend Class UIForm
 	
     Private Sub imgSBodyHexBody_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles imgSBodyHexBody.Click
 		' The hex body and hex screw pictures both select the standard screw body.
-		UIHelper.SetScrewBodyType(CAOGeneratorConstants.eSBodyType.eScrew_Body_Standard)
+		UIHelper.SetScrewBodyType(Fastener.ScrewBodyTypes.Standard)
 	End Sub
 	
     Private Sub imgSBodyHexScrew_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles imgSBodyHexScrew.Click
-		UIHelper.SetScrewBodyType(CAOGeneratorConstants.eSBodyType.eScrew_Body_Standard)
+		UIHelper.SetScrewBodyType(Fastener.ScrewBodyTypes.Standard)
 	End Sub
 	
     Private Sub imgSBodyNoHead_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles imgSBodyNoHead.Click
 		' The NoHead picture selects the no-body screw type.
-		UIHelper.SetScrewBodyType(CAOGeneratorConstants.eSBodyType.eScrew_Body_No_Body)
+		UIHelper.SetScrewBodyType(Fastener.ScrewBodyTypes.NoBody)
 	End Sub
 	
     Private Sub imgSBodyReducedBody_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles imgSBodyReducedBody.Click
-		UIHelper.SetScrewBodyType(CAOGeneratorConstants.eSBodyType.eScrew_Body_Reduced)
+		UIHelper.SetScrewBodyType(Fastener.ScrewBodyTypes.Reduced)
 	End Sub
 	
     Private Sub imgSBodyReducedScrew_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles imgSBodyReducedScrew.Click
-		UIHelper.SetScrewBodyType(CAOGeneratorConstants.eSBodyType.eScrew_Body_Reduced)
+		UIHelper.SetScrewBodyType(Fastener.ScrewBodyTypes.Reduced)
 	End Sub
 	
     Private Sub imgSBodyShoulderBody_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles imgSBodyShoulderBody.Click
-		UIHelper.SetScrewBodyType(CAOGeneratorConstants.eSBodyType.eScrew_Body_Shoulder)
+		UIHelper.SetScrewBodyType(Fastener.ScrewBodyTypes.Shoulder)
 	End Sub
 	
     Private Sub imgSBodyShoulderScrew_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles imgSBodyShoulderScrew.Click
-		UIHelper.SetScrewBodyType(CAOGeneratorConstants.eSBodyType.eScrew_Body_Shoulder)
+		UIHelper.SetScrewBodyType(Fastener.ScrewBodyTypes.Shoulder)
 	End Sub
 	#End Region
    	#End Region

@@ -200,7 +200,7 @@ Module Utils
         ' Gives 0 to 99, which fills the last two decimal digits.
         intRandom = Int(Rnd() * 100)
 
-        intTimer = CInt(Timer)
+        intTimer = CInt(DateAndTime.Timer)
 
         ' Timer is seconds since midnight, so the result stays under 8,640,100 and fits an
         ' Integer. For example, Timer 3600.4 and random 42 give 360042.
@@ -338,18 +338,18 @@ Module Utils
         ' A finish code outside 0 to 6 leaves the shape's finish untouched.
         Select Case intFinish
             Case 4 'aluminum
-                objSurfaceFinish.AssignCustomFinish(ICAOCommon.ICFinishes.lpSurfaceFinish_Aluminum)
+                objSurfaceFinish.AssignCustomFinish(ICAOCommon.ICSurfaceFinish.ICSurfaceFinishes.lpSurfaceFinish_Aluminum)
             Case 1 'brass
-                objSurfaceFinish.AssignCustomFinish(ICAOCommon.ICFinishes.lpSurfaceFinish_Brass)
+                objSurfaceFinish.AssignCustomFinish(ICAOCommon.ICSurfaceFinish.ICSurfaceFinishes.lpSurfaceFinish_Brass)
             Case 2 'bronze
-                objSurfaceFinish.AssignCustomFinish(ICAOCommon.ICFinishes.lpSurfaceFinish_Bronze)
+                objSurfaceFinish.AssignCustomFinish(ICAOCommon.ICSurfaceFinish.ICSurfaceFinishes.lpSurfaceFinish_Bronze)
             Case 3 'copper
-                objSurfaceFinish.AssignCustomFinish(ICAOCommon.ICFinishes.lpSurfaceFinish_Copper)
+                objSurfaceFinish.AssignCustomFinish(ICAOCommon.ICSurfaceFinish.ICSurfaceFinishes.lpSurfaceFinish_Copper)
             ' Code 5 comes from nylon and is shown with the rubber finish.
             Case 5 'plastic
-                objSurfaceFinish.AssignCustomFinish(ICAOCommon.ICFinishes.lpSurfaceFinish_Rubber)
+                objSurfaceFinish.AssignCustomFinish(ICAOCommon.ICSurfaceFinish.ICSurfaceFinishes.lpSurfaceFinish_Rubber)
             Case 6 'gold
-                objSurfaceFinish.AssignCustomFinish(ICAOCommon.ICFinishes.lpSurfaceFinish_Gold)
+                objSurfaceFinish.AssignCustomFinish(ICAOCommon.ICSurfaceFinish.ICSurfaceFinishes.lpSurfaceFinish_Gold)
             Case 0 'steel
                 objSurfaceFinish.AssignDefaults()
         End Select

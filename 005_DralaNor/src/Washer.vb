@@ -48,7 +48,7 @@ Public Class Washer
     Public Sub New()
         lngWasherType = Fastener.WasherTypes.PLAIN
         dblNominalSize = 0.25
-        lngSizeType = Fastener.WasherSizes.NORMAL
+        lngSizeType = Fastener.WasherSizes.Regular
         dblPositionHeight = 0.0
         blnPositionAtTop = False
         strMaterialName = My.Resources.Resources.IDS_DG_CBO_MATERIAL_STAINLESS_STEEL
@@ -166,7 +166,7 @@ Public Class Washer
         WasherStandards = New FastenerStandards
         
         'update standard class
-        WasherStandards.FastenerObject = ICAOStandard.Fastener.Object_Renamed.WASHER
+        WasherStandards.FastenerObject = FastenerStandards.FastenerObjects.Washer
         WasherStandards.NominalSize = dblNominalSize
         If Not Metric Then
             WasherStandards.StandardType = FastenerStandards.StandardSystem.Inch
@@ -174,14 +174,14 @@ Public Class Washer
             WasherStandards.StandardType = FastenerStandards.StandardSystem.Metric
         End If
 
-        ' lngSizeType is matched against ICAOStandard.Fastener.Size values; any other value leaves
+        ' lngSizeType is matched against Fastener.WasherSizes values; any other value leaves
         ' RelativeSize unset on the standards object.
         Select Case lngSizeType
-            Case ICAOStandard.Fastener.Size.NARROW
+            Case Fastener.WasherSizes.Narrow
                 WasherStandards.RelativeSize = FastenerStandards.TypeNarrow
-            Case ICAOStandard.Fastener.Size.NORMAL
+            Case Fastener.WasherSizes.Regular
                 WasherStandards.RelativeSize = FastenerStandards.TypeNormal
-            Case ICAOStandard.Fastener.Size.WIDE
+            Case Fastener.WasherSizes.Wide
                 WasherStandards.RelativeSize = FastenerStandards.TypeWide
         End Select
 
@@ -245,7 +245,7 @@ Public Class Washer
                 DralaNor.Utils.SetSurfaceFinish(objWasherShape, composeFinish)
                 dblPositionHeight = dblH
 
-            Case Fastener.WasherTypes.SINGLE_COIL
+            Case Fastener.WasherTypes.SingleCoil
                 WasherStandards.ObjectType = WasherStandards.SingleCoil
                 WasherStandards.SetDimensionsTable()
                 dblCurrD1 = UIHelper.m_WasherData.m_d1
@@ -264,7 +264,7 @@ Public Class Washer
                 ' the other types.
                 dblPositionHeight = dblH * 2
 
-            Case Fastener.WasherTypes.DOUBLE_COIL
+            Case Fastener.WasherTypes.DoubleCoil
                 WasherStandards.ObjectType = WasherStandards.DoubleCoil
                 WasherStandards.SetDimensionsTable()
                 ' Table-driven types read index 2 as d1 and index 1 as d2, the reverse of index
@@ -285,7 +285,7 @@ Public Class Washer
                 DralaNor.Washers.CreateDoubleCoil(objWasherShape, dblPageD1, dblPageD2, dblPageH, dblPageD3, tWasherPosition)
                 DralaNor.Utils.SetSurfaceFinish(objWasherShape, composeFinish)
                 dblPositionHeight = InchesToPageUnits(dblD3)
-            Case Fastener.WasherTypes.ROUND_TAPERED
+            Case Fastener.WasherTypes.RoundTaper
                 WasherStandards.ObjectType = WasherStandards.RoundTaper
                 WasherStandards.SetDimensionsTable()
                 dblD1 = WasherStandards.GetDimension(2)
@@ -299,7 +299,7 @@ Public Class Washer
                 DralaNor.Washers.CreateRoundTaper(objWasherShape, dblPageD1, dblPageD2, dblPageH, tWasherPosition)
                 DralaNor.Utils.SetSurfaceFinish(objWasherShape, composeFinish)
                 dblPositionHeight = InchesToPageUnits(dblH)
-            Case Fastener.WasherTypes.EXTERNAL_TEETH
+            Case Fastener.WasherTypes.ExternalTeeth
                 WasherStandards.ObjectType = WasherStandards.ExternalTeeth
                 WasherStandards.SetDimensionsTable()
                 dblD1 = WasherStandards.GetDimension(2)
@@ -313,7 +313,7 @@ Public Class Washer
                 DralaNor.Washers.CreateExternalTeeth(objWasherShape, dblPageD1, dblPageD2, dblPageH, tWasherPosition)
                 DralaNor.Utils.SetSurfaceFinish(objWasherShape, composeFinish)
                 dblPositionHeight = InchesToPageUnits(dblH)
-            Case Fastener.WasherTypes.INTERNAL_TEETH
+            Case Fastener.WasherTypes.InternalTeeth
                 WasherStandards.ObjectType = WasherStandards.InternalTeeth
                 WasherStandards.SetDimensionsTable()
                 dblD1 = WasherStandards.GetDimension(2)
@@ -517,7 +517,7 @@ Public Class Washer
             objData = objWasher.Components(DordaTra.EyeShapeComponentTypes.eyeCompUserData).Item(1)
         End If
 
-        objData.Variable(UserData.WASHER, UserData.TYPE).Value = ObjectTypes.WASHER
+        objData.Variable(UserData.WASHER, UserData.TYPE).Value = Fastener.ObjectTypes.WASHER
         objData.Variable(UserData.WASHER, UserData.SUBTYPE).Value = lngWasherType
         objData.Variable(UserData.WASHER, UserData.SIZE).Value = lngSizeType
         objData.Variable(UserData.WASHER, UserData.NOMINALSIZE).Value = dblNominalSize
@@ -565,8 +565,8 @@ Public Class Washer
 
             iTypeID = objData.Variable(UserData.WASHER, UserData.TYPE).Value
 
-            ' Any type id at or above ObjectTypes.WASHER is accepted as a washer.
-            If iTypeID >= ObjectTypes.WASHER Then
+            ' Any type id at or above Fastener.ObjectTypes.WASHER is accepted as a washer.
+            If iTypeID >= Fastener.ObjectTypes.WASHER Then
                 objWasher = objShape
 
                 lngWasherType = objData.Variable(UserData.WASHER, UserData.SUBTYPE).Value
@@ -586,9 +586,9 @@ Public Class Washer
 
                 ' An unrecognised unit value leaves Metric at its current setting.
                 Select Case objData.Variable(UserData.WASHER, UserData.UNIT).Value
-                    Case ICAOStandard.Fastener.UnitSystem.METRIC
+                    Case UnitSystems.METRIC
                         Me.Metric = True
-                    Case ICAOStandard.Fastener.UnitSystem.USINCH
+                    Case UnitSystems.USINCH
                         Me.Metric = False
                 End Select
 

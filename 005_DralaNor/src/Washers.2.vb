@@ -75,7 +75,7 @@ Partial Module Washers
         Shp(1) = LoftSec2.Shapes(CType(9, EyeShapeTypes)).Add
         Shp(1).ResetSizeBox()
 
-        setPosition(Shp(1), NewPosX, NewPosY, NewPosZ, 1, 0)
+        Utils.setPosition(Shp(1), NewPosX, NewPosY, NewPosZ, 1, 0)
 
         If (Shp(1).Components(CType(31, EyeShapeComponentTypes)).Count = 0) Then
             LoftRefSubShpCmp = Shp(1).Components(CType(31, EyeShapeComponentTypes)).Add
@@ -102,11 +102,11 @@ Partial Module Washers
         dblAngle = UntUtlObj.ConvertUnits(objPage, 360, ICAOCommon.UnitUtils.ICUnit.Degrees, ICAOCommon.UnitUtils.ICUnit.Radians)
 
         If SecDlgCompressCheck Then
-            setPosition(Shp(9), NewPosX, NewPosY, NewPosZ - 0.021, 1, dblAngle)
+            Utils.setPosition(Shp(9), NewPosX, NewPosY, NewPosZ - 0.021, 1, dblAngle)
         Else
             ' Uncompressed, the coil end rises 1.05 times the thickness, which leaves a 5% gap
             ' above the start. A thickness of 2 gives a rise of 2.1.
-            setPosition(Shp(9), NewPosX, NewPosY + dblThickness + dblThickness * 0.05, NewPosZ, 1, dblAngle)
+            Utils.setPosition(Shp(9), NewPosX, NewPosY + dblThickness + dblThickness * 0.05, NewPosZ, 1, dblAngle)
         End If
 
         If (Shp(9).Components(CType(31, EyeShapeComponentTypes)).Count = 0) Then
@@ -133,11 +133,11 @@ Partial Module Washers
             dblAngle = UntUtlObj.ConvertUnits(objPage, dblAngle, ICAOCommon.UnitUtils.ICUnit.Degrees, ICAOCommon.UnitUtils.ICUnit.Radians)
 
             If SecDlgCompressCheck Then
-                setPosition(Shp(i), 0, NewPosY, 0, 1, dblAngle)
+                Utils.setPosition(Shp(i), 0, NewPosY, 0, 1, dblAngle)
             Else
                 ' This rises by (i - 1) / 9 of the full rise. With a thickness of 2, i = 2 rises
                 ' about 0.233.
-                setPosition(Shp(i), 0, NewPosY + ((i - 1) / 9 * (dblThickness + (dblThickness * 0.05))), 0, 1, dblAngle)
+                Utils.setPosition(Shp(i), 0, NewPosY + ((i - 1) / 9 * (dblThickness + (dblThickness * 0.05))), 0, 1, dblAngle)
             End If
 
             ' Puts the section on a circle of radius OD / 2 whose leftmost point is NewPosX. With

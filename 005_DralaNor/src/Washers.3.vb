@@ -58,7 +58,7 @@ Partial Module Washers
         ' I don't have to use the transform matrix to move the sketch into the proper
         ' position after I draw it.
         '
-        SetPosition(objShape, tPosition)
+        Shapes.SetPosition(objShape, tPosition)
 
         'Add a ellipse that will be the outer edge.
         '
@@ -155,7 +155,7 @@ Partial Module Washers
         ' I don't have to use the transform matrix to move the sketch into the proper
         ' position after I draw it.
         '
-        SetPosition(objShape, tPosition)
+        Shapes.SetPosition(objShape, tPosition)
 
         'Add a ellipse that will be the center hole.
         '

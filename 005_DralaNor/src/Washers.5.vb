@@ -73,7 +73,7 @@ Partial Module Washers
         objProfile = objBaseSkPrifCimp.Profile
 
         'Set the position of the shape
-        SetPosition(objShape, tPosition)
+        Shapes.SetPosition(objShape, tPosition)
 
         'Draw the sketch
         objOuterCircleProfileComp = objProfile.Components(3).Add
@@ -224,7 +224,7 @@ Partial Module Washers
         tSplitPosition.dblYRot = 1
         ' The -90 degrees is added to the angle copied from tPosition rather than replacing it.
         tSplitPosition.dblRotAngle = tSplitPosition.dblRotAngle + dblDegreesToRotate
-        SetPosition(objShape, tSplitPosition)
+        Shapes.SetPosition(objShape, tSplitPosition)
 
         objShape.Update()
         objShape.ResetSizeBox()

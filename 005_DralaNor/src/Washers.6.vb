@@ -45,7 +45,7 @@ Partial Module Washers
         Dim objProfile As Object
         objProfile = objShapeComponent.Profile
 
-        SetPosition(objShape, tPosition)
+        Shapes.SetPosition(objShape, tPosition)
 
         Dim objContour1 As Object
         objContour1 = objProfile.Components(EyeShapeComponentTypes.eyeShapeComponentContour).Add()
@@ -165,7 +165,7 @@ Partial Module Washers
             Dim objProfile2 As Object
             objProfile2 = objShapeComponent.Profile
 
-            SetPosition(objShape2, tPosition)
+            Shapes.SetPosition(objShape2, tPosition)
 
             Dim objContour As Object
             objContour = objProfile2.Components(EyeShapeComponentTypes.eyeShapeComponentContour).Add()
@@ -191,7 +191,7 @@ Partial Module Washers
             tPosition2.dblXRot = 1
             tPosition2.dblRotAngle = tPosition2.dblRotAngle + dblRotation
 
-            SetPosition(objShape2, tPosition2)
+            Shapes.SetPosition(objShape2, tPosition2)
 
             'Finish him again 
             objShape2.Update()

@@ -1,0 +1,78 @@
+Option Strict Off
+Option Explicit On
+
+''' <summary>
+''' Enumerations the dialogs and builders use beside those of Fastener.
+''' </summary>
+Module Enums
+
+    ''' <summary>
+    ''' Validation failures that UIForm.DisplayValidationError turns into messages.
+    ''' </summary>
+    Public Enum EValidationErrors
+        CircularDependency
+        DependentFieldNotEvaluated
+        ExpressionToDisabledField
+        InvalidExpression
+    End Enum
+
+    ''' <summary>
+    ''' Finish argument of the nut builders (Utils.SetSurfaceFinish); 0 keeps the steel finish.
+    ''' </summary>
+    Public Enum FinishAdjust
+        icFinishNoAdjust = 0
+    End Enum
+
+    ''' <summary>
+    ''' The flag an expression server reports when an expression refers to a disabled field.
+    ''' </summary>
+    Public Enum EFieldMismatch
+        FieldActivation = FendaLor.ExpressionServer.EFieldFlags.CExpServerFieldFlag_NoExpressionsTo
+    End Enum
+
+    ''' <summary>
+    ''' Values of m_PartType: the order of strDirectoryName (Bolts, Screws, Nuts, Washers, Rings).
+    ''' </summary>
+    Public Enum PartType
+        BOLT = 0
+        SCREW = 1
+        NUT = 2
+        WASHER = 3
+        RING = 4
+    End Enum
+
+    Public Enum enumPartType
+        eBolt = PartType.BOLT
+        eScrew = PartType.SCREW
+        eNut = PartType.NUT
+        eWasher = PartType.WASHER
+        eRing = PartType.RING
+    End Enum
+
+    ''' <summary>
+    ''' Rows and columns of the washer's stored variables (Washer.SetWasherData/GetWasherData), laid
+    ''' out as the nut's: row 1 numbers (type, subtype, size, nominal size, compress, unit), row 2 text.
+    ''' </summary>
+    Public Enum UserData
+        WASHER = 1
+        TYPE = 0
+        SUBTYPE = 1
+        SIZE = 2
+        NOMINALSIZE = 3
+        COMPRESS = 4
+        UNIT = 5
+        WASHERSPEC = 7
+        THREADINFO = 8
+    End Enum
+
+    ''' <summary>
+    ''' Stored unit flag, 1 for inch and 2 for metric as the nut stores it.
+    ''' </summary>
+    Public Enum UnitSystems
+        USINCH = 1
+        METRIC = 2
+    End Enum
+
+    Public Const MM_PER_INCH As Double = 25.4
+
+End Module
