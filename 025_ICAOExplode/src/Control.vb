@@ -193,9 +193,8 @@ Module Control
             End If
         End If
 
-        ' The maximum is tested against -1, not against bRestrictMaxDist, so -1 means no upper
-        ' limit.
-        If Not tAdvacedOpt.dblMaxDistance = -1 Then
+        ' The maximum applies only when its flag is set, as the minimum.
+        If tAdvacedOpt.bRestrictMaxDist Then
             If dblTempHeight > tAdvacedOpt.dblMaxDistance Then
                 dblTempHeight = tAdvacedOpt.dblMaxDistance
             End If

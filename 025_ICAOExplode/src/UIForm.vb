@@ -2,7 +2,7 @@ Imports System.ComponentModel
 Imports ICAOCommon
 Imports ICAOCommon.DialogUtils
 Imports FendaLor
-Imports ICAOExpression.ExpressionServer
+Imports FendaLor.ExpressionServer
 Imports ICAOExplode.My
 
 Public Class UIForm
@@ -255,6 +255,7 @@ Public Class UIForm
             ' When Continue_Renamed is False, the selected group's name is shown in the error and
             ' the controls are disabled instead of exploding. The new scene step and Close still
             ' follow in both cases.
+            CheckSelection()
             If Continue_Renamed Then
                 DetermineChoice()
                 lblStatus.Text = String.Empty
@@ -306,6 +307,7 @@ Public Class UIForm
         Dim Font As ICSystemUtils
         Font = New ICSystemUtils
         Call Font.SetDefaultSystemFont(Me, True)
+        Call SetTextForControls()
 
         Call InitializeExpressionServer()
         ' Reset on every load so a previous run's state does not block exploding.
@@ -318,8 +320,8 @@ Public Class UIForm
         lblSelectedGroup.Text = String.Empty
         Call InitializeScene()
 
-        ' The selected-assembly option is offered only when ActiveGroup returns True.
-        If ActiveGroup() = True Then
+        ' The selected-assembly option is offered only when ActiveGroup is True.
+        If ActiveGroup = True Then
             chkSelectedGroup.Enabled = True
         Else
             chkSelectedGroup.Enabled = False
