@@ -128,7 +128,7 @@ Partial Public Class MelneToActions
 
     End Sub
     Public Sub ConfirmPlacementOnWire(ByVal cIZElementFlange As IZElement, ByVal dFlangeThickness As Double, ByVal dCurveRadius As Double, ByVal bConnectPoints As Boolean, ByVal bCreateAssemby As Boolean)
-        Dim cIPROPlacePipeAlongWire As New IPROPlacePipeAlongWire
+        Dim cIPROPlacePipeAlongWire As New GARSAVIKPlacePipeAlongWire
         If bCreateAssemby Then
 
             Dim cIZSceneDoc As IZSceneDoc

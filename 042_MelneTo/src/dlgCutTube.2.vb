@@ -60,13 +60,13 @@ Partial Public Class dlgCutTube
         Me.Cursor = Cursors.Default
     End Sub
 
-    Private Sub TreeFolders_BeforeExpand(ByVal sender As System.Object, ByVal e As Infragistics.Win.UltraWinTree.CancelableNodeEventArgs)
+    Private Sub TreeFolders_BeforeExpand(ByVal sender As System.Object, ByVal e As Infragistics.Win.UltraWinTree.CancelableNodeEventArgs) Handles TreeFolders.BeforeExpand
         ' Loading during BeginUpdate is driven by PopulateTreviewNodes itself.
         If TreeFolders.IsUpdating Then Exit Sub
         Call PopulateNodesCollection(e.TreeNode)
     End Sub
 
-    Private Sub TreeFolders_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub TreeFolders_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TreeFolders.MouseUp
         Dim oUltraTree As Infragistics.Win.UltraWinTree.UltraTree = CType(sender, Infragistics.Win.UltraWinTree.UltraTree)
         Dim pt As New Point(e.X, e.Y)
 
@@ -216,7 +216,7 @@ Partial Public Class dlgCutTube
         Return bFound
     End Function
 
-    Private Sub btnReverse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnReverse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnReverse.Click
         ' Each click flips both the flag and the library element, so two clicks restore the
         ' original direction.
         m_bReverse = Not m_bReverse
