@@ -515,7 +515,7 @@ Imports DralaNor.Shapes
 
 
         objBolt = Spin(objParent)
-        objBolt.Name(My.Resources.Resources.IDS_SN_BOLT_BODY)
+        objBolt.Name = My.Resources.Resources.IDS_SN_BOLT_BODY
 
         ' Reuses the profile component if Spin already gave one, so no second profile is added.
         If objBolt.Components(EyeShapeComponentTypes.eyeScmProfiles).Count = 0 Then
@@ -1844,7 +1844,7 @@ Imports DralaNor.Shapes
         Dim PosWrenst21 As typShapeOrientation
         Dim dblLength1, dblLength2 As Double
         objBoltBody1 = Shapes.Spin(objParent)
-        objBoltBody1.Name(My.Resources.Resources.IDS_SN_BODY_WREST_STRENGTH_1)
+        objBoltBody1.Name = My.Resources.Resources.IDS_SN_BODY_WREST_STRENGTH_1
 
         If objBoltBody1.Components(EyeShapeComponentTypes.eyeScmExtrusions).Count = 0 Then
             objShape1 = objBoltBody1.Components(EyeShapeComponentTypes.eyeScmExtrusions).Add
@@ -1897,7 +1897,7 @@ Imports DralaNor.Shapes
         Dim dblLength3 As Double
 
         objBoltBody1 = Shapes.Extrude(objParent)
-        objBoltBody1.Name(My.Resources.Resources.IDS_SN_BODY_WREST_STRENGTH_2)
+        objBoltBody1.Name = My.Resources.Resources.IDS_SN_BODY_WREST_STRENGTH_2
 
         If objBoltBody1.Components(EyeShapeComponentTypes.eyeScmExtrusions).Count = 0 Then
             objShape1 = objBoltBody1.Components(EyeShapeComponentTypes.eyeScmExtrusions).Add

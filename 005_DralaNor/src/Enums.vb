@@ -73,6 +73,26 @@ Module Enums
         METRIC = 2
     End Enum
 
+    ''' <summary>
+    ''' The unit system GetCurrentUnits reports, as UnitSystems numbers it.
+    ''' </summary>
+    Public Enum EnumUnitSystems
+        UNIT_ENGLISH = UnitSystems.USINCH
+        UNIT_METRIC = UnitSystems.METRIC
+    End Enum
+
+    ''' <summary>
+    ''' Nut.vb's name for the size tables of 010's NutObjects: the deep washer face nut reads the
+    ''' insert-locking table, whose builder it calls.
+    ''' </summary>
+    Public Enum ConnectorShapes
+        cxiDeepWasherFaceNut = ICAOStandard.FastenerStandards.NutObjects.InsertLocking
+    End Enum
+
+    ' Nuts.vb's names for the angle units it converts between.
+    Public Const _icDegrees As ICAOCommon.UnitUtils.ICUnit = ICAOCommon.UnitUtils.ICUnit.UNIT_DEGREES
+    Public Const _icRadians As ICAOCommon.UnitUtils.ICUnit = ICAOCommon.UnitUtils.ICUnit.UNIT_RADIANS
+
     Public Const MM_PER_INCH As Double = 25.4
 
 End Module

@@ -104,6 +104,12 @@ Public Class Fastener
         SquareSet = 49
         OblateSquareNeck = 50
         RoundWithNib = 51
+        ' Bolt.vb's names for the heads it builds, by the builder each Case calls.
+        Round_Washer_head_NAS6604 = RoundFin
+        Hex_Round_Sunk = RoundSunk
+        Countersunk_withnib_NAS6602 = CounterSunkWithNib
+        Countersunk_with_nib_NAS6601 = HemiRoundSquareNeck
+        Countersunk_withnib_NAS6604 = HemiRoundWithNib
     End Enum
 
     Public Enum NutSizes
@@ -145,6 +151,8 @@ Public Class Fastener
         SmallCountersunkHeadRiveted = 30
         SmallCountersunkHeadRiveted120Degree = 31
         FlatHeadHexagonRiveted = 32
+        ' Nut.vb's name for the deep washer face nut, built as the insert-locking nut.
+        cxiDeepWasherFaceNut = InsertLocking
         None = 33
     End Enum
 
@@ -219,6 +227,7 @@ Public Class Fastener
         Lug = 11
         Ringent = 12
         ForNut = 13
+        CRINKLE2 = Crinkle
     End Enum
 
     ''' <summary>

@@ -34,7 +34,7 @@ Partial Module Heads
         Dim dblCircleRadius As Double
 
         objShape = Extrude(objParent)
-        objShape.Name(My.Resources.Resources.IDS_SN_ROUND_SUNK_SHAPE)
+        objShape.Name = My.Resources.Resources.IDS_SN_ROUND_SUNK_SHAPE
         ' An existing component is reused before a new one is added, so the shape never holds two.
         ' COM collections here are 1-based, hence Item(1).
         If objShape.Components(ShapeComponentTypes.sdPositionAndAnchorComponent).Count = 0 Then
@@ -115,7 +115,7 @@ Partial Module Heads
         Dim tHead As typHeadData
 
         objShape = Shapes.Spin(objParent)
-        objShape.Name(My.Resources.Resources.IDS_SN_PLAINWITHSHOULDER_HEAD)
+        objShape.Name = My.Resources.Resources.IDS_SN_PLAINWITHSHOULDER_HEAD
 
         '-- attach a spin component to the solid component of the shape
         If objShape.Components(ShapeComponentTypes.sdProfileComponent).Count = 0 Then
@@ -193,7 +193,7 @@ Partial Module Heads
         Dim tHead As typHeadData
 
         objShape = Shapes.Spin(objParent)
-        objShape.Name(My.Resources.Resources.IDS_SN_PLAIN_HEAD)
+        objShape.Name = My.Resources.Resources.IDS_SN_PLAIN_HEAD
 
         '-- attach a spin component to the solid component of the shape
         If objShape.Components(ShapeComponentTypes.sdProfileComponent).Count = 0 Then
@@ -265,7 +265,7 @@ Partial Module Heads
 
         '-- Spin the head of the screw
         objShape = Spin(objParent)
-        objShape.Name(My.Resources.Resources.IDS_SN_SLOTTEDCAPSTAN_HEAD)
+        objShape.Name = My.Resources.Resources.IDS_SN_SLOTTEDCAPSTAN_HEAD
 
         '-- attach a spin component to the solid component of the shape
         If objShape.Components(ShapeComponentTypes.sdProfileComponent).Count = 0 Then

@@ -22,7 +22,7 @@ Partial Module Heads
 		oUnitUtil = New ICAOCommon.UnitUtils
 
 		oCylinderSolid = Extrude(objParent)
-		oCylinderSolid.Name(My.Resources.IDS_SN_HEAD_HOLE)
+		oCylinderSolid.Name = My.Resources.IDS_SN_HEAD_HOLE
 		' Reuse an existing component of this type, or add one. This keeps the solid to a single
 		' component of each kind.
 		If oCylinderSolid.Components(CType(5, EyeShapeComponentTypes)).Count = 0 Then
@@ -98,7 +98,7 @@ Partial Module Heads
 		oUnitUtil = New ICAOCommon.UnitUtils
 
 		objProfile = Spin(objParent)
-		objProfile.Name(My.Resources.IDS_SN_SLOTTEDCAPSTAN_HEAD)
+		objProfile.Name = My.Resources.IDS_SN_SLOTTEDCAPSTAN_HEAD
 
 		If objProfile.Components(CType(15, EyeShapeComponentTypes)).Count = 0 Then
 			sm_Component = objProfile.Components(CType(15, EyeShapeComponentTypes)).Add
@@ -188,7 +188,7 @@ Partial Module Heads
 		oUnitUtil = New ICAOCommon.UnitUtils
 
 		objProfile = Spin(objParent)
-		objProfile.Name(My.Resources.IDS_SN_SLOTTEDCAPSTAN_HEAD)
+		objProfile.Name = My.Resources.IDS_SN_SLOTTEDCAPSTAN_HEAD
 
 		If objProfile.Components(CType(15, EyeShapeComponentTypes)).Count = 0 Then
 			sm_Component = objProfile.Components(CType(15, EyeShapeComponentTypes)).Add

@@ -19,9 +19,9 @@ Partial Module Heads
 
         spin = Shapes.Spin(objParent)
         If bLarge = True Then
-            spin.Name(My.Resources.IDS_SN_LARGE_HEMI_ROUND_SHAPE)
+            spin.Name = My.Resources.IDS_SN_LARGE_HEMI_ROUND_SHAPE
         Else
-            spin.Name(My.Resources.IDS_SN_SMALL_HEMI_ROUND_SHAPE)
+            spin.Name = My.Resources.IDS_SN_SMALL_HEMI_ROUND_SHAPE
         End If
 
         ' Reuse an existing component rather than calling Add again, so no duplicate component is
@@ -133,7 +133,7 @@ Partial Module Heads
 
 
         extrude = Shapes.Extrude(objParent)
-        extrude.Name(My.Resources.IDS_SN_NIB_SECOND_SHAPE)
+        extrude.Name = My.Resources.IDS_SN_NIB_SECOND_SHAPE
 
         If extrude.Components(CType(5, EyeShapeComponentTypes)).Count = 0 Then
             i = extrude.Components(CType(5, EyeShapeComponentTypes)).Add

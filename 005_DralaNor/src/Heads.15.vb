@@ -16,7 +16,7 @@ Partial Module Heads
         'The shape name must be set for the command "Associate to standard features" to work properly
         ShapePart = Spin(objParent)
 
-        ShapePart.Name(My.Resources.IDS_SN_SPHERE_SHAPE)
+        ShapePart.Name = My.Resources.IDS_SN_SPHERE_SHAPE
 
         ' Reuse the component if the spun shape already carries one, and add it only when missing.
         If (ShapePart.Components(EyeShapeComponentTypes.eyeShapeCircularPatternComponentType).Count = 0) Then
@@ -104,7 +104,7 @@ Partial Module Heads
         Dim face As Object
 
         ShapePart = Extrude(objParent)
-        ShapePart.Name(My.Resources.IDS_SN_TWO_NIBS_SHAPE)
+        ShapePart.Name = My.Resources.IDS_SN_TWO_NIBS_SHAPE
 
         If (ShapePart.Components(EyeShapeComponentTypes.eyeShapeCircularPatternComponentType).Count = 0) Then
             Translate = ShapePart.Components(EyeShapeComponentTypes.eyeShapeCircularPatternComponentType).Add
@@ -177,7 +177,7 @@ Partial Module Heads
         objUnitsTransform = Nothing
 
         ShapePart = Spin(objParent)
-        ShapePart.Name(My.Resources.IDS_SN_TWONIBS_RESHAPE)
+        ShapePart.Name = My.Resources.IDS_SN_TWONIBS_RESHAPE
         ' Item(1) is read without a count check, so the spun shape must already hold a solid
         ' component.
         ShapePart.Components(EyeShapeComponentTypes.eyeShapeSolidComponentType).Item(1).Variable(EyeSolidComponentVariables.eyeSolidOperation).Value = EyeShapeOperationTypes.eyeOpAdd

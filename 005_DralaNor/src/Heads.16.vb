@@ -27,7 +27,7 @@ Partial Module Heads
         objSpin = Shapes.Spin(objParent)
 
         'Set the name
-        objSpin.Name(My.Resources.IDS_SN_HEXGONSOCKET_HEAD)
+        objSpin.Name = My.Resources.IDS_SN_HEXGONSOCKET_HEAD
         ' Reuse the spin's first profile if it has one, otherwise add one.
         If (objSpin.Components(CType(15, EyeShapeComponentTypes)).Count = 0) Then
             objProfile = objSpin.Components(CType(15, EyeShapeComponentTypes)).Add
@@ -99,7 +99,7 @@ Partial Module Heads
         Dim dblEndOfCurve
 
         objSpin = Shapes.Spin(objParent)
-        objSpin.Name(My.Resources.IDS_SN_KNURLEDTHUMB_HEAD)
+        objSpin.Name = My.Resources.IDS_SN_KNURLEDTHUMB_HEAD
         If (objSpin.Components(CType(15, EyeShapeComponentTypes)).Count = 0) Then
             objProfile = objSpin.Components(CType(15, EyeShapeComponentTypes)).Add
         Else
@@ -161,7 +161,7 @@ Partial Module Heads
         Dim tSpinPosition As typShapeOrientation
 
         objSpin = Shapes.Spin(objParent)
-        objSpin.Name(My.Resources.IDS_SN_KNURLED_HEAD)
+        objSpin.Name = My.Resources.IDS_SN_KNURLED_HEAD
         If (objSpin.Components(CType(15, EyeShapeComponentTypes)).Count = 0) Then
             objProfile = objSpin.Components(CType(15, EyeShapeComponentTypes)).Add
         Else

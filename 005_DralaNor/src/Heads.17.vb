@@ -45,7 +45,7 @@ Partial Module Heads
         If (dblHeadC > 0.000001) Then
             objEyeIronCADSolidFeature = Shapes.Spin(objParent)
 
-            objEyeIronCADSolidFeature.Name(My.Resources.Resources.IDS_SN_SQUARESET_HEAD)
+            objEyeIronCADSolidFeature.Name = My.Resources.Resources.IDS_SN_SQUARESET_HEAD
 
             ' If the new feature already has a profile, the first one is reused so that no second
             ' profile is added.
@@ -82,7 +82,7 @@ Partial Module Heads
         ' draw the square head including the extra thickness
         objEyeIronCADSolidFeature = Shapes.Extrude(objParent)
 
-        objEyeIronCADSolidFeature.Name(My.Resources.Resources.IDS_SN_SQUARESET_HEAD)
+        objEyeIronCADSolidFeature.Name = My.Resources.Resources.IDS_SN_SQUARESET_HEAD
 
         If objEyeIronCADSolidFeature.Components(EyeShapeComponentTypes.eyeShapeCompPositionFace).Count = 0 Then
             objEyeIronCADPrimitive = objEyeIronCADSolidFeature.Components(EyeShapeComponentTypes.eyeShapeCompPositionFace).Add
@@ -162,7 +162,7 @@ Partial Module Heads
         ' add the head reshape
         objEyeIronCADSolidFeature = Shapes.Spin(objParent)
 
-        objEyeIronCADSolidFeature.Name(My.Resources.Resources.IDS_SN_HEAD_RESHAPING)
+        objEyeIronCADSolidFeature.Name = My.Resources.Resources.IDS_SN_HEAD_RESHAPING
 
         objEyeIronCADSolidFeature.Components(EyeShapeComponentTypes.eyeShapeCompSolidsGraph).Item(1).Variable(EyeSolidComponentVariables.eyeSolidCompSolidCutExtrude).Value = EyeShapeOperationTypes.eyeOperationCut
 

@@ -56,7 +56,7 @@ Partial Module Heads
 
         '/* Create the shape */
         objShape = Shapes.Spin(objParent)
-        objShape.Name(My.Resources.IDS_SN_STRENGTH_HEMI_ROUND_SHAPE)
+        objShape.Name = My.Resources.IDS_SN_STRENGTH_HEMI_ROUND_SHAPE
 
         '/* The first component is a cylinder. We need to get the root first. */
         If objShape.Components(DordaTra.EyeShapeComponentTypes.eyeProfileSpinComponent).Count = 0 Then

@@ -8,7 +8,7 @@ Partial Module Heads
         Dim usUnit As New UnitUtils
 
         Dim objHeadCombined As Object = Extrude(objParent)
-        objHeadCombined.Name(My.Resources.IDS_SN_HEX_STRUCT_SHAPE)
+        objHeadCombined.Name = My.Resources.IDS_SN_HEX_STRUCT_SHAPE
 
         '' Option[Screw],使用盲孔拉伸法创建头腔
         Dim objProfile01 As Object
@@ -74,7 +74,7 @@ Partial Module Heads
 		Dim objProfile As Object
 
         objHeadShape = Spin(objParent)
-		objHeadShape.Name(My.Resources.IDS_SN_CHEESE_HEAD)
+		objHeadShape.Name = My.Resources.IDS_SN_CHEESE_HEAD
 
 		If objHeadShape.Components(EyeShapeComponentTypes.eyePolyLineComponent).Count = 0 Then
 			objSection = objHeadShape.Components(EyeShapeComponentTypes.eyePolyLineComponent).Add
@@ -132,7 +132,7 @@ Partial Module Heads
 		Dim objProfile As Object
 
         objHeadShape = Spin(objParent)
-        objHeadShape.Name(My.Resources.IDS_SN_FILLISTER_HEAD)
+        objHeadShape.Name = My.Resources.IDS_SN_FILLISTER_HEAD
 		
 		If objHeadShape.Components(EyeShapeComponentTypes.eyePolyLineComponent).Count = 0 Then
 			objSection = objHeadShape.Components(EyeShapeComponentTypes.eyePolyLineComponent).Add
@@ -176,7 +176,7 @@ Partial Module Heads
 		Dim objProfile As Object
 
         objHeadShape = Spin(objParent)
-        objHeadShape.Name(My.Resources.IDS_SN_PAN_HEAD)
+        objHeadShape.Name = My.Resources.IDS_SN_PAN_HEAD
 
 		If objHeadShape.Components(EyeShapeComponentTypes.eyePolyLineComponent).Count = 0 Then
 			objSection = objHeadShape.Components(EyeShapeComponentTypes.eyePolyLineComponent).Add

@@ -15,7 +15,7 @@ Partial Module Heads
         ByVal dblChamfer As Double, _
         ByRef tPosition As typShapeOrientation) As typHeadData
         Dim objSpin As Object = Shapes.Spin(objParent)
-        objSpin.Name(My.Resources.IDS_SN_SOCKET_HEAD)
+        objSpin.Name = My.Resources.IDS_SN_SOCKET_HEAD
         Dim objProfile As Object
         ' Reuse the spin's first profile if one exists, so a second profile is not added.
         If objSpin.Components(EyeShapeComponentTypes.eyeProfileComponent).Count = 0 Then
@@ -58,7 +58,7 @@ Partial Module Heads
                                ByVal dblBaseDiameter As Double, _
                                ByRef tPosition As typShapeOrientation) As typHeadData
         Dim objSpin As Object = Shapes.Spin(objParent)
-        objSpin.Name(My.Resources.IDS_SN_OVAL_HEAD)
+        objSpin.Name = My.Resources.IDS_SN_OVAL_HEAD
         Dim objProfile As Object
         If objSpin.Components(EyeShapeComponentTypes.eyeProfileComponent).Count = 0 Then
             objProfile = objSpin.Components(EyeShapeComponentTypes.eyeProfileComponent).Add()

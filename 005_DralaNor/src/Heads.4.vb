@@ -53,7 +53,7 @@ Partial Module Heads
 		' Create boss
 
 		objBossProfile = Shapes.Spin(objParent)
-		objBossProfile.Name(My.Resources.IDS_SN_WING_HEAD_BASE)
+		objBossProfile.Name = My.Resources.IDS_SN_WING_HEAD_BASE
 
 		' Reuses an existing profile component rather than adding a second one.
 		If objBossProfile.Components(EyeShapeComponentTypes.eyeProfile).Count = 0 Then

@@ -38,7 +38,7 @@ Partial Module Heads
 
         objSquare = Extrude(objParent)
 
-        objSquare.Name(My.Resources.IDS_SN_SQUARE_HEAD)
+        objSquare.Name = My.Resources.IDS_SN_SQUARE_HEAD
 
         'Create positioning component
         If objSquare.Components(EyeShapeComponentTypes.eSCTPositionAndAnchorComponent).Count = 0 Then
@@ -234,7 +234,7 @@ Partial Module Heads
         objRound = Spin(objParent)
 
         'Set its name
-        objRound.Name(My.Resources.IDS_SN_ROUND_HEAD)
+        objRound.Name = My.Resources.IDS_SN_ROUND_HEAD
 
         'Create a cross section profile in the xy plane
         If objRound.Components(EyeShapeComponentTypes.eSCTProfileComponent).Count = 0 Then

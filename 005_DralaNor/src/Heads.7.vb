@@ -37,7 +37,7 @@ Partial Module Heads
         '############ Thumb body ############
 
         objShape = Shapes.Extrude(objParent)
-        objShape.Name(My.Resources.IDS_SN_THUMB_HEAD)
+        objShape.Name = My.Resources.IDS_SN_THUMB_HEAD
         ' The existing component is reused when the new shape already has one, so a second
         ' component is never added.
         If (objShape.Components(EyeShapeComponentTypes.ePosition).Count = 0) Then
@@ -101,7 +101,7 @@ Partial Module Heads
 
         '############ Thumb reshaping ############
         objShape2 = Shapes.Extrude(objParent)
-        objShape2.Name(My.Resources.IDS_SN_THUMB_RESHAPING)
+        objShape2.Name = My.Resources.IDS_SN_THUMB_RESHAPING
 
         If (objShape2.Components(EyeShapeComponentTypes.ePosition).Count = 0) Then
             objComp = objShape2.Components(EyeShapeComponentTypes.ePosition).Add
@@ -166,7 +166,7 @@ Partial Module Heads
 
         '############ Thumb shoulder ############
         objShape3 = Shapes.Spin(objParent)
-        objShape3.Name(My.Resources.IDS_SN_THUMB_SHOULDER)
+        objShape3.Name = My.Resources.IDS_SN_THUMB_SHOULDER
 
         If (objShape3.Components(EyeShapeComponentTypes.eProfile).Count = 0) Then
             objSProfileComp3 = objShape3.Components(EyeShapeComponentTypes.eProfile).Add

@@ -21,7 +21,7 @@ Module Heads
 
 
         objSpin = Shapes.Spin(objParent)
-        objSpin.Name(My.Resources.IDS_SN_COUNTERSUNK_HEAD)
+        objSpin.Name = My.Resources.IDS_SN_COUNTERSUNK_HEAD
         If objSpin.Components(EyeShapeComponentTypes.eyeCompProfile).Count = 0 Then
             objComponent = objSpin.Components(EyeShapeComponentTypes.eyeCompProfile).Add()
         Else
@@ -185,7 +185,7 @@ Module Heads
         objUnitUtils = Nothing
 
         objSpin = Shapes.Spin(objParent)
-        objSpin.Name(My.Resources.IDS_SN_HEAD_RESHAPING)
+        objSpin.Name = My.Resources.IDS_SN_HEAD_RESHAPING
         ' The spun ring is added to the head solid rather than cut from it.
         objSpin.Components(EyeShapeComponentTypes.eyeCompSolid).Item(1).Variable(EyeSolidComponentVariables.eyeOperationType).Value = EyeShapeOperationTypes.eyeShpAdd
 

@@ -14,7 +14,7 @@ Partial Module Heads
 		Dim dblRadius As Double
 
 		objSpin = Shapes.Spin(objParent)
-		objSpin.Name(My.Resources.IDS_SN_PLAIN_HEAD)
+		objSpin.Name = My.Resources.IDS_SN_PLAIN_HEAD
 		' Reuse the first existing profile so the spin never gets a second one.
 		If objSpin.Components(EyeShapeComponentTypes.EyeShapeProfileComponent).Count = 0 Then
 			objProfile = objSpin.Components(EyeShapeComponentTypes.EyeShapeProfileComponent).Add
@@ -64,7 +64,7 @@ Partial Module Heads
 		Dim typPosition As typShapeOrientation
 
 		objSpin = Shapes.Spin(objParent)
-		objSpin.Name(My.Resources.IDS_SN_OVAL_HEAD)
+		objSpin.Name = My.Resources.IDS_SN_OVAL_HEAD
 		If objSpin.Components(EyeShapeComponentTypes.EyeShapeProfileComponent).Count = 0 Then
 			objProfile = objSpin.Components(EyeShapeComponentTypes.EyeShapeProfileComponent).Add
 		Else
@@ -119,7 +119,7 @@ Partial Module Heads
 		Dim dblAngle As Double
 
 		objSpin = Shapes.Spin(objParent)
-		objSpin.Name(My.Resources.IDS_SN_HEX_FLANGE)
+		objSpin.Name = My.Resources.IDS_SN_HEX_FLANGE
 		If objSpin.Components(EyeShapeComponentTypes.EyeShapeProfileComponent).Count = 0 Then
 			objProfile = objSpin.Components(EyeShapeComponentTypes.EyeShapeProfileComponent).Add
 		Else
@@ -226,7 +226,7 @@ Partial Module Heads
 		Dim objLine1 As Object
 
 		Dim objSpin As Object = Shapes.Spin(objParent)
-		objSpin.Name(My.Resources.IDS_SN_FLANGE_SHAPE)
+		objSpin.Name = My.Resources.IDS_SN_FLANGE_SHAPE
 		If objSpin.Components(EyeShapeComponentTypes.EyeShapeProfileComponent).Count = 0 Then
 			objProfile = objSpin.Components(EyeShapeComponentTypes.EyeShapeProfileComponent).Add
 		Else

@@ -37,7 +37,7 @@ Module Hole
 
         '---------------------------------------------------
         objExtrude = Shapes.Extrude(objParent)
-        objExtrude.Name(My.Resources.IDS_SN_BODY_HOLE_SHAPE)
+        objExtrude.Name = My.Resources.IDS_SN_BODY_HOLE_SHAPE
 
         'Create the parent shape's length variable.
         If objExtrude.Components(EyeShapeComponentTypes.eyeShapeComponentParent).Count = 0 Then
@@ -148,7 +148,7 @@ Module Hole
 
         '---------------------------------------------------
         objExtrude = Shapes.Extrude(objParent)
-        objExtrude.Name(My.Resources.IDS_SN_HEAD_HOLE1_SHAPE)
+        objExtrude.Name = My.Resources.IDS_SN_HEAD_HOLE1_SHAPE
 
         'Create the parent shape's length variable.
         If objExtrude.Components(EyeShapeComponentTypes.eyeShapeComponentParent).Count = 0 Then
@@ -280,7 +280,7 @@ Module Hole
 
         '---------------------------------------------------
         objExtrude = Shapes.Spin(objParent)
-        objExtrude.Name(My.Resources.IDS_SN_TSHAPE_BODY_SCREW_HOLE_SHAPE)
+        objExtrude.Name = My.Resources.IDS_SN_TSHAPE_BODY_SCREW_HOLE_SHAPE
 
         'Create the parent shape's length variable.
         If objExtrude.Components(EyeShapeComponentTypes.eyeShapeComponentParent).Count = 0 Then
@@ -388,7 +388,7 @@ Module Hole
 
         '---------------------------------------------------
         objExtrude = Shapes.Extrude(objParent)
-        objExtrude.Name(My.Resources.IDS_SN_BODY_GRID_JOINT_BOND_A)
+        objExtrude.Name = My.Resources.IDS_SN_BODY_GRID_JOINT_BOND_A
 
         'Create the parent shape's length variable.
         If objExtrude.Components(EyeShapeComponentTypes.eyeShapeComponentParent).Count = 0 Then
@@ -502,7 +502,7 @@ Module Hole
 
         '---------------------------------------------------
         objExtrude = Shapes.Extrude(objParent)
-        objExtrude.Name(My.Resources.IDS_SN_BODY_GRID_JOINT_BOND_B)
+        objExtrude.Name = My.Resources.IDS_SN_BODY_GRID_JOINT_BOND_B
 
         'Create the parent shape's length variable.
         If objExtrude.Components(EyeShapeComponentTypes.eyeShapeComponentParent).Count = 0 Then

@@ -527,9 +527,9 @@ Friend Class MySndDlg
         '公共设置
         PicPath = PicPath & "Second\" & "Images" & Trim(Str(iIndex)) & ".jpg"
         ' Str puts a leading space before non-negative numbers and Trim removes it, so 3 gives
-        ' "Images3.jpg". Image.FromFile throws if the file is missing and keeps the file open
-        ' while the image is in use.
-        Picture1.Image = Image.FromFile(PicPath)
+        ' "Images3.jpg". Opening throws if the file is missing, and the file stays open while the
+        ' image is in use (read through a stream, which also takes the \ path under Mono).
+        Picture1.Image = Image.FromStream(New System.IO.FileStream(PicPath, System.IO.FileMode.Open, System.IO.FileAccess.Read))
         AppPath = Nothing
     End Sub
 

@@ -39,7 +39,7 @@ Partial Module Nuts
         'create the base
         '---------------------
         objWing1Spin = Spin(objParent)
-        objWing1Spin.Name(My.Resources.IDS_SN_WING_NUT_BASE)
+        objWing1Spin.Name = My.Resources.IDS_SN_WING_NUT_BASE
         ' Reuse a profile the new shape already carries instead of adding a second one, which
         ' would give the spin two outlines.
         If objWing1Spin.Components(EyeShapeComponentTypes.eyeProfileComponentType).Count = 0 Then

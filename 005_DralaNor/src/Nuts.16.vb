@@ -129,7 +129,7 @@ Public Sub CreateFlatHeadRiveted(ByRef objParent As Object, ByRef dblFlatWidth A
 		                            Optional ByRef intFinish As Int16 = 0)
 
 	Dim oShape As Object = Shapes.Spin(objParent)
-	oShape.Name(My.Resources.IDS_SN_FLATHEADRIVETED_NUT)
+	oShape.Name = My.Resources.IDS_SN_FLATHEADRIVETED_NUT
 
 	'Create the bounding Box 
 	Dim oNutSubpart As Object

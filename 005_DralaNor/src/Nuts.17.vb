@@ -37,7 +37,7 @@ Partial Module Nuts
         ' x value is half of a catalogue diameter.
         shapeLines = Shapes.Spin(objParent)
 
-        shapeLines.Name(My.Resources.IDS_SN_COUNTERSUNKHEADRIVETED_NUT)
+        shapeLines.Name = My.Resources.IDS_SN_COUNTERSUNKHEADRIVETED_NUT
 
         ' Reuse the first tip component if the shape already has one, so this call never adds a
         ' second one; the collection is indexed from 1.
@@ -123,7 +123,7 @@ Partial Module Nuts
         ' finish and tip; only the shape name resource differs.
         shapeLines = Shapes.Spin(objParent)
 
-        shapeLines.Name(My.Resources.IDS_SN_SMALLCOUNTERSUNKHEADRIVETED_NUT)
+        shapeLines.Name = My.Resources.IDS_SN_SMALLCOUNTERSUNKHEADRIVETED_NUT
 
         ' Reuse an existing tip component so that a second one is never added.
         If shapeLines.Components(EyeShapeComponentTypes.eyeShapeTipComponent).Count = 0 Then
@@ -195,7 +195,7 @@ Partial Module Nuts
         ' differs.
         shapeLines = Shapes.Spin(objParent)
 
-        shapeLines.Name(My.Resources.IDS_SN_SMALLCOUNTERSUNKHEADRIVETED120DEGREE_NUT)
+        shapeLines.Name = My.Resources.IDS_SN_SMALLCOUNTERSUNKHEADRIVETED120DEGREE_NUT
 
         ' Reuse an existing tip component so that a second one is never added.
         If shapeLines.Components(EyeShapeComponentTypes.eyeShapeTipComponent).Count = 0 Then

@@ -113,7 +113,7 @@ Partial Module Nuts
 
         '// *** Self-Locking Device
         Dim objSpin = Shapes.Spin(objParent)
-        objSpin.Name(My.Resources.IDS_SN_COUNTERSUNK_HEAD)
+        objSpin.Name = My.Resources.IDS_SN_COUNTERSUNK_HEAD
         Dim objProfComp
         ' Reuse the spin's existing profile component if there is one, otherwise add it.
         If objSpin.Components(EyeShapeComponentTypes.eProfileComponent).Count = 0 Then
@@ -190,7 +190,7 @@ Partial Module Nuts
         ' body above it. It uses the same tPosition and dblLockingHeight as the face, so the cut
         ' spans the face's full thickness and stops where the standard body starts.
         Dim objSlotCutter = Shapes.Extrude(objParent)
-        objSlotCutter.Name(My.Resources.IDS_SN_SELF_LOCKING_SLOTS)
+        objSlotCutter.Name = My.Resources.IDS_SN_SELF_LOCKING_SLOTS
         Dim objShapeExtComp
         If objSlotCutter.Components(EyeShapeComponentTypes.eShapeExtComponent).Count = 0 Then
             objShapeExtComp = objSlotCutter.Components(EyeShapeComponentTypes.eShapeExtComponent).Add()

@@ -41,7 +41,7 @@ Partial Module Nuts
 
         'Get the spun solid
         objNut = Spin(objParent)
-        objNut.Name(My.Resources.IDS_SN_DOME_HEAD)
+        objNut.Name = My.Resources.IDS_SN_DOME_HEAD
 
         'Get a new component.
         If objNut.Components(CType(15, DordaTra.EyeShapeComponentTypes)).Count = 0 Then
@@ -117,7 +117,7 @@ Partial Module Nuts
 
         'Create the base of the wing Nut
         objNut = Spin(objParent)
-        objNut.Name(My.Resources.IDS_SN_WING_NUT_BASE)
+        objNut.Name = My.Resources.IDS_SN_WING_NUT_BASE
 
         'Get a new solid component.
         If objNut.Components(CType(15, DordaTra.EyeShapeComponentTypes)).Count = 0 Then

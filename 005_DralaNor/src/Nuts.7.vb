@@ -18,7 +18,7 @@ Partial Module Nuts
         Dim objWorkPlane As Object
 
         objShape = Extrude(objParent)
-        objShape.Name(My.Resources.IDS_SN_NUT_FACE)
+        objShape.Name = My.Resources.IDS_SN_NUT_FACE
         ' Reuse the solid component if the new shape already has one, so a second one is never
         ' added.
         If objShape.Components(IECSolidComponent).Count = 0 Then
@@ -100,7 +100,7 @@ Partial Module Nuts
         ' this call returns.
         tPosition.dblZpos = tPosition.dblZpos + dblHeight
         objShape = Extrude(objParent)
-        objShape.Name(My.Resources.IDS_SN_NUT_FACE)
+        objShape.Name = My.Resources.IDS_SN_NUT_FACE
         ' Reuse the solid component if the new shape already has one, so a second one is never
         ' added.
         If objShape.Components(IECSolidComponent).Count = 0 Then

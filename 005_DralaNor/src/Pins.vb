@@ -22,7 +22,7 @@ Module Pins
 
         ' Create the pin shape.
         objShape = Shapes.Spin(objParent)
-        objShape.Name(My.Resources.IDS_SN_PARALLEL_PIN)
+        objShape.Name = My.Resources.IDS_SN_PARALLEL_PIN
         ' Reuse the first lathe component if Spin already made one, so a second one is never
         ' added.
         If objShape.Components(DordaTra.EyeShapeComponentTypes.IC_LATHE_COMPONENT).Count = 0 Then
@@ -204,7 +204,7 @@ Module Pins
 
         ' Create the pin shape.
         objShape = Shapes.Spin(objParent)
-        objShape.Name(My.Resources.IDS_SN_PARALLEL_PIN)
+        objShape.Name = My.Resources.IDS_SN_PARALLEL_PIN
         If objShape.Components(DordaTra.EyeShapeComponentTypes.IC_LATHE_COMPONENT).Count = 0 Then
             objComponent = objShape.Components(DordaTra.EyeShapeComponentTypes.IC_LATHE_COMPONENT).Add
         Else
@@ -273,7 +273,7 @@ Module Pins
 
         ' Create the pin shape.
         objShape = Shapes.Spin(objParent)
-        objShape.Name(My.Resources.IDS_SN_SPRING_PIN)
+        objShape.Name = My.Resources.IDS_SN_SPRING_PIN
         If objShape.Components(DordaTra.EyeShapeComponentTypes.IC_LATHE_COMPONENT).Count = 0 Then
             objComponent = objShape.Components(DordaTra.EyeShapeComponentTypes.IC_LATHE_COMPONENT).Add
         Else
@@ -354,7 +354,7 @@ Module Pins
 
         ' Create the pin shape.
         objGrooved = Shapes.Spin(objParent)
-        objGrooved.Name(My.Resources.IDS_SN_GROOVED_PIN)
+        objGrooved.Name = My.Resources.IDS_SN_GROOVED_PIN
         If objGrooved.Components(DordaTra.EyeShapeComponentTypes.IC_LATHE_COMPONENT).Count = 0 Then
             objComponent = objGrooved.Components(DordaTra.EyeShapeComponentTypes.IC_LATHE_COMPONENT).Add
         Else

@@ -22,7 +22,7 @@ Module Recesses
         Dim TempPosition As DralaNor.Globals_Renamed.typShapeOrientation
 
         TempShape = Shapes.Extrude(objParent)
-        TempShape.Name(My.Resources.IDS_SN_RECESS)
+        TempShape.Name = My.Resources.IDS_SN_RECESS
 
         ' The first existing component is reused, so the shape never gets a second one. The same
         ' pattern recurs in every sub below.
@@ -101,7 +101,7 @@ Module Recesses
         Dim UnitUtils As New ICAOCommon.UnitUtils
 
         TempShape = Shapes.Extrude(objParent)
-        TempShape.Name(My.Resources.IDS_SN_RECESS)
+        TempShape.Name = My.Resources.IDS_SN_RECESS
 
         If TempShape.Components(5).Count = 0 Then
             Component = TempShape.Components(5).Add
@@ -186,7 +186,7 @@ Module Recesses
         Dim TempPosition As DralaNor.Globals_Renamed.typShapeOrientation
 
         TempShape = Shapes.Extrude(objParent)
-        TempShape.Name(My.Resources.IDS_SN_RECESS)
+        TempShape.Name = My.Resources.IDS_SN_RECESS
 
         If TempShape.Components(5).Count = 0 Then
             Component = TempShape.Components(5).Add
@@ -286,7 +286,7 @@ Module Recesses
         Call CreateTypeI(objParent, dblWidth, dblDepth, dblSlotLength, TempPosition)
 
         TempShape = Shapes.Extrude(objParent)
-        TempShape.Name(My.Resources.IDS_SN_RECESS)
+        TempShape.Name = My.Resources.IDS_SN_RECESS
 
         If TempShape.Components(5).Count = 0 Then
             Component = TempShape.Components(5).Add
@@ -357,7 +357,7 @@ Module Recesses
         Dim TempPosition As DralaNor.Globals_Renamed.typShapeOrientation
 
         TempShape = Shapes.Extrude(objParent)
-        TempShape.Name(My.Resources.IDS_SN_RECESS)
+        TempShape.Name = My.Resources.IDS_SN_RECESS
 
         If TempShape.Components(5).Count = 0 Then
             Component = TempShape.Components(5).Add
@@ -409,7 +409,7 @@ Module Recesses
         Dim Profile As Object
 
         TempShape = Shapes.Extrude(objParent)
-        TempShape.Name(My.Resources.IDS_SN_RECESS)
+        TempShape.Name = My.Resources.IDS_SN_RECESS
 
         If TempShape.Components(5).Count = 0 Then
             Component = TempShape.Components(5).Add
@@ -479,7 +479,7 @@ Module Recesses
         Dim SpinPoint As Double
 
         Spin = Shapes.Spin(objParent)
-        Spin.Name("Spin")
+        Spin.Name = "Spin"
 
         Spin.Components(14).Item(1).Variable(1).Value = 1
 

@@ -53,6 +53,7 @@ namespace DordaTra
         eyeCompPath = 3,
         eyeCompProfileRoot = 3,
         eyeCurveComponent = 3,
+        ElementVectorComponent = 3,
         eyeEdgeShapeComponent = 3,
         eyeEllipseComponent = 3,
         eyeLine = 3,
@@ -85,6 +86,12 @@ namespace DordaTra
         ISCT_Region = 3,
         LineComponent = 3,
         triPath = 3,
+        eyeLineToComponent = 3,
+        eyEllipseComponent = 3,
+        IECWorkplane = 3,
+        Line = 3,
+        sdPathComponent = 3,
+        eCOMP_LAYER = 3,
         // 4: position (position and anchor: X, Y, Z, rotation axis and angle)
         ateSCtPositionAndAnchor = 4,
         ccPositionAndAnchor = 4,
@@ -117,6 +124,11 @@ namespace DordaTra
         ISCT_PositionAndAnchor = 4,
         PositionAndAnchorComponent = 4,
         triPosition = 4,
+        sdPositionAndAnchorComponent = 4,
+        ModifierStart = 4,
+        eCOMP_POSITION_AND_ANCHOR = 4,
+        IECSolidComponent = 4,
+        eySweepComponent = 4,
         // 5: anchor
         eyeAnchorComponent = 5,
         eyeAttachments = 5,
@@ -180,6 +192,11 @@ namespace DordaTra
         eyeSolidList = 14,
         g_iEyeSolid = 14,
         SolidComponent = 14,
+        eySolidComponent = 14,
+        IECShapeBox = 14,
+        DefineValue = 14,
+        sdSolidComponent = 14,
+        eCOMP_LOFT_BASE = 14,
         // 15: profile: holds the cross-section profile (.Profile) of an extrude, spin or sweep
         ccProfile = 15,
         CrossSectionComponent = 15,
@@ -196,6 +213,7 @@ namespace DordaTra
         eyeCompSketch = 15,
         eyeProfile = 15,
         eyeProfileComponent = 15,
+        PathComponent = 15,
         eyeProfileComponentType = 15,
         eyeProfileList = 15,
         eyeProfileShapeComponent = 15,
@@ -221,6 +239,11 @@ namespace DordaTra
         IC_LATHE_COMPONENT = 15,
         icShapeProfile = 15,
         triProfile = 15,
+        sdProfileComponent = 15,
+        eySweepProfileComponent = 15,
+        IECProfileSolid = 15,
+        Sketch = 15,
+        eCOMP_PROFILE = 15,
         // 16: annotation (text)
         eyeAnnotationComponent = 16,
         // 17: TriBall
@@ -415,6 +438,8 @@ namespace DordaTra
         esctSurveyPoint = 273,
         esctLayer = 274,
         esctFace = 275,
+        LShapeComponent = 277,
+        ShapeCompositeComponent = 278,
         BoxComponent = 276
     }
 
@@ -731,10 +756,18 @@ namespace DordaTra
     {
         // 1: position X
         acPositionX = 1,
+        X = 1,
+        sdXPosition = 1,
+        ePNAV_POSITION_X = 1,
+        eySketchBasePlaneXPosition = 1,
+        IECOX = 1,
         arCYC_C4V_C = 1,
         ateSCPositionX = 1,
         CTV_X = 1,
         eAX = 1,
+        PositionAndAnchorVariableX = 1,
+        PositionAndAnchorVariableY = 2,
+        PositionAndAnchorVariableZ = 3,
         eCPAdX = 1,
         eepacvOffsetX = 1,
         eLyPosX = 1,
@@ -799,6 +832,11 @@ namespace DordaTra
         VARIABLE_X = 1,
         XPos = 1,
         // 2: position Y
+        Y = 2,
+        sdYPosition = 2,
+        ePNAV_POSITION_Y = 2,
+        eySketchBasePlaneYPosition = 2,
+        IECOY = 2,
         acPositionY = 2,
         arCYC_C4V_CZ = 2,
         ateSCPositionY = 2,
@@ -868,6 +906,11 @@ namespace DordaTra
         VARIABLE_Y = 2,
         YPos = 2,
         // 3: position Z
+        Z = 3,
+        sdZPosition = 3,
+        ePNAV_POSITION_Z = 3,
+        eySketchBasePlaneZPosition = 3,
+        IECOZ = 3,
         acPositionZ = 3,
         arCYC_C4V_Z = 3,
         ateSCPositionZ = 3,
@@ -1065,6 +1108,7 @@ namespace DordaTra
         // 0: none
         eyeOperationNone = 0,
         // 1: add material
+        IecAddMaterial = 1,
         eAddShapeOp = 1,
         eiShapeOperationTypeFuse = 1,
         EyeAddShape = 1,
@@ -1076,6 +1120,8 @@ namespace DordaTra
         eyeShpAdd = 1,
         icShapeAdd = 1,
         // 2: remove material
+        sdRemoveMaterial = 2,
+        eyeSolidSubtract = 2,
         eCut = 2,
         eiShapeOperationTypeCut = 2,
         eOperationRemove = 2,
@@ -1244,6 +1290,9 @@ namespace DordaTra
     public enum EyeSolidComponentVariables
     {
         // 1: shape operation (EyeShapeOperationTypes)
+        sdShapeOperation = 1,
+        IECOperation = 1,
+        eySolidOperation = 1,
         eiSolidOperationType = 1,
         eShapeOperation = 1,
         eSldBoolOp = 1,
@@ -1274,6 +1323,12 @@ namespace DordaTra
         IC_MAT_COMPONENT_SIZE_CSNUMBER = 10,
         icSFV_extrusionType = 11,
         // 55: extrusion length (distance 1)
+        eySolidDepth = 55,
+        dblHEIGHT = 55,
+        eSldLOFT_DISTANCE = 55,
+        sdExtrudeDistance = 55,
+        IECEndzBox = 55,
+        eySweepSolidHeight = 55,
         acSolidThickness = 55,
         eExtrudeHeight = 55,
         eSICExtrusionHeight = 55,
@@ -1318,6 +1373,9 @@ namespace DordaTra
         eyeSolidComponentVariableDistance2 = 56,
         eyeSolidVariableExtrudeDistance2 = 56,
         eyeVariableDepth2 = 56,
+        LShapeVariableb = 90,
+        LShapeVariableh = 91,
+        CompositeVariableR = 92,
         // 80: activated edit handles
         ateSCvActivatedEditHandles = 80,
         triActivatedEditHandles = 80

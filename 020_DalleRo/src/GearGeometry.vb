@@ -79,16 +79,18 @@ Partial Module GearMod
 
     ''' <summary>
     ''' Adds the toothed gear body to the history of objParent: an extruded shape whose size box
-    ''' and solid hold the thickness and whose profile holds the tooth outline and the bore circle.
-    ''' Returns the body shape.
+    ''' (dblAcross by dblAcross, the thickness high) and solid hold its size and whose profile
+    ''' holds the tooth outline and the bore circle. Returns the body shape.
     ''' </summary>
-    Private Function AddGearBody(ByVal objParent As Object, ByVal dblThickness As Double) As Object
+    Private Function AddGearBody(ByVal objParent As Object, ByVal dblThickness As Double, Optional ByVal dblAcross As Double = 0) As Object
         Dim objSceneUtils As New SceneUtils
         Dim objBody As Object
 
         objBody = objSceneUtils.GetShapeHistory(objParent).Shapes(EyeShapeTypes.eyeEllipsoid).Add
         objBody.Components(EyeShapeComponentTypes.eyeAnySizeboxType).Add()
-        objBody.Components(EyeShapeComponentTypes.eyeAnySizeboxType).Item(1).Variable(EyeSizeboxComponentVariables.eyeSBLength).Value = dblThickness
+        objBody.Components(EyeShapeComponentTypes.eyeAnySizeboxType).Item(1).Variable(EyeSizeboxComponentVariables.eyeSizeboxXLength).Value = dblAcross
+        objBody.Components(EyeShapeComponentTypes.eyeAnySizeboxType).Item(1).Variable(EyeSizeboxComponentVariables.eyeSizeboxYLength).Value = dblAcross
+        objBody.Components(EyeShapeComponentTypes.eyeAnySizeboxType).Item(1).Variable(EyeSizeboxComponentVariables.eyeSizeboxZLength).Value = dblThickness
         objBody.Components(EyeShapeComponentTypes.eyeCylinder).Add()
         objBody.Components(EyeShapeComponentTypes.eyeCylinder).Item(1).Variable(CType(55, EyeSolidComponentVariables)).Value = dblThickness
         objBody.Components(EyeShapeComponentTypes.eyeAnyProfileType).Add()
@@ -211,11 +213,14 @@ Partial Module GearMod
 
 #Region " Spur, helical, bevel and worm shapes "
 
-    ''' <summary>Builds the spur gear of typSpurGearData in the part objParent.</summary>
+    ''' <summary>
+    ''' Builds the spur gear of typSpurGearData in the part objParent. The body's size box is the
+    ''' pitch circle across and the thickness high, as SetSpurGearData's expressions read it back.
+    ''' </summary>
     Public Sub CreateSpurGear(ByVal objParent As Object)
         Dim objBody As Object
         With typSpurGearData
-            objBody = AddGearBody(objParent, .dblGearThickness)
+            objBody = AddGearBody(objParent, .dblGearThickness, 2 * .dblPitchRadius)
             objBody.Name = "Shape1"
             AddToothOutline(objBody, .intNumberTeeth, .dblPitchRadius, .dblOutsideRadius, .dblRootRadius, .dblPressureAngle, _
                             .lngToothProfile, .bFilletTeeth, .bInternal)

@@ -327,17 +327,18 @@ Partial Module GearMod
                 ' the updates below with no values set.
                 Case 0 ' This is a spur gear.
 
-                        ' The solid component variable and the sizebox length both receive the
-                        ' thickness so that the two stay equal.
+                        ' The solid component variable and the sizebox height (Z, which the stored
+                        ' data reads as the thickness) both receive the thickness so that the two
+                        ' stay equal.
                         objGearZSizebox.Variable(CType(55, DordaTra.EyeSolidComponentVariables)).Value = typSpurGearData.dblGearThickness
-                        objGearShape.Components(DordaTra.EyeShapeComponentTypes.eyeSizebox).Item(1).Variable(DordaTra.EyeSizeboxComponentVariables.eyeSBLength).Value = _
+                        objGearShape.Components(DordaTra.EyeShapeComponentTypes.eyeSizebox).Item(1).Variable(DordaTra.EyeSizeboxComponentVariables.eyeSizeboxZLength).Value = _
                                 typSpurGearData.dblGearThickness
                         SetDisplayText(My.Resources.IDS_SB_UPDATING_SPUR_GEAR)
 
                 Case 4 ' This is a rack gear.
 
                         objGearZSizebox.Variable(CType(55, DordaTra.EyeSolidComponentVariables)).Value = typRackGearData.dblRackThickness
-                        objGearShape.Components(DordaTra.EyeShapeComponentTypes.eyeSizebox).Item(1).Variable(DordaTra.EyeSizeboxComponentVariables.eyeSBLength).Value = _
+                        objGearShape.Components(DordaTra.EyeShapeComponentTypes.eyeSizebox).Item(1).Variable(DordaTra.EyeSizeboxComponentVariables.eyeSizeboxZLength).Value = _
                             typRackGearData.dblRackThickness
                         SetDisplayText(My.Resources.IDS_SB_UPDATING_RACK_GEAR)
             End Select

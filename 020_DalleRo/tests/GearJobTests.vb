@@ -11,30 +11,58 @@ Public Class GearJobTests
     Private Shared Function FillAndOk(ByVal tab As Integer, ByVal values As Dictionary(Of String, String)) As Timer
         Dim t As New Timer With {.Interval = 300}
         Dim filled As Boolean = False
+        Dim busy As Boolean = False
         AddHandler t.Tick, Sub()
-                               Dim f As Form = Nothing
-                               For Each o As Form In Application.OpenForms
-                                   If o.GetType().Name = "UIForm" AndAlso o.Visible Then f = o
-                                   ' A message box the dialog shows is noted and closed.
-                                   If o.GetType().Name.Contains("MessageBox") Then Messages.Add(o.Text) : o.Close() : Exit Sub
-                               Next
-                               If f Is Nothing OrElse filled Then Exit Sub
+                               Dim f As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(o) o.GetType().Name = "UIForm" AndAlso o.Visible)
+                               ' A message box the dialog shows is noted and closed; after a few, the
+                               ' dialog is closed too, so that a failing test does not hang.
+                               Dim box As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(o) o.GetType().Name.Contains("MessageBox"))
+                               If box IsNot Nothing Then
+                                   Messages.Add(box.Text)
+                                   box.BeginInvoke(New Action(AddressOf box.Close))
+                                   If Messages.Count > 3 AndAlso f IsNot Nothing Then CloseUnvalidated(f)
+                                   Exit Sub
+                               End If
+                               If f Is Nothing OrElse busy Then Exit Sub
+                               ' A dialog that OK did not close fails the test.
+                               If filled Then Messages.Add("still open") : CloseUnvalidated(f) : Exit Sub
                                filled = True
-                               CType(f.Controls.Find("ctlTab", True)(0), TabControl).SelectedIndex = tab
-                               For Each kv In values
-                                   Dim c As Control = f.Controls.Find(kv.Key, True)(0)
-                                   c.Focus()
-                                   c.Text = kv.Value
-                                   ' Leaving the box validates it, as the user leaving it does.
-                                   f.Controls.Find("ctlTab", True)(0).Focus()
-                                                                  Next
-                               ' Posted, so that the timer still ticks while OK runs.
-                               Dim ok = CType(f.Controls.Find("cmdOK", True)(0), Button)
-                               f.BeginInvoke(New Action(AddressOf ok.PerformClick))
+                               busy = True
+                               ' Posted, so that the timer still ticks (and closes message boxes) while
+                               ' the fields are validated and OK runs.
+                               f.BeginInvoke(New Action(Sub()
+                                                            Try
+                                                                CType(f.Controls.Find("ctlTab", True)(0), TabControl).SelectedIndex = tab
+                                                                For Each kv In values
+                                                                    Dim c As Control = f.Controls.Find(kv.Key, True)(0)
+                                                                    c.Focus()
+                                                                    c.Text = kv.Value
+                                                                    ' Leaving the box validates it, as the user leaving it does.
+                                                                    f.Controls.Find("ctlTab", True)(0).Focus()
+                                                                Next
+                                                                CType(f.Controls.Find("cmdOK", True)(0), Button).PerformClick()
+                                                            Finally
+                                                                busy = False
+                                                            End Try
+                                                        End Sub))
                            End Sub
         t.Start()
         Return t
     End Function
+
+    Private Shared Sub CloseUnvalidated(ByVal f As Form)
+        f.BeginInvoke(New Action(Sub()
+                                     NoValidation(f)
+                                     f.Close()
+                                 End Sub))
+    End Sub
+
+    Private Shared Sub NoValidation(ByVal c As Control)
+        c.CausesValidation = False
+        For Each k As Control In c.Controls
+            NoValidation(k)
+        Next
+    End Sub
 
     ' The gears: shapes with a behaviour add-on (26).
     Private Shared Function GearShapes(ByVal page As Object) As List(Of Object)
@@ -64,6 +92,54 @@ Public Class GearJobTests
         Dim gears = GearShapes(page)
         Assert.Single(gears)
         Assert.Equal(CDbl(teeth), CDbl(gears(0).Components(dataComponent).Item(1).Variable(1, teethVar).Value))
+    End Sub
+
+    ' Drops a spur gear of the dialog's defaults and returns it with its page.
+    Private Shared Function DropSpurGear(ByVal app As CadHost.Application) As Object
+        Dim shape As Object = CadHost.EventContext.DropShape(app.ActivePage.Shape, "DalleRo.Gear")
+        Dim t = FillAndOk(0, New Dictionary(Of String, String))
+        CadHost.Hosted.CreateObject("DalleRo.Gear").Drop(shape, 0, 0)
+        t.Dispose()
+        Return GearShapes(app.ActivePage).Single()
+    End Function
+
+    <Fact>
+    Public Sub EditThicknessOnly_ChangesTheSameGear()
+        Messages.Clear()
+        Dim app As New CadHost.Application()
+        Dim gear = DropSpurGear(app)
+        Dim body = gear.Shapes()(1)
+        Dim t = FillAndOk(0, New Dictionary(Of String, String) From {{"txtSpurThickness", "12"}})
+        CadHost.Hosted.CreateObject("DalleRo.SpurGear").DblClick(gear, 0, 0)
+        t.Dispose()
+
+        Assert.Empty(Messages)
+        Assert.Same(gear, GearShapes(app.ActivePage).Single())
+        Assert.Same(body, gear.Shapes()(1))
+        Assert.Equal(12.0, CDbl(body.Components(226).Item(1).Variable(55).Value))
+        ' The stored thickness is the expression Shape1\SizeBox\Height: it follows the body.
+        Assert.Equal(12.0, CDbl(gear.Components(34).Item(1).Variable(1, 1).Value))
+    End Sub
+
+    <Fact>
+    Public Sub EditTeeth_RebuildsTheGear()
+        Messages.Clear()
+        Dim app As New CadHost.Application()
+        Dim gear = DropSpurGear(app)
+        Dim thickness = CDbl(gear.Components(34).Item(1).Variable(1, 1).Value)
+        Dim pitchRadius = CDbl(gear.Components(34).Item(1).Variable(1, 4).Value)
+        Dim t = FillAndOk(0, New Dictionary(Of String, String) From {{"txtSpurNumberTeeth", "40"}})
+        CadHost.Hosted.CreateObject("DalleRo.SpurGear").DblClick(gear, 0, 0)
+        t.Dispose()
+
+        Assert.Empty(Messages)
+        Dim rebuilt = GearShapes(app.ActivePage).Single()
+        Assert.NotSame(gear, rebuilt)
+        Assert.Null(gear.Parent)
+        Dim data = rebuilt.Components(34).Item(1)
+        Assert.Equal(40.0, CDbl(data.Variable(1, 6).Value))
+        Assert.Equal(thickness, CDbl(data.Variable(1, 1).Value))
+        Assert.Equal(pitchRadius, CDbl(data.Variable(1, 4).Value))
     End Sub
 
 End Class

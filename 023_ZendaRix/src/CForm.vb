@@ -540,8 +540,8 @@ Imports System.Runtime.InteropServices
 
         ' Only the first 2D component is used. Without one, nothing else is set up and False is
         ' returned.
-        If m_objForm.Components(EyeShapeComponentTypes.eyeShapeComponent2D).Count > 0 Then
-            m_objSMFormSC = m_objForm.Components(EyeShapeComponentTypes.eyeShapeComponent2D).Item(1)
+        If m_objForm.Components(EyeShapeComponentTypes.eySMFormComponent).Count > 0 Then
+            m_objSMFormSC = m_objForm.Components(EyeShapeComponentTypes.eySMFormComponent).Item(1)
 
             m_dSheetThickness = m_objSMFormSC.SheetThickness
 
@@ -575,8 +575,8 @@ Imports System.Runtime.InteropServices
         bOK = True
         m_objForm = Shape
 
-        If m_objForm.Components(EyeShapeComponentTypes.eyeShapeComponent2D).Count > 0 Then
-            m_objSMFormSC = m_objForm.Components(EyeShapeComponentTypes.eyeShapeComponent2D).Item(1)
+        If m_objForm.Components(EyeShapeComponentTypes.eySMFormComponent).Count > 0 Then
+            m_objSMFormSC = m_objForm.Components(EyeShapeComponentTypes.eySMFormComponent).Item(1)
 
             If GetFormingShapes() Then
                 'Initialize the members from the passed-in data
@@ -606,8 +606,8 @@ Imports System.Runtime.InteropServices
         bOK = True
         m_objForm = Shape
 
-        If m_objForm.Components(EyeShapeComponentTypes.eyeShapeComponent2D).Count > 0 Then
-            m_objSMFormSC = m_objForm.Components(EyeShapeComponentTypes.eyeShapeComponent2D).Item(1)
+        If m_objForm.Components(EyeShapeComponentTypes.eySMFormComponent).Count > 0 Then
+            m_objSMFormSC = m_objForm.Components(EyeShapeComponentTypes.eySMFormComponent).Item(1)
 
             m_dSheetThickness = m_objSMFormSC.SheetThickness
 

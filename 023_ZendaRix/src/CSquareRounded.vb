@@ -4,7 +4,7 @@ Imports System.Drawing
 Imports System.Math
 Imports System.Runtime.InteropServices
 
-Imports CX_ICAOCommon.CGlobals
+Imports ICAOCommon.CGlobals
 Imports FendaLor
 
 Imports SelroRo

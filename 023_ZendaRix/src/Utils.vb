@@ -99,7 +99,7 @@ Module Utils
             Dim i As Integer, NumComponents As Integer
             Dim Components As Object
 
-            Components = Shape.Components(EyeShapeComponentTypes.eyePathShapeComponent).Item(1).Profile.Components(EyeShapeComponentTypes.eyeCurveComponent)
+            Components = Shape.Components(EyeShapeComponentTypes.eyeProfileComponent).Item(1).Profile.Components(EyeShapeComponentTypes.eyeCurveComponent)
             NumComponents = Components.Count
 
 
@@ -112,7 +112,7 @@ Module Utils
 
             ' Curve IDs are reset only after every curve is gone, so the emptied path can be
             ' refilled and reused.
-            Shape.Components(EyeShapeComponentTypes.eyePathShapeComponent).Item(1).ResetCurveIDs()
+            Shape.Components(EyeShapeComponentTypes.eyeProfileComponent).Item(1).ResetCurveIDs()
 
             ' Returns the now-empty curve collection of the first path component's profile. Other
             ' shape types get Nothing.

@@ -23,8 +23,11 @@ namespace PELVILIN.Client.DALRAREL.Tests
     public class AddInTests : IDisposable
     {
         readonly string m_root = Path.Combine(Path.GetTempPath(), "pelvilin-addin-" + Guid.NewGuid().ToString("N"));
-        readonly DocServer m_server = new DocServer();
+        // One server for all: the client's web calls keep the first server address they used.
+        static readonly DocServer s_server = new DocServer();
+        static AddInTests() { s_server.Start(); }
         readonly List<string> m_messages = new List<string>();
+        DialogResult m_answer = DialogResult.Cancel;   // to a message box
         readonly CadHost.Application m_app = new CadHost.Application();
         readonly IZAddinServer m_addin;
         readonly string m_work;
@@ -32,19 +35,18 @@ namespace PELVILIN.Client.DALRAREL.Tests
         public AddInTests()
         {
             Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", Path.Combine(m_root, "appdata"));
-            m_server.Start();
             m_work = Directory.CreateDirectory(Path.Combine(m_root, "work")).FullName;
             ICServerInfo.LoginUser = null;
-            OptionUtil.UpdateOption(ICOptions.OPTION_NAME_SERVER_URL, m_server.Url);
+            OptionUtil.UpdateOption(ICOptions.OPTION_NAME_SERVER_URL, s_server.Url);
             OptionUtil.UpdateOption(ICOptions.OPTION_NAME_WORKING_FOLDER, m_work);
             m_addin = (IZAddinServer)CadHost.Hosted.CreateObject("PELVILIN.Client.DALRAREL.CloudAddIn");
             m_addin.InitSelf(new CadHost.AddinSite(m_app));
+            m_app.AddinServers.Add(m_addin);
         }
 
         public void Dispose()
         {
             m_addin.DeInitSelf();
-            m_server.Stop();
             foreach (string file in Directory.GetFiles(m_root, "*", SearchOption.AllDirectories))
                 File.SetAttributes(file, FileAttributes.Normal);
             Directory.Delete(m_root, true);
@@ -59,23 +61,11 @@ namespace PELVILIN.Client.DALRAREL.Tests
             Assert.True(Enabled("Login"));
             Assert.False(Enabled("Logout") || Enabled("Add"));
 
-            LoginDialog login = null;
-            Run(() => Command("Login").Click(),
-                () => (login = Application.OpenForms.OfType<LoginDialog>().FirstOrDefault()) != null,
-                () => Type(login, "txtLogin", "designer") && Type(login, "txtPassword", "designer") && Press(login, "btnOK"),
-                () => ICServerInfo.LoginUser != null);
+            LogIn();
             Assert.True(Enabled("Logout") && Enabled("Add") && Enabled("ShowDocs"));
             Assert.False(Enabled("Login") || Enabled("CheckOut"));
 
-            FolderTreeDialog folders = null;
-            CheckInDialog checkIn = null;
-            Run(() => Command("Add").Click(),
-                () => (folders = Application.OpenForms.OfType<FolderTreeDialog>().FirstOrDefault()) != null,
-                () => SelectFolder(folders, 2) && Press(folders, "btnOK"),
-                () => (checkIn = Application.OpenForms.OfType<CheckInDialog>().FirstOrDefault()) != null,
-                () => Press(checkIn, "btnOK"),
-                () => DocumentUtil.GetDocByPath(path = Path.Combine(m_work, "Parts", "bracket.ics")) != null && m_app.Pages.Count == 0);
-            Assert.Empty(m_messages);
+            path = AddActiveScene();
             ICSimpleDoc sDoc = DocumentUtil.GetDocByPath(path);
             Assert.Equal(CheckOutState.cosCheckedIn, DocumentUtil.GetCheckOutState(sDoc));
             ProcessResult file = Utils.ICDocumentUtil.GetFileRawContent(sDoc.DocId);
@@ -86,16 +76,140 @@ namespace PELVILIN.Client.DALRAREL.Tests
             Assert.True(Utils.DMSupportUtil.OpenFile(path));
             Assert.True(Enabled("CheckOut"));
             Assert.False(Enabled("Add") || Enabled("CheckIn"));
-            CheckOutDialog checkOut = null;
-            Run(() => Command("CheckOut").Click(),
-                () => (checkOut = Application.OpenForms.OfType<CheckOutDialog>().FirstOrDefault()) != null,
-                () => Press(checkOut, "btnOK"),
-                () => DocumentUtil.GetCheckOutState(DocumentUtil.GetDocByPath(path)) == CheckOutState.cosCheckedInSameUser);
-            Assert.Empty(m_messages);
+            CheckOut(() => Command("CheckOut").Click(), path);
             Assert.True(Enabled("CheckIn") && Enabled("UndoCheckOut"));
         }
 
+        [Fact]
+        public void CheckingInAnAddedSceneAfterAChangeUploadsItsNewVersion()
+        {
+            ((IZDoc)m_app.ActivePage).SaveAs(Path.Combine(m_work, "hinge.ics"));
+            LogIn();
+            string path = AddActiveScene();
+            Assert.True(Utils.DMSupportUtil.OpenFile(path));
+            CheckOut(() => Command("CheckOut").Click(), path);
+            m_app.ActivePage.Shape.Shapes().Add(3);
+            ((IZDoc)m_app.ActivePage).Save();
+
+            CheckInDialog checkIn = null;
+            Run(() => Command("CheckIn").Click(),
+                () => (checkIn = Application.OpenForms.OfType<CheckInDialog>().FirstOrDefault()) != null,
+                () => Press(checkIn, "btnOK"),
+                () => DocumentUtil.GetCheckOutState(DocumentUtil.GetDocByPath(path)) == CheckOutState.cosCheckedIn && m_app.Pages.Count == 0);
+            Assert.Empty(m_messages);
+            ProcessResult file = Utils.ICDocumentUtil.GetFileRawContent(DocumentUtil.GetDocByPath(path).DocId);
+            Assert.Equal(File.ReadAllBytes(path), ((ICFile)file.ProcessObject).FileContent);
+            Assert.Contains("type 3", File.ReadAllText(path));
+        }
+
+        /// <summary>
+        /// Insert: a cloud part linked under the selected assembly of a new scene; the tree shows
+        /// its status icon; selecting one of its features (the document's selection event) offers
+        /// its check-out, and Yes checks it out.
+        /// </summary>
+        [Fact]
+        public void InsertLinksACloudPartUnderTheSelectedAssemblyAndSelectingItOffersTheCheckOut()
+        {
+            m_app.ActivePage.Shape.Shapes().Add(3).Shapes().Add(5);
+            ((IZDoc)m_app.ActivePage).SaveAs(Path.Combine(m_work, "plate.ics"));
+            LogIn();
+            string path = AddActiveScene();
+
+            CadHost.Page scene = m_app.Pages.Add();
+            CadHost.Shape assembly = scene.Shape.Shapes().Add(1);
+            scene.SelectItem(assembly);
+            FileSelectionDialog files = null;
+            UI.InsertOptionDialog options = null;
+            Run(() => Command("Insert").Click(),
+                () => (files = Application.OpenForms.OfType<FileSelectionDialog>().FirstOrDefault()) != null,
+                () => SelectFolder(files, 2),
+                () => ((DocumentListControl)files.Controls.Find("ucDocumentList", true).Single()).SelectRow(DocumentUtil.GetDocByPath(path).DocId) && Press(files, "btnOK"),
+                () => (options = Application.OpenForms.OfType<UI.InsertOptionDialog>().FirstOrDefault()) != null,
+                () => Press(options, null),
+                () => assembly.Shapes().Count == 1);
+            Assert.Empty(m_messages);
+            CadHost.Shape part = assembly.Shapes()[1];
+            Assert.Equal(path, ((IZPart)part.Element).GetExternallyLinkedInfo(out bool linked));
+            Assert.True(linked);
+            Assert.Equal(new[] { part }, m_app.TreeIcons().Keys);
+
+            m_answer = DialogResult.Yes;
+            CheckOut(() => scene.SelectItem(part.Shapes()[1]), path, 1);
+            Assert.Equal(new[] { part }, m_app.TreeIcons().Keys);
+        }
+
+        /// <summary>Show documents: the server's folder tree shows below the window's toolbar.</summary>
+        [Fact]
+        public void ShowDocsShowsTheFolderTreeBelowTheToolbar()
+        {
+            LogIn();
+            UI.MainForm main = null;
+            TreeView tree = null;
+            bool belowToolbar = false;
+            Run(() => Command("ShowDocs").Click(),
+                () => (main = Application.OpenForms.OfType<UI.MainForm>().FirstOrDefault()) != null,
+                () => (tree = main.Controls.Find("ucFolderTree", true).OfType<FolderTreeControl>().Single().Tree).Nodes.Count == 1,
+                () =>
+                {
+                    belowToolbar = main.RectangleToClient(tree.RectangleToScreen(tree.ClientRectangle)).Top >= main.Controls.Find("TooBar", true).Single().Bottom;
+                    main.BeginInvoke((Action)main.Close);
+                    return true;
+                });
+            Assert.Equal("Vault", tree.Nodes[0].Text);
+            Assert.True(belowToolbar);
+        }
+
+        [Fact]
+        public void LogoutEndsTheSessionOnTheServer()
+        {
+            LogIn();
+            PELVILIN.Common.DM.Objects.DocUser user = ICServerInfo.LoginUser;
+            Run(() => Command("Logout").Click(), () => ICServerInfo.LoginUser == null);
+            Assert.True(Enabled("Login"));
+            Assert.False(Enabled("Logout") || Enabled("ShowDocs") || Enabled("Upload"));
+            ICServerInfo.LoginUser = user;
+            Assert.False(WebRequestUtil.GetUnUploadFiles().Good);
+        }
+
         #region helpers
+
+        void LogIn()
+        {
+            LoginDialog login = null;
+            Run(() => Command("Login").Click(),
+                () => (login = Application.OpenForms.OfType<LoginDialog>().FirstOrDefault()) != null,
+                () => Type(login, "txtLogin", "designer") && Type(login, "txtPassword", "designer") && Press(login, "btnOK"),
+                () => ICServerInfo.LoginUser != null);
+        }
+
+        /// <summary>The Add command on the active scene (saved in the working folder) into the
+        /// folder Parts; the add-in closes it when done. Returns its path in the working folder.</summary>
+        string AddActiveScene()
+        {
+            string path = Path.Combine(m_work, "Parts", Path.GetFileName(((IZDoc)m_app.ActivePage).Name));
+            FolderTreeDialog folders = null;
+            CheckInDialog checkIn = null;
+            Run(() => Command("Add").Click(),
+                () => (folders = Application.OpenForms.OfType<FolderTreeDialog>().FirstOrDefault()) != null,
+                () => SelectFolder(folders, 2) && Press(folders, "btnOK"),
+                () => (checkIn = Application.OpenForms.OfType<CheckInDialog>().FirstOrDefault()) != null,
+                () => Press(checkIn, "btnOK"),
+                () => DocumentUtil.GetDocByPath(path) != null && m_app.Pages.Count == 0);
+            Assert.Empty(m_messages);
+            return path;
+        }
+
+        /// <summary>The check-out dialog that the action opens, pressed OK, until the document is
+        /// checked out to this user; the message boxes shown on the way are counted.</summary>
+        void CheckOut(Action action, string path, int messages = 0)
+        {
+            CheckOutDialog checkOut = null;
+            Run(action,
+                () => (checkOut = Application.OpenForms.OfType<CheckOutDialog>().FirstOrDefault()) != null,
+                () => Press(checkOut, "btnOK"),
+                () => DocumentUtil.GetCheckOutState(DocumentUtil.GetDocByPath(path)) == CheckOutState.cosCheckedInSameUser);
+            Assert.Equal(messages, m_messages.Count);
+        }
 
         CadHost.Command Command(string name) => m_app.Commands.Single(c => c.Name == name);
 
@@ -107,9 +221,10 @@ namespace PELVILIN.Client.DALRAREL.Tests
         }
 
         /// <summary>
-        /// Runs the action (a click that opens modal dialogs) with a timer that every 200 ms closes
-        /// any message box (keeping its text) and tries the next step until it answers true; then
-        /// lets the background work finish until the last step holds (at most 30 s).
+        /// Runs the action (a click that opens modal dialogs) with a timer that every 200 ms answers
+        /// any message box with m_answer (keeping its text) and tries the next step until it answers
+        /// true; then lets the background work finish until the last step holds (at most 30 s). A
+        /// step that throws closes the open windows, so the action returns.
         /// </summary>
         void Run(Action action, params Func<bool>[] steps)
         {
@@ -121,7 +236,7 @@ namespace PELVILIN.Client.DALRAREL.Tests
                 foreach (Form box in Application.OpenForms.Cast<Form>().Where(f => f.GetType().Name == "MessageBoxForm").ToList())
                 {
                     m_messages.Add((string)box.GetType().GetField("msgbox_text", BindingFlags.Instance | BindingFlags.NonPublic).GetValue(box));
-                    box.Close();
+                    box.DialogResult = m_answer;
                 }
                 try
                 {
@@ -131,6 +246,8 @@ namespace PELVILIN.Client.DALRAREL.Tests
                 catch (Exception ex)
                 {
                     error = ex;
+                    foreach (Form form in Application.OpenForms.Cast<Form>().ToList())
+                        form.Close();
                 }
             };
             timer.Start();
@@ -149,9 +266,9 @@ namespace PELVILIN.Client.DALRAREL.Tests
             Assert.True(steps.Length == next, "Step " + next + " did not happen; messages: " + string.Join(" | ", m_messages));
         }
 
-        static bool SelectFolder(FolderTreeDialog dlg, long id)
+        static bool SelectFolder(Form dlg, long id)
         {
-            FolderTreeControl tree = (FolderTreeControl)dlg.Controls.Find("uctrFolderTree", true).Single();
+            FolderTreeControl tree = dlg.Controls.Find(dlg is FolderTreeDialog ? "uctrFolderTree" : "ucFolderTree", true).OfType<FolderTreeControl>().Single();
             TreeNode node = tree.GetTreeNode(id);
             if (node == null) return false;
             tree.Tree.SelectedNode = node;
@@ -167,7 +284,7 @@ namespace PELVILIN.Client.DALRAREL.Tests
         // Clicked after this tick, so that a dialog it opens does not hold the timer.
         static bool Press(Form form, string button)
         {
-            Button b = (Button)form.Controls.Find(button, true).Single();
+            Button b = button == null ? (Button)form.AcceptButton : (Button)form.Controls.Find(button, true).Single();
             form.BeginInvoke((Action)b.PerformClick);
             return true;
         }

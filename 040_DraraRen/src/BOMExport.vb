@@ -567,6 +567,8 @@ shared_function_Error:
                 fBomFile.Flush()
                 fBomFile.Close()
 
+                ' The file is proposed again by SelectFileToExportBOM and opened after the export.
+                SaveSetting("IronPROXT-PROActiveManager", "GenSettings", "ExportedBOMFile", nomeFile)
                 myret = True
 
             Catch ex As Exception

@@ -51,6 +51,15 @@ Partial Class dlgPROActiveMgr
 
         LabelLicenseExpired.Visible = Not m_bLicenseActive
 
+        ' StartApplication hands no page: the application object the host passes answers its
+        ' active page late-bound (the tree shapes that suppression works on).
+        If m_objPage Is Nothing Then
+            Try
+                m_objPage = CObj(m_cIZBaseApp).ActivePage
+            Catch ex As Exception
+            End Try
+        End If
+
         ' The tree icons by position, as PopulateSceneTreeView reads them: scene, link, then groups of
         ' four (plain, link, suppressed, link suppressed) for assemblies, parts and sheet metal, the
         ' link info (14), ICD (29), attachment (30) and the revision marker (39).
@@ -71,8 +80,10 @@ Partial Class dlgPROActiveMgr
 
         Try
             PopulateSceneTreeView()
+            PopulatePropertyPages()
         Catch ex As Exception
         End Try
+        PrepareSearchPage()
 
         Windows.Forms.Cursor.Current = Cursors.Default
     End Sub
@@ -489,21 +500,27 @@ Partial Class dlgPROActiveMgr
 
     ''' <summary>
     ''' Shows the element of the node: the selected element is looked up by the node's key (link
-    ''' and ICD nodes carry the negated Id) and its revisions are shown.
+    ''' and ICD nodes carry the negated Id), its property pages and its revisions are shown; the
+    ''' scene root shows the scene's pages.
     ''' </summary>
     Public Sub UpdateDialogBySelection(ByVal cNode As Infragistics.Win.UltraWinTree.UltraTreeNode)
         m_cIZElmSelected = Nothing
 
         Dim IDElmSelected As Long = Math.Abs(Val(cNode.Key))
-        If IDElmSelected = 0 Then Exit Sub
+        If IDElmSelected > 0 Then
+            Dim cIZsceneDocUtility As IZSceneDocUtility = CType(m_cIZBaseApp.ActiveDoc, IZSceneDocUtility)
+            Try
+                m_cIZElmSelected = cIZsceneDocUtility.GetElementById(IDElmSelected)
+                If Not (m_cIZElmSelected Is Nothing) Then
+                    m_cIPRORevision.SetElement(m_cIZElmSelected)
+                    PopulateRevisionData()
+                End If
+            Catch ex As Exception
+            End Try
+        End If
 
-        Dim cIZsceneDocUtility As IZSceneDocUtility = CType(m_cIZBaseApp.ActiveDoc, IZSceneDocUtility)
         Try
-            m_cIZElmSelected = cIZsceneDocUtility.GetElementById(IDElmSelected)
-            If Not (m_cIZElmSelected Is Nothing) Then
-                m_cIPRORevision.SetElement(m_cIZElmSelected)
-                PopulateRevisionData()
-            End If
+            PopulatePropertyPages()
         Catch ex As Exception
         End Try
     End Sub

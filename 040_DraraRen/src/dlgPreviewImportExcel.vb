@@ -196,6 +196,7 @@ Public Class dlgPreviewImportExcel
                                             Catch ex As Exception
                                             End Try
                                         End If
+                                        If bCellChanged Then bImportBOM = True
                                     End If
                                 End If
                             Next

@@ -248,12 +248,12 @@ ExitFunction:
 
                                     IUt = New UnitUtils
 
-                                    ' The parameter is read in inches and converted to m_iUnit,
-                                    ' the unit also passed to populateGridData, so it can be
-                                    ' compared with the table cells.
+                                    ' The parameter is read in page units and converted to
+                                    ' m_iUnit, the unit also passed to populateGridData, so it
+                                    ' can be compared with the table cells.
                                     dval = IUt.ConvertUnits(m_objShape.page, _
                                                             dval, _
-                                                            UnitUtils.ICUnit.cgInch, _
+                                                            UnitUtils.ICUnit.UNIT_LENGTH, _
                                                             m_iUnit)
 
                                     dValues(index) = dval
@@ -287,7 +287,7 @@ ExitFunction:
 
                                         dval = IUt.ConvertUnits(m_objShape.page, _
                                                                 dval, _
-                                                                UnitUtils.ICUnit.cgInch, _
+                                                                UnitUtils.ICUnit.UNIT_LENGTH, _
                                                                 m_iUnit)
 
                                         dValues(index) = dval

@@ -197,7 +197,7 @@ Partial Public Class MelneToActions
             Catch ex As Exception
             End Try
         End If
-        Return cIZElement
+        Return m_cIZElement
     End Function
     Public Function ReplaceElement(ByVal objMasterShape As Object, ByVal strFileName As String, ByVal bLinked As Boolean) As IZElement
         Dim cIZElement As IZElement = Nothing
@@ -239,6 +239,6 @@ Partial Public Class MelneToActions
             Catch ex As Exception
             End Try
         End If
-        Return cIZElement
+        Return m_cIZElement
     End Function
 End Class

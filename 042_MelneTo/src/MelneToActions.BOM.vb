@@ -28,7 +28,9 @@ Partial Public Class MelneToActions
     ''' <summary>
     ''' Writes the BOM fields to the element. With bFromData (a data row was just applied) and the
     ''' automatic part number on, part number and description are made from their schemas first.
-    ''' The shape is named after the part number (mode 0) or the description (other modes).
+    ''' The shape is named after the part number (mode 0) or the description (other modes), and
+    ''' keeps the part's data (norm folder, key, data and material files, modes) in its variable
+    ''' component, where GetData, UpdateData and the modify dialog read it back.
     ''' </summary>
     Public Sub SetBOMInformations(ByVal bFromData As Boolean)
         If m_cIZElement Is Nothing Then Exit Sub
@@ -53,16 +55,19 @@ Partial Public Class MelneToActions
             If strName <> "" AndAlso m_objShape IsNot Nothing Then m_objShape.Name = strName
         Catch ex As Exception
         End Try
+        If m_objShape IsNot Nothing Then SetData(m_objShape)
     End Sub
 
     ''' <summary>
-    ''' Writes each editable row of a (name, value) grid into the parameter of that name. The grid
-    ''' shows values in m_iUnit; parameters hold millimetres (as populateGridparams reads them).
+    ''' Writes each numeric row of a (name, value) grid, the row's fixed values and the edited ones,
+    ''' into the parameter of that name. The grid shows values in m_iUnit; parameters hold
+    ''' millimetres (as populateGridparams reads them).
     ''' </summary>
     Public Sub ApplyParameterUsingGrid(ByVal cGrid As DataGridView, ByVal cParamArray As ArrayList)
         Dim ucUnit As New ICAOCommon.UnitUtils
         For Each cRow As DataGridViewRow In cGrid.Rows
-            If cRow.Cells(0).Value Is Nothing OrElse cRow.Cells(1).Value Is Nothing OrElse cRow.Cells(1).ReadOnly Then Continue For
+            If cRow.Cells(0).Value Is Nothing OrElse cRow.Cells(1).Value Is Nothing Then Continue For
+            If Not IsNumeric(CStr(cRow.Cells(1).Value).Replace(",", ".")) Then Continue For
             Dim dValue As Double = Val(CStr(cRow.Cells(1).Value).Replace(",", "."))
             dValue = ucUnit.ConvertUnits(m_objShape.page, dValue, m_iUnit, ICAOCommon.UnitUtils.ICUnit.icMillimeters)
             SetParameterValue(CStr(cRow.Cells(0).Value), cParamArray, dValue)

@@ -100,7 +100,7 @@ Partial Public Class MelneToActions
 
         ' Get specific information about a part from the object
         ' IF form returns true THEN do all this ELSE shape is invalid so nullify it
-        If GetData(objShapePart) = True Then GetBOMInformation() : Else : m_objShape = Nothing
+        If GetData(objShapePart) = True Then GetBOMInformation() Else m_objShape = Nothing
 
     End Sub
 
@@ -542,7 +542,7 @@ Partial Public Class MelneToActions
             objIPROLic.SilentMode = False
             iActivationCode = objIPROLic.verifyLicense(GetAppFolder() & "\IronPROXT.lic", "", iVerificationCode)
             'Check to see if Evaluation copy is running
-            If iActivationCode - iVerificationCode <> 15061985 Then bIsVerified = False : Else : bIsVerified = True
+            If iActivationCode - iVerificationCode <> 15061985 Then bIsVerified = False Else bIsVerified = True
         End If
 
         ' The licence object is released before any early exit below.
@@ -666,7 +666,7 @@ Partial Public Class MelneToActions
             objIPROLic.SilentMode = False
             iActivationCode = objIPROLic.verifyLicense(GetAppFolder() & "\IronPROXT.lic", "", iVerificationCode)
             'Check to see if Evaluation copy is running
-            If iActivationCode - iVerificationCode <> 15061985 Then bIsVerified = False : Else : bIsVerified = True
+            If iActivationCode - iVerificationCode <> 15061985 Then bIsVerified = False Else bIsVerified = True
         End If
 
         objIPROLic = Nothing

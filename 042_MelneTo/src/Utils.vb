@@ -44,11 +44,12 @@ Public Module Utils
         Return strMaterials
     End Function
 
-    ' The data file a placed part was made from (stored by the actions in its variable component).
+    ' The component file of a catalogue part ("Pipes\Pipes.ini", name slot 2 of its variable
+    ' component, beside "MelneTo" in slot 1): the norm file that names its data tables.
     Public Function GetDataFile(ByVal objShape As Object) As String
         If objShape.Components(EyeShapeComponentTypes.triVariable).Count = 0 Then Return ""
         Dim objVar As Object = objShape.Components(EyeShapeComponentTypes.triVariable).Item(1)
-        Return CStr(objVar.Variable(EyeVariableComponentVariables.triName, 15).Value())
+        Return CStr(objVar.Variable(EyeVariableComponentVariables.triName, 2).Value())
     End Function
 
     Public Sub SetShapePosition(ByVal shape As Object, ByVal X As Double, ByVal y As Double, ByVal z As Double)
@@ -128,23 +129,26 @@ Public Module Utils
         Return XFormTShapeToIZElement(CType(IZApp, IZBaseApp).ActiveDoc, objShape)
     End Function
 
-    Private Function ToICMatrix(ByVal cTMtrx As ZMathMatrix) As ICAOCommon.ICMatrix4d
+    ' The matrix with its translation in page units (the units the shape positions are set in).
+    Private Function ToICMatrix(ByVal cTMtrx As ZMathMatrix, ByVal objPage As Object) As ICAOCommon.ICMatrix4d
         Dim cICMtrx As New ICAOCommon.ICMatrix4d
+        Dim ucUnit As New ICAOCommon.UnitUtils
         Dim arrMtrxMember As Object = cTMtrx.Data
         For r As Integer = 0 To 3
             For c As Integer = 0 To 3
                 cICMtrx.Value(r, c) = arrMtrxMember(r * 4 + c)
+                If r = 3 AndAlso c < 3 Then cICMtrx.Value(r, c) = ucUnit.ConvertUnits(objPage, arrMtrxMember(r * 4 + c), ICAOCommon.UnitUtils.ICUnit.UNIT_SYSTEM_LENGTH_UNITS, ICAOCommon.UnitUtils.ICUnit.UNIT_PAGEUNITS)
             Next
         Next
         Return cICMtrx
     End Function
 
     Public Function GetMtrxOfShape(ByVal objShape As Object) As ICAOCommon.ICMatrix4d
-        Return ToICMatrix(CType(XformShapeToIZElement(objShape), IZSceneElement).GetTransformToParent)
+        Return ToICMatrix(CType(XformShapeToIZElement(objShape), IZSceneElement).GetTransformToParent, objShape.page)
     End Function
 
     Public Function GetGlobalMtrxOfShape(ByVal objShape As Object) As ICAOCommon.ICMatrix4d
-        Return ToICMatrix(CType(XformShapeToIZElement(objShape), IZSceneElement).GetTransformToGlobal)
+        Return ToICMatrix(CType(XformShapeToIZElement(objShape), IZSceneElement).GetTransformToGlobal, objShape.page)
     End Function
 
     ' Connects connector iConn1 (index) of the first element to connector iConn2 of the second.
@@ -218,10 +222,10 @@ Public Class ShapeParameters
         End Get
     End Property
 
-    ' The note of a parameter ("key", "key[Column]") is in Variable(3, n).
+    ' The note of a parameter ("key", "key[Column]") is in Variable(3, n); "" when it has none.
     Public ReadOnly Property ParameterNotes(ByVal lIndex As Integer) As String
         Get
-            Return CStr(m_objComp.Variable(3, lIndex).Value)
+            Return CStr(m_objComp.Variable(3, lIndex).Value) & ""
         End Get
     End Property
 

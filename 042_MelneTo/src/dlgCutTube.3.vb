@@ -5,6 +5,10 @@ Imports Infragistics.Win.UltraWinTree
 ' of the user library; the element is previewed at the cut while the dialog is open.
 Partial Public Class dlgCutTube
 
+    Public Sub New()
+        InitializeComponent()
+    End Sub
+
     Public WriteOnly Property IPROActions() As MelneToCutTube
         Set(ByVal value As MelneToCutTube)
             m_cLibCute = value

@@ -16,7 +16,7 @@ namespace CadHost
 
         public PageList Pages { get; }
         public PageList Documents => Pages;
-        public Page ActivePage { get; set; }
+        public Page ActivePage { get => m_activePage; set => SetActivePage(value); }   // Part033b.cs: ActiveDocChanged
 
         /// <summary>Decimal places the host's dialogs show; a setting of the host.</summary>
         public int DialogPrecision { get; set; } = 4;
@@ -45,13 +45,16 @@ namespace CadHost
             var page = new Page(m_app, name ?? "Scene" + (m_pages.Count + 1));
             m_pages.Add(page);
             m_app.ActivePage = page;
+            m_app.OnDocumentCreated(page);   // Part033b.cs
             return page;
         }
 
         public void Remove(Page page)
         {
+            m_app.OnDocumentPreClose(page);   // Part033b.cs
             m_pages.Remove(page);
             if (m_app.ActivePage == page) m_app.ActivePage = m_pages.Count > 0 ? m_pages[m_pages.Count - 1] : null;
+            m_app.OnDocumentClosed(page);   // Part033b.cs
         }
 
         public IEnumerator GetEnumerator() => m_pages.GetEnumerator();

@@ -44,7 +44,7 @@ namespace CadHost
         private List<Component> Items => m_shape.m_components.Where(c => m_type == null || c.Type == m_type).ToList();
 
         public int Count => Items.Count;
-        public Component this[int index] => Items[index - 1];
+        public Component this[int index] => HostItem(index) ?? Items[index - 1];
 
         public Component Add()
         {
@@ -83,7 +83,7 @@ namespace CadHost
 
         public object Value
         {
-            get => ValueOfExpression() ?? m_value; // an expression the stand-in reads (Part011.cs) gives the value
+            get => ValueOfExpression() ?? m_value; // an expression the stand-in can evaluate (Part020.cs) gives the value
             set { m_value = value is Enum ? Convert.ChangeType(value, Enum.GetUnderlyingType(value.GetType())) : value; Attach(); }
         }
 
@@ -95,12 +95,12 @@ namespace CadHost
 
         private void Attach() => Component.m_variables[(Index, Index2)] = this;
 
-        public override string ToString() => Convert.ToString(m_value);
+        public override string ToString() => Convert.ToString(Value);
 
-        public static implicit operator double(Variable v) => Convert.ToDouble(v.m_value);
-        public static implicit operator string(Variable v) => Convert.ToString(v.m_value);
+        public static implicit operator double(Variable v) => Convert.ToDouble(v.Value);
+        public static implicit operator string(Variable v) => Convert.ToString(v.Value);
 
-        private IConvertible V => m_value as IConvertible ?? "";
+        private IConvertible V => Value as IConvertible ?? "";
         TypeCode IConvertible.GetTypeCode() => V.GetTypeCode();
         bool IConvertible.ToBoolean(IFormatProvider p) => V.ToBoolean(p);
         byte IConvertible.ToByte(IFormatProvider p) => V.ToByte(p);

@@ -19,6 +19,7 @@ namespace CadHost
             "Drop", "DblClick", "Update", "PostUpdate", "Create", "CreateInPart", "Delete", "DroppedOn",
             "DropHook", "CreateTree", "StartApplication", "InitSelf", "DeInitSelf", "Finish", "ImportBSpline",
             "EditShape",
+            "ISMExtrude_OnEdit", "ISMExtrude_OnUpdate", "ISMForm_OnEdit", "ISMForm_OnUpdate", "ISMForm_OnUpdateThickness", "CreateCustomEmboss", // sheet-metal punch and form tools (023, through 009), the custom emboss maker
             "OnPopupMenu", "OnMenuCommand", "OnPostTriballCopy", "OnPostTriballMove", "OnDrop", // EDO callbacks (Part041.cs)
             "IC2DProjectedThreads_Initialize", "IC2DProjectedThreads_GetProjectedThreadInformation", "get_IC2DProjectedThreads_Callout", "get_IC2DProjectedThreads_ProjectionFlags", "get_IC2DProjectedThreads_HoleInformationFlags", // what a drawing asks of a threaded shape (004)
         };
@@ -114,6 +115,7 @@ namespace CadHost
                 var t = p.ParameterType.IsByRef ? p.ParameterType.GetElementType() : p.ParameterType;
                 var name = p.Name.ToLowerInvariant();
                 if (ExtensionObjects.Fill(target, method, t, name, context, args)) continue; // Part041.cs
+                if (SheetMetalTools.Fill(method, t, name, context, args)) continue; // Part023.cs
                 if (t == typeof(bool)) args.Add(false);
                 else if (t == typeof(string)) args.Add("");
                 else if (t.IsPrimitive && (t == typeof(double) || t == typeof(float))) args.Add(Convert.ChangeType(0, t));

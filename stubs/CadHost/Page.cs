@@ -54,9 +54,10 @@ namespace CadHost
                 m_selection.Remove(item);
             else if (!m_selection.Contains(item))
                 m_selection.Add(item);
+            OnSelectionChanged();   // Part033b.cs
         }
 
-        public void ClearSelectedItems() => m_selection.Clear();
+        public void ClearSelectedItems() { m_selection.Clear(); OnSelectionChanged(); }   // Part033b.cs
 
         /// <summary>The stand-in has no geometry to regenerate or draw.</summary>
         public void Update() { }

@@ -158,10 +158,10 @@ namespace CadHost
         public IZElement HitFeature { get; }
     }
 
-    /// <summary>The configurations of a scene: the stand-in keeps one, the default, always active.</summary>
-    public class ConfigurationMgr : ZConfigurationMgr
+    /// <summary>The configurations of a scene: the default one until 040 makes others (Part040b.cs).</summary>
+    public partial class ConfigurationMgr : ZConfigurationMgr   // Part040b.cs: the configurations of 040
     {
-        public ZConfiguration ActiveConfiguration { get; } = new Configuration();
+        public ZConfiguration ActiveConfiguration => Active;   // Part040b.cs
     }
 
     public class Configuration : ZConfiguration

@@ -170,6 +170,7 @@ namespace CadHost
             foreach (var c in CurveList) yield return "curve " + c.Type + (c.Type == 5 ? " " + c.DefinitionText() : "");
             foreach (var s in m_settings)
                 yield return "setting \"" + s.Key + "\" " + (s.Value is int i ? "int " + i.ToString(Inv) : "double " + Convert.ToDouble(s.Value).ToString("R", Inv));
+            foreach (var line in ProfileLines()) yield return line; // a profile component's sketch (Part023.cs)
         }
 
         internal void ReadDataLine(List<string> t)

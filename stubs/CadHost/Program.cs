@@ -15,6 +15,7 @@ namespace CadHost
   CadHost.exe list
   CadHost.exe [options] <ProgId> <event> [<event> ...]
   CadHost.exe [options] addin <ProgId> [<command> ...]
+                   (a command word may also be a user's step: open:FILE, select:NAME, close; Part033b.cs)
 options:
   --scene FILE     start from this scene file (else from an empty scene)
   --save FILE      save the scene after the events
@@ -133,12 +134,14 @@ options:
                 if (param != null && !param.IsInstanceOfType(site))
                     throw new NotSupportedException("InitSelf takes " + param.FullName + ", which the stand-in's AddinSite does not implement");
                 Invoke(init, obj, param == null ? new object[0] : new object[] { site });
+                app.AddinServers.Add(obj);   // Part033b.cs: its tree-browser icons
                 Console.WriteLine("commands:");
                 foreach (var c in app.Commands) c.Update();
                 foreach (var c in app.Commands) Console.WriteLine("  " + c.Name + (c.Caption != c.Name ? "  \"" + c.Caption + "\"" : "") + (c.Enabled ? "" : "  (disabled)")
                     + (c.Places.Count > 0 ? "  [" + string.Join(", ", c.Places) + "]" : ""));
                 foreach (var name in commands)
                 {
+                    if (UserSteps.Run(app, name)) continue;   // Part033b.cs: open:FILE, select:NAME, close
                     var command = app.Commands.FirstOrDefault(c => string.Equals(c.Name, name, StringComparison.OrdinalIgnoreCase) || string.Equals(c.Caption, name, StringComparison.OrdinalIgnoreCase))
                         ?? throw new ArgumentException("no command '" + name + "'");
                     Console.WriteLine("click " + command.Name);
@@ -146,6 +149,7 @@ options:
                     command.Click();
                     while (System.Windows.Forms.Application.OpenForms.Cast<System.Windows.Forms.Form>().Any(f => f.Visible)) { System.Windows.Forms.Application.DoEvents(); System.Threading.Thread.Sleep(20); }   // the host's loop runs while a window the click opened (a wait dialog, a modeless form) is open
                 }
+                UserSteps.WriteTreeIcons(app, Console.Out);   // Part033b.cs
                 var deinit = obj.GetType().GetMethod("DeInitSelf", Type.EmptyTypes);
                 if (deinit != null) Invoke(deinit, obj, new object[0]);
                 return 0;

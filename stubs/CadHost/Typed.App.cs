@@ -56,6 +56,7 @@ namespace CadHost
                 page = SceneFile.Load(this, full);
                 page.FullName = full;
                 page.Name = Path.GetFileName(full);
+                OnDocumentOpened(page);   // Part033b.cs
             }
             ActivePage = page;
             return page;

@@ -21,7 +21,7 @@ namespace CadHost
         string IZDoc.Name => FullName != "" ? FullName : Name;   // a saved document is named by its file
         eZDocType IZDoc.Type => eZDocType.Z_SCENE;
         bool IZDoc.Modified => m_modified;
-        void IZDoc.SetModifiedFlag(bool vbModified) => m_modified = vbModified;
+        void IZDoc.SetModifiedFlag(bool vbModified) { m_modified = vbModified; OnModified(vbModified); }   // Part033b.cs
         IZCustomDocPropertiesMgr IZDoc.CustomDocPropertiesMgr => CustomProperties;
 
         /// <summary>Writes the scene to its file (FullName).</summary>
@@ -97,14 +97,14 @@ namespace CadHost
         void IZSceneDoc.ActivateTriball(bool vbActivate) { }
         object IZSceneDoc.CameraMgr => CameraMgr; // Part014.cs
         ZLightMgr IZSceneDoc.LightMgr => throw new NotSupportedException("LightMgr: the stand-in has no lights");
-        ZConfigurationMgr IZSceneDoc.ConfigurationMgr => new ConfigurationMgr(); // Part041.cs
+        ZConfigurationMgr IZSceneDoc.ConfigurationMgr => new ConfigurationMgr { Page = this }; // Part041.cs, Part040b.cs
         ZAnnotation3DMgr IZSceneDoc.Annotation3DMgr => throw new NotSupportedException("Annotation3DMgr: the stand-in keeps no annotations");
 
         // IZSceneDocUtility
         IZElement IZSceneDocUtility.GetElementById(int lId)
             => (Shape.SystemID == lId ? Shape : AllShapes().FirstOrDefault(s => s.SystemID == lId))?.Element;
 
-        IZArray IZSceneDocUtility.RayTest(ZRayTestContext piContext) => throw new NotSupportedException("RayTest: the stand-in has no geometry");
+        IZArray IZSceneDocUtility.RayTest(ZRayTestContext piContext) => RayTests.Run(this, piContext); // Part042.cs
 
         /// <summary>Parameters whose expressions name a workbook cell read it again (Part041.cs).</summary>
         void IZSceneDocUtility.UpdateExcel() => UpdateExcelParameters();
@@ -129,10 +129,11 @@ namespace CadHost
             var shape = ElementTypes.ShapeOf(piElement);
             if (!vbAppend) m_page.m_selection.Clear();
             if (!m_page.m_selection.Contains(shape)) m_page.m_selection.Add(shape);
+            m_page.OnSelectionChanged();   // Part033b.cs
         }
 
         public void RemoveElementFromSelection(IZElement piElement) => m_page.m_selection.Remove(ElementTypes.ShapeOf(piElement));
-        public void RemoveAllFromSelection() => m_page.m_selection.Clear();
+        public void RemoveAllFromSelection() { m_page.m_selection.Clear(); m_page.OnSelectionChanged(); }   // Part033b.cs
 
         public void SelectAllTopLevelElements()
         {

@@ -97,9 +97,10 @@ namespace CadHost
             [7] = eZElementType.Z_ELEMENT_FEATURE_LOFT, [8] = eZElementType.Z_ELEMENT_FEATURE_BREP,
             [9] = eZElementType.Z_ELEMENT_PROFILE, [10] = eZElementType.Z_ELEMENT_FEATURE_CHAMFER,
             [11] = eZElementType.Z_ELEMENT_FEATURE_EXTRUDE, [12] = eZElementType.Z_ELEMENT_PATTERN,
-            [13] = eZElementType.Z_ELEMENT_FEATURE_COMPOUND, [14] = eZElementType.Z_ELEMENT_SHEETMETAL_PART,
+            [13] = eZElementType.Z_ELEMENT_PART /* a compound shape is a part (Part042.cs) */, [14] = eZElementType.Z_ELEMENT_SHEETMETAL_PART,
             [15] = eZElementType.Z_ELEMENT_SHEETMETAL_FORM, [16] = eZElementType.Z_ELEMENT_SHEETMETAL_CONIC,
             [17] = eZElementType.Z_ELEMENT_SHEETMETAL_BEND, [18] = eZElementType.Z_ELEMENT_ASSEMBLY,
+            [Shape.WireType] = eZElementType.Z_ELEMENT_WIRE, // Part042.cs
         };
 
         /// <summary>The scene root is the top assembly; a shape type with no element kind is unknown.</summary>
@@ -125,7 +126,7 @@ namespace CadHost
 
     /// <summary>A shape as a typed element (features and other elements); parts and assemblies
     /// are the subclasses.</summary>
-    public class Element : IZElement, IZSceneElement, IZExtensibility
+    public partial class Element : IZElement, IZSceneElement, IZExtensibility
     {
         private int m_cursor = -1;
 
@@ -283,7 +284,7 @@ namespace CadHost
         /// <summary>The stand-in has no geometry kernel.</summary>
         public eZKernelType KernelType => eZKernelType.Z_KERNEL_NOKERNEL;
         public void Update() => Shape.Update();
-        public ZSurfaceFinish SurfaceFinish => throw new NotSupportedException("SurfaceFinish: the stand-in keeps no finishes");
+        public ZSurfaceFinish SurfaceFinish => Shape.Component((int)DordaTra.EyeShapeComponentTypes.eyeComponentSurfaceFinish, true).SurfaceFinish;   // Part040b.cs
         public void GetActiveBodies(bool vbForceLoad, out object pvarZBodies) => throw new NotSupportedException("GetActiveBodies: the stand-in keeps no bodies");
         public IZBody GetBody(bool vbForceLoad) => new Body(Shape); // Part014.cs
     }

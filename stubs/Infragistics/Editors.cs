@@ -28,7 +28,7 @@ namespace Infragistics.Win.UltraWinEditors
             {
                 if (color == value) return;
                 color = value;
-                Text = value.IsNamedColor ? value.Name : value.ToArgb().ToString("X8");
+                Text = new ColorConverter().ConvertToString(value);   // "Red", or "255, 0, 0" for a colour without a name
                 ShowColor();
                 ColorChanged?.Invoke(this, EventArgs.Empty);
             }
@@ -82,7 +82,8 @@ namespace Infragistics.Win.UltraWinEditors
         public void Add(DropDownEditorButton button)
         {
             items.Add(button);
-            var b = new Button { Text = "▾", Dock = DockStyle.Right, Width = 18, Cursor = Cursors.Default, TabStop = false };
+            var b = new Button { Dock = DockStyle.Right, Width = 18, Cursor = Cursors.Default, TabStop = false };
+            b.Paint += (s, e) => ControlPaint.DrawComboButton(e.Graphics, b.ClientRectangle, b.Enabled ? ButtonState.Normal : ButtonState.Inactive);
             b.Click += (s, e) => button.DropDown(owner);
             owner.Controls.Add(b);
         }

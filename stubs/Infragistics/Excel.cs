@@ -30,7 +30,7 @@ namespace Infragistics.Documents.Excel
         public void Save(string fileName)
         {
             // ClosedXML accepts only Open XML extensions in SaveAs(path), so the bytes are written here.
-            using (var fs = new FileStream(fileName, FileMode.Create, FileAccess.Write)) Save(fs);
+            using (var fs = new FileStream(fileName, FileMode.Create, FileAccess.ReadWrite)) Save(fs);
         }
     }
 
@@ -41,6 +41,8 @@ namespace Infragistics.Documents.Excel
 
         public int Count => owner.Book.Worksheets.Count;
         public Worksheet this[int index] => new Worksheet(owner.Book.Worksheet(index + 1));
+        public Worksheet this[string name] => new Worksheet(owner.Book.Worksheet(name));
+        public bool Exists(string name) => owner.Book.Worksheets.Contains(name);
         public Worksheet Add(string name) => new Worksheet(owner.Book.Worksheets.Add(name));
     }
 
@@ -49,6 +51,7 @@ namespace Infragistics.Documents.Excel
         internal readonly IXLWorksheet Sheet;
         internal Worksheet(IXLWorksheet sheet) { Sheet = sheet; Rows = new WorksheetRowCollection(this); Columns = new WorksheetColumnCollection(this); Shapes = new WorksheetShapeCollection(this); }
 
+        public string Name { get => Sheet.Name; set => Sheet.Name = value; }
         public WorksheetRowCollection Rows { get; }
         public WorksheetColumnCollection Columns { get; }
         public WorksheetShapeCollection Shapes { get; }

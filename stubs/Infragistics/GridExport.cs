@@ -1,7 +1,7 @@
 // Stand-in for the grid exporters of Infragistics.Win.UltraWinGrid: the Excel exporter writes an
 // .xlsx through the stand-in workbook (ClosedXML), the Word writer a .docx table (Open XML SDK), and
-// the document exporter a plain PDF (Courier text) or XPS (a fixed page of monospaced glyphs with an
-// installed TrueType font). Each writes the visible columns' captions and the text of the rows shown,
+// the document exporter a PDF (PDFsharp) or a plain XPS (fixed pages of glyphs), both in an installed
+// monospaced TrueType font. Each writes the visible columns' captions and the text of the rows shown,
 // child rows indented under their parent.
 using System;
 using System.Collections.Generic;
@@ -15,6 +15,9 @@ using System.Text;
 using DocumentFormat.OpenXml.Packaging;
 using W = DocumentFormat.OpenXml.Wordprocessing;
 using Infragistics.Documents.Excel;
+using PdfSharp.Drawing;
+using PdfSharp.Fonts;
+using PdfSharp.Pdf;
 
 namespace Infragistics.Win.UltraWinGrid
 {
@@ -67,14 +70,45 @@ namespace Infragistics.Win.UltraWinGrid.ExcelExport
             return book;
         }
 
-        public Workbook Export(UltraGrid grid, Workbook workbook)
+        public Workbook Export(UltraGrid grid, Workbook workbook) =>
+            Export(grid, workbook.Worksheets.Count > 0 ? workbook.Worksheets[0] : workbook.Worksheets.Add("Sheet1"), workbook);
+
+        /// <summary>Writes the grid to the given sheet of its workbook.</summary>
+        public void Export(UltraGrid grid, Worksheet worksheet) => Export(grid, worksheet, null);
+
+        Workbook Export(UltraGrid grid, Worksheet sheet, Workbook workbook)
         {
-            var sheet = workbook.Worksheets.Count > 0 ? workbook.Worksheets[0] : workbook.Worksheets.Add("Sheet1");
             var t = GridText.Table(grid);
             for (int r = 0; r < t.Count; r++)
                 for (int c = 0; c < t[r].Length; c++)
                     sheet.Rows[r].Cells[c].Value = r > 0 && double.TryParse(t[r][c], NumberStyles.Any, CultureInfo.CurrentCulture, out var d) ? (object)d : t[r][c];
             return workbook;
+        }
+    }
+}
+
+namespace Infragistics.Win.UltraWinGrid
+{
+    /// <summary>The grid's text as a printed document, one page after another.</summary>
+    static class GridPrint
+    {
+        internal static System.Drawing.Printing.PrintDocument Document(UltraGrid grid)
+        {
+            var lines = GridText.Lines(grid);
+            int next = 0;
+            var doc = new System.Drawing.Printing.PrintDocument { DocumentName = grid.Name };
+            doc.BeginPrint += (s, e) => next = 0;
+            doc.PrintPage += (s, e) =>
+            {
+                using (var font = new System.Drawing.Font(System.Drawing.FontFamily.GenericMonospace, 8))
+                {
+                    float y = e.MarginBounds.Top, h = font.GetHeight(e.Graphics);
+                    while (next < lines.Count && y + h <= e.MarginBounds.Bottom)
+                    { e.Graphics.DrawString(lines[next++], font, System.Drawing.Brushes.Black, e.MarginBounds.Left, y); y += h; }
+                }
+                e.HasMorePages = next < lines.Count;
+            };
+            return doc;
         }
     }
 }
@@ -124,36 +158,35 @@ namespace Infragistics.Win.UltraWinGrid.DocumentExport
             if (format == GridExportFileFormat.PDF) WritePdf(fileName, pages); else WriteXps(fileName, pages);
         }
 
-        // A landscape A4 PDF, one Courier text object per page.
+        // A landscape A4 PDF written with PDFsharp, in the machine's monospaced TrueType font.
         static void WritePdf(string fileName, List<List<string>> pages)
         {
+            if (GlobalFontSettings.FontResolver == null) GlobalFontSettings.FontResolver = new MonospacedFontResolver();
             int width = pages.SelectMany(p => p).Select(l => l.Length).DefaultIfEmpty(0).Max();
             double size = Math.Min(10, 780.0 / Math.Max(width, 1) / 0.6);
-            var objects = new List<string> { "<< /Type /Catalog /Pages 2 0 R >>", null, "<< /Type /Font /Subtype /Type1 /BaseFont /Courier /Encoding /WinAnsiEncoding >>" };
-            var kids = new List<int>();
-            foreach (var page in pages)
+            var font = new XFont("Monospaced", size);
+            using (var doc = new PdfDocument())
             {
-                var sb = new StringBuilder();
-                sb.Append(FormattableString.Invariant($"BT /F1 {size:0.##} Tf {size * 1.2:0.##} TL 30 560 Td\n"));
-                foreach (var l in page) sb.Append('(').Append(l.Replace("\\", "\\\\").Replace("(", "\\(").Replace(")", "\\)")).Append(") Tj T*\n");
-                sb.Append("ET");
-                objects.Add($"<< /Length {Encoding.GetEncoding(1252).GetByteCount(sb.ToString())} >>\nstream\n{sb}\nendstream");
-                objects.Add($"<< /Type /Page /Parent 2 0 R /MediaBox [0 0 842 595] /Resources << /Font << /F1 3 0 R >> >> /Contents {objects.Count} 0 R >>");
-                kids.Add(objects.Count);
+                doc.Options.NoCompression = true;   // PDFsharp's deflate streams fail their checksum under Mono
+                doc.Options.CompressContentStreams = false;
+                foreach (var lines in pages)
+                {
+                    var page = doc.AddPage();
+                    page.Size = PdfSharp.PageSize.A4;
+                    page.Orientation = PdfSharp.PageOrientation.Landscape;
+                    using (var g = XGraphics.FromPdfPage(page))
+                        for (int l = 0; l < lines.Count; l++) g.DrawString(lines[l], font, XBrushes.Black, 30, 35 + l * size * 1.2);
+                }
+                doc.Save(fileName);
             }
-            objects[1] = $"<< /Type /Pages /Kids [{string.Join(" ", kids.Select(k => k + " 0 R"))}] /Count {kids.Count} >>";
-            var enc = Encoding.GetEncoding(1252);
-            using (var fs = new FileStream(fileName, FileMode.Create))
-            {
-                var offsets = new List<long>();
-                void Write(string s) { var b = enc.GetBytes(s); fs.Write(b, 0, b.Length); }
-                Write("%PDF-1.4\n");
-                for (int i = 0; i < objects.Count; i++) { offsets.Add(fs.Position); Write($"{i + 1} 0 obj\n{objects[i]}\nendobj\n"); }
-                long xref = fs.Position;
-                Write($"xref\n0 {objects.Count + 1}\n0000000000 65535 f \n");
-                foreach (var o in offsets) Write(o.ToString("D10") + " 00000 n \n");
-                Write($"trailer\n<< /Size {objects.Count + 1} /Root 1 0 R >>\nstartxref\n{xref}\n%%EOF\n");
-            }
+        }
+
+        /// <summary>Gives PDFsharp the installed monospaced font for every typeface it is asked for.</summary>
+        sealed class MonospacedFontResolver : IFontResolver
+        {
+            public FontResolverInfo ResolveTypeface(string familyName, bool bold, bool italic) => new FontResolverInfo("Monospaced");
+            public byte[] GetFont(string faceName) =>
+                File.ReadAllBytes(FindMonospacedFont() ?? throw new FileNotFoundException("No TrueType font found to embed in the PDF document."));
         }
 
         // An XPS package: one fixed page per page of lines, drawn with an installed monospaced font.
@@ -194,7 +227,8 @@ namespace Infragistics.Win.UltraWinGrid.DocumentExport
             {
                 if (string.IsNullOrEmpty(dir) || !Directory.Exists(dir)) continue;
                 var fonts = Directory.GetFiles(dir, "*.ttf", SearchOption.AllDirectories);
-                var mono = fonts.FirstOrDefault(f => Path.GetFileName(f).IndexOf("mono", StringComparison.OrdinalIgnoreCase) >= 0 || Path.GetFileName(f).StartsWith("cour", StringComparison.OrdinalIgnoreCase));
+                var mono = fonts.Where(f => Path.GetFileName(f).IndexOf("mono", StringComparison.OrdinalIgnoreCase) >= 0 || Path.GetFileName(f).StartsWith("cour", StringComparison.OrdinalIgnoreCase))
+                    .OrderBy(f => Path.GetFileName(f).Length).FirstOrDefault();   // the regular face: "DejaVuSansMono.ttf" before "-Bold"
                 if (mono != null || fonts.Length > 0) return mono ?? fonts[0];
             }
             return null;

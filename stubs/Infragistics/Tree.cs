@@ -79,10 +79,17 @@ namespace Infragistics.Win.UltraWinTree
             }
         }
 
+        /// <summary>Expanding a node without children first raises BeforeExpand, so that a handler
+        /// that loads children on demand can add them; it expands only when it then has some.</summary>
         public bool Expanded
         {
             get => IsExpanded;
-            set { if (value) Expand(); else Collapse(); }
+            set
+            {
+                if (!value) Collapse();
+                else if (base.Nodes.Count == 0 && Control != null) Control.ExpandOnDemand(this);
+                else Expand();
+            }
         }
 
         public bool Selected
@@ -313,12 +320,25 @@ namespace Infragistics.Win.UltraWinTree
         protected override void OnBeforeExpand(TreeViewCancelEventArgs e)
         {
             base.OnBeforeExpand(e);
-            if (e.Node is UltraTreeNode node)
+            if (e.Node is UltraTreeNode node && node != askedForChildren)
             {
                 var args = new CancelableNodeEventArgs(node);
                 BeforeExpand?.Invoke(this, args);
                 e.Cancel = args.Cancel;
             }
+        }
+
+        UltraTreeNode askedForChildren;   // the node whose BeforeExpand was raised before it had children
+
+        /// <summary>Expands a node without children: BeforeExpand first, so that a handler can load
+        /// them on demand; the TreeView's own BeforeExpand that follows is not raised again.</summary>
+        internal void ExpandOnDemand(UltraTreeNode node)
+        {
+            var args = new CancelableNodeEventArgs(node);
+            BeforeExpand?.Invoke(this, args);
+            if (args.Cancel || node.Nodes.Count == 0) return;
+            askedForChildren = node;
+            try { node.Expand(); } finally { askedForChildren = null; }
         }
 
         protected override void OnBeforeLabelEdit(NodeLabelEditEventArgs e)

@@ -31,7 +31,25 @@ namespace PELVILIN.Client.DALRAREL
 		{
 			// This goes through AxHost because GetIPictureDispFromPicture is protected static. The
 			// class derives from AxHost only to reach it.
-			return (stdole.IPictureDisp)AxHost.GetIPictureDispFromPicture(image);
+			try
+			{
+				return (stdole.IPictureDisp)AxHost.GetIPictureDispFromPicture(image);
+			}
+			catch (NotImplementedException)
+			{
+				// A runtime without COM pictures (Mono): the picture keeps the image itself.
+				return new Picture(image);
+			}
+		}
+
+		/// <summary>A picture holding the image, its handle a bitmap handle of it.</summary>
+		internal class Picture : stdole.IPictureDisp
+		{
+			public Picture(System.Drawing.Image image) { Image = image; }
+
+			public System.Drawing.Image Image { get; }
+
+			public int Handle => unchecked((int)new System.Drawing.Bitmap(Image).GetHbitmap().ToInt64());
 		}
     }
 }

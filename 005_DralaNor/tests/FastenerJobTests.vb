@@ -1,0 +1,109 @@
+Imports Xunit
+
+''' <summary>The fastener jobs as the host runs them: the catalog item is dropped on an empty scene
+''' (or a bolt is double-clicked), the dialogs open and a timer fills them in as a person does. The
+''' size tables are the plain ones the build puts in the host's data folder (005_DralaNor/data).</summary>
+Partial Public Class FastenerJobTests
+
+    Private ReadOnly m_app As New CadHost.Application()
+    Private ReadOnly m_page As CadHost.Page = m_app.ActivePage
+
+    ''' <summary>Calls the event; each step runs, in turn, once the dialog it names is on top;
+    ''' message boxes are closed and their texts returned.</summary>
+    Private Function RunEvent(progId As String, eventName As String, shape As CadHost.Shape, ParamArray steps() As Tuple(Of String, Action(Of Form))) As List(Of String)
+        Dim messages As New List(Of String)
+        Dim done = 0
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               Dim forms = Application.OpenForms.Cast(Of Form)().ToList()
+                               Dim box = forms.FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm")
+                               If box IsNot Nothing Then
+                                   messages.Add(box.Controls.Cast(Of Control)().Select(Function(c) c.Text).FirstOrDefault(Function(s) s <> "" AndAlso s <> "OK"))
+                                   box.Close()
+                                   Return
+                               End If
+                               Dim top = forms.LastOrDefault(Function(f) f.Visible)
+                               If done < steps.Length AndAlso top IsNot Nothing AndAlso top.GetType().Name = steps(done).Item1 Then
+                                   Dim stepToRun = steps(done).Item2
+                                   done += 1
+                                   ' posted, so that the ticks go on while the step opens a dialog
+                                   top.BeginInvoke(New Action(Sub() stepToRun(top)))
+                               End If
+                           End Sub
+        t.Start()
+        Dim ctx As New CadHost.EventContext(m_app) With {.ProgId = progId}
+        If shape IsNot Nothing Then ctx.Shape = shape
+        CadHost.Hosted.Call(CadHost.Hosted.CreateObject(progId), eventName, ctx)
+        t.Stop()
+        Assert.Equal(steps.Length, done)
+        Return messages
+    End Function
+
+    Private Shared Function [Step](form As String, action As Action(Of Form)) As Tuple(Of String, Action(Of Form))
+        Return Tuple.Create(form, action)
+    End Function
+
+    Private Shared Function Find(Of T As Control)(dialog As Form, name As String) As T
+        Return DirectCast(dialog.Controls.Find(name, True)(0), T)
+    End Function
+
+    ''' <summary>In the size table: the row of a size, then a length from the list the length cell
+    ''' opens, then OK.</summary>
+    Private Shared Function PickSize(row As Integer, lengthIndex As Integer) As Tuple(Of String, Action(Of Form))
+        Return [Step]("MySndDlg", Sub(d)
+                                      Dim grid = Find(Of DataGridView)(d, "DataGrid1")
+                                      Dim lengthColumn = grid.Columns("L").Index
+                                      grid.CurrentCell = grid(lengthColumn, row)
+                                      GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance) _
+                                          .Invoke(grid, {New DataGridViewCellEventArgs(lengthColumn, row)})
+                                      Find(Of ListBox)(d, "ListMenu").SelectedIndex = lengthIndex
+                                      Find(Of Button)(d, "OKButton").PerformClick()
+                                  End Sub)
+    End Function
+
+    Private Function Bolts() As List(Of CadHost.Shape)
+        Return m_page.AllShapes().Where(Function(s) s.Components(26).Count > 0 AndAlso
+            CStr(s.Components(26)(1).Variable(1).Value) = "{FB3AE601-1AF9-462e-8A49-A3A7CD6F2E7B}").ToList()
+    End Function
+
+    Private Sub InsertBolt(row As Integer, lengthIndex As Integer)
+        RunEvent("DralaNor.Fastener", "OnDragDrop", Nothing,
+                 [Step]("MyFstDlg", Sub(d) Find(Of Button)(d, "NextButton").PerformClick()),
+                 PickSize(row, lengthIndex))
+    End Sub
+
+    <Fact>
+    Public Sub InsertsTheHexBoltPickedInTheDialogs()
+        InsertBolt(1, 2)                                      ' M10, the third length offered: 55
+
+        Dim bolt = Assert.Single(Bolts())
+        Assert.EndsWith("M10x55", bolt.Name)
+        Assert.Equal({"Bolt Body", "Hex Head", "Head Reshaping"}, bolt.Components(23)(1).Shapes().Cast(Of CadHost.Shape)().Select(Function(s) s.Name).ToArray())
+        Assert.Equal(10 / 25.4, CDbl(bolt.Components(34)(1).Variable(1, 6).Value), 6)
+        Assert.Equal(55 / 25.4, CDbl(bolt.Components(34)(1).Variable(1, 7).Value), 6)
+    End Sub
+
+    <Fact>
+    Public Sub EditingABoltRebuildsItWithTheNewSize()
+        InsertBolt(1, 2)
+        Dim bolt = Bolts().Single()
+
+        RunEvent("DralaNor.Bolt", "DblClick", bolt, PickSize(2, 0))   ' M12, 50 long
+
+        Dim edited = Assert.Single(Bolts())
+        Assert.EndsWith("M12x50", edited.Name)
+        Assert.Null(bolt.Parent)
+    End Sub
+
+    <Fact>
+    Public Sub RefusesAPageNotInMillimetres()
+        m_page.UnitsEx(DordaTra.EyeUnitTypes.eyUnitLength) = DordaTra.EyeUnits.eyInches
+
+        Dim messages = RunEvent("DralaNor.Fastener", "OnDragDrop", Nothing)
+
+        Assert.Single(messages)
+        Assert.Empty(Bolts())
+        Assert.Empty(m_page.Shape.Shapes().Cast(Of Object)())
+    End Sub
+
+End Class

@@ -1,0 +1,142 @@
+// stubs/CadHost: a plain stand-in of the CAD host (not the host itself). How the host evaluates a
+// variable's expression, as the parts write them (020 gears, 011/003/027 members, 016 positions):
+// numbers, + - * /, parentheses and host references, a path of child shapes (ShapeN is the Nth
+// child of the shape before it, starting at the variable's own shape) then
+//   SizeBox\Length|Width|Height   that shape's size box (Shape.SizeBoxValue, Part011.cs);
+//   Variable\Number[i]            number i of that shape's variable component (34), itself evaluated.
+// Values are taken as the variables hold them (the host's own units, meters and radians): an
+// expression does no unit conversion. An expression naming anything else (or itself) is left to
+// the value set.
+using System;
+using System.Collections.Generic;
+using System.Globalization;
+
+namespace CadHost
+{
+    public partial class Variable
+    {
+        [ThreadStatic] private static HashSet<Variable> s_evaluating;
+
+        /// <summary>The value of the expression; null when there is none or the stand-in cannot
+        /// resolve what it names.</summary>
+        private object ValueOfExpression()
+        {
+            if (string.IsNullOrWhiteSpace(m_expression)) return null;
+            var evaluating = s_evaluating ?? (s_evaluating = new HashSet<Variable>());
+            if (!evaluating.Add(this)) return null; // a circular reference
+            try { return new ExpressionReader(m_expression, Component.Shape).Read(); }
+            catch (Exception e) when (e is FormatException || e is InvalidCastException) { return null; }
+            finally { evaluating.Remove(this); }
+        }
+    }
+
+    /// <summary>Reads one expression: sum of products of factors.</summary>
+    internal sealed class ExpressionReader
+    {
+        private readonly string m_text;
+        private readonly Shape m_shape;
+        private int m_pos;
+
+        public ExpressionReader(string text, Shape shape) { m_text = text; m_shape = shape; }
+
+        public double Read()
+        {
+            double value = Sum();
+            if (Peek() != '\0') throw new FormatException("Unexpected text in the expression.");
+            return value;
+        }
+
+        private char Peek()
+        {
+            while (m_pos < m_text.Length && char.IsWhiteSpace(m_text[m_pos])) m_pos++;
+            return m_pos < m_text.Length ? m_text[m_pos] : '\0';
+        }
+
+        private double Sum()
+        {
+            double value = Product();
+            for (char c = Peek(); c == '+' || c == '-'; c = Peek())
+            {
+                m_pos++;
+                value = c == '+' ? value + Product() : value - Product();
+            }
+            return value;
+        }
+
+        private double Product()
+        {
+            double value = Factor();
+            for (char c = Peek(); c == '*' || c == '/'; c = Peek())
+            {
+                m_pos++;
+                value = c == '*' ? value * Factor() : value / Factor();
+            }
+            return value;
+        }
+
+        private double Factor()
+        {
+            char c = Peek();
+            if (c == '-' || c == '+') { m_pos++; return c == '-' ? -Factor() : Factor(); }
+            if (c == '(')
+            {
+                m_pos++;
+                double value = Sum();
+                if (Peek() != ')') throw new FormatException("A parenthesis is not closed.");
+                m_pos++;
+                return value;
+            }
+            if (char.IsDigit(c) || c == '.')
+            {
+                int start = m_pos;
+                while (m_pos < m_text.Length && (char.IsDigit(m_text[m_pos]) || m_text[m_pos] == '.')) m_pos++;
+                return double.Parse(m_text.Substring(start, m_pos - start), CultureInfo.InvariantCulture);
+            }
+            if (char.IsLetter(c)) return Reference();
+            throw new FormatException("Unexpected text in the expression.");
+        }
+
+        /// <summary>A host reference: names joined by '\', the last one may carry an [index].</summary>
+        private double Reference()
+        {
+            var names = new List<string>();
+            int index = 0;
+            while (true)
+            {
+                int start = m_pos;
+                while (m_pos < m_text.Length && (char.IsLetterOrDigit(m_text[m_pos]) || m_text[m_pos] == '_')) m_pos++;
+                if (m_pos == start) throw new FormatException("A name is missing in a reference.");
+                names.Add(m_text.Substring(start, m_pos - start).ToLowerInvariant());
+                if (m_pos < m_text.Length && m_text[m_pos] == '[')
+                {
+                    int close = m_text.IndexOf(']', m_pos);
+                    if (close < 0 || !int.TryParse(m_text.Substring(m_pos + 1, close - m_pos - 1), out index))
+                        throw new FormatException("A bad index in a reference.");
+                    m_pos = close + 1;
+                    break;
+                }
+                if (m_pos < m_text.Length && m_text[m_pos] == '\\') { m_pos++; continue; }
+                break;
+            }
+
+            var shape = m_shape;
+            int k = 0;
+            for (; k < names.Count - 1 && names[k].StartsWith("shape") && int.TryParse(names[k].Substring(5), out int n); k++)
+            {
+                if (n < 1 || n > shape.m_children.Count) throw new FormatException("No such shape.");
+                shape = shape.m_children[n - 1];
+            }
+            if (names.Count - k == 2 && names[k] == "sizebox")
+            {
+                int i = Array.IndexOf(new[] { "length", "width", "height" }, names[k + 1]) + 1;
+                if (i > 0) return shape.SizeBoxValue(i);
+            }
+            if (names.Count - k == 2 && names[k] == "variable" && names[k + 1] == "number")
+            {
+                var value = shape.Component(34)?.Variable(1, index).Value;
+                if (value != null) return Convert.ToDouble(value, CultureInfo.InvariantCulture);
+            }
+            throw new FormatException("The stand-in holds nothing of this name.");
+        }
+    }
+}
