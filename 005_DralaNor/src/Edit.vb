@@ -350,7 +350,7 @@ Public Sub EditBolt(ByVal objBolt As Object)
 
     vCurrentParentShape = vbNullString
 
-    objShapeVariables = objBolt.Components(DordaTra.EyeShapeComponentTypes.eyeScmVariables).Item(1)
+    objShapeVariables = objBolt.Components(DordaTra.EyeShapeComponentTypes.eyeCompPartFile).Item(1)
 
     ' Variable 0 holds the code that selects the branch below. Variable 11 holds the family value
     ' that links the bolt to its parent.
@@ -374,7 +374,7 @@ Public Sub EditBolt(ByVal objBolt As Object)
             vCurrentParentShape = pUtils.GetShapeParent(objBolt)
             objDropParent = vCurrentParentShape
 
-            If vCurrentParentShape.Components(DordaTra.EyeShapeComponentTypes.eyeScmVariables).Count = 0 Then
+            If vCurrentParentShape.Components(DordaTra.EyeShapeComponentTypes.eyeCompPartFile).Count = 0 Then
                 ' The parent has no part-file data, so the bolt's link value is written back as 0
                 ' in the model. Later edits then treat the bolt as standalone.
                 objShapeVariables.Variable(1, 11S).Value = 0
@@ -385,7 +385,7 @@ Public Sub EditBolt(ByVal objBolt As Object)
                 Call objNewBolt.GetBoltData(objBolt)
                 Call SetShapePosition(tBoltPosition, objNewBolt)
             Else
-                objCurrentShapeVariables = vCurrentParentShape.Components(DordaTra.EyeShapeComponentTypes.eyeScmVariables).Item(1)
+                objCurrentShapeVariables = vCurrentParentShape.Components(DordaTra.EyeShapeComponentTypes.eyeCompPartFile).Item(1)
                 lngCurrentCode = objCurrentShapeVariables.Variable(1, 11S).Value
                 If (lngCurrentCode <> lngFamilyValue) Then
                     ' The parent's value no longer matches, so the link is cleared the same way
@@ -833,8 +833,8 @@ Public Function GetFastener(ByVal objParent As Object, ByVal lngUniqueID As Inte
     For lngShapeCount = 1 To lngHistoryFastenerCount
         objShape = objHistoryFastener.Shapes.Item(lngShapeCount)
 
-        If objShape.Components(DordaTra.EyeShapeComponentTypes.eyeScmVariables).Count() <> 0 Then
-            lngFastenerUniqueID = objShape.Components(DordaTra.EyeShapeComponentTypes.eyeScmVariables).Item(1).Variable(1, 11S).Value
+        If objShape.Components(DordaTra.EyeShapeComponentTypes.eyeCompPartFile).Count() <> 0 Then
+            lngFastenerUniqueID = objShape.Components(DordaTra.EyeShapeComponentTypes.eyeCompPartFile).Item(1).Variable(1, 11S).Value
 
             If objShape.Components(DordaTra.EyeShapeComponentTypes.eyeCompExternalSource).Count() <> 0 Then
                 vFastenerItem = objShape.Components(DordaTra.EyeShapeComponentTypes.eyeCompExternalSource).Item(1)

@@ -212,10 +212,10 @@ Module Utils
     Public Sub StoreVariable(ByVal objShape As Object, ByVal intVariable As Short, ByVal strValue As String)
         Dim objSC As Object 'ateiMecanicos.EyeShapeComponent
         'store the pid number in the individual fastener objects
-        If objShape.Components(ateiMecanicos.EyeShapeComponentTypes.eyeScmVariables).Count = 0 Then
-            objSC = objShape.Components(ateiMecanicos.EyeShapeComponentTypes.eyeScmVariables).Add
+        If objShape.Components(ateiMecanicos.EyeShapeComponentTypes.ateSCtReadOnlyVariables).Count = 0 Then
+            objSC = objShape.Components(ateiMecanicos.EyeShapeComponentTypes.ateSCtReadOnlyVariables).Add
         Else
-            objSC = objShape.Components(ateiMecanicos.EyeShapeComponentTypes.eyeScmVariables).Item(1)
+            objSC = objShape.Components(ateiMecanicos.EyeShapeComponentTypes.ateSCtReadOnlyVariables).Item(1)
         End If
 
         ' CDbl throws on text that is not numeric in the current culture, so only numeric values
@@ -228,10 +228,10 @@ Module Utils
         Dim objSC As Object
         ' Reading also adds the read-only variables component when the shape has none, so this
         ' call can change the shape.
-        If objShape.Components(ateiMecanicos.EyeShapeComponentTypes.eyeScmVariables).Count = 0 Then
-            objSC = objShape.Components(ateiMecanicos.EyeShapeComponentTypes.eyeScmVariables).Add
+        If objShape.Components(ateiMecanicos.EyeShapeComponentTypes.ateSCtReadOnlyVariables).Count = 0 Then
+            objSC = objShape.Components(ateiMecanicos.EyeShapeComponentTypes.ateSCtReadOnlyVariables).Add
         Else
-            objSC = objShape.Components(ateiMecanicos.EyeShapeComponentTypes.eyeScmVariables).Item(1)
+            objSC = objShape.Components(ateiMecanicos.EyeShapeComponentTypes.ateSCtReadOnlyVariables).Item(1)
         End If
 
         GetVariable = objSC.Variable(1, intVariable).Value

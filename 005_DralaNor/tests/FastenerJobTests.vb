@@ -3,7 +3,7 @@ Imports Xunit
 ''' <summary>The fastener jobs as the host runs them: the catalog item is dropped on an empty scene
 ''' (or a bolt is double-clicked), the dialogs open and a timer fills them in as a person does. The
 ''' size tables are the plain ones the build puts in the host's data folder (005_DralaNor/data).</summary>
-Partial Public Class FastenerJobTests
+Public Class FastenerJobTests
 
     Private ReadOnly m_app As New CadHost.Application()
     Private ReadOnly m_page As CadHost.Page = m_app.ActivePage

@@ -375,7 +375,7 @@ namespace DordaTra
         eyeSMLanceComponent = 65,
         // 105: curved-stock solid
         eyeCurvedStockSolidComponent = 105,
-        ateSCtReadOnlyVariables = 200,
+        ateSCtReadOnlyVariables = 34,   // 005 keeps its read-only data in the variable component
         ateSCtSweepRepeatedSolids = 201,
         eiShapeComponentTypeFacet = 205,
         eLayerComponent = 206,
@@ -391,7 +391,7 @@ namespace DordaTra
         eyeCompExternalSource = 218,
         eyeComponentExtrude = 219,
         eyeComponentFormulaParts = 220,
-        eyeCompPartFile = 221,
+        eyeCompPartFile = 34,   // 005 reads the bolt's data from the variable component
         eyeCompUserData = 224,
         eyeCrossSection = 225,
         eyeCylinder = 226,

@@ -94,7 +94,7 @@ Public Class GearJobTests
         Assert.Equal(CDbl(teeth), CDbl(gears(0).Components(dataComponent).Item(1).Variable(1, teethVar).Value))
     End Sub
 
-    ' Drops a spur gear of the dialog's defaults and returns it with its page.
+    ' Drops a spur gear of the dialog's defaults and returns it.
     Private Shared Function DropSpurGear(ByVal app As CadHost.Application) As Object
         Dim shape As Object = CadHost.EventContext.DropShape(app.ActivePage.Shape, "DalleRo.Gear")
         Dim t = FillAndOk(0, New Dictionary(Of String, String))
@@ -140,6 +140,20 @@ Public Class GearJobTests
         Assert.Equal(40.0, CDbl(data.Variable(1, 6).Value))
         Assert.Equal(thickness, CDbl(data.Variable(1, 1).Value))
         Assert.Equal(pitchRadius, CDbl(data.Variable(1, 4).Value))
+    End Sub
+
+    <Fact>
+    Public Sub ThicknessNotAboveZero_IsRefusedAndNotTaken()
+        Messages.Clear()
+        Dim app As New CadHost.Application()
+        Dim shape As Object = CadHost.EventContext.DropShape(app.ActivePage.Shape, "DalleRo.Gear")
+        Dim t = FillAndOk(0, New Dictionary(Of String, String) From {{"txtSpurThickness", "0"}})
+        CadHost.Hosted.CreateObject("DalleRo.Gear").Drop(shape, 0, 0)
+        t.Dispose()
+
+        ' IsValueOK says why; the gear OK builds keeps the thickness the dialog offered (0.8 cm).
+        Assert.Equal("Invalid input title", Messages.First())
+        Assert.Equal(8.0, CDbl(GearShapes(app.ActivePage).Single().Components(34).Item(1).Variable(1, 1).Value), 9)
     End Sub
 
 End Class

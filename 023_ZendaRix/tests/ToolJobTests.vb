@@ -161,4 +161,36 @@ Public Class ToolJobTests
         Assert.Equal("Custom Emboss", entry.Label)
         Assert.Same(emboss, entry.Shape)
     End Sub
+
+    <Fact>
+    Public Sub CustomEmbossUpdate_SetsWallsAndBlendsAndCopiesTheOutlineToTheInterior()
+        Messages.Clear()
+        Dim app As New CadHost.Application()
+        CadHost.Hosted.CreateObject("ZendaRix.CCreator").CreateCustomEmboss(app)
+        Dim emboss As Object = app.ActivePage.FindShape("Custom Emboss")
+        ' Custom dimensions as an edit stores them (meters, radians): H 0.2 in, A 60 degrees,
+        ' R1 0.01 in, R2 0.03 in, then the maximum and minimum sheet thickness; a sheet 0.05 thick.
+        Dim dims As New SelroRo.CDimensionTable
+        dims.SetTableDimensions(1, 6, False)
+        Dim values = {0.00508, Math.PI / 3, 0.000254, 0.000762, -1.0, -1.0}
+        For c = 1 To 6 : dims.SetValue(1, c, values(c - 1)) : Next
+        emboss.Components(64).Item(1).CurrentToolParams = dims
+        emboss.Components(64).Item(1).SheetThickness = 0.05
+        ' The exterior's outline gets a hole; the update carries it to the interior.
+        Paths(app.ActivePage.FindShape("Exterior")).Add().AddEllipse(0, 0, 0.1)
+
+        Run(app, "ZendaRix.CCustomEmboss", "Custom Emboss", "ISMForm_OnUpdate")
+
+        Assert.Empty(Messages)
+        Assert.Equal(0.03, CDbl(emboss.Components(278).Item(1).Variable(92).Value), 9)
+        For Each name In {"Exterior", "Interior"}
+            Dim s As Object = app.ActivePage.FindShape(name)
+            Assert.Equal(0.2, CDbl(s.Components(14).Item(1).Variable(55).Value), 9)
+            Assert.Equal(-60.0, CDbl(s.Components(277).Item(1).Variable(90).Value), 9)
+            Assert.Equal(0.01, CDbl(s.Components(277).Item(1).Variable(91).Value), 9)
+            Assert.Equal(2, Paths(s).Count)
+            Assert.Equal(0.1, CDbl(Paths(s).Item(2).Variable(3, 1).Value), 9)
+        Next
+        Assert.Equal(-0.05, CDbl(app.ActivePage.FindShape("Interior").Components(4).Item(1).Variable(3).Value), 9)
+    End Sub
 End Class

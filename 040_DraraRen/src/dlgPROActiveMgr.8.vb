@@ -121,17 +121,10 @@ Partial Class dlgPROActiveMgr
         If cParentNode.Key = "Scene" Then
             ' The root is filled only once.
             If cParentNode.Nodes.Count > 0 Then Exit Sub
-            Dim cIZsceneDoc As IZSceneDoc
-
-            cIZsceneDoc = CType(m_cIZBaseApp.ActiveDoc, IZSceneDoc)
-
-            Dim cIZelem As IZElement = cIZsceneDoc.GetFirstChild()
-
             'Browse all the children of the scene and populate the treeview
-            Do While cIZelem IsNot Nothing
-                PopulateSceneTreeView(CType(cIZelem, IZElement), cParentNode)
-                cIZelem = cIZsceneDoc.GetNextChild
-            Loop
+            For Each cIZelem As IZElement In SceneTopElements()
+                PopulateSceneTreeView(cIZelem, cParentNode)
+            Next
 
         Else
             If cParentNode.Nodes.Count > 0 Then
@@ -163,11 +156,9 @@ Partial Class dlgPROActiveMgr
                     cIZSceneDocUtility = m_cIZBaseApp.ActiveDoc
                     cIZelem = cIZSceneDocUtility.GetElementById(hKey)
                     If cIZelem.Type = eZElementType.Z_ELEMENT_ASSEMBLY Then
-                        Dim cIZChild As IZElement = cIZelem.GetFirstChild
-                        Do While cIZChild IsNot Nothing
+                        For Each cIZChild As IZElement In ChildElements(cIZelem)
                             PopulateSceneTreeView(cIZChild, cParentNode)
-                            cIZChild = cIZelem.GetNextChild
-                        Loop
+                        Next
                     End If
                 Catch ex As Exception
                 End Try
@@ -264,14 +255,8 @@ Partial Class dlgPROActiveMgr
                     bINBom = cIZPart.IncludedInBOM
                 End If
 
-            ElseIf cIZelem.Type = eZElementType.Z_ELEMENT_WIRE Then
-                ilImageIdx = 17
-                cIZPart = CType(cIZelem, IZPart)
-                bExpand = False
-                strELMLexternallyLinked = cIZPart.GetExternallyLinkedInfo(True)
-                bINBom = cIZPart.IncludedInBOM
-            ElseIf cIZelem.Type = eZElementType.Z_ELEMENT_FACET_PART Then
-                ilImageIdx = 22
+            ElseIf cIZelem.Type = eZElementType.Z_ELEMENT_WIRE Or cIZelem.Type = eZElementType.Z_ELEMENT_FACET_PART Then
+                ilImageIdx = If(cIZelem.Type = eZElementType.Z_ELEMENT_WIRE, 17, 22)
                 cIZPart = CType(cIZelem, IZPart)
                 bExpand = False
                 strELMLexternallyLinked = cIZPart.GetExternallyLinkedInfo(True)
@@ -414,79 +399,35 @@ Partial Class dlgPROActiveMgr
             Exit Sub
         End If
 
-        Dim cActivedoc As IZSceneDoc = CType(m_cIZBaseApp.ActiveDoc, IZSceneDoc)
-
-        Dim cDocUtility As IZSceneDocUtility = CType(cActivedoc, IZSceneDocUtility)
-        Dim cSelMgr As IZSelectionMgr = cActivedoc.SelectionMgr
-
-        ' The scene selection is replaced, not extended. Each node with a positive key is added,
-        ' while the root and the link and ICD nodes are skipped.
-        cSelMgr.RemoveAllFromSelection()
-
-        Dim cEnumerator As Infragistics.Win.UltraWinTree.NodeEnumerator
-
-        cEnumerator = cSelection.GetEnumerator()
-
-        Dim iKey As Long
-
-        Do While cEnumerator.MoveNext
-            Dim cNode As Infragistics.Win.UltraWinTree.UltraTreeNode = cEnumerator.Current
-
-            Dim cIZElement As IZElement
-
-            iKey = Val(cNode.Key)
-            If iKey > 0 Then
-
-                Try
-                    cIZElement = cDocUtility.GetElementById(iKey)
-                    If cIZElement IsNot Nothing Then
-                        cSelMgr.AddElementToSelection(cIZElement, True)
-                    End If
-                Catch ex As Exception
-                End Try
-            End If
-        Loop
-
-
+        ' The root and the link and ICD nodes (key not positive) are skipped by SelectElementsInScene.
+        Dim cIDs As New List(Of Long)
+        For Each cNode As Infragistics.Win.UltraWinTree.UltraTreeNode In cSelection
+            cIDs.Add(CLng(Val(cNode.Key)))
+        Next
+        SelectElementsInScene(cIDs)
     End Sub
 
     ''' <summary>
-    ''' Selects the children of the given node, not the node itself, and does not check the active
-    ''' environment.
+    ''' The scene selection is replaced, not extended, by the elements of the ids; an id not above
+    ''' zero or an element not found is skipped.
     ''' </summary>
-    Private Sub updateSelectionInScene(ByVal cSelection As Infragistics.Win.UltraWinTree.UltraTreeNode)
+    Private Sub SelectElementsInScene(ByVal cIDs As IEnumerable(Of Long))
         Dim cActivedoc As IZSceneDoc = CType(m_cIZBaseApp.ActiveDoc, IZSceneDoc)
-
         Dim cDocUtility As IZSceneDocUtility = CType(cActivedoc, IZSceneDocUtility)
         Dim cSelMgr As IZSelectionMgr = cActivedoc.SelectionMgr
 
         cSelMgr.RemoveAllFromSelection()
-
-        Dim cEnumerator As Infragistics.Win.UltraWinTree.NodeEnumerator
-
-        cEnumerator = cSelection.Nodes.GetEnumerator()
-
-        Dim iKey As Long
-
-        Do While cEnumerator.MoveNext
-            Dim cNode As Infragistics.Win.UltraWinTree.UltraTreeNode = cEnumerator.Current
-
-            Dim cIZElement As IZElement
-
-            iKey = Val(cNode.Key)
+        For Each iKey As Long In cIDs
             If iKey > 0 Then
-
                 Try
-                    cIZElement = cDocUtility.GetElementById(iKey)
+                    Dim cIZElement As IZElement = cDocUtility.GetElementById(iKey)
                     If cIZElement IsNot Nothing Then
                         cSelMgr.AddElementToSelection(cIZElement, True)
                     End If
                 Catch ex As Exception
                 End Try
             End If
-        Loop
-
-
+        Next
     End Sub
 
 

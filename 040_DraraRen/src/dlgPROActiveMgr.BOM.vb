@@ -36,6 +36,11 @@ Partial Class dlgPROActiveMgr
 
 #Region "BOM settings"
     Private Sub dlgPROActiveMgr_LoadBOM(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        ShowBOMSettings()
+    End Sub
+
+    ''' <summary>The configurations and filters listed again, then the stored BOM settings shown.</summary>
+    Private Sub ShowBOMSettings()
         ' Filling the combo selects its first entry; the stored selection is read after it.
         m_bBOMSettingsLoading = True
         populateComboConfigs(tsComboConfig, "*.dat")
@@ -118,28 +123,9 @@ Partial Class dlgPROActiveMgr
         Next
     End Sub
 
-    Private Sub tsMenuItemBOM1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsMenuItemBOM1.Click
-        SetBOMTypeMenu(1)
-    End Sub
-
-    Private Sub tsMenuItemBOM2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsMenuItemBOM2.Click
-        SetBOMTypeMenu(2)
-    End Sub
-
-    Private Sub tsMenuItemBOM3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsMenuItemBOM3.Click
-        SetBOMTypeMenu(3)
-    End Sub
-
-    Private Sub tsMenuItemBOM4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsMenuItemBOM4.Click
-        SetBOMTypeMenu(4)
-    End Sub
-
-    Private Sub tsMenuItemBOM5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsMenuItemBOM5.Click
-        SetBOMTypeMenu(5)
-    End Sub
-
-    Private Sub tsMenuItemBOM6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsMenuItemBOM6.Click
-        SetBOMTypeMenu(6)
+    ''' <summary>The BOM type items of the menu (1 to 6 in BOMTypeItems order): one is checked and stored.</summary>
+    Private Sub tsMenuItemBOM_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsMenuItemBOM1.Click, tsMenuItemBOM2.Click, tsMenuItemBOM3.Click, tsMenuItemBOM4.Click, tsMenuItemBOM5.Click, tsMenuItemBOM6.Click
+        SetBOMTypeMenu(Array.IndexOf(BOMTypeItems(), sender) + 1)
     End Sub
 
     Private Sub tsFlatBOMOption_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsFlatBOMOption.Click
@@ -147,40 +133,21 @@ Partial Class dlgPROActiveMgr
         dlgFlatOptions.ShowDialog(Me)
     End Sub
 
-    Private Sub tsMenuItemIncludeCustoms_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsMenuItemIncludeCustoms.Click
-        SaveSetting("IronPROXT-PROActiveManager", "PROActiveManager", "IncludeCustoms", CStr(tsMenuItemIncludeCustoms.Checked))
-    End Sub
-
-    Private Sub tsMenuItemIncludeSuppressed_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsMenuItemIncludeSuppressed.Click
-        SaveSetting("IronPROXT-PROActiveManager", "PROActiveManager", "IncludeSuppressed", CStr(tsMenuItemIncludeSuppressed.Checked))
-    End Sub
-
-    Private Sub tsMenuItemIncludeUnfoldedSM_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsMenuItemIncludeUnfoldedSM.Click
-        SaveSetting("IronPROXT-PROActiveManager", "PROActiveManager", "IncludeUnfoldedSM", CStr(tsMenuItemIncludeUnfoldedSM.Checked))
-    End Sub
-
-    Private Sub tsMenuItemMultiplyForAssembly_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsMenuItemMultiplyForAssembly.Click
-        SaveSetting("IronPROXT-PROActiveManager", "PROActiveManager", "MultiplyByAssembly", CStr(tsMenuItemMultiplyForAssembly.Checked))
-    End Sub
-
-    Private Sub tsMenuItemCountEmptyPN_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsMenuItemCountEmptyPN.Click
-        SaveSetting("IronPROXT-PROActiveManager", "PROActiveManager", "IncludeEmptyPN", CStr(tsMenuItemCountEmptyPN.Checked))
-    End Sub
-
-    Private Sub tsMenuCompactLayoutForStructuredBOM_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsMenuCompactLayoutForStructuredBOM.Click
-        SaveSetting("IronPROXT-PROActiveManager", "PROActiveManager", "CompactLayout", CStr(tsMenuCompactLayoutForStructuredBOM.Checked))
+    ''' <summary>Each BOM option of the menu is stored under its key of the settings GetBOMSettings reads.</summary>
+    Private Sub tsMenuItemBOMOption_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsMenuItemIncludeCustoms.Click, tsMenuItemIncludeSuppressed.Click, tsMenuItemIncludeUnfoldedSM.Click, tsMenuItemMultiplyForAssembly.Click, tsMenuItemCountEmptyPN.Click, tsMenuCompactLayoutForStructuredBOM.Click
+        Dim cItem As ToolStripMenuItem = CType(sender, ToolStripMenuItem)
+        Dim cKeys As New Dictionary(Of ToolStripMenuItem, String) From {
+            {tsMenuItemIncludeCustoms, "IncludeCustoms"}, {tsMenuItemIncludeSuppressed, "IncludeSuppressed"},
+            {tsMenuItemIncludeUnfoldedSM, "IncludeUnfoldedSM"}, {tsMenuItemMultiplyForAssembly, "MultiplyByAssembly"},
+            {tsMenuItemCountEmptyPN, "IncludeEmptyPN"}, {tsMenuCompactLayoutForStructuredBOM, "CompactLayout"}}
+        SaveSetting("IronPROXT-PROActiveManager", "PROActiveManager", cKeys(cItem), CStr(cItem.Checked))
     End Sub
 
     ''' <summary>The settings dialog edits the same values; the menu shows them again afterwards.</summary>
     Private Sub tsBtnBOMOptions_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsBtnBOMOptions.Click, MenuBOMOptionsDlg.Click
         Dim Preferences As New dlgSettings
         Preferences.ShowDialog(Me)
-
-        m_bBOMSettingsLoading = True
-        populateComboConfigs(tsComboConfig, "*.dat")
-        populateComboConfigs(tsComboCategoryConfig, "*.flt")
-        tsComboCategoryConfig.Items.Insert(0, "")
-        GetBOMSettings()
+        ShowBOMSettings()
     End Sub
 
     ''' <summary>
@@ -281,11 +248,9 @@ Partial Class dlgPROActiveMgr
         End If
         CreateBOMTab(cRequest)
         If m_iMultiBOMLevel > 0 And iLevel >= m_iMultiBOMLevel Then Exit Sub
-        Dim cChild As IZElement = cIZElm.GetFirstChild
-        Do While cChild IsNot Nothing
+        For Each cChild As IZElement In ChildElements(cIZElm)
             AddAssemblyBOMs(cChild, iLevel + 1, False)
-            cChild = cIZElm.GetNextChild
-        Loop
+        Next
     End Sub
 
     Private Function NewBOMRequest(ByVal iMenuType As Integer) As BOMRequest
@@ -384,6 +349,21 @@ Partial Class dlgPROActiveMgr
         Return TryCast(TabBOM.SelectedTab.Tag, UltraGrid)
     End Function
 
+    ''' <summary>
+    ''' The Close of the BOM tool strip: the BOM tab shown is closed with its grid; the next tab
+    ''' is shown.
+    ''' </summary>
+    Private Sub tsBtnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsBtnClose.Click
+        Dim cTab As UltraTab = TabBOM.SelectedTab
+        If cTab Is Nothing Then Exit Sub
+        Dim cGrid As UltraGrid = TryCast(cTab.Tag, UltraGrid)
+        TabBOM.Tabs.RemoveAt(cTab.Index)
+        If cGrid IsNot Nothing Then
+            m_cBOMRequests.Remove(cGrid)
+            cGrid.Dispose()
+        End If
+    End Sub
+
     Private Sub TabBOM_SelectedTabChanged(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinTabControl.SelectedTabChangedEventArgs) Handles TabBOM.SelectedTabChanged
         Dim bHasGrid As Boolean = e.Tab IsNot Nothing AndAlso TypeOf e.Tab.Tag Is UltraGrid
         For Each cItem As ToolStripItem In ToolStripBOMGrid.Items
@@ -430,26 +410,17 @@ Partial Class dlgPROActiveMgr
 
     ''' <summary>Selects in the scene the elements of the selected rows, or of the active row.</summary>
     Private Sub SelectBOMRowsInScene(ByVal cGrid As UltraGrid)
-        Dim cSceneDoc As IZSceneDoc = CType(m_cIZBaseApp.ActiveDoc, IZSceneDoc)
-        Dim cUtility As IZSceneDocUtility = CType(cSceneDoc, IZSceneDocUtility)
-        Dim cSelMgr As IZSelectionMgr = cSceneDoc.SelectionMgr
-        cSelMgr.RemoveAllFromSelection()
-
         Dim cRows As New List(Of UltraGridRow)
         For Each cRow As UltraGridRow In cGrid.Rows
             If cRow.Selected Then cRows.Add(cRow)
         Next
         If cRows.Count = 0 And cGrid.ActiveRow IsNot Nothing Then cRows.Add(cGrid.ActiveRow)
 
+        Dim cIDs As New List(Of Long)
         For Each cRow As UltraGridRow In cRows
-            For Each lID As Long In GetBOMRowElementIDs(cRow)
-                Try
-                    Dim cIZElement As IZElement = cUtility.GetElementById(lID)
-                    If cIZElement IsNot Nothing Then cSelMgr.AddElementToSelection(cIZElement, True)
-                Catch ex As Exception
-                End Try
-            Next
+            cIDs.AddRange(GetBOMRowElementIDs(cRow))
         Next
+        SelectElementsInScene(cIDs)
     End Sub
 
     ''' <summary>Selects the rows of the active BOM that list an element selected in the tree.</summary>

@@ -197,8 +197,7 @@ Partial Class dlgPROActiveMgr
     End Sub
 
     Private Sub AddBOMTreeNodes(ByVal cIZParent As IZElement, ByVal cParentNode As UltraTreeNode, ByVal iType As Integer)
-        Dim cIZElm As IZElement = cIZParent.GetFirstChild
-        Do While cIZElm IsNot Nothing
+        For Each cIZElm As IZElement In ChildElements(cIZParent)
             Dim bAssembly As Boolean = cIZElm.Type = eZElementType.Z_ELEMENT_ASSEMBLY
             Dim bPart As Boolean = cIZElm.Type = eZElementType.Z_ELEMENT_PART Or cIZElm.Type = eZElementType.Z_ELEMENT_SHEETMETAL_PART Or cIZElm.Type = eZElementType.Z_ELEMENT_FACET_PART
             If bAssembly Or bPart Then
@@ -212,8 +211,7 @@ Partial Class dlgPROActiveMgr
                 End If
                 If bAssembly And iType <> 0 Then AddBOMTreeNodes(cIZElm, If(cNode, cParentNode), iType)
             End If
-            cIZElm = cIZParent.GetNextChild
-        Loop
+        Next
     End Sub
 
     Private Function AddBOMTreeNode(ByVal cNodes As TreeNodesCollection, ByVal cIZElm As IZElement, ByVal iImage As Integer) As UltraTreeNode

@@ -42,26 +42,37 @@ Partial Class dlgPROActiveMgr
         End Try
     End Sub
 
-    Private Sub tsExportToMSExcel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsExportToMSExcel.Click
+    ''' <summary>
+    ''' Asks where to write the active BOM, writes it there by the export given and opens the file
+    ''' (as the menu's open toggle says); an export that fails is told.
+    ''' </summary>
+    Private Sub ExportActiveBOM(ByVal strFilter As String, ByVal strExtension As String, ByVal export As Action(Of UltraGrid, String))
         Dim cGrid As UltraGrid = GetActiveBOMGrid()
         If cGrid Is Nothing Then Exit Sub
-        Dim strFile As String = SelectBOMExportFile(cGrid, "MS Excel (*.xlsx)|*.xlsx|MS Excel 97-2003 (*.xls)|*.xls", ".xlsx")
+        Dim strFile As String = SelectBOMExportFile(cGrid, strFilter, strExtension)
         If strFile = "" Then Exit Sub
         Try
-            ' A configuration with an MS Excel seed file gets its sheet filled, titles and values as
-            ' the configuration asks; otherwise the grid is written to a new workbook.
-            Dim strSeedFile As String = "", strSheetName As String = ""
-            Dim bExportTitles As Boolean = True, bExportValues As Boolean = True
-            BOMExport.GetBOMConfigurationExcelInfo(CStr(cGrid.Tag).Split(";"c)(1), strSeedFile, strSheetName, bExportTitles, bExportValues)
-            If strSeedFile <> "" AndAlso IO.File.Exists(strSeedFile) Then
-                ExportBOMToSeedFile(cGrid, strSeedFile, strSheetName, bExportTitles, bExportValues, strFile)
-            Else
-                UltraGridExcelExporter.Export(cGrid, strFile)
-            End If
+            export(cGrid, strFile)
             OpenExportedBOM(strFile)
         Catch ex As Exception
             MessageBox.Show(ex.Message, "DraraRen - BOM Exporting", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
+    End Sub
+
+    Private Sub tsExportToMSExcel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsExportToMSExcel.Click
+        ExportActiveBOM("MS Excel (*.xlsx)|*.xlsx|MS Excel 97-2003 (*.xls)|*.xls", ".xlsx",
+            Sub(cGrid, strFile)
+                ' A configuration with an MS Excel seed file gets its sheet filled, titles and values as
+                ' the configuration asks; otherwise the grid is written to a new workbook.
+                Dim strSeedFile As String = "", strSheetName As String = ""
+                Dim bExportTitles As Boolean = True, bExportValues As Boolean = True
+                BOMExport.GetBOMConfigurationExcelInfo(CStr(cGrid.Tag).Split(";"c)(1), strSeedFile, strSheetName, bExportTitles, bExportValues)
+                If strSeedFile <> "" AndAlso IO.File.Exists(strSeedFile) Then
+                    ExportBOMToSeedFile(cGrid, strSeedFile, strSheetName, bExportTitles, bExportValues, strFile)
+                Else
+                    UltraGridExcelExporter.Export(cGrid, strFile)
+                End If
+            End Sub)
     End Sub
 
     ''' <summary>
@@ -95,95 +106,53 @@ Partial Class dlgPROActiveMgr
 
     ''' <summary>Every BOM tab on a sheet of its own, named after the tab, in one workbook.</summary>
     Private Sub tsExportAllToMSExcel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsExportAllToMSExcel.Click
-        Dim cGrid As UltraGrid = GetActiveBOMGrid()
-        If cGrid Is Nothing Then Exit Sub
-        Dim strFile As String = SelectBOMExportFile(cGrid, "MS Excel (*.xlsx)|*.xlsx|MS Excel 97-2003 (*.xls)|*.xls", ".xlsx")
-        If strFile = "" Then Exit Sub
-        Try
-            Dim cWorkbook As New Workbook(If(IO.Path.GetExtension(strFile) = ".xls", WorkbookFormat.Excel97To2003, WorkbookFormat.Excel2007))
-            Dim cNames As New List(Of String)
-            For Each cTab As UltraTab In TabBOM.Tabs
-                Dim cTabGrid As UltraGrid = TryCast(cTab.Tag, UltraGrid)
-                If cTabGrid Is Nothing Then Continue For
-                ' Sheet names: at most 31 characters, none of : \ / ? * [ ], each once.
-                Dim strSheet As String = cTab.Text
-                For Each c As Char In ":\/?*[]"
-                    strSheet = strSheet.Replace(c, "_")
-                Next
-                If strSheet = "" Then strSheet = "BOM"
-                If strSheet.Length > 28 Then strSheet = strSheet.Substring(0, 28)
-                Dim strUnique As String = strSheet
-                Dim k As Integer = 1
-                Do While cNames.Contains(strUnique.ToLower)
-                    k += 1
-                    strUnique = strSheet & "_" & k
-                Loop
-                cNames.Add(strUnique.ToLower)
-                UltraGridExcelExporter.Export(cTabGrid, cWorkbook.Worksheets.Add(strUnique))
+        ExportActiveBOM("MS Excel (*.xlsx)|*.xlsx|MS Excel 97-2003 (*.xls)|*.xls", ".xlsx", AddressOf ExportAllBOMsToExcel)
+    End Sub
+
+    Private Sub ExportAllBOMsToExcel(ByVal cActiveGrid As UltraGrid, ByVal strFile As String)
+        Dim cWorkbook As New Workbook(If(IO.Path.GetExtension(strFile) = ".xls", WorkbookFormat.Excel97To2003, WorkbookFormat.Excel2007))
+        Dim cNames As New List(Of String)
+        For Each cTab As UltraTab In TabBOM.Tabs
+            Dim cTabGrid As UltraGrid = TryCast(cTab.Tag, UltraGrid)
+            If cTabGrid Is Nothing Then Continue For
+            ' Sheet names: at most 31 characters, none of : \ / ? * [ ], each once.
+            Dim strSheet As String = cTab.Text
+            For Each c As Char In ":\/?*[]"
+                strSheet = strSheet.Replace(c, "_")
             Next
-            cWorkbook.Save(strFile)
-            OpenExportedBOM(strFile)
-        Catch ex As Exception
-            MessageBox.Show(ex.Message, "DraraRen - BOM Exporting", MessageBoxButtons.OK, MessageBoxIcon.Error)
-        End Try
+            If strSheet = "" Then strSheet = "BOM"
+            If strSheet.Length > 28 Then strSheet = strSheet.Substring(0, 28)
+            Dim strUnique As String = strSheet
+            Dim k As Integer = 1
+            Do While cNames.Contains(strUnique.ToLower)
+                k += 1
+                strUnique = strSheet & "_" & k
+            Loop
+            cNames.Add(strUnique.ToLower)
+            UltraGridExcelExporter.Export(cTabGrid, cWorkbook.Worksheets.Add(strUnique))
+        Next
+        cWorkbook.Save(strFile)
     End Sub
 
     Private Sub tsExportToPDF_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsExportToPDF.Click
-        ExportBOMDocument(".pdf", "PDF (*.pdf)|*.pdf", Infragistics.Win.UltraWinGrid.DocumentExport.GridExportFileFormat.PDF)
+        ExportActiveBOM("PDF (*.pdf)|*.pdf", ".pdf", Sub(cGrid, strFile) UltraGridDocumentExporter.Export(cGrid, strFile, Infragistics.Win.UltraWinGrid.DocumentExport.GridExportFileFormat.PDF))
     End Sub
 
     Private Sub tsExportToXPS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsExportToXPS.Click
-        ExportBOMDocument(".xps", "XPS (*.xps)|*.xps", Infragistics.Win.UltraWinGrid.DocumentExport.GridExportFileFormat.XPS)
-    End Sub
-
-    Private Sub ExportBOMDocument(ByVal strExtension As String, ByVal strFilter As String, ByVal eFormat As Infragistics.Win.UltraWinGrid.DocumentExport.GridExportFileFormat)
-        Dim cGrid As UltraGrid = GetActiveBOMGrid()
-        If cGrid Is Nothing Then Exit Sub
-        Dim strFile As String = SelectBOMExportFile(cGrid, strFilter, strExtension)
-        If strFile = "" Then Exit Sub
-        Try
-            UltraGridDocumentExporter.Export(cGrid, strFile, eFormat)
-            OpenExportedBOM(strFile)
-        Catch ex As Exception
-            MessageBox.Show(ex.Message, "DraraRen - BOM Exporting", MessageBoxButtons.OK, MessageBoxIcon.Error)
-        End Try
+        ExportActiveBOM("XPS (*.xps)|*.xps", ".xps", Sub(cGrid, strFile) UltraGridDocumentExporter.Export(cGrid, strFile, Infragistics.Win.UltraWinGrid.DocumentExport.GridExportFileFormat.XPS))
     End Sub
 
     Private Sub tsExportToWord_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsExportToWord.Click
-        Dim cGrid As UltraGrid = GetActiveBOMGrid()
-        If cGrid Is Nothing Then Exit Sub
-        Dim strFile As String = SelectBOMExportFile(cGrid, "MS Word (*.docx)|*.docx", ".docx")
-        If strFile = "" Then Exit Sub
-        Try
-            UltraGridWordWriter.Export(cGrid, strFile)
-            OpenExportedBOM(strFile)
-        Catch ex As Exception
-            MessageBox.Show(ex.Message, "DraraRen - BOM Exporting", MessageBoxButtons.OK, MessageBoxIcon.Error)
-        End Try
+        ExportActiveBOM("MS Word (*.docx)|*.docx", ".docx", Sub(cGrid, strFile) UltraGridWordWriter.Export(cGrid, strFile))
     End Sub
 
+    ''' <summary>BOMExport's CSV and DWG writers answer False when they fail: the file is told.</summary>
     Private Sub tsExportToCSV_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsExportToCSV.Click
-        Dim cGrid As UltraGrid = GetActiveBOMGrid()
-        If cGrid Is Nothing Then Exit Sub
-        Dim strFile As String = SelectBOMExportFile(cGrid, "CSV (*.csv)|*.csv", ".csv")
-        If strFile = "" Then Exit Sub
-        If BOMExport.ExportCSV(cGrid, strFile) Then
-            OpenExportedBOM(strFile)
-        Else
-            MessageBox.Show(strFile, "DraraRen - BOM Exporting", MessageBoxButtons.OK, MessageBoxIcon.Error)
-        End If
+        ExportActiveBOM("CSV (*.csv)|*.csv", ".csv", Sub(cGrid, strFile) If Not BOMExport.ExportCSV(cGrid, strFile) Then Throw New IO.IOException(strFile))
     End Sub
 
     Private Sub tsExportToDWG_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsExportToDWG.Click
-        Dim cGrid As UltraGrid = GetActiveBOMGrid()
-        If cGrid Is Nothing Then Exit Sub
-        Dim strFile As String = SelectBOMExportFile(cGrid, "DWG (*.dwg)|*.dwg", ".dwg")
-        If strFile = "" Then Exit Sub
-        If BOMExport.ExportDWG(cGrid, strFile) Then
-            OpenExportedBOM(strFile)
-        Else
-            MessageBox.Show(strFile, "DraraRen - BOM Exporting", MessageBoxButtons.OK, MessageBoxIcon.Error)
-        End If
+        ExportActiveBOM("DWG (*.dwg)|*.dwg", ".dwg", Sub(cGrid, strFile) If Not BOMExport.ExportDWG(cGrid, strFile) Then Throw New IO.IOException(strFile))
     End Sub
 
     ''' <summary>
@@ -206,20 +175,18 @@ Partial Class dlgPROActiveMgr
 
 #Region "BOM print"
     Private Sub tsBtnPreviewPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsBtnPreviewPrint.Click
-        Dim cGrid As UltraGrid = GetActiveBOMGrid()
-        If cGrid Is Nothing Then Exit Sub
-        Try
-            cGrid.PrintPreview()
-        Catch ex As Exception
-            MessageBox.Show(ex.Message, "DraraRen - BOM Print", MessageBoxButtons.OK, MessageBoxIcon.Error)
-        End Try
+        PrintActiveBOM(Sub(cGrid) cGrid.PrintPreview())
     End Sub
 
     Private Sub tsBtnPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsBtnPrint.Click
+        PrintActiveBOM(Sub(cGrid) cGrid.Print())
+    End Sub
+
+    Private Sub PrintActiveBOM(ByVal print As Action(Of UltraGrid))
         Dim cGrid As UltraGrid = GetActiveBOMGrid()
         If cGrid Is Nothing Then Exit Sub
         Try
-            cGrid.Print()
+            print(cGrid)
         Catch ex As Exception
             MessageBox.Show(ex.Message, "DraraRen - BOM Print", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try

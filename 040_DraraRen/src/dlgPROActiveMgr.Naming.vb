@@ -128,13 +128,7 @@ Partial Class dlgPROActiveMgr
 
     Private Sub RenameChildren(ByVal cIZParent As IZElement, ByVal strSchema As String, ByVal iLevel As Integer, ByVal iMaxLevel As Integer)
         If cIZParent.Type <> eZElementType.Z_ELEMENT_ASSEMBLY Then Exit Sub
-        Dim lst As New List(Of IZElement)
-        Dim cChild As IZElement = cIZParent.GetFirstChild
-        Do While cChild IsNot Nothing
-            lst.Add(cChild)
-            cChild = cIZParent.GetNextChild
-        Loop
-        For Each cChild In lst
+        For Each cChild As IZElement In ChildElements(cIZParent)
             RenameElementAndNode(cChild, NameFromSchema(cChild, strSchema))
             If iMaxLevel = 0 Or iLevel < iMaxLevel Then RenameChildren(cChild, strSchema, iLevel + 1, iMaxLevel)
         Next

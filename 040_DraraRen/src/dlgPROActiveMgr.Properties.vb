@@ -138,16 +138,7 @@ Partial Class dlgPROActiveMgr
         SetupTitleValueGrid(cGrid, 1)
         Dim iRow As Integer = 0
         Try
-            Dim cMgr As IZCustomPropMgr = m_cIZElmSelected.CustomPropertiesMgr(True)
-            For i As Integer = 0 To cMgr.Count - 1
-                Dim strTitle As String = ""
-                Dim objValue As Object = Nothing
-                cMgr.GetAt(i, strTitle, objValue)
-                cGrid.Rows(iRow).Cells(0).Value = strTitle
-                cGrid.Rows(iRow).Cells(1).Value = If(objValue Is Nothing, "", objValue.ToString)
-                iRow += 1
-                cGrid.Rows.Add(1)
-            Next
+            AddCustomPropertyRows(cGrid, m_cIZElmSelected.CustomPropertiesMgr(True), iRow)
         Catch ex As Exception
         End Try
 
@@ -162,6 +153,19 @@ Partial Class dlgPROActiveMgr
         cGrid.ClearSelection()
     End Sub
 
+    ''' <summary>From iRow on, a row per property of cMgr (title, value as text), each followed by an empty row.</summary>
+    Private Sub AddCustomPropertyRows(ByVal cGrid As DataGridView, ByVal cMgr As IZCustomPropMgr, ByRef iRow As Integer)
+        For i As Integer = 0 To cMgr.Count - 1
+            Dim strTitle As String = ""
+            Dim objValue As Object = Nothing
+            cMgr.GetAt(i, strTitle, objValue)
+            cGrid.Rows(iRow).Cells(0).Value = strTitle
+            cGrid.Rows(iRow).Cells(1).Value = If(objValue Is Nothing, "", objValue.ToString)
+            iRow += 1
+            cGrid.Rows.Add(1)
+        Next
+    End Sub
+
     ''' <summary>
     ''' The file properties of a document: the titles of DefaultFileTitles.dat and the properties
     ''' the document holds.
@@ -170,17 +174,7 @@ Partial Class dlgPROActiveMgr
         SetupTitleValueGrid(cGrid, 1)
         Dim iRow As Integer = 0
         Dim cMgr As IZCustomPropMgr = TryCast(cIZDoc.CustomDocPropertiesMgr, IZCustomPropMgr)
-        If cMgr IsNot Nothing Then
-            For i As Integer = 0 To cMgr.Count - 1
-                Dim strTitle As String = ""
-                Dim objValue As Object = Nothing
-                cMgr.GetAt(i, strTitle, objValue)
-                cGrid.Rows(iRow).Cells(0).Value = strTitle
-                cGrid.Rows(iRow).Cells(1).Value = If(objValue Is Nothing, "", objValue.ToString)
-                iRow += 1
-                cGrid.Rows.Add(1)
-            Next
-        End If
+        If cMgr IsNot Nothing Then AddCustomPropertyRows(cGrid, cMgr, iRow)
         Dim iFirstDefault As Integer = iRow
         DataUtils.populateGridWithDefaultFileProperties(cGrid, iRow)
         RemoveRepeatedTitles(cGrid, iRow, iFirstDefault)

@@ -294,12 +294,9 @@ Partial Class dlgPROActiveMgr
 
         TreeSearch.BeginUpdate()
         TreeSearch.Nodes.Clear()
-        Dim cIZsceneDoc As IZSceneDoc = CType(m_cIZBaseApp.ActiveDoc, IZSceneDoc)
-        Dim cIZelem As IZElement = cIZsceneDoc.GetFirstChild()
-        Do While cIZelem IsNot Nothing
+        For Each cIZelem As IZElement In SceneTopElements()
             AddByProperty(cIZelem, getValue, bAssembliesAsParts, bSearchAssemblies)
-            cIZelem = cIZsceneDoc.GetNextChild
-        Loop
+        Next
         TreeSearch.EndUpdate()
         lblSearchStatus.Text = TreeSearch.Nodes.Count.ToString
         TabTree.SelectedTab = TabTree.Tabs(3)
@@ -316,11 +313,9 @@ Partial Class dlgPROActiveMgr
             End If
         End If
         If bAssembly And Not bAssembliesAsParts Then
-            Dim cChild As IZElement = cIZElem.GetFirstChild
-            Do While cChild IsNot Nothing
+            For Each cChild As IZElement In ChildElements(cIZElem)
                 AddByProperty(cChild, getValue, bAssembliesAsParts, bSearchAssemblies)
-                cChild = cIZElem.GetNextChild
-            Loop
+            Next
         End If
     End Sub
 

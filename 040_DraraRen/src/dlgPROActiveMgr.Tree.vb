@@ -105,10 +105,6 @@ Partial Class dlgPROActiveMgr
         If tsAutoResizeGridColumn.Checked Then tsBtnAutoResizeColumns.PerformClick()
     End Sub
 
-    Private Sub tsBtnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsBtnClose.Click
-        Me.Close()
-    End Sub
-
     ''' <summary>
     ''' The selection toggle: while checked, the tree's selection is sent to the scene, at once
     ''' when it is switched on.
@@ -173,25 +169,43 @@ Partial Class dlgPROActiveMgr
     ''' </summary>
     Private Function GetAllSceneElements() As List(Of IZElement)
         Dim lst As New List(Of IZElement)
-        Dim cIZsceneDoc As IZSceneDoc = CType(m_cIZBaseApp.ActiveDoc, IZSceneDoc)
-        Dim cIZelem As IZElement = cIZsceneDoc.GetFirstChild()
-        Do While cIZelem IsNot Nothing
+        For Each cIZelem As IZElement In SceneTopElements()
             AddElementAndChildren(cIZelem, lst)
-            cIZelem = cIZsceneDoc.GetNextChild
-        Loop
+        Next
         Return lst
     End Function
 
     Private Sub AddElementAndChildren(ByVal cIZelem As IZElement, ByVal lst As List(Of IZElement))
         lst.Add(cIZelem)
         If cIZelem.Type = eZElementType.Z_ELEMENT_ASSEMBLY Then
-            Dim cChild As IZElement = cIZelem.GetFirstChild
-            Do While cChild IsNot Nothing
+            For Each cChild As IZElement In ChildElements(cIZelem)
                 AddElementAndChildren(cChild, lst)
-                cChild = cIZelem.GetNextChild
-            Loop
+            Next
         End If
     End Sub
+
+    ''' <summary>The top-level elements of the active scene, in scene order.</summary>
+    Private Function SceneTopElements() As List(Of IZElement)
+        Dim lst As New List(Of IZElement)
+        Dim cIZsceneDoc As IZSceneDoc = CType(m_cIZBaseApp.ActiveDoc, IZSceneDoc)
+        Dim cIZelem As IZElement = cIZsceneDoc.GetFirstChild()
+        Do While cIZelem IsNot Nothing
+            lst.Add(cIZelem)
+            cIZelem = cIZsceneDoc.GetNextChild
+        Loop
+        Return lst
+    End Function
+
+    ''' <summary>The children of an element, in scene order.</summary>
+    Private Function ChildElements(ByVal cIZParent As IZElement) As List(Of IZElement)
+        Dim lst As New List(Of IZElement)
+        Dim cChild As IZElement = cIZParent.GetFirstChild
+        Do While cChild IsNot Nothing
+            lst.Add(cChild)
+            cChild = cIZParent.GetNextChild
+        Loop
+        Return lst
+    End Function
 
     Private Sub tsBtnZoomOnElement_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsBtnZoomOnElement.Click, MenuZoomOnSelectedItem.Click
         If Not (m_cIZElmSelected Is Nothing) Then

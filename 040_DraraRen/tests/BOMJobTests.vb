@@ -11,6 +11,7 @@ Public Class BOMJobTests
     Private ReadOnly m_app As New CadHost.Application()
     Private ReadOnly m_page As CadHost.Page
     Private m_dialog As DraraRen.dlgPROActiveMgr
+    Private ReadOnly m_guard As New ModalGuard
     Private ReadOnly m_strPrefs As String = IO.Path.Combine(IO.Path.GetTempPath(), "DraraRenBOM_" & Guid.NewGuid.ToString("N"))
 
     Public Sub New()
@@ -38,6 +39,7 @@ Public Class BOMJobTests
     Public Sub Dispose() Implements IDisposable.Dispose
         If m_dialog IsNot Nothing Then m_dialog.Close()
         IO.Directory.Delete(m_strPrefs, True)
+        m_guard.Dispose()
     End Sub
 
     Private Function Item(Of T)(ByVal strName As String) As T
@@ -152,6 +154,17 @@ Public Class BOMJobTests
         Dim cQty = Quantities(CreateBOM("tsMenuItemBOM2"))
         Assert.False(cQty.ContainsKey("B-8"))
         Assert.Equal("1", cQty("P-1"))
+    End Sub
+
+    <Fact>
+    Public Sub CloseButton_ClosesTheBOMTabShown_TheOtherStays()
+        Dim cFirst = CreateBOM("tsMenuItemBOM1")
+        CreateBOM("tsMenuItemBOM2")
+        Item(Of ToolStripButton)("tsBtnClose").PerformClick()
+        Dim cTabs = Item(Of Infragistics.Win.UltraWinTabControl.UltraTabControl)("TabBOM")
+        Assert.Equal(1, cTabs.Tabs.Count)
+        Assert.Same(cFirst, cTabs.SelectedTab.Tag)
+        Assert.True(m_dialog.Visible)
     End Sub
 
     <Fact>

@@ -10,10 +10,12 @@ Public Class ManagerJobTests
     Private m_dialog As DraraRen.dlgPROActiveMgr
     Private m_page As CadHost.Page
     Private ReadOnly m_timers As New List(Of Timer)
+    Private ReadOnly m_guard As New ModalGuard
 
     Public Sub Dispose() Implements IDisposable.Dispose
         m_timers.ForEach(Sub(t) t.Dispose())
         If m_dialog IsNot Nothing Then m_dialog.Close()
+        m_guard.Dispose()
     End Sub
 
     Private Function Open() As DraraRen.dlgPROActiveMgr
@@ -134,6 +136,22 @@ Public Class ManagerJobTests
             Assert.Contains("Revision", Enumerable.Range(0, images.Count).Select(Function(i) CStr(CType(images(i), Drawing.Image).Tag)))
         Next
         Assert.Equal(1, Find(Of Infragistics.Win.UltraWinTabControl.UltraTabControl)("TabRevision").Tabs.Count)
+    End Sub
+
+    ''' <summary>The main number dlgMainNumber saved is offered again, its OK numbers the motor's parts from it.</summary>
+    <Fact>
+    Public Sub Numbering_StartsAtTheSavedMainNumber()
+        SaveSetting("IronPROXT-PROActiveManager", "IronPROXT-PROActiveManager", "MainNumber", "500")
+        Using cKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\\Prirevo\\IronPROXT\\")
+            cKey.SetValue("AutoIncrementalValue", 10)
+            cKey.Flush()
+        End Using
+        Open()
+        SelectShapes("Motor")
+        Answer(Sub(f) Return)
+        Click("ToolStripNaming", "tsBtnNumbering")
+        Assert.Equal("500", m_page.FindShape("Rotor").BOMPartNo)
+        Assert.Equal("510", m_page.FindShape("Stator").BOMPartNo)
     End Sub
 
     ''' <summary>Name starts with "Bo" or part number is H-100: the two bolts and the housing.</summary>

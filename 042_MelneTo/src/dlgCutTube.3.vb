@@ -45,14 +45,14 @@ Partial Public Class dlgCutTube
                 m_cLibCute.UpdateFlange(SelectedType(OptFlange1, OptFlange2, OptFlange3))
             Case Else
                 If m_strSelectedFile <> "" Then
-                    m_cLibCute.UpdateLibraryElement(m_strSelectedFile, False)
+                    m_cLibCute.UpdateLibraryElement(m_strSelectedFile, ToggleLinkStatus.Checked)
                 Else
                     m_cLibCute.UpdatePreview()
                 End If
         End Select
     End Sub
 
-    Private Sub Options_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles OptTee1.CheckedChanged, OptTee2.CheckedChanged, OptTee3.CheckedChanged, OptFlange1.CheckedChanged, OptFlange2.CheckedChanged, OptFlange3.CheckedChanged, ToggleOnlyCut.CheckedChanged
+    Private Sub Options_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles OptTee1.CheckedChanged, OptTee2.CheckedChanged, OptTee3.CheckedChanged, OptFlange1.CheckedChanged, OptFlange2.CheckedChanged, OptFlange3.CheckedChanged, ToggleOnlyCut.CheckedChanged, ToggleLinkStatus.CheckedChanged
         If TypeOf sender Is RadioButton AndAlso Not CType(sender, RadioButton).Checked Then Exit Sub
         UpdateElement()
     End Sub

@@ -294,9 +294,10 @@ Public Class PipeJobTests
         End Try
     End Sub
 
-    <Fact>
-    Public Sub PlaceOnWire_LShapedWire_TwoPipesAndABend()
-        ' A wire of two lines in the scene (mm): 500 along X, then 300 along Y; it is selected.
+    ''' <summary>OnDragDropPlaceTubesOnWire after its licence check, on a wire of two lines in the
+    ''' scene (mm): 500 along X, then 300 along Y; it is selected. The dialog, with a bend radius of
+    ''' 100 and the attach points connected.</summary>
+    Private Function OpenPlaceOnWire() As MelneTo.dlgPlaceOnWire
         Dim objWire As Object = m_page.Shape.Shapes().Add(24)
         Dim objPath As Object = objWire.Components(3).Add()
         Dim dPoints(,) As Double = {{0, 0}, {500, 0}, {500, 300}}
@@ -327,6 +328,12 @@ Public Class PipeJobTests
         CType(Ctl(dlg, "txtRadius"), TextBox).Text = "100"
         CType(Ctl(dlg, "ToggleConnectPoints"), CheckBox).Checked = True
         CType(Ctl(dlg, "ToggleAssembly"), CheckBox).Checked = False
+        Return dlg
+    End Function
+
+    <Fact>
+    Public Sub PlaceOnWire_LShapedWire_TwoPipesAndABend()
+        Dim dlg = OpenPlaceOnWire()
         CType(Ctl(dlg, "btnOK"), Button).PerformClick()
 
         Dim shapes = m_page.Shape.Shapes().Cast(Of CadHost.Shape)().Where(Function(x) x.Type <> 24).ToList()
@@ -339,13 +346,34 @@ Public Class PipeJobTests
         Dim objBend = shapes.Single(Function(x) CStr(x.Component(34).Variable(1, 2).Value).StartsWith("Pipes\Elbow"))
         Assert.Equal(pipes(0).SystemID, CInt(objBend.Component(9).Variable(8, 1).Value))
         Assert.Equal(objBend.SystemID, CInt(pipes(1).Component(9).Variable(8, 1).Value))
+        ' the bend (inlet along its Z, outlet along its X) is turned to run along X and turn to Y:
+        ' 120 degrees about (1, 1, 1)
+        Dim rot = objBend.Component(4)
+        Assert.Equal({0.57735, 0.57735, 0.57735, 120.0}, {4, 5, 6, 7}.Select(Function(v) Math.Round(CDbl(rot.Variable(v).Value), 5)).ToArray())
         Dim pos = pipes(1).Component(4)
         Assert.Equal({500.0, 100.0, 0.0}, {CDbl(pos.Variable(1).Value), CDbl(pos.Variable(2).Value), CDbl(pos.Variable(3).Value)}.Select(Function(d) Math.Round(d, 6)).ToArray())
     End Sub
 
     <Fact>
-    Public Sub CutTube_WithFlanges_TwoPipesAroundAFlangePair()
-        ' A pipe 1000 mm long along Z at the origin; the drop picks its surface at Z = 500.
+    Public Sub PlaceOnWire_WithFlanges_APairOnEitherSideOfTheBend()
+        Dim dlg = OpenPlaceOnWire()
+        CType(Ctl(dlg, "ComboFlange"), ComboBox).SelectedIndex = 1
+        ' the flange (20 mm thick) is previewed before the start of the first line, facing along it
+        Dim objPreview = m_page.Shape.Shapes().Cast(Of CadHost.Shape)().Single(Function(x) x.Name = "FlangeW")
+        Assert.Equal(-20, CDbl(objPreview.Component(4).Variable(1).Value), 6)
+        CType(Ctl(dlg, "btnOK"), Button).PerformClick()
+
+        Dim shapes = m_page.Shape.Shapes().Cast(Of CadHost.Shape)().Where(Function(x) x.Type <> 24).ToList()
+        Dim pipes = shapes.Where(Function(x) CStr(x.Component(34).Variable(1, 2).Value) = "Pipes\Pipes.ini").ToList()
+        Dim flanges = shapes.Where(Function(x) CStr(x.Component(34).Variable(1, 2).Value).StartsWith("Pipes\Flanges")).ToList()
+        Assert.Equal(4, flanges.Count)
+        Assert.Equal(360, pipes(0).SizeBoxValue(3), 6)
+        Assert.Equal(160, pipes(1).SizeBoxValue(3), 6)
+    End Sub
+
+    ''' <summary>OnDragDropCutTube after its licence check, on a pipe 1000 mm long along Z at the
+    ''' origin whose surface the drop picks at Z = 500: the cut-tube dialog on it.</summary>
+    Private Function OpenCutTube() As MelneTo.dlgCutTube
         Dim objTube = Model("Pipe", "P50", "Pipes\Pipes.txt")
         ' OnDragDropCutTube after its licence check
         Dim cCut As New MelneTo.MelneToCutTube()
@@ -372,13 +400,63 @@ Public Class PipeJobTests
         SetField(cCut, "m_cPtSelelected", Run(cCut, "CalcIntersection", cPick))
         Dim dlg As New MelneTo.dlgCutTube With {.IPROActions = cCut}
         dlg.Show(New Win32HWNDWrapper(m_app.hwnd))
+        Return dlg
+    End Function
+
+    ''' <summary>The pipes of the scene, in their order along Z.</summary>
+    Private Function PipesAlongZ() As List(Of CadHost.Shape)
+        Return m_page.Shape.Shapes().Cast(Of CadHost.Shape)().Where(Function(x) CStr(x.Component(34)?.Variable(1, 2).Value) = "Pipes\Pipes.ini").OrderBy(Function(x) CDbl(x.Component(4).Variable(3).Value)).ToList()
+    End Function
+
+    <Fact>
+    Public Sub CutTube_LibraryElementLinkedAndReversed_PipesJoinItsTwoEnds()
+        ' A valve of the user library, 100 mm between its ends P_N0 and P_N1.
+        Dim strFolder As String = IO.Path.GetFullPath("Library") & "/_Models/Library/Valves"
+        IO.Directory.CreateDirectory(strFolder)
+        IO.File.WriteAllText(strFolder & "/Valve.ics", String.Join(vbLf, "page ""Valve""", "unitsscale 2 0.001",
+            "shape 0 ""Valve"" type 1", "  component 2", "shape 1 ""Valve"" type 13 parent 0 holder 2", "  component 9",
+            "    variable 1 1 double 0", "    variable 6 1 double -1", "    variable 7 1 string ""P_N0""",
+            "    variable 1 2 double 0", "    variable 3 2 double 100",
+            "    variable 6 2 double 1", "    variable 7 2 string ""P_N1"""))
+        Try
+            Dim dlg = OpenCutTube()
+            Dim tabs = CType(Ctl(dlg, "TabElements"), Infragistics.Win.UltraWinTabControl.UltraTabControl)
+            tabs.SelectedTab = tabs.Tabs(2)
+            Dim tree = CType(Ctl(dlg, "TreeFolders"), Infragistics.Win.UltraWinTree.UltraTree)
+            tree.Nodes(0).Nodes(0).Expanded = True
+            tree.Nodes(0).Nodes(0).Nodes(0).Selected = True
+            CType(Ctl(dlg, "ToggleLinkStatus"), CheckBox).Checked = True
+            CType(Ctl(dlg, "btnReverse"), Button).PerformClick()
+            CType(Ctl(dlg, "ToggleConnectPoints"), CheckBox).Checked = True
+            CType(Ctl(dlg, "btnOK"), Button).PerformClick()
+
+            Dim pipes = PipesAlongZ()
+            Dim objValve = m_page.Shape.Shapes().Cast(Of CadHost.Shape)().Single(Function(x) x.Name = "Valve")
+            Assert.Equal(2, pipes.Count)
+            ' reversed, the valve runs back from the cut at 500 to 400, its P_N1 facing the start
+            Assert.Equal(400, pipes(0).SizeBoxValue(3), 6)
+            Assert.Equal(500, pipes(1).SizeBoxValue(3), 6)
+            Assert.Equal(500, CDbl(pipes(1).Component(4).Variable(3).Value), 6)
+            Assert.Equal(500, CDbl(objValve.Component(4).Variable(3).Value), 6)
+            Assert.Equal(180, CDbl(objValve.Component(4).Variable(7).Value), 6)
+            Assert.EndsWith("Valve.ics", objValve.ExternalLink)
+            Assert.Equal(pipes(0).SystemID, CInt(objValve.Component(9).Variable(8, 2).Value))
+            Assert.Equal(pipes(1).SystemID, CInt(objValve.Component(9).Variable(8, 1).Value))
+        Finally
+            IO.Directory.Delete(IO.Path.GetDirectoryName(strFolder), True)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub CutTube_WithFlanges_TwoPipesAroundAFlangePair()
+        Dim dlg = OpenCutTube()
         Dim tabs = CType(Ctl(dlg, "TabElements"), Infragistics.Win.UltraWinTabControl.UltraTabControl)
         tabs.SelectedTab = tabs.Tabs(1)
         CType(Ctl(dlg, "ToggleConnectPoints"), CheckBox).Checked = True
         CType(Ctl(dlg, "btnOK"), Button).PerformClick()
 
         Dim shapes = m_page.Shape.Shapes().Cast(Of CadHost.Shape)().ToList()
-        Dim pipes = shapes.Where(Function(x) CStr(x.Component(34).Variable(1, 2).Value) = "Pipes\Pipes.ini").OrderBy(Function(x) CDbl(x.Component(4).Variable(3).Value)).ToList()
+        Dim pipes = PipesAlongZ()
         Dim flanges = shapes.Where(Function(x) CStr(x.Component(34).Variable(1, 2).Value).StartsWith("Pipes\Flanges")).ToList()
         Assert.Equal(2, pipes.Count)
         Assert.Equal(2, flanges.Count)

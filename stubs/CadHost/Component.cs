@@ -44,7 +44,7 @@ namespace CadHost
         private List<Component> Items => m_shape.m_components.Where(c => m_type == null || c.Type == m_type).ToList();
 
         public int Count => Items.Count;
-        public Component this[int index] => HostItem(index) ?? Items[index - 1];
+        public Component this[int index] => HostItem(index) ?? FormItem(index) ?? FeatureItem(index) ?? Items[index - 1]; // FormItem: Part023.cs, FeatureItem: Part042.cs
 
         public Component Add()
         {

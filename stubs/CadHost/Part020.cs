@@ -1,12 +1,15 @@
 // stubs/CadHost: a plain stand-in of the CAD host (not the host itself). How the host evaluates a
-// variable's expression, as the parts write them (020 gears, 011/003/027 members, 016 positions):
+// variable's expression, as the parts write them (020 gears, 011/003/027 members):
 // numbers, + - * /, parentheses and host references, a path of child shapes (ShapeN is the Nth
 // child of the shape before it, starting at the variable's own shape) then
-//   SizeBox\Length|Width|Height   that shape's size box (Shape.SizeBoxValue, Part011.cs);
+//   SizeBox\Length|Width|Height   that child's size box (Shape.SizeBoxValue, Part011.cs);
 //   Variable\Number[i]            number i of that shape's variable component (34), itself evaluated.
+// The own shape's size box named without a path (a parameter bound to it, whose value 042 pushes
+// into the size box; 016's anchor ratios) is left to the value set, as before.
 // Values are taken as the variables hold them (the host's own units, meters and radians): an
-// expression does no unit conversion. An expression naming anything else (or itself) is left to
-// the value set.
+// expression does no unit conversion. An expression naming anything else (or itself), or naming
+// nothing (a constant, such as the "1" with which 008 unlinks a variable before setting its value),
+// is left to the value set.
 using System;
 using System.Collections.Generic;
 using System.Globalization;
@@ -36,6 +39,7 @@ namespace CadHost
         private readonly string m_text;
         private readonly Shape m_shape;
         private int m_pos;
+        private bool m_named;
 
         public ExpressionReader(string text, Shape shape) { m_text = text; m_shape = shape; }
 
@@ -43,6 +47,7 @@ namespace CadHost
         {
             double value = Sum();
             if (Peek() != '\0') throw new FormatException("Unexpected text in the expression.");
+            if (!m_named) throw new FormatException("The expression names nothing of the host.");
             return value;
         }
 
@@ -119,6 +124,7 @@ namespace CadHost
                 break;
             }
 
+            m_named = true;
             var shape = m_shape;
             int k = 0;
             for (; k < names.Count - 1 && names[k].StartsWith("shape") && int.TryParse(names[k].Substring(5), out int n); k++)
@@ -126,7 +132,7 @@ namespace CadHost
                 if (n < 1 || n > shape.m_children.Count) throw new FormatException("No such shape.");
                 shape = shape.m_children[n - 1];
             }
-            if (names.Count - k == 2 && names[k] == "sizebox")
+            if (k > 0 && names.Count - k == 2 && names[k] == "sizebox")
             {
                 int i = Array.IndexOf(new[] { "length", "width", "height" }, names[k + 1]) + 1;
                 if (i > 0) return shape.SizeBoxValue(i);

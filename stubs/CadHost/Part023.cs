@@ -1,8 +1,9 @@
 // stubs/CadHost: a plain stand-in of the CAD host (not the host itself). For the sheet-metal punch
 // and form tools (023, through 009's ISMExtrude/ISMForm): the sheet-metal extrude (63) and form (64)
 // components' tool table and state, the catalogs, the page's units by unit, the profile of a profile
-// component kept in the scene file, and what the host hands a form tool when the sheet thickness
-// changes.
+// component kept in the scene file, what the host hands a form tool when the sheet thickness
+// changes, the L-shape (277) and composite (278) components of a form part and its forming shapes,
+// a path copied from another, and the host's help file name.
 //
 // A tool's table and state are the component's settings (scene lines "setting ..."):
 //   "Table.Rows" / "Table.Columns" / "Table(r,c)"     the standard sizes of its tool table (rows 1-based)
@@ -94,6 +95,48 @@ namespace CadHost
         }
     }
 
+    public partial class Component
+    {
+        /// <summary>Makes this path a copy of another path: its start point, curves and their
+        /// values, and flags.</summary>
+        public void CopyFromPath(Component path)
+        {
+            m_variables.Clear();
+            CurveList.Clear();
+            foreach (var v in path.m_variables.Values)
+            {
+                var copy = Variable(v.Index, v.Index2);
+                copy.Value = v.Value;
+                copy.Expression = v.Expression;
+            }
+            foreach (var c in path.CurveList)
+            {
+                var curve = new Curve(this, c.Type);
+                CurveList.Add(curve);
+                if (c.Type == 5) curve.ReadDefinition(("curve 5 " + c.DefinitionText()).Split(' ').ToList());
+            }
+            Closed = path.Closed;
+            Construction = path.Construction;
+        }
+    }
+
+    public partial class ComponentList
+    {
+        private const int FormComponent = 64, HistoryComponent = 23, LShapeComponent = 277, CompositeComponent = 278;
+
+        /// <summary>A form part (a shape with a form component, 64) has its composite component
+        /// (278: R), and each forming shape in its history its L-shape component (277: b, h); the
+        /// first one read from a shape that has none yet is made then (023: the custom emboss).</summary>
+        private Component FormItem(int index)
+        {
+            if (index != 1 || m_type == null || Count != 0) return null;
+            bool IsFormPart(Shape s) => s != null && s.Components(FormComponent).Count > 0;
+            bool composite = m_type == CompositeComponent && IsFormPart(m_shape);
+            bool lShape = m_type == LShapeComponent && m_shape.Holder == HistoryComponent && IsFormPart(m_shape.Parent);
+            return composite || lShape ? Add() : null;
+        }
+    }
+
     public static partial class SceneFile
     {
         [ThreadStatic] private static Stack<(Shape, Component)> s_outer;
@@ -125,6 +168,10 @@ namespace CadHost
     public partial class Application
     {
         private CatalogList m_catalogs;
+
+        /// <summary>The full path of the host's help file, beside CadHost.exe. The stand-in ships
+        /// none, so the help functions (stubs/NativeWin32) find no file and show nothing.</summary>
+        public string FullHelpName => System.IO.Path.Combine(Hosted.Folder, "CadHost.chm");
 
         /// <summary>The catalogs open in the application (not saved with a scene).</summary>
         public CatalogList Catalogs => m_catalogs ?? (m_catalogs = new CatalogList());

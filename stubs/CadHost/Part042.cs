@@ -15,6 +15,8 @@
 // - A ray test finds the parts with an attach point within the ray's radius of the half-line from
 //   the ray's point along its direction, nearest first (the stand-in has no solids).
 // - A part's size box height through the typed API is in meters.
+// - Every shape has its anchor component, a new compound shape its history component, a new sweep
+//   or extrude its size box, profile and sweep components (made when first read).
 using System;
 using System.Collections.Generic;
 using System.Linq;
@@ -163,6 +165,22 @@ namespace CadHost
             var c = Shape.Component(Shape.AttachComponent, true);
             c.Variable(8, lConnectorId).Value = piOtherElement.Id;
             c.Variable(9, lConnectorId).Value = lOtherConnectorId;
+        }
+    }
+
+    public partial class ComponentList
+    {
+        /// <summary>Every shape has its anchor (5), a new compound shape (13) its history (23), and
+        /// a new sweep or extrude (4, 5) its size box (1), profile (15) and sweep (24) components:
+        /// the first one read from a shape that has none yet is made then (the preview disc of the
+        /// cut).</summary>
+        private Component FeatureItem(int index)
+        {
+            if (index != 1 || m_type == null || Count != 0) return null;
+            bool history = m_shape.Type == (int)DordaTra.EyeShapeTypes.triCompoundShape && m_type == (int)DordaTra.EyeShapeComponentTypes.triHistory;
+            bool feature = (m_shape.Type == 4 || m_shape.Type == 5) && (m_type == 1 || m_type == 15 || m_type == 24);
+            bool anchor = m_type == (int)DordaTra.EyeShapeComponentTypes.triAnchor;
+            return history || feature || anchor ? Add() : null;
         }
     }
 
