@@ -138,6 +138,17 @@ Public Class ColdFormedSteelJobTests
     End Sub
 
     <Fact>
+    Public Sub DblClick_ShowsTheLengthTheMemberWasBuiltAt()
+        Dim shown As String = Nothing
+        Script([Step]("GbColdSteelbarForm2", Sub(f) shown = Find(Of TextBox)(f, "txtLength").Text),
+               [Step]("GbColdSteelbarForm2", Sub(f) Click(f, "OKButton")))
+        RunEvent("DblClick", "data/channel.scene", "C100x50x3")
+
+        Assert.Equal(800.0, CDbl(shown), 3)
+        Assert.Empty(m_messages)
+    End Sub
+
+    <Fact>
     Public Sub DblClick_BackToAnotherSection_ReplacesTheMember()
         Script({[Step]("GbColdSteelbarForm2", Sub(f) Click(f, "LastBtn"))}.Concat(PickSection(7)).Concat(PickSize(0, "600")).ToArray())
         Dim page = RunEvent("DblClick", "data/channel.scene", "C100x50x3")

@@ -313,6 +313,8 @@ Imports DralaNor.Shapes
             dblNutHeight = CreateNut(objShapeParent, lngUniqueID)
         End If
         If lngWasher <> 10 Then
+            ' The washer of the size dialog's washer box moves the bolt onto itself.
+            UIHelper.m_CurrentFastern = objShape
             CreateWasher(objShapeParent, dblNutHeight, lngUniqueID)
         End If
 

@@ -113,6 +113,7 @@ Public Sub DispatchEditProcess(ByVal intFastener As Short, ByVal objShape As Obj
             Call EditPin(objShape)
 
             objDropParent = o_SceneUtils.GetShapeParent(objShape)
+            m_PartType = PartType.PIN
 
         Case 3 'Washer
             Call EditWasher(objShape)
@@ -323,6 +324,11 @@ Public Sub DispatchEditProcess(ByVal intFastener As Short, ByVal objShape As Obj
         ' is. ShowDialog then blocks until the dialog closes.
         GSndDlg.SetBounds(0, 0, 0, 0, BoundsSpecified.Location)
         GSndDlg.ShowDialog()
+    Else
+        ' No size table (a pin, or a fastener without a standard): the fastener form, on the one
+        ' tab left visible, edits it.
+        g_pDlgInstance.ctlTabs.SelectedIndex = intFastener
+        g_pDlgInstance.ShowDialog()
     End If
 
 End Sub

@@ -31,7 +31,8 @@ Module Enums
     End Enum
 
     ''' <summary>
-    ''' Values of m_PartType: the order of strDirectoryName (Bolts, Screws, Nuts, Washers, Rings).
+    ''' Values of m_PartType: the order of strDirectoryName (Bolts, Screws, Nuts, Washers, Rings),
+    ''' then pins, which have no size table and are sized on the fastener form's pin tab.
     ''' </summary>
     Public Enum PartType
         BOLT = 0
@@ -39,6 +40,7 @@ Module Enums
         NUT = 2
         WASHER = 3
         RING = 4
+        PIN = 5
     End Enum
 
     Public Enum enumPartType

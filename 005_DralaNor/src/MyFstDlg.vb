@@ -5,9 +5,10 @@ Imports System.Drawing
 Imports System.Windows.Forms
 
 ''' <summary>
-''' The first fastener dialog: the kind of fastener (bolts, screws, nuts, washers, rings), its
+''' The first fastener dialog: the kind of fastener (bolts, screws, nuts, washers, rings, pins), its
 ''' subtype (SubType.txt of the kind's folder) and its standard (the subtype's section of
-''' SubTypeList.txt). Next opens the size table of that standard in the second dialog (MySndDlg).
+''' SubTypeList.txt). Next opens the size table of that standard in the second dialog (MySndDlg);
+''' pins have no size table: Next opens the fastener form (UIForm) on its pin tab.
 ''' </summary>
 Friend Class MyFstDlg
 	Inherits System.Windows.Forms.Form
@@ -55,7 +56,7 @@ Friend Class MyFstDlg
 		Me.AcceptButton = NextButton
 		Me.CancelButton = CancelButton_Renamed
 		MajorType.Items.AddRange(New Object() {My.Resources.IDS_DG_TAB_BOLTS, My.Resources.IDS_DG_TAB_SCREWS, My.Resources.IDS_DG_TAB_NUTS, _
-			My.Resources.IDS_DG_TAB_WASHERS, My.Resources.IDS_DG_TAB_RINGS})
+			My.Resources.IDS_DG_TAB_WASHERS, My.Resources.IDS_DG_TAB_RINGS, My.Resources.IDS_DG_TAB_PINS})
 	End Sub
 
 	Private Function KindPath() As String
@@ -80,6 +81,7 @@ Friend Class MyFstDlg
 		SubType.Items.Clear()
 		ListType.Items.Clear()
 		m_bFilling = False
+		If m_PartType = PartType.PIN Then Exit Sub
 		ReadFile.ReadSubTypeFile(KindPath() & "SubType.txt")
 	End Sub
 
@@ -93,6 +95,13 @@ Friend Class MyFstDlg
 	''' Opens the size table of the chosen standard (Data[subtype].txt) in the second dialog.
 	''' </summary>
 	Private Sub NextButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles NextButton.Click
+		If m_PartType = PartType.PIN Then
+			Me.Hide()
+			g_pDlgInstance.ctlTabs.SelectedIndex = Fastener.FastenerParts.PIN
+			g_pDlgInstance.ShowDialog()
+			Me.Close()
+			Exit Sub
+		End If
 		If ListType.Text = "" Then Exit Sub
 		Try
 			GSndDlg = New MySndDlg

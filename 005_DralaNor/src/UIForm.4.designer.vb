@@ -44,6 +44,8 @@ Partial Class UIForm
 		Me.cboBParamThreads = New System.Windows.Forms.ComboBox
 		Me.cboBParamNSize = New System.Windows.Forms.ComboBox
 		Me.optBParamHeavy = New System.Windows.Forms.RadioButton
+		Me.cboBParamWeight = New System.Windows.Forms.ComboBox
+		Me.cboBParamWeight.Items.AddRange(New Object(){"Standard", "Heavy"})
 		Me.lblBParamBodyDiameter = New System.Windows.Forms.Label
 		Me.lblBParamLength = New System.Windows.Forms.Label
 		Me.lblBParamThreads = New System.Windows.Forms.Label

@@ -316,8 +316,48 @@ Partial Friend Module UIHelper
 				SetRecord(m_RingData, grid, Data, strSpec)
 		End Select
 		SecDlgWasherCheck = GSndDlg.WasherCheckBox.Checked
+		If SecDlgWasherCheck And iPartType = PartType.BOLT Then SetBoltWasherData(Trim(grid.CurrentRow.Cells(0).Value.ToString))
 		' The thread size text "M10x50" that an edit finds the row by.
 		m_CurFasterThreadSizeInfo = Trim(grid.CurrentRow.Cells(0).Value.ToString) & "x" & CStr(Data(GetColumn(grid, "L")))
+	End Sub
+
+	''' <summary>
+	''' The washer a bolt adds (its washer box) is built from m_WasherData as a washer of its own is:
+	''' the row of the bolt's size in the washer table of the first washer standard.
+	''' </summary>
+	Private Sub SetBoltWasherData(ByVal strSize As String)
+		Dim o_AppUtils As New ICAOCommon.AppUtils
+		Dim strPath As String = o_AppUtils.SysAppDataPath & "Fasteners\" & strDirectoryName(PartType.WASHER) & "\"
+		Dim strStandard As String = ""
+		Dim strLine As String
+		m_WasherData = New WasherRecord
+		For Each strLine In File.ReadAllLines(strPath & "SubTypeList.txt")
+			If Trim(strLine) <> "" And Left(Trim(strLine), 1) <> "#" Then
+				strStandard = Trim(strLine)
+				Exit For
+			End If
+		Next
+		Dim strLines() As String = Nothing
+		ReadFile.HeadLine = ""
+		ReadFile.m_strLines = Nothing
+		ReadFileData(strPath & "Data0.txt", strStandard)
+		If ReadFile.m_strLines Is Nothing Then Exit Sub
+		ReadFile.GetLines(strLines)
+		Dim strNames() As String = Split(ReadFile.HeadLine, "|")
+		Dim vBox As ValueType = m_WasherData
+		For Each strLine In strLines
+			Dim strCells() As String = Split(Split(strLine, " / ")(0), "|")
+			If Trim(strCells(0)) = strSize Then
+				Dim i As Integer
+				For i = 1 To Math.Min(UBound(strCells), UBound(strNames))
+					Dim fld As System.Reflection.FieldInfo = GetType(WasherRecord).GetField("m_" & Trim(strNames(i)))
+					If fld IsNot Nothing AndAlso fld.FieldType IsNot GetType(String) Then fld.SetValue(vBox, Convert.ChangeType(Val(strCells(i)), fld.FieldType))
+				Next i
+				Exit For
+			End If
+		Next
+		m_WasherData = CType(vBox, WasherRecord)
+		m_WasherData.m_SpecName = strStandard
 	End Sub
 
 	Private Function GetColumn(ByVal grid As DataGridView, ByVal strName As String) As Integer
@@ -432,6 +472,17 @@ Partial Friend Module UIHelper
 				objRing.HousingDiameter = m_RingData.m_D / MM_PER_INCH
 				objRing.Material = strMaterial
 				objNew = objRing.Create(objDropParent)
+			Case PartType.PIN
+				' Sized on the form's pin tab, in the form's units.
+				Dim objPin As New Pin
+				Dim dblToInch As Double = If(m_lngUnits = EnumUnitSystems.UNIT_METRIC, MM_PER_INCH, 1)
+				SetOrigin(objPin, tPos)
+				objPin.Metric = (m_lngUnits = EnumUnitSystems.UNIT_METRIC)
+				objPin.PinType = If(CurrentPinData.lngPinType = 0, Fastener.PinTypes.Parallel, CurrentPinData.lngPinType)
+				objPin.NominalSize = CurrentPinData.dblNominalSize / dblToInch
+				objPin.Length = CurrentPinData.dblLength / dblToInch
+				objPin.Material = strMaterial
+				objNew = objPin.Create(objDropParent)
 		End Select
 		m_CurrentFastern = objNew
 		If objPage IsNot Nothing Then objPage.Update()
@@ -453,9 +504,11 @@ Partial Friend Module UIHelper
 	End Sub
 
 	Private Sub CloseDialogs()
+		' The innermost dialog first.
+		' The fastener form is shown modal; closing it by Close runs its fields' validation (Mono).
+		If g_pDlgInstance IsNot Nothing AndAlso g_pDlgInstance.Visible Then g_pDlgInstance.DialogResult = DialogResult.OK
 		If GSndDlg IsNot Nothing Then GSndDlg.Close()
 		If GFstDlg IsNot Nothing Then GFstDlg.Close()
-		If g_pDlgInstance IsNot Nothing AndAlso g_pDlgInstance.Visible Then g_pDlgInstance.Close()
 	End Sub
 
 End Module

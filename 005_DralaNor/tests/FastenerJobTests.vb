@@ -66,11 +66,22 @@ Public Class FastenerJobTests
             CStr(s.Components(26)(1).Variable(1).Value) = "{FB3AE601-1AF9-462e-8A49-A3A7CD6F2E7B}").ToList()
     End Function
 
-    Private Sub InsertBolt(row As Integer, lengthIndex As Integer)
+    Private Sub InsertBolt(row As Integer, lengthIndex As Integer, ParamArray more() As Tuple(Of String, Action(Of Form)))
         RunEvent("DralaNor.Fastener", "OnDragDrop", Nothing,
-                 [Step]("MyFstDlg", Sub(d) Find(Of Button)(d, "NextButton").PerformClick()),
-                 PickSize(row, lengthIndex))
+                 {PickKind(0)}.Concat(more).Concat({PickSize(row, lengthIndex)}).ToArray())
     End Sub
+
+    Private Function ShapesOf(classId As String) As List(Of CadHost.Shape)
+        Return m_page.AllShapes().Where(Function(s) s.Components(26).Count > 0 AndAlso CStr(s.Components(26)(1).Variable(1).Value) = classId).ToList()
+    End Function
+
+    ''' <summary>The first dialog on a kind (its index in the kinds list), then Next.</summary>
+    Private Shared Function PickKind(kind As Integer) As Tuple(Of String, Action(Of Form))
+        Return [Step]("MyFstDlg", Sub(d)
+                                      Find(Of ComboBox)(d, "MajorType").SelectedIndex = kind
+                                      Find(Of Button)(d, "NextButton").PerformClick()
+                                  End Sub)
+    End Function
 
     <Fact>
     Public Sub InsertsTheHexBoltPickedInTheDialogs()
@@ -93,6 +104,39 @@ Public Class FastenerJobTests
         Dim edited = Assert.Single(Bolts())
         Assert.EndsWith("M12x50", edited.Name)
         Assert.Null(bolt.Parent)
+    End Sub
+
+    <Fact>
+    Public Sub InsertsARingFromItsSizeTable()
+        RunEvent("DralaNor.Fastener", "OnDragDrop", Nothing, PickKind(4),
+                 [Step]("MySndDlg", Sub(d)
+                                        Dim grid = Find(Of DataGridView)(d, "DataGrid1")
+                                        grid.CurrentCell = grid(0, 1)
+                                        Find(Of Button)(d, "OKButton").PerformClick()
+                                    End Sub))
+
+        Dim ring = Assert.Single(ShapesOf(New DralaNor.Ring().ClassID))
+        Assert.Equal(CInt(DralaNor.Fastener.RingTypes.ForAxile), CInt(ring.Components(25)(1).Variable(1, 1).Value))
+    End Sub
+
+    <Fact>
+    Public Sub InsertsAPinSizedOnTheFastenerForm()
+        RunEvent("DralaNor.Fastener", "OnDragDrop", Nothing, PickKind(5),
+                 [Step]("UIForm", Sub(d)
+                                      Find(Of RadioButton)(d, "optPTypesTaper").Checked = True
+                                      Find(Of Button)(d, "cmdOK").PerformClick()
+                                  End Sub))
+
+        Dim pin = Assert.Single(ShapesOf(New DralaNor.Pin().ClassID))
+        Assert.Equal(CInt(DralaNor.Fastener.PinTypes.Taper), CInt(pin.Components(DordaTra.EyeShapeComponentTypes.eyeDataComp)(1).Variable(1, 1).Value))
+    End Sub
+
+    <Fact>
+    Public Sub ABoltsWasherTakesTheWasherTableRowOfItsSize()
+        InsertBolt(1, 2, [Step]("MySndDlg", Sub(d) Find(Of CheckBox)(d, "WasherCheckBox").Checked = True))
+
+        Dim washer = Assert.Single(ShapesOf(New DralaNor.Washer().ClassID))
+        Assert.EndsWith("M10x2", washer.Name)                  ' the M10 row of the washer table: H 2
     End Sub
 
     <Fact>

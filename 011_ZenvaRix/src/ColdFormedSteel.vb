@@ -247,8 +247,9 @@ Public Class ColdFormedSteel
         objPosition.RotAngle = RotAngle
         objPosition.SetShapePosition()
 
-        ' Table dimensions and the length are taken as inches and converted to system length units
-        ' (metres, eCm) before the geometry is built. For example, 6 inches becomes 0.1524.
+        ' Table dimensions and the length are taken as inches and converted to the page's length
+        ' units (eCm) before the geometry is built. For example, 6 inches becomes 152.4 on a
+        ' millimetre page.
         Select Case intBeamType
             Case CFSStandards.CFSTypes.C_Sect_W_lips
                 dblWeight = objCFSStandards.GetDimension(1)

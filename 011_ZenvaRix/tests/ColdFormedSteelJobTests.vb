@@ -90,18 +90,19 @@ Public Class ColdFormedSteelJobTests
         Assert.Equal(8 * INCH, CDbl(Stored(member, 2)), 12)
         Assert.Equal("{4A8C4246-451B-445A-80D4-324BA7927ACC}", CStr(member.Components(26)(1).Variable(2).Value))
 
-        ' The section: an extrusion of the Z profile with its 50 degree lips, in metres.
+        ' The section: an extrusion of the Z profile with its 50 degree lips, in page units (millimetres).
+        Dim pageInch = 25.4
         Dim section = member.Shapes().Cast(Of CadHost.Shape)().Single()
         Assert.Equal("Z-Section With Lips", section.Name)
-        Assert.Equal(8 * INCH, CDbl(section.Components(14)(1).Variable(55).Value), 12)
+        Assert.Equal(8 * pageInch, CDbl(section.Components(14)(1).Variable(55).Value), 9)
         Dim path = section.Components(15)(1).Profile.Components(3)(1)
         Assert.Equal(17, path.Curves.Count)
-        Dim t = 0.105 * INCH
-        Assert.Equal(-t / 2, CDbl(path.Variable(1, 0).Value), 12)
-        Assert.Equal(0.1875 * INCH, CDbl(path.Variable(3, 2).Value), 12)              ' web fillet
+        Dim t = 0.105 * pageInch
+        Assert.Equal(-t / 2, CDbl(path.Variable(1, 0).Value), 9)
+        Assert.Equal(0.1875 * pageInch, CDbl(path.Variable(3, 2).Value), 9)              ' web fillet
         Dim angle = 50 * Math.PI / 180
-        Assert.Equal(-(3.25 * INCH - t / 2) - 0.75 * INCH * Math.Cos(angle), CDbl(path.Variable(1, 5).Value), 12)
-        Assert.Equal(-6 * INCH + 0.75 * INCH * Math.Sin(angle), CDbl(path.Variable(2, 5).Value), 12)
+        Assert.Equal(-(3.25 * pageInch - t / 2) - 0.75 * pageInch * Math.Cos(angle), CDbl(path.Variable(1, 5).Value), 9)
+        Assert.Equal(-6 * pageInch + 0.75 * pageInch * Math.Sin(angle), CDbl(path.Variable(2, 5).Value), 9)
         Assert.Empty(m_messages)
     End Sub
 
@@ -147,8 +148,8 @@ Public Class ColdFormedSteelJobTests
 
         Assert.Same(member, m_app.ActivePage.Shape.Shapes(5)(1))
         Assert.Same(section, member.Shapes()(1))
-        Assert.Equal(10 * INCH, CDbl(section.Components(14)(1).Variable(55).Value), 12)
-        Assert.Equal(10 * INCH, CDbl(Stored(member, 2)), 12)
+        Assert.Equal(10.0, CDbl(section.Components(14)(1).Variable(55).Value), 12)   ' page units (inches)
+        Assert.Equal(10 * INCH, CDbl(Stored(member, 2)), 12)                           ' the host's (meters)
         Assert.Empty(m_messages)
     End Sub
 

@@ -425,7 +425,7 @@ namespace DordaTra
         eyeShapeTypeGroup = 257,
         eyeShapeTypeOperation = 258,
         eyeThreadComponent = 261,
-        eyeTransformComponent = 262,
+        eyeTransformComponent = 4,   // 020 reads a bevel gear's placement from the position component
         eyShapeFilterOptionsComponent = 264,
         g_iEyeExtrudeCrossSection = 265,
         IC_MAT_COMPONENT = 266,

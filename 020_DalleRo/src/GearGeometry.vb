@@ -219,12 +219,21 @@ Partial Module GearMod
     ''' </summary>
     Public Sub CreateSpurGear(ByVal objParent As Object)
         Dim objBody As Object
+        Dim dblRadius As Double
+        Dim objPaths As Object
         With typSpurGearData
             objBody = AddGearBody(objParent, .dblGearThickness, 2 * .dblPitchRadius)
             objBody.Name = "Shape1"
+            ' The outside, pitch and root circles as construction paths 1 to 3, so that the bore is
+            ' path 4 (SetSpurGearData reads it as Shape1\Shape1\Path4\LengthA[1]).
+            objPaths = objBody.Components(EyeShapeComponentTypes.eyeAnyProfileType).Item(1).Profile.Components(EyeShapeComponentTypes.eyeAnyLineType)
+            For Each dblRadius In New Double() {.dblOutsideRadius, .dblPitchRadius, .dblRootRadius}
+                AddBoreCircle(objBody, dblRadius)
+                objPaths.Item(objPaths.Count).Construction = 1
+            Next
+            AddBoreCircle(objBody, .dblHoleRadius)
             AddToothOutline(objBody, .intNumberTeeth, .dblPitchRadius, .dblOutsideRadius, .dblRootRadius, .dblPressureAngle, _
                             .lngToothProfile, .bFilletTeeth, .bInternal)
-            AddBoreCircle(objBody, .dblHoleRadius)
         End With
     End Sub
 
@@ -276,7 +285,8 @@ Partial Module GearMod
     ''' <summary>
     ''' Builds the bevel gear of typBevelGearData in objParent: a loft from the tooth outline at the
     ''' large end to the outline at the small end, scaled along the cone and, for skew, spiral and
-    ''' zerol teeth, turned by the skew or zerol angle.
+    ''' zerol teeth, turned by the skew or zerol angle. The body's size box is the pitch circle across
+    ''' (SetBevelGearData reads the pitch radius as Shape1\SizeBox\Length / 2).
     ''' </summary>
     Public Sub CreateBevelGear(ByVal objParent As Object)
         Dim objBody As Object
@@ -285,7 +295,7 @@ Partial Module GearMod
         Dim dblTurn As Double
 
         With typBevelGearData
-            objBody = AddGearBody(objParent, .dblGearThickness)
+            objBody = AddGearBody(objParent, .dblGearThickness, 2 * .dblPitchRadius)
             objBody.Name = "Shape1"
             dblSlant = .dblPitchRadius / Sin(.dblPitchAngle * PI / 180)
             dblScale = (dblSlant - .dblGearThickness / Cos(.dblPitchAngle * PI / 180)) / dblSlant
@@ -305,9 +315,9 @@ Partial Module GearMod
     End Sub
 
     ''' <summary>
-    ''' Builds the worm of typWormData in objParent: the shaft (a cylinder of the root radius and the
-    ''' shaft length) and the thread, the axial tooth section swept along a helix of the pitch radius
-    ''' whose lead is the axial pitch times the number of coils (starts).
+    ''' Builds the worm of typWormData in objParent: the thread, the axial tooth section swept along a
+    ''' helix of the pitch radius whose lead is the axial pitch times the number of coils (starts), the
+    ''' journals at both ends and the shaft (cylinders of the root radius; the shaft is the whole length).
     ''' </summary>
     Public Sub CreateWorm_New(ByVal objParent As Object)
         Dim objSceneUtils As New SceneUtils
@@ -324,12 +334,26 @@ Partial Module GearMod
             dblAxialPitch = PI * dblModule
             dblFlank = (.dblOutsideRadius - .dblRootRadius) * Tan(.dblPressureAngle * PI / 180)
 
-            objShaft = AddGearBody(objParent, .dblShaftLength)
+            ' SetWormData reads the pitch radius and the threaded length from the thread's size box
+            ' (Shape1: across, along its axis Y) and the shaft length from Shape4's height, so the
+            ' thread comes first, then the journals at both ends and the shaft.
+            objThread = objSceneUtils.GetShapeHistory(objParent).Shapes(EyeShapeTypes.eyeTube).Add
+            objThread.Name = "Thread"
+            objThread.Components(EyeShapeComponentTypes.eyeAnySizeboxType).Add()
+            objThread.Components(EyeShapeComponentTypes.eyeAnySizeboxType).Item(1).Variable(EyeSizeboxComponentVariables.eyeSizeboxXLength).Value = 2 * .dblPitchRadius
+            objThread.Components(EyeShapeComponentTypes.eyeAnySizeboxType).Item(1).Variable(EyeSizeboxComponentVariables.eyeSizeboxYLength).Value = .dblWormLength
+            objThread.Components(EyeShapeComponentTypes.eyeAnySizeboxType).Item(1).Variable(EyeSizeboxComponentVariables.eyeSizeboxZLength).Value = 2 * .dblPitchRadius
+            For Each dblAt As Double In New Double() {0, (.dblShaftLength + .dblWormLength) / 2}
+                objShaft = AddGearBody(objParent, (.dblShaftLength - .dblWormLength) / 2, 2 * .dblRootRadius)
+                objShaft.Name = "Journal"
+                AddBoreCircle(objShaft, .dblRootRadius)
+                objShaft.Components(EyeShapeComponentTypes.eyePositionAndAnchor).Add()
+                objShaft.Components(EyeShapeComponentTypes.eyePositionAndAnchor).Item(1).Variable(EyePositionAndAnchorComponentVariables.eyePAAPositionZ).Value = dblAt
+            Next
+            objShaft = AddGearBody(objParent, .dblShaftLength, 2 * .dblRootRadius)
             objShaft.Name = "Shaft"
             AddBoreCircle(objShaft, .dblRootRadius)
 
-            objThread = objSceneUtils.GetShapeHistory(objParent).Shapes(EyeShapeTypes.eyeTube).Add
-            objThread.Name = "Thread"
             objThread.Components(EyeShapeComponentTypes.eyeAnyProfileType).Add()
             ' The axial section of one thread tooth (x along the axis, y the radius).
             objLine = objThread.Components(EyeShapeComponentTypes.eyeAnyProfileType).Item(1).Profile.Components(EyeShapeComponentTypes.eyeAnyLineType).Add

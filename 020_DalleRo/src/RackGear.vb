@@ -161,9 +161,9 @@ Public Class RackGear
             objVariables = objRackGear.Components(BoxComponent).Item(1)
         End If
 
-        ' The value 521 marks the stored sizes as inches. GetRackGearData reads it back: below 521
-        ' the sizes are read as meters, at 521 or above as inches, and both are converted to
-        ' millimeters.
+        ' The value 521 marks the stored sizes as meters (the box's size, as the expressions below
+        ' give it). GetRackGearData reads it back: at 521 or above the sizes are read as meters,
+        ' below 521 as inches, and both are converted to millimeters.
         objVariables.Variable(1, 20S).Value = 521S
         ' Variables 0 to 2 are bound to the box's size, so the stored thickness is the box height,
         ' the length is the box length and the base height is the box width. GetRackGearData reads
@@ -195,11 +195,11 @@ Public Class RackGear
 
             intShapeVersion = objVariables.Variable(1, 20S).Value
 
-            If intShapeVersion < 521 Then
+            If intShapeVersion >= 521 Then
                 dblRackThickness = objConvertUnits.ConvertUnits(objPage, objVariables.Variable(1, 0S).Value, UnitUtils.ICUnit.icMeters, UnitUtils.ICUnit.icMM)
                 dblRackLength = objConvertUnits.ConvertUnits(objPage, objVariables.Variable(1, 1S).Value, UnitUtils.ICUnit.icMeters, UnitUtils.ICUnit.icMM)
                 dblBaseHeight = objConvertUnits.ConvertUnits(objPage, objVariables.Variable(1, 2S).Value, UnitUtils.ICUnit.icMeters, UnitUtils.ICUnit.icMM)
-            ElseIf intShapeVersion >= 521 Then
+            ElseIf intShapeVersion < 521 Then
                 dblRackThickness = objConvertUnits.ConvertUnits(objPage, objVariables.Variable(1, 0S).Value, UnitUtils.ICUnit.icInches, UnitUtils.ICUnit.icMM)
                 dblRackLength = objConvertUnits.ConvertUnits(objPage, objVariables.Variable(1, 1S).Value, UnitUtils.ICUnit.icInches, UnitUtils.ICUnit.icMM)
                 dblBaseHeight = objConvertUnits.ConvertUnits(objPage, objVariables.Variable(1, 2S).Value, UnitUtils.ICUnit.icInches, UnitUtils.ICUnit.icMM)

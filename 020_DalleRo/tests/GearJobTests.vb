@@ -117,8 +117,8 @@ Public Class GearJobTests
         Assert.Same(gear, GearShapes(app.ActivePage).Single())
         Assert.Same(body, gear.Shapes()(1))
         Assert.Equal(12.0, CDbl(body.Components(226).Item(1).Variable(55).Value))
-        ' The stored thickness is the expression Shape1\SizeBox\Height: it follows the body.
-        Assert.Equal(12.0, CDbl(gear.Components(34).Item(1).Variable(1, 1).Value))
+        ' The stored thickness is the expression Shape1\SizeBox\Height: it follows the body (meters).
+        Assert.Equal(0.012, CDbl(gear.Components(34).Item(1).Variable(1, 1).Value), 9)
     End Sub
 
     <Fact>
@@ -128,6 +128,9 @@ Public Class GearJobTests
         Dim gear = DropSpurGear(app)
         Dim thickness = CDbl(gear.Components(34).Item(1).Variable(1, 1).Value)
         Dim pitchRadius = CDbl(gear.Components(34).Item(1).Variable(1, 4).Value)
+        ' The bore is read from the body's sketch (Shape1\Shape1\Path4\LengthA[1]).
+        Dim bore = CDbl(gear.Components(34).Item(1).Variable(1, 2).Value)
+        Assert.True(bore > 0)
         Dim t = FillAndOk(0, New Dictionary(Of String, String) From {{"txtSpurNumberTeeth", "40"}})
         CadHost.Hosted.CreateObject("DalleRo.SpurGear").DblClick(gear, 0, 0)
         t.Dispose()
@@ -140,6 +143,36 @@ Public Class GearJobTests
         Assert.Equal(40.0, CDbl(data.Variable(1, 6).Value))
         Assert.Equal(thickness, CDbl(data.Variable(1, 1).Value))
         Assert.Equal(pitchRadius, CDbl(data.Variable(1, 4).Value))
+        Assert.Equal(bore, CDbl(data.Variable(1, 2).Value))
+    End Sub
+
+    ' A worm (coils) or a rack (teeth) edited through its own class: the rebuilt one keeps the
+    ' sizes read back from the old one (worm: Shape1 and Shape4 of its shapes; rack: stored meters).
+    <Theory>
+    <InlineData(3, "txtWormNumberCoils", 2, 3, "DalleRo.Worm", 34, 5, New Short() {0, 1, 3})>
+    <InlineData(4, "txtRackNumberTeeth", 14, 16, "DalleRo.RackGear", 276, 3, New Short() {0, 1, 2})>
+    Public Sub EditCount_RebuildsWithTheSameSizes(ByVal tab As Integer, ByVal box As String, ByVal count As Integer, ByVal newCount As Integer,
+                                                  ByVal progId As String, ByVal dataComponent As Integer, ByVal countVar As Short, ByVal sizeVars As Short())
+        Messages.Clear()
+        Dim app As New CadHost.Application()
+        Dim shape As Object = CadHost.EventContext.DropShape(app.ActivePage.Shape, "DalleRo.Gear")
+        Dim t = FillAndOk(tab, New Dictionary(Of String, String) From {{box, CStr(count)}})
+        CadHost.Hosted.CreateObject("DalleRo.Gear").Drop(shape, 0, 0)
+        t.Dispose()
+        Dim gear = GearShapes(app.ActivePage).Single()
+        Dim sizes = sizeVars.Select(Function(v) CDbl(gear.Components(dataComponent).Item(1).Variable(1, v).Value)).ToList()
+        Assert.All(sizes, Sub(v) Assert.True(v > 0))
+
+        t = FillAndOk(tab, New Dictionary(Of String, String) From {{box, CStr(newCount)}})
+        CadHost.Hosted.CreateObject(progId).DblClick(gear, 0, 0)
+        t.Dispose()
+
+        Assert.Empty(Messages)
+        Dim rebuilt = GearShapes(app.ActivePage).Single()
+        Assert.NotSame(gear, rebuilt)
+        Dim data = rebuilt.Components(dataComponent).Item(1)
+        Assert.Equal(CDbl(newCount), CDbl(data.Variable(1, countVar).Value))
+        Assert.Equal(sizes, sizeVars.Select(Function(v) CDbl(data.Variable(1, v).Value)).ToList())
     End Sub
 
     <Fact>
@@ -153,7 +186,7 @@ Public Class GearJobTests
 
         ' IsValueOK says why; the gear OK builds keeps the thickness the dialog offered (0.8 cm).
         Assert.Equal("Invalid input title", Messages.First())
-        Assert.Equal(8.0, CDbl(GearShapes(app.ActivePage).Single().Components(34).Item(1).Variable(1, 1).Value), 9)
+        Assert.Equal(0.008, CDbl(GearShapes(app.ActivePage).Single().Components(34).Item(1).Variable(1, 1).Value), 9)
     End Sub
 
 End Class

@@ -128,6 +128,20 @@ Public Class BeamJobTests
     End Sub
 
     <Fact>
+    Public Sub DblClick_ShowsTheLengthEntered()
+        Dim app As New CadHost.Application()
+        Dim member As Object = Drop(app, 0, 3, "1200")
+        Dim shown As String = Nothing
+
+        Script(("GBHotFormedSteel2", Sub(f) shown = Find(Of TextBox)(f, "txtLength").Text),
+               ("GBHotFormedSteel2", Sub(f) Find(Of Button)(f, "OKButton").PerformClick()))
+        DblClick(app, member)
+
+        Assert.Equal(1200.0, CDbl(shown), 6)
+        Assert.Empty(m_messages)
+    End Sub
+
+    <Fact>
     Public Sub DblClick_NewLength_StretchesTheSameMember()
         Dim app As New CadHost.Application()
         Dim member As Object = Drop(app, 0, 3, "1200")

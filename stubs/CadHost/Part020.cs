@@ -3,11 +3,16 @@
 // numbers, + - * /, parentheses and host references, a path of child shapes (ShapeN is the Nth
 // child of the shape before it, starting at the variable's own shape) then
 //   SizeBox\Length|Width|Height   that child's size box (Shape.SizeBoxValue, Part011.cs);
-//   Variable\Number[i]            number i of that shape's variable component (34), itself evaluated.
+//   Variable\Number[i]            number i of that shape's variable component (34), itself evaluated;
+//   PathN\LengthA[i]              the first length of curve i of that shape's Nth path (3): a circle's
+//                                 radius, an ellipse's major half-axis (Component.CurveLengthA), in page
+//                                 units as a size box, scaled as a size box is (below).
+// A feature's sketch (the profile of its profile component) counts as its child after its child shapes.
 // The own shape's size box named without a path (a parameter bound to it, whose value 042 pushes
 // into the size box; 016's anchor ratios) is left to the value set, as before.
-// Values are taken as the variables hold them (the host's own units, meters and radians): an
-// expression does no unit conversion. An expression naming anything else (or itself), or naming
+// A size box holds page units, as every shape variable; an expression gives the host's own units
+// (meters): a size box it names is scaled by the page's length scale, a Variable\Number it names is
+// taken as that variable holds it. An expression naming anything else (or itself), or naming
 // nothing (a constant, such as the "1" with which 008 unlinks a variable before setting its value),
 // is left to the value set.
 using System;
@@ -30,6 +35,20 @@ namespace CadHost
             try { return new ExpressionReader(m_expression, Component.Shape).Read(); }
             catch (Exception e) when (e is FormatException || e is InvalidCastException) { return null; }
             finally { evaluating.Remove(this); }
+        }
+    }
+
+    public partial class Component
+    {
+        /// <summary>The first length of curve i of a path: a circle's radius (C, its minor height -1)
+        /// or an ellipse's half-axis to its point on the curve (C, D).</summary>
+        internal double CurveLengthA(int i)
+        {
+            double V(int v, int j) => Convert.ToDouble(Variable(v, j).Value ?? 0.0, CultureInfo.InvariantCulture);
+            var curve = (Curve)Curves[i];
+            if (curve.Type == 3 && V(9, i) == -1.0) return V(3, i);
+            if (curve.Type == 3) return Math.Sqrt(V(3, i) * V(3, i) + V(4, i) * V(4, i));
+            throw new FormatException("The stand-in holds no LengthA of this curve.");
         }
     }
 
@@ -129,13 +148,22 @@ namespace CadHost
             int k = 0;
             for (; k < names.Count - 1 && names[k].StartsWith("shape") && int.TryParse(names[k].Substring(5), out int n); k++)
             {
-                if (n < 1 || n > shape.m_children.Count) throw new FormatException("No such shape.");
-                shape = shape.m_children[n - 1];
+                // A feature's sketch (the profile of its profile component, 15) follows its child shapes.
+                var children = new List<Shape>(shape.m_children);
+                if (shape.Component(15) != null) children.Add(shape.Component(15).Profile);
+                if (n < 1 || n > children.Count) throw new FormatException("No such shape.");
+                shape = children[n - 1];
+            }
+            if (names.Count - k == 2 && names[k].StartsWith("path") && int.TryParse(names[k].Substring(4), out int p) && names[k + 1] == "lengtha")
+            {
+                var paths = shape.Components(3);
+                if (p < 1 || p > paths.Count || index < 1 || index > paths[p].Curves.Count) throw new FormatException("No such curve.");
+                return paths[p].CurveLengthA(index) * shape.MetersPerUnit;
             }
             if (k > 0 && names.Count - k == 2 && names[k] == "sizebox")
             {
                 int i = Array.IndexOf(new[] { "length", "width", "height" }, names[k + 1]) + 1;
-                if (i > 0) return shape.SizeBoxValue(i);
+                if (i > 0) return shape.SizeBoxValue(i) * shape.MetersPerUnit;
             }
             if (names.Count - k == 2 && names[k] == "variable" && names[k + 1] == "number")
             {

@@ -10,7 +10,8 @@
 //   "Params.Rows" / "Params.Columns" / "Params(r,c)"  its custom dimensions (CurrentToolParams)
 //   "TableUsed" (0/1), "RowIndex" (0-based standard row), "TableID", "SheetThickness" (a form's sheet)
 // A table goes to the tool as the suite's own dimension table, made by its ProgId as the host does.
-// Lengths are kept in meters and angles in radians, as every variable.
+// Lengths are kept in meters and angles in radians; the sheet thickness is handed over (and set) in
+// page units, as the shape's variables.
 using System;
 using System.Collections;
 using System.Collections.Generic;
@@ -33,7 +34,7 @@ namespace CadHost
         public bool TableUsed { get => Number("TableUsed") != 0; set => Set("TableUsed", value ? 1 : 0); }
         public int RowIndex { get => (int)Number("RowIndex"); set => Set("RowIndex", value); }
         public int TableID { get => (int)Number("TableID"); set => Set("TableID", value); }
-        public double SheetThickness { get => Number("SheetThickness"); set => Set("SheetThickness", value); }
+        public double SheetThickness { get => Number("SheetThickness") / Shape.MetersPerUnit; set => Set("SheetThickness", value * Shape.MetersPerUnit); }
 
         /// <summary>The custom dimensions: read as a new table, written by copying the table given;
         /// the tool then uses them, not a standard (the tools set TableUsed only to True).</summary>
