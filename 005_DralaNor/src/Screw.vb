@@ -1489,7 +1489,7 @@ Public Class Screw
     Private Function GetValueInSystemUnits(ByVal Value As Double) As Double
         Dim objUnit As New ICAOCommon.UnitUtils
         ' Purpose : Returns a value, in the system Units
-        GetValueInSystemUnits = objUnit.ConvertUnits(ICScrew.Page, Value, ICAOCommon.UnitUtils.ICUnit.ICUnitInches, ICAOCommon.UnitUtils.ICUnit.ICUnitSystem)
+        GetValueInSystemUnits = objUnit.ConvertUnits(ICScrew.Page, Value, ICAOCommon.UnitUtils.ICUnit.icMillimeter, ICAOCommon.UnitUtils.ICUnit.ICUnitSystem)
         objUnit = Nothing
     End Function
 

@@ -189,6 +189,11 @@ Partial Friend Module UIHelper
 	Public Sub PopupNominalSizes()
 		Dim frm As New PopupMenuForm
 		objItem = g_pDlgInstance.ctlTabs.SelectedIndex
+		' The menu opens at once; a size picked (after its own handler) closes the pop-up.
+		AddHandler frm.Shown, Sub() frm.mnuNominalSizes.ShowDropDown()
+		For Each item As ToolStripItem In frm.mnuNominalSizes.DropDownItems
+			AddHandler item.Click, Sub() frm.Close()
+		Next
 		frm.ShowDialog()
 		frm.Dispose()
 	End Sub

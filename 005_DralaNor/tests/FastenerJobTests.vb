@@ -150,4 +150,45 @@ Public Class FastenerJobTests
         Assert.Empty(m_page.Shape.Shapes().Cast(Of Object)())
     End Sub
 
+    <Fact>
+    Public Sub ADrawingGetsTheThreadAndCalloutOfABuiltBoltAndScrew()
+        InsertBolt(1, 2)                                                          ' M10x55
+        RunEvent("DralaNor.Fastener", "OnDragDrop", Nothing, PickKind(1), PickSize(1, 2))  ' M5x10
+        For Each expected In {Tuple.Create("DralaNor.Bolt", 10.0, "M10"), Tuple.Create("DralaNor.Screw", 5.0, "M5")}
+            Dim fastener As Object = CadHost.Hosted.CreateObject(expected.Item1)
+            Dim inner, outer, taper, length, offset, vx, vy, vz As Double
+            Dim isHole, taperProjection As Boolean
+
+            Assert.True(fastener.IC2DProjectedThreads_GetProjectedThreadInformation(ShapesOf(fastener.ClassID).Single(), inner, outer, taper, length, offset, vx, vy, vz, isHole, taperProjection))
+
+            Assert.Equal(expected.Item2, outer, 6)                                ' page units: mm
+            Assert.Equal(expected.Item2 * 0.85, inner, 6)
+            Assert.StartsWith(expected.Item3, CStr(fastener.IC2DProjectedThreads_Callout))
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub ThePinFormTakesItsSizesAndMaterialsFromTheDefaultsFileAndTheSizePopup()
+        Dim config = IO.Path.Combine(IO.Path.GetTempPath(), "DralaNorTests")
+        Dim folder = IO.Path.Combine(config, "IronCAD", "Common", "8.0", "FastenerData")
+        IO.Directory.CreateDirectory(folder)
+        IO.File.WriteAllText(IO.Path.Combine(folder, "fastener.txt"), "//nominalsizesenglish" & vbLf & "0.1" & vbTab & "0.2" & vbTab & "0.3" & vbTab & "0.4" & vbLf &
+                                                                     "//materials" & vbLf & "Steel" & vbTab & "Carbon Steel" & vbTab & "Nickel" & vbLf)
+        Dim saved = Environment.GetEnvironmentVariable("XDG_CONFIG_HOME")   ' the application data folder
+        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", config)
+        Try
+            RunEvent("DralaNor.Fastener", "OnDragDrop", Nothing, PickKind(5),
+                     [Step]("UIForm", Sub(d) Find(Of Button)(d, "cmdPParamNSizes").PerformClick()),
+                     [Step]("PopupMenuForm", Sub(d) CType(d, Object).mnuNumber4.PerformClick()),
+                     [Step]("UIForm", Sub(d) Find(Of Button)(d, "cmdOK").PerformClick()))
+        Finally
+            Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", saved)
+            IO.Directory.Delete(config, True)
+        End Try
+
+        Dim pin = Assert.Single(ShapesOf(New DralaNor.Pin().ClassID))
+        Assert.EndsWith("0.4x1", pin.Name)                                        ' the file's fourth size
+        Assert.Equal("Nickel", pin.Components(DordaTra.EyeShapeComponentTypes.eyeDataComp)(1).Variable(2, 12).Value)
+    End Sub
+
 End Class

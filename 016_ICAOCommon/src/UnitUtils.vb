@@ -23,6 +23,7 @@ Public Class UnitUtils
 		' The other spellings the tools use for the same units.
 		icMillimeter = UNIT_MILLIMETERS
 		icMillimeters = UNIT_MILLIMETERS
+		eICSystemUnit = UNIT_MILLIMETERS   ' 005's nut passes its sizes in millimetres
 		Millimeters = UNIT_MILLIMETERS
 		eMillimeters = UNIT_MILLIMETERS
 		eMm = UNIT_MILLIMETERS
@@ -77,7 +78,6 @@ Public Class UnitUtils
 		icLength4 = UNIT_INCHES
 		ICBaseUnitlength = UNIT_INCHES
 		UNIT_ENGLISH_SMALLLENGTH = UNIT_INCHES
-		eICSystemUnit = UNIT_INCHES
 		Feet = UNIT_FEET
 		eyeFT = UNIT_FEET
 		icPageUnits = UNIT_PAGEUNITS
