@@ -394,7 +394,7 @@ namespace DordaTra
         eyeCompPartFile = 34,   // 005 reads the bolt's data from the variable component
         eyeCompUserData = 224,
         eyeCrossSection = 225,
-        eyeCylinder = 226,
+        eyeCylinder = 14,   // 020: a gear body's solid component (the rack builds eyeAnySolidType)
         eyeDataComp = 227,
         EyeExtrusionComponent = 228,
         eyeGenericComponent = 229,
@@ -545,7 +545,7 @@ namespace DordaTra
         eyeChildShell = 37,
         eyeCircle = 38,
         EyeCompositeShape = 39,
-        eyeEllipsoid = 40,
+        eyeEllipsoid = 1,   // 020: the gear body in a gear's history (the rack builds eyeShapeAssembly)
         eyeHexahedron = 41,
         eyeHistoryBlock = 42,
         eyeHistorySolid = 43,

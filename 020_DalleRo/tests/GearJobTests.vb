@@ -116,7 +116,7 @@ Public Class GearJobTests
         Assert.Empty(Messages)
         Assert.Same(gear, GearShapes(app.ActivePage).Single())
         Assert.Same(body, gear.Shapes()(1))
-        Assert.Equal(12.0, CDbl(body.Components(226).Item(1).Variable(55).Value))
+        Assert.Equal(12.0, CDbl(body.Components(14).Item(1).Variable(55).Value))
         ' The stored thickness is the expression Shape1\SizeBox\Height: it follows the body (meters).
         Assert.Equal(0.012, CDbl(gear.Components(34).Item(1).Variable(1, 1).Value), 9)
     End Sub
@@ -189,4 +189,23 @@ Public Class GearJobTests
         Assert.Equal(0.008, CDbl(GearShapes(app.ActivePage).Single().Components(34).Item(1).Variable(1, 1).Value), 9)
     End Sub
 
+
+    <Fact>
+    Public Sub EditRackThicknessOnly_ChangesTheSameRack()
+        Messages.Clear()
+        Dim app As New CadHost.Application()
+        Dim shape As Object = CadHost.EventContext.DropShape(app.ActivePage.Shape, "DalleRo.Gear")
+        Dim t = FillAndOk(4, New Dictionary(Of String, String))
+        CadHost.Hosted.CreateObject("DalleRo.Gear").Drop(shape, 0, 0)
+        t.Dispose()
+        Dim rack = GearShapes(app.ActivePage).Single()
+        t = FillAndOk(4, New Dictionary(Of String, String) From {{"txtRackThickness", "17"}})
+        CadHost.Hosted.CreateObject("DalleRo.RackGear").DblClick(rack, 0, 0)
+        t.Dispose()
+
+        Assert.Empty(Messages)
+        Assert.Same(rack, GearShapes(app.ActivePage).Single())
+        ' The stored thickness is an expression on the rack body's size box: it follows the body (meters).
+        Assert.Equal(0.017, CDbl(rack.Components(276).Item(1).Variable(1, 0).Value), 9)
+    End Sub
 End Class
