@@ -283,16 +283,19 @@ Partial Module GearMod
     End Sub
 
     ''' <summary>
-    ''' Builds the bevel gear of typBevelGearData in objParent: a loft from the tooth outline at the
-    ''' large end to the outline at the small end, scaled along the cone and, for skew, spiral and
-    ''' zerol teeth, turned by the skew or zerol angle. The body's size box is the pitch circle across
-    ''' (SetBevelGearData reads the pitch radius as Shape1\SizeBox\Length / 2).
+    ''' Builds the bevel gear of typBevelGearData in objParent: Shape1 a loft from the tooth outline
+    ''' at the large end to the outline at the small end, scaled along the cone and, for skew, spiral
+    ''' and zerol teeth, turned by the skew or zerol angle; Shape2 and Shape3 the pitch and root
+    ''' cones (suppressed, for reference); Shape4 the bore, removing material. SetBevelGearData reads
+    ''' the pitch radius as Shape1\SizeBox\Length / 2 and the bore radius as Shape4\SizeBox\Length / 2.
     ''' </summary>
     Public Sub CreateBevelGear(ByVal objParent As Object)
         Dim objBody As Object
+        Dim objCone As Object
         Dim dblSlant As Double
         Dim dblScale As Double
         Dim dblTurn As Double
+        Dim dblRadius As Double
 
         With typBevelGearData
             objBody = AddGearBody(objParent, .dblGearThickness, 2 * .dblPitchRadius)
@@ -310,7 +313,17 @@ Partial Module GearMod
                             .lngToothProfile, .bFilletTeeth, False)
             AddToothOutline(objBody, .intNumberTeeth, .dblPitchRadius * dblScale, .dblOutsideRadius * dblScale, .dblRootRadius * dblScale, _
                             .dblPressureAngle, .lngToothProfile, .bFilletTeeth, False, dblTurn)
+            For Each dblRadius In New Double() {.dblPitchRadius, .dblRootRadius}
+                objCone = AddGearBody(objParent, .dblGearThickness, 2 * dblRadius)
+                objCone.Name = IIf(dblRadius = .dblPitchRadius, "PitchCone", "RootCone")
+                AddBoreCircle(objCone, dblRadius)
+                AddBoreCircle(objCone, dblRadius * dblScale)
+                objCone.Suppressed = True
+            Next
+            objBody = AddGearBody(objParent, .dblGearThickness, 2 * .dblHoleRadius)
+            objBody.Name = "Bore"
             AddBoreCircle(objBody, .dblHoleRadius)
+            objBody.Components(EyeShapeComponentTypes.eyeCylinder).Item(1).Variable(EyeSolidComponentVariables.eySolidOperation).Value = EyeShapeOperationTypes.eyeSolidSubtract
         End With
     End Sub
 
@@ -380,9 +393,10 @@ Partial Module GearMod
 End Module
 
 ''' <summary>
-''' A helical gear built from the dialog's helical tab. Its shape's behaviour class is Gear, whose
-''' DblClick edits the gear.
+''' A helical gear built from the dialog's helical tab. Its shape's behaviour class is this one,
+''' whose DblClick edits the gear, as each other kind's does.
 ''' </summary>
+<System.Runtime.InteropServices.Guid("22C4944A-190D-4268-8BE8-4B6E27EAAAEF"), System.Runtime.InteropServices.ClassInterface(System.Runtime.InteropServices.ClassInterfaceType.None), System.Runtime.InteropServices.ProgId("DalleRo.HelicalGear")>
 Public Class HelicalGear
     Private objHelicalGear As Object
 
@@ -401,7 +415,7 @@ Public Class HelicalGear
 
     ReadOnly Property ClassID() As String
         Get
-            ClassID = "{1AC33BB3-1A44-42D0-B58B-ED95B88C0A5E}"
+            ClassID = "{22C4944A-190D-4268-8BE8-4B6E27EAAAEF}"
         End Get
     End Property
 
@@ -413,6 +427,80 @@ Public Class HelicalGear
             objHelicalGear = Value
         End Set
     End Property
+
+    ''' <summary>Reads the clicked helical gear into the dialog's helical tab; OK rebuilds it.</summary>
+    Public Sub DblClick(ByVal objShape As Object, ByVal X As Integer, ByVal Y As Integer)
+        Dim objSceneUtils As New SceneUtils
+        Try
+            ICSystemUtils.SetUiCulture()
+            objApp = objShape.Application
+            objPage = objApp.ActivePage
+            bEditingGear = True
+            cGearPosition = New ICPosition
+            cGearPosition.GetPositionFromShape(objShape)
+            objEditShape = objShape
+            objDropParent = objSceneUtils.GetShapeParent(objShape)
+            GetHelicalGearData(objShape)
+            SetUpForm()
+            m_objForm.ShowDialog()
+        Catch ex As Exception
+        End Try
+        objHelicalGear = Nothing
+        GearMod.CleanupObjects()
+    End Sub
+
+    ''' <summary>The data Create stored, kept as the values an edit is compared with.</summary>
+    Public Sub GetHelicalGearData(ByVal objShape As Object)
+        Dim objVariables As Object
+        If objShape.Components(EyeShapeComponentTypes.EyeVariable).count = 0 Then Exit Sub
+        objHelicalGear = objShape
+        objVariables = objShape.Components(EyeShapeComponentTypes.EyeVariable).Item(1)
+        With typOldHelicalGearData
+            .lngHelicalGearType = objVariables.Variable(1, VAR_HELICAL_TYPE).Value
+            .bInternal = objVariables.Variable(1, VAR_HELICAL_INTERNAL).Value
+            .dblGearThickness = objVariables.Variable(1, VAR_HELICAL_GEARTHICKNESS).Value
+            .dblHoleRadius = objVariables.Variable(1, VAR_HELICAL_HOLERADIUS).Value
+            .dblPitchRadius = objVariables.Variable(1, VAR_HELICAL_PITCHRADIUS).Value
+            .dblOutsideRadius = objVariables.Variable(1, VAR_HELICAL_OUTSIDERADIUS).Value
+            .dblRootRadius = objVariables.Variable(1, VAR_HELICAL_ROOTRADIUS).Value
+            .intNumberTeeth = objVariables.Variable(1, VAR_HELICAL_NUMBERTEETH).Value
+            .lngToothProfile = objVariables.Variable(1, VAR_HELICAL_TOOTHPROFILE).Value
+            .dblPressureAngle = objVariables.Variable(1, VAR_HELICAL_PRESSUREANGLE).Value
+            .bFilletTeeth = objVariables.Variable(1, VAR_HELICAL_FILLETTEETH).Value
+            .dblGrooveWidth = objVariables.Variable(1, VAR_HELICAL_GROOVEWIDTH).Value
+            .dblStaggerRatio = objVariables.Variable(1, VAR_HELICAL_STAGGERRATIO).Value
+            .dblHelixAngle = objVariables.Variable(1, VAR_HELICAL_HELIXANGLE).Value
+        End With
+        objOldGear = objShape
+        lngOldTab = TabIndices.Helical
+    End Sub
+
+    Private Sub SetUpForm()
+        m_objForm = New UIForm
+        m_objForm.InitializeServers()
+        bInitializing = True
+        typHelicalGearData = typOldHelicalGearData
+        With typHelicalGearData
+            m_objForm.ctlTab.SelectedIndex = TabIndices.Helical
+            m_objForm.cboHelicalType.SelectedIndex = .lngHelicalGearType
+            m_objForm.SetFieldValue(FieldNumbers.Fld_HelicalThickness, .dblGearThickness)
+            m_objForm.SetFieldValue(FieldNumbers.Fld_HelicalBoreRadius, .dblHoleRadius)
+            m_objForm.cboHelicalRadiusType.SelectedIndex = 1
+            m_objForm.SetFieldValue(FieldNumbers.Fld_HelicalRadiusAtOuter, .dblOutsideRadius)
+            m_objForm.SetFieldValue(FieldNumbers.Fld_HelicalRadiusAtRoot, .dblRootRadius)
+            m_objForm.SetFieldValue(FieldNumbers.Fld_HelicalRadiusAtPitch, .dblPitchRadius)
+            m_objForm.SetFieldValue(FieldNumbers.Fld_HelicalNumberTeeth, .intNumberTeeth)
+            m_objForm.cboHelicalToothProfile.SelectedIndex = .lngToothProfile
+            m_objForm.SetFieldValue(FieldNumbers.Fld_HelicalPressureAngle, .dblPressureAngle)
+            m_objForm.SetFieldValue(FieldNumbers.Fld_HelicalHelixAngle, .dblHelixAngle)
+            m_objForm.SetFieldValue(FieldNumbers.Fld_HelicalGrooveWidth, .dblGrooveWidth)
+            m_objForm.SetFieldValue(FieldNumbers.Fld_HelicalStaggerRatio, .dblStaggerRatio)
+            m_objForm.chkHelicalFilletTeeth.CheckState = Math.Abs(CInt(.bFilletTeeth))
+            m_objForm.chkHelicalInternal.CheckState = Math.Abs(CInt(.bInternal))
+        End With
+        GearMod.LoadGearPicture(TabIndices.Helical)
+        bInitializing = False
+    End Sub
 
     Public Function Create(ByVal objParent As Object) As Object
         Dim objPosition As New ICPosition

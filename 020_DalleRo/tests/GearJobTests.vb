@@ -146,9 +146,13 @@ Public Class GearJobTests
         Assert.Equal(bore, CDbl(data.Variable(1, 2).Value))
     End Sub
 
-    ' A worm (coils) or a rack (teeth) edited through its own class: the rebuilt one keeps the
-    ' sizes read back from the old one (worm: Shape1 and Shape4 of its shapes; rack: stored meters).
+    ' A worm (coils), a rack, helical or bevel gear (teeth) edited through its own class: the rebuilt
+    ' one keeps the sizes read back from the old one (worm: Shape1 and Shape4 of its shapes; rack:
+    ' stored meters; bevel: bore and pitch from the add-on component, apart from the class id; its
+    ' height follows the teeth).
     <Theory>
+    <InlineData(1, "txtHelicalNumberTeeth", 18, 20, "DalleRo.HelicalGear", 34, 7, New Short() {2, 3, 5})>
+    <InlineData(2, "txtBevelNumberTeeth", 20, 24, "DalleRo.BevelGear", 26, 6, New Short() {2, 4})>
     <InlineData(3, "txtWormNumberCoils", 2, 3, "DalleRo.Worm", 34, 5, New Short() {0, 1, 3})>
     <InlineData(4, "txtRackNumberTeeth", 14, 16, "DalleRo.RackGear", 276, 3, New Short() {0, 1, 2})>
     Public Sub EditCount_RebuildsWithTheSameSizes(ByVal tab As Integer, ByVal box As String, ByVal count As Integer, ByVal newCount As Integer,

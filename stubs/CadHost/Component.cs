@@ -1,6 +1,6 @@
 // stubs/CadHost: a plain stand-in of the CAD host (not the host itself). A component of a shape
 // (variable, behaviour, position, anchor, size box, solid, group, history, ...) with its variables.
-// Variables are keyed by one or two indexes, as the parts call them: Variable(v) or Variable(v, i).
+// Variables are keyed by one or two indexes, as the parts call them: Variable(v) (as Variable(v, 0)) or Variable(v, i).
 using System;
 using System.Collections;
 using System.Collections.Generic;
@@ -17,10 +17,12 @@ namespace CadHost
         public Shape Shape { get; }
         public int Type { get; }
 
-        /// <summary>A variable of the component; one that was never set reads as Nothing.</summary>
+        /// <summary>A variable of the component; one that was never set reads as Nothing. The
+        /// add-on component (26) keeps its class id, Variable(1), apart from an add-on's own data
+        /// Variable(1, i) (020's bevel gear): under the second index -1.</summary>
         public Variable Variable(object index, object index2 = null)
         {
-            var key = (Keys.Int(index), index2 == null ? 0 : Keys.Int(index2));
+            var key = (Keys.Int(index), index2 != null ? Keys.Int(index2) : Type == 26 ? -1 : 0);
             return m_variables.TryGetValue(key, out var v) ? v : new Variable(this, key.Item1, key.Item2);
         }
 
