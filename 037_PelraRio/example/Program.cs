@@ -29,6 +29,15 @@ namespace PelraRioExample
                 }
             }
 
+            // The settings form refuses a unit it cannot convert by throwing in its Load, which leaves the
+            // dialog disposed under Mono: ask its own conversion first and print the refusal instead.
+            try { ProjectSettingsForm.Convert(0, "mm", unit); }
+            catch (ArgumentException ex)
+            {
+                Console.WriteLine("Project Settings: " + ex.Message);
+                return;
+            }
+
             using (var settings = new ProjectSettingsForm { UnitsToUse = unit })
             {
                 DialogResult result = settings.ShowDialog();
