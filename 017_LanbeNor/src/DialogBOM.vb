@@ -133,6 +133,8 @@ Partial Friend Class DialogBOM
         System.Windows.Forms.Cursor.Current = Cursors.Default
     End Sub
     Private Sub AssemblyTree_NodeClick(ByVal eventSender As Object, ByVal eventArgs As System.Windows.Forms.TreeNodeMouseClickEventArgs) Handles AssemblyTree.NodeMouseClick
+        ' NodeMouseClick comes before the tree selects the node, and displayBOM reads SelectedNode.
+        Me.AssemblyTree.SelectedNode = eventArgs.Node
         UIHelper.SelectEntry(eventArgs.Node)
     End Sub
     ''' <summary>
@@ -461,13 +463,13 @@ Partial Friend Class DialogBOM
                         Me.ToolbarBOM.Items(6).Enabled = True
                         Me.GridBOM.Enabled = True
                         Me.GridBOM.Focus()
-                        Me.GridBOM.BackColor = System.Drawing.ColorTranslator.FromOle(-2147483643)
+                        Me.GridBOM.BackColor = GlobalUtils.FromOleColor(-2147483643)
 
                     Else  'otherwise disable part number at 4th position
                         Me.ToolbarBOM.Items(6).Enabled = False
                         Me.GridBOM.Enabled = False
                         Me.TxtBOM.Visible = False
-                        Me.GridBOM.BackColor = System.Drawing.ColorTranslator.FromOle(-2147483633)
+                        Me.GridBOM.BackColor = GlobalUtils.FromOleColor(-2147483633)
                     End If
                     Exit Sub
 
@@ -786,7 +788,7 @@ Partial Friend Class DialogBOM
         If (Me.GridDocProperty.CurrentCell.ColumnIndex = 0) Then
             TxtDocProperty.BackColor = System.Drawing.ColorTranslator.FromOle(14737632)
         Else
-            TxtDocProperty.BackColor = System.Drawing.ColorTranslator.FromOle(-2147483643)
+            TxtDocProperty.BackColor = GlobalUtils.FromOleColor(-2147483643)
         End If
 
         If (TxtDocProperty.Visible = True) Then

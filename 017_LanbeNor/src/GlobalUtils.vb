@@ -37,6 +37,19 @@ Module GlobalUtils
     Public objPage As Object
     Public objShapeParent As Object
 
+#Region "VB6 system colours"
+    ''' <summary>
+    ''' A VB6 colour &H80000000 + n names the system colour of Win32 index n (5 window, 15 button
+    ''' face), as Windows' ColorTranslator.FromOle reads it; Mono's reads it as plain RGB.
+    ''' </summary>
+    Public Function FromOleColor(ByVal oleColor As Integer) As Color
+        Dim sysColors() As Color = {SystemColors.ScrollBar, SystemColors.Desktop, SystemColors.ActiveCaption, SystemColors.InactiveCaption, SystemColors.Menu, SystemColors.Window, SystemColors.WindowFrame, SystemColors.MenuText, SystemColors.WindowText, SystemColors.ActiveCaptionText, SystemColors.ActiveBorder, SystemColors.InactiveBorder, SystemColors.AppWorkspace,
+            SystemColors.Highlight, SystemColors.HighlightText, SystemColors.Control, SystemColors.ControlDark, SystemColors.GrayText, SystemColors.ControlText, SystemColors.InactiveCaptionText, SystemColors.ControlLightLight, SystemColors.ControlDarkDark, SystemColors.ControlLight, SystemColors.InfoText, SystemColors.Info}
+        If (oleColor < 0) Then Return sysColors(oleColor And &HFF)
+        Return ColorTranslator.FromOle(oleColor)
+    End Function
+#End Region
+
 #Region "Read reg path folder"
     Public Sub ReadRegistryPath(ByRef Value As String)
         Dim objSys As New ICSystemUtils

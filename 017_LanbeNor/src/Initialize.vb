@@ -156,8 +156,8 @@ Module Initialize
             GlobalUtils.objDialogBOM.GridBOM.Rows(lRow).MinimumHeight = GlobalUtils.objDialogBOM.TxtBOM.Height
         Next lRow
         'Gray out BOM field column header
-        GlobalUtils.objDialogBOM.GridBOM.Columns(0).DefaultCellStyle.BackColor = ColorTranslator.FromOle(&H8000000F)
-        GlobalUtils.objDialogBOM.GridBOM.Columns(0).DefaultCellStyle.SelectionBackColor = ColorTranslator.FromOle(&H8000000F)
+        GlobalUtils.objDialogBOM.GridBOM.Columns(0).DefaultCellStyle.BackColor = GlobalUtils.FromOleColor(&H8000000F)
+        GlobalUtils.objDialogBOM.GridBOM.Columns(0).DefaultCellStyle.SelectionBackColor = GlobalUtils.FromOleColor(&H8000000F)
         GlobalUtils.objDialogBOM.GridBOM.Columns(0).ReadOnly = True
     End Sub
     ''' <summary>
@@ -178,8 +178,8 @@ Module Initialize
         GlobalUtils.SetGridColumnAlignment(GlobalUtils.objDialogBOM.GridBomList, 2, DataGridViewContentAlignment.MiddleLeft)
 
         'Gray out BOM list column header
-        GlobalUtils.objDialogBOM.GridBomList.Rows(0).DefaultCellStyle.BackColor = ColorTranslator.FromOle(&H8000000F)
-        GlobalUtils.objDialogBOM.GridBomList.Rows(0).DefaultCellStyle.SelectionBackColor = ColorTranslator.FromOle(&H8000000F)
+        GlobalUtils.objDialogBOM.GridBomList.Rows(0).DefaultCellStyle.BackColor = GlobalUtils.FromOleColor(&H8000000F)
+        GlobalUtils.objDialogBOM.GridBomList.Rows(0).DefaultCellStyle.SelectionBackColor = GlobalUtils.FromOleColor(&H8000000F)
 
     End Sub
     ''' <summary>
@@ -203,8 +203,8 @@ Module Initialize
             GlobalUtils.objDialogBOM.GridCustomData.Rows(linx).MinimumHeight = GlobalUtils.objDialogBOM.TxtCustom.Height
         Next linx
         'Gray out Custom field column header
-        GlobalUtils.objDialogBOM.GridCustomData.Columns(0).DefaultCellStyle.BackColor = ColorTranslator.FromOle(&H8000000F)
-        GlobalUtils.objDialogBOM.GridCustomData.Columns(0).DefaultCellStyle.SelectionBackColor = ColorTranslator.FromOle(&H8000000F)
+        GlobalUtils.objDialogBOM.GridCustomData.Columns(0).DefaultCellStyle.BackColor = GlobalUtils.FromOleColor(&H8000000F)
+        GlobalUtils.objDialogBOM.GridCustomData.Columns(0).DefaultCellStyle.SelectionBackColor = GlobalUtils.FromOleColor(&H8000000F)
 
         'Work round to force row heights to take effect
         GlobalUtils.objDialogBOM.GridCustomData.CurrentCell = GlobalUtils.objDialogBOM.GridCustomData.Item(0, 0)
@@ -322,8 +322,8 @@ Module Initialize
         Next lRow
 
         'Gray out Doc Property field column header
-        GlobalUtils.objDialogBOM.GridDocProperty.Columns(0).DefaultCellStyle.BackColor = ColorTranslator.FromOle(&H8000000F)
-        GlobalUtils.objDialogBOM.GridDocProperty.Columns(0).DefaultCellStyle.SelectionBackColor = ColorTranslator.FromOle(&H8000000F)
+        GlobalUtils.objDialogBOM.GridDocProperty.Columns(0).DefaultCellStyle.BackColor = GlobalUtils.FromOleColor(&H8000000F)
+        GlobalUtils.objDialogBOM.GridDocProperty.Columns(0).DefaultCellStyle.SelectionBackColor = GlobalUtils.FromOleColor(&H8000000F)
 
         'Work round to force row heights to take effect
         GlobalUtils.objDialogBOM.GridDocProperty.CurrentCell = GlobalUtils.objDialogBOM.GridDocProperty.Item(0, 0)

@@ -798,12 +798,12 @@ quit_sub:
           DirectCast(GlobalUtils.objDialogBOM.ToolbarBOM.Items(5), System.Windows.Forms.ToolStripButton).Checked = True
           GlobalUtils.objDialogBOM.ToolbarBOM.Items(6).Enabled = True
           GlobalUtils.objDialogBOM.GridBOM.Enabled = True
-          GlobalUtils.objDialogBOM.GridBOM.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
+          GlobalUtils.objDialogBOM.GridBOM.BackColor = GlobalUtils.FromOleColor(&H80000005)
         Else
           DirectCast(GlobalUtils.objDialogBOM.ToolbarBOM.Items(5), System.Windows.Forms.ToolStripButton).Checked = False
           GlobalUtils.objDialogBOM.ToolbarBOM.Items(6).Enabled = False
           GlobalUtils.objDialogBOM.GridBOM.Enabled = False
-          GlobalUtils.objDialogBOM.GridBOM.BackColor = System.Drawing.ColorTranslator.FromOle(&H8000000F)
+          GlobalUtils.objDialogBOM.GridBOM.BackColor = GlobalUtils.FromOleColor(&H8000000F)
         End If
 
         If (dQty > 0) Then
@@ -819,7 +819,7 @@ quit_sub:
         DirectCast(GlobalUtils.objDialogBOM.ToolbarBOM.Items(5), System.Windows.Forms.ToolStripButton).Checked = True
         GlobalUtils.objDialogBOM.ToolbarBOM.Items(6).Enabled = True
         GlobalUtils.objDialogBOM.GridBOM.Enabled = True
-        GlobalUtils.objDialogBOM.GridBOM.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
+        GlobalUtils.objDialogBOM.GridBOM.BackColor = GlobalUtils.FromOleColor(&H80000005)
       End If
     End If
     GlobalUtils.bBOMDataChanged = False
@@ -1004,7 +1004,7 @@ error_export:
     If (partCode <> "") Then
       ' Tree node Names are order numbers, so the search walks shape indexes after the current
       ' node's number.
-      For iIndex = (CInt(GlobalUtils.objDialogBOM.AssemblyTree.SelectedNode.Name) + 1) To (UIHelper.GetTotalNodeCount(GlobalUtils.objDialogBOM.AssemblyTree.Nodes) - 1)
+      For iIndex = (CInt(GlobalUtils.objDialogBOM.AssemblyTree.SelectedNode.Name) + 1) To UIHelper.GetTotalNodeCount(GlobalUtils.objDialogBOM.AssemblyTree.Nodes)
         objShape = GlobalUtils.objTreeShape(iIndex)
         If (Not (objShape Is Nothing)) Then
           If (GlobalUtils.GetBOMProperties(objShape, "", strBOMPartCode, False, 0)) Then

@@ -32,13 +32,16 @@ Public Class BOMEditorTests
         Return DirectCast(form.Controls.Find(name, True)(0), T)
     End Function
 
-    ''' <summary>A click of a person on a tree node, in the order of the host's platform: the node is
-    ''' selected, then NodeMouseClick is raised (Mono raises it before selecting).</summary>
+    ''' <summary>A click of a person on a tree node: the tree's own mouse handling raises NodeMouseClick,
+    ''' then selects the node.</summary>
     Private Shared Sub ClickNode(form As Form, text As String)
         Dim tree = Find(Of TreeView)(form, "AssemblyTree")
         Dim node = AllNodes(tree.Nodes).First(Function(n) n.Text = text)
-        tree.SelectedNode = node
-        GetType(TreeView).GetMethod("OnNodeMouseClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(tree, {New TreeNodeMouseClickEventArgs(node, MouseButtons.Left, 1, 0, 0)})
+        node.EnsureVisible()
+        Dim e As New MouseEventArgs(MouseButtons.Left, 1, node.Bounds.X + 2, node.Bounds.Y + node.Bounds.Height \ 2, 0)
+        For Each handler In {"OnMouseDown", "OnMouseUp"}
+            GetType(Control).GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(tree, {e})
+        Next
     End Sub
 
     Private Shared Function AllNodes(nodes As TreeNodeCollection) As IEnumerable(Of TreeNode)
@@ -65,16 +68,17 @@ Public Class BOMEditorTests
         Return grid.Rows.Cast(Of DataGridViewRow)().Select(Function(r) String.Join(vbTab, r.Cells.Cast(Of DataGridViewCell)().Select(Function(c) Convert.ToString(c.Value)))).ToArray()
     End Function
 
-    ''' <summary>Copies the scene files to the test's folder, saves frame.scene there as Frame.ics
-    ''' (so the page has a file, as a saved page has) and opens the editor on it with drive.</summary>
-    Private Function RunEditor(drive As Action(Of Form, CadHost.Page)) As CadHost.Page
+    ''' <summary>Copies the scene files to the test's folder, saves the scene (frame.scene unless named)
+    ''' there as Frame.ics (so the page has a file, as a saved page has) and opens the editor on it with
+    ''' drive.</summary>
+    Private Function RunEditor(drive As Action(Of Form, CadHost.Page), Optional scene As String = "frame.scene") As CadHost.Page
         Directory.CreateDirectory(m_folder)
         For Each f In Directory.GetFiles(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "data"))
             File.Copy(f, Path.Combine(m_folder, Path.GetFileName(f)))
         Next
         Dim app As New CadHost.Application()
-        Dim page = CadHost.SceneFile.Load(app, Path.Combine(m_folder, "frame.scene"))
-        page.FindShape("Bracket").ExternalLink = Path.Combine(m_folder, "bracket.scene")
+        Dim page = CadHost.SceneFile.Load(app, Path.Combine(m_folder, scene))
+        If scene = "frame.scene" Then page.FindShape("Bracket").ExternalLink = Path.Combine(m_folder, "bracket.scene")
         page.FullName = Path.Combine(m_folder, "Frame.ics")
         CadHost.SceneFile.Save(page, page.FullName)
 
@@ -203,6 +207,52 @@ Public Class BOMEditorTests
                       "P-320" & vbTab & "2" & vbTab & "Bolt M8" & vbTab & vbTab & vbTab,
                       "P-500" & vbTab & "1" & vbTab & "Bracket" & vbTab & vbTab & vbTab,
                       vbTab & vbTab & vbTab & vbTab & vbTab}, lines)
+    End Sub
+
+    ''' <summary>The field names of the grids and the BOM list's header row are on the button face, the
+    ''' BOM grid on the window colour while the shape is in the BOM, as the VB6 colours name them.</summary>
+    <Fact>
+    Public Sub FieldNamesAndHeaderRow_AreOnTheSystemColours()
+        Dim colours As New List(Of Drawing.Color)
+        RunEditor(Sub(form, scene)
+                      ClickNode(form, "Frame")
+                      colours.Add(Find(Of DataGridView)(form, "GridDocProperty").Columns(0).DefaultCellStyle.BackColor)
+                      ClickTool(form, "ToolbarCMD", 2)      ' show the BOM list
+                      colours.Add(Find(Of DataGridView)(form, "GridBomList").Rows(0).DefaultCellStyle.BackColor)
+                      ClickNode(form, "Base")
+                      Dim grid = Find(Of DataGridView)(form, "GridBOM")
+                      colours.AddRange({grid.Columns(0).DefaultCellStyle.BackColor, Find(Of DataGridView)(form, "GridCustomData").Columns(0).DefaultCellStyle.BackColor, grid.BackColor})
+                      ClickTool(form, "ToolbarBOM", 5)      ' out of the BOM
+                      colours.Add(grid.BackColor)
+                  End Sub)
+        Dim face = Drawing.SystemColors.Control
+        Assert.Equal({face, face, face, face, Drawing.SystemColors.Window, face}, colours)
+    End Sub
+
+    <Fact>
+    Public Sub NextPartLikeThis_ReachesTheLastNode()
+        Dim selected As String = Nothing
+        RunEditor(Sub(form, scene)
+                      ClickNode(form, "Leg 2")
+                      ClickTool(form, "ToolbarBOM", 3)      ' next with this part number
+                      selected = Find(Of TreeView)(form, "AssemblyTree").SelectedNode.Text
+                  End Sub, "table.scene")
+        Assert.Equal("Leg 3", selected)
+    End Sub
+
+    <Fact>
+    Public Sub BOMList_ShowsTheNodeClicked()
+        Dim title As String = Nothing
+        Dim rows As String() = Nothing
+        RunEditor(Sub(form, scene)
+                      ClickNode(form, "Frame")
+                      ClickTool(form, "ToolbarCMD", 2)      ' show the BOM list
+                      ClickNode(form, "Head")
+                      title = Find(Of GroupBox)(form, "FrmBOMList").Text
+                      rows = BomList(form)
+                  End Sub)
+        Assert.Equal("BOM of: Head", title)
+        Assert.Equal("P-310" & vbTab & "1" & vbTab & "Beam", rows(1))
     End Sub
 
 End Class
