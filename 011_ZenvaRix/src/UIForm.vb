@@ -141,10 +141,10 @@ Friend Class UIForm
                         colItem = objSceneUtils.GetShapeHistory(OldBeam)
                         solidItem = colItem.Shapes(DordaTra.EyeShapeTypes.EyeSolid).Item(1)
                         lenItem = solidItem.Components(DordaTra.EyeShapeComponentTypes.EyeSolidComponent).Item(1)
-                        ' The field holds the length in the dialog's distance units. It is
+                        ' The field holds the length in inches, as Create reads it. It is
                         ' converted to system length units before being written into the solid's
                         ' length variable.
-                        dblValue = objUnitUtils.ConvertUnits(objPage, m_cExpressionServer.FieldValue(FieldType.ICPARAM_LENGTH), UnitUtils.ICUnit.ICSYSUNITFORMATDISTANCE, UnitUtils.ICUnit.ICSYSUNITLENGTH)
+                        dblValue = objUnitUtils.ConvertUnits(objPage, m_cExpressionServer.FieldValue(FieldType.ICPARAM_LENGTH), UnitUtils.ICUnit.eInch, UnitUtils.ICUnit.ICSYSUNITLENGTH)
                         lenItem.Variable(DordaTra.EyeSolidComponentVariables.EyeVariableLength).Value = dblValue
                         ' The solid is updated and its size box reset before the parent shape from
                         ' objDropParent, child first, then parent, then the page.

@@ -134,7 +134,6 @@ Public Class ColdFormedSteelJobTests
 
     <Fact>
     Public Sub DblClick_LengthOnly_ResizesTheSectionInPlace()
-        m_app.ActivePage.SetUnitsScale(2, INCH)
         Dim member = Place("optBoxTypeSections", 0, "6")
         Dim section = member.Shapes().Cast(Of CadHost.Shape)().Single()
 
@@ -148,7 +147,7 @@ Public Class ColdFormedSteelJobTests
 
         Assert.Same(member, m_app.ActivePage.Shape.Shapes(5)(1))
         Assert.Same(section, member.Shapes()(1))
-        Assert.Equal(10.0, CDbl(section.Components(14)(1).Variable(55).Value), 12)   ' page units (inches)
+        Assert.Equal(254.0, CDbl(section.Components(14)(1).Variable(55).Value), 9)   ' page units (millimetres)
         Assert.Equal(10 * INCH, CDbl(Stored(member, 2)), 12)                           ' the host's (meters)
         Assert.Empty(m_messages)
     End Sub
