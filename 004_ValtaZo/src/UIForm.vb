@@ -53,8 +53,8 @@ Partial Friend Class UIForm
         m_bShownForDrop = False
         m_bSuppressDiameterWarning = False
         m_pCancelData = Nothing
-        ' True means a close that went through neither OK nor Cancel. FormClosed then treats it as
-        ' a cancel.
+        ' True means a close that did not go through OK (Cancel or the close box). FormClosed then
+        ' treats it as a cancel.
         m_bFormClosedDirectly = True
     End Sub
 
@@ -384,11 +384,9 @@ Partial Friend Class UIForm
     End Sub
 
     Private Sub cmdCancel_Click(eventSender As Object, eventArgs As EventArgs) Handles cmdCancel.Click
-        ' Restores the hole from the data captured at start. Clearing m_bFormClosedDirectly stops
-        ' FormClosed from running the cancel a second time.
-        Commands.ClickCancel(m_pCancelData)
+        ' FormClosed restores the hole from the data captured at start, as for the close box:
+        ' Close validates the fields first, and their Validating writes the typed values back.
         nHoleType = 0
-        m_bFormClosedDirectly = False
         g_bLoadProcess = True
         Me.Close()
 
@@ -466,7 +464,7 @@ Partial Friend Class UIForm
     End Sub
 
     Private Sub UIForm_FormClosed(eventSender As Object, eventArgs As FormClosedEventArgs) Handles MyBase.FormClosed
-        ' A close by the title bar or Alt+F4 is treated like Cancel.
+        ' Cancel, or a close by the title bar or Alt+F4: the hole is restored.
         If m_bFormClosedDirectly Then
             Commands.ClickCancel(m_pCancelData)
             nHoleType = 0

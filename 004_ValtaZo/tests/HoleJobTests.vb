@@ -100,6 +100,7 @@ Public Class HoleJobTests
     Public Sub AnEditCancelledLeavesTheHoleAsItWas(closeBy As String)
         Dim whileOpen = 0.0
         RunEvent("DblClick", Counterbore18By6(), [Step]("UIForm", Sub(d)
+                                                                      Type(d, "cboHDiameter", "12")
                                                                       whileOpen = Var(3)
                                                                       If closeBy = "cmdCancel" Then Click(d, "cmdCancel") Else d.Close()
                                                                   End Sub))
@@ -108,6 +109,7 @@ Public Class HoleJobTests
         Assert.Equal(1.0, Var(3), 9)
         Assert.Equal(0.0, Var(2), 9)
         Assert.Equal(1.0, Var(11))
+        Assert.Equal(1.0, Var(18), 9)                    ' the diameter typed is not kept
     End Sub
 
     <Fact>
