@@ -174,8 +174,8 @@ Module Control
         objForm.lblStatus.Refresh()
         oShape.Shape = objShape
 
-        ' Returns the distance a shape travels, derived from its bounding box and converted to
-        ' linear units.
+        ' Returns the distance a shape travels, derived from its bounding box (page units, as the
+        ' host gives it), in page units.
         dblLength = oShape.BoundingBox(ICBoundingBoxIndices.eyeBBIdxDimensionX)
         dblHeight = oShape.BoundingBox(ICBoundingBoxIndices.eyeBBIdxDimensionZ)
         dblWidth = oShape.BoundingBox(ICBoundingBoxIndices.eyeBBIdxDimensionY)
@@ -200,12 +200,8 @@ Module Control
             End If
         End If
 
-        ' Clamping happens before conversion, so the minimum and maximum are compared in internal
-        ' units.
-        Dim oUnit As New ICAOCommon.UnitUtils
-        oUnit.Page = objAppPage
-
-        HeightSize = oUnit.ConvertUnits(Nothing, dblTempHeight, ICUnit.eyeUnitInternal, ICUnit.eyeUnitLinear)
+        ' The minimum and maximum are compared in page units too.
+        HeightSize = dblTempHeight
     End Function
 
     '----------------------------------------------------------------------------------------------------------------

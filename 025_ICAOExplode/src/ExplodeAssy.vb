@@ -210,8 +210,8 @@ Module ExplodeAssy
         End If
 
         ' The shift uses the same sign rule as Move in ExplodeView, so both commands explode in
-        ' the same direction.
-        MovementShape.Shift(0, 0, MovementDistance * ZNormal)
+        ' the same direction, and takes the distance from page units to centimetres as it does.
+        MovementShape.Shift(0, 0, New ICAOCommon.UnitUtils().ConvertUnits(objAppPage, MovementDistance * ZNormal, ICAOCommon.UnitUtils.ICUnit.UNIT_PAGEUNITS, ICAOCommon.UnitUtils.ICUnit.UNIT_CENTIMETERS))
 
     End Sub
 

@@ -109,7 +109,8 @@ Module ExplodeView
         End If
 
         ' The part moves by its own height; e.g. 40 high with ZNormal set shifts it by -40 in Z.
-        MovementShape.Shift(0, 0, HeightSize * ZNormal)
+        ' The height is in page units and Shift takes centimetres.
+        MovementShape.Shift(0, 0, New ICAOCommon.UnitUtils().ConvertUnits(objAppPage, HeightSize * ZNormal, ICAOCommon.UnitUtils.ICUnit.UNIT_PAGEUNITS, ICAOCommon.UnitUtils.ICUnit.UNIT_CENTIMETERS))
 
     End Sub
 

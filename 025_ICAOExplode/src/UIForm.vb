@@ -290,6 +290,7 @@ Public Class UIForm
     Private Sub optExplodeAssy_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles optExplodeAssy.CheckedChanged
         If m_bInitialzing Then Return
         If sender.Checked = True Then
+            optExplodeView.Checked = False
             lblTime.Enabled = True
             txtTime.Enabled = True
             cboIncludeAssembly.Enabled = False
@@ -349,6 +350,7 @@ Public Class UIForm
     Private Sub optExplodeAnim_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optExplodeAnim.CheckedChanged
         If m_bInitialzing Then Return
         If sender.Checked = True Then
+            optExplodeView.Checked = False
             lblTime.Enabled = True
             txtTime.Enabled = True
             cboIncludeAssembly.Enabled = False
@@ -357,6 +359,10 @@ Public Class UIForm
     Private Sub optExplodeView_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optExplodeView.CheckedChanged
         If m_bInitialzing Then Return
         If sender.Checked = True Then
+            ' The animations sit in a group of their own (fraAnimation), so the option chosen
+            ' last clears the other group's, and DetermineChoice builds that one.
+            optExplodeAnim.Checked = False
+            optExplodeAssy.Checked = False
             lblTime.Enabled = False
             txtTime.Enabled = False
 

@@ -3,15 +3,20 @@ Imports Xunit
 ''' <summary>The explode tool's jobs as the host runs them on tests/data/gearbox.scene (the assembly
 ''' Gearbox holding Housing, Cover and Bolt; meters): Drop is called on Housing, and a timer works the
 ''' dialog as a person does, one step a tick, then presses OK and answers the warning with Yes.
-''' A move is HeightSize in the page's units (1.5 x the cube root of the box volume), which the
-''' host's Shift takes as centimetres: Cover (1.5) moves 0.015 m, Bolt (3) 0.03 m. Housing, the first
-''' part of the assembly, stays.</summary>
+''' A move is HeightSize in the page's units (1.5 x the cube root of the box volume, the box being in
+''' page units), handed to the host's Shift in centimetres: Cover (1.5) moves 1.5 m, Bolt (3) 3 m.
+''' Housing, the first part of the assembly, stays.</summary>
 Public Class ExplodeJobTests
 
     Private ReadOnly m_app As New CadHost.Application()
-    Private ReadOnly m_page As CadHost.Page = CadHost.SceneFile.Load(m_app, IO.Path.Combine(AppContext.BaseDirectory, "data", "gearbox.scene"))
+    Private m_page As CadHost.Page = Load("gearbox.scene")
+    Private m_drop As String = "Housing"
 
-    ''' <summary>Drops the tool on Housing; each step runs in turn on the open dialog, then OK is
+    Private Function Load(scene As String) As CadHost.Page
+        Return CadHost.SceneFile.Load(m_app, IO.Path.Combine(AppContext.BaseDirectory, "data", scene))
+    End Function
+
+    ''' <summary>Drops the tool on m_drop (Housing); each step runs in turn on the open dialog, then OK is
     ''' pressed; a message box is answered with Yes (or closed when it has none). Returns the message
     ''' boxes' captions. After 30 s every window is disposed and the test fails, so none hangs.</summary>
     Private Function Run(ParamArray steps As Action(Of Form)()) As List(Of String)
@@ -44,7 +49,7 @@ Public Class ExplodeJobTests
                                End If
                            End Sub
         t.Start()
-        Dim ctx As New CadHost.EventContext(m_app) With {.Shape = m_page.FindShape("Housing")}
+        Dim ctx As New CadHost.EventContext(m_app) With {.Shape = m_page.FindShape(m_drop)}
         CadHost.Hosted.Call(CadHost.Hosted.CreateObject("ICAOExplode.ICAssembly"), "Drop", ctx)
         t.Stop()
         Assert.False(timedOut, "the dialog was still open after 30 s")
@@ -70,14 +75,29 @@ Public Class ExplodeJobTests
         Return CDbl(m_page.FindShape(name).Components(4)(1).Variable(3).Value)
     End Function
 
-    <Fact>
-    Public Sub ExplodedView_ShiftsEachPartAlongZ()
+    ''' <summary>Each part but the first moves 1.5 x the cube root of its box volume, in the scene's
+    ''' unit: gearbox.scene in metres, pump.scene in millimetres (Shaft 4.5, Lid 6, Screw 1.5).</summary>
+    <Theory>
+    <InlineData("gearbox.scene", "Housing", "Housing=0 Cover=6 Bolt=1")>
+    <InlineData("pump.scene", "Base", "Base=0 Shaft=6.5 Lid=35 Screw=34.5")>
+    Public Sub ExplodedView_ShiftsEachPartAlongZ(scene As String, drop As String, heights As String)
+        m_page = Load(scene)
+        m_drop = drop
         Dim captions = Run(Sub(d) Check(d, "optExplodeView"))
 
         Assert.Equal({"Explode"}, captions)                  ' the warning, answered Yes
-        Assert.Equal(0.0, Z("Housing"), 9)
-        Assert.Equal(4.5 + 0.015, Z("Cover"), 9)
-        Assert.Equal(-2.0 + 0.03, Z("Bolt"), 9)
+        For Each part In heights.Split(" "c)
+            Assert.Equal(Double.Parse(part.Split("="c)(1), Globalization.CultureInfo.InvariantCulture), Z(part.Split("="c)(0)), 9)
+        Next
+    End Sub
+
+    ''' <summary>The view and the animations are two radio groups: the option chosen last is built.</summary>
+    <Fact>
+    Public Sub ExplodedView_ChosenAfterAnAnimation_IsBuilt()
+        Run(Sub(d) Check(d, "optExplodeView"), Sub(d) Check(d, "optExplodeAnim"), Sub(d) Check(d, "optExplodeView"))
+
+        Assert.Empty(m_page.Animation.Segments)
+        Assert.Equal(4.5 + 1.5, Z("Cover"), 9)
     End Sub
 
     <Fact>
@@ -98,7 +118,7 @@ Public Class ExplodeJobTests
     Public Sub ExplodedToAssembled_MovesTheParts_AndAnimatesThemBack()
         Run(Sub(d) Check(d, "optExplodeAssy"), Sub(d) Type(d, "txtTime", "2"))
 
-        Assert.Equal(-2.0 + 0.03, Z("Bolt"), 9)
+        Assert.Equal(-2.0 + 3.0, Z("Bolt"), 9)
         Dim bolt = m_page.Animation.Segments.Single(Function(s) s.Shape.Name = "Bolt")
         Assert.Equal(-3.0, bolt.Tracks(1).Keys(1).Z, 9)
         Assert.Equal(360.0, bolt.Tracks(2).Keys(1).PanAngle)
@@ -108,8 +128,8 @@ Public Class ExplodeJobTests
     Public Sub MaximumDistance_ClampsTheShift()
         Run(Sub(d) Check(d, "optExplodeView"), Sub(d) Check(d, "chkSpecifyDistance"), Sub(d) Type(d, "txtMaxDist", "2"))
 
-        Assert.Equal(4.5 + 0.015, Z("Cover"), 9)             ' 1.5, under the maximum
-        Assert.Equal(-2.0 + 0.02, Z("Bolt"), 9)              ' 3, clamped to 2
+        Assert.Equal(4.5 + 1.5, Z("Cover"), 9)               ' 1.5, under the maximum
+        Assert.Equal(-2.0 + 2.0, Z("Bolt"), 9)               ' 3, clamped to 2
     End Sub
 
     <Fact>
@@ -120,7 +140,7 @@ Public Class ExplodeJobTests
                            Sub(d) Type(d, "txtMinDist", "unlimited"))
 
         Assert.Equal({"Invalid value", "Explode"}, captions)
-        Assert.Equal(4.5 + 0.015, Z("Cover"), 9)             ' 1.5: no minimum of 2.5
-        Assert.Equal(-2.0 + 0.02, Z("Bolt"), 9)              ' the maximum holds
+        Assert.Equal(4.5 + 1.5, Z("Cover"), 9)               ' 1.5: no minimum of 2.5
+        Assert.Equal(-2.0 + 2.0, Z("Bolt"), 9)               ' the maximum holds
     End Sub
 End Class
