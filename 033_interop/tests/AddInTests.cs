@@ -138,6 +138,63 @@ namespace PELVILIN.Client.DALRAREL.Tests
             Assert.Equal(new[] { part }, m_app.TreeIcons().Keys);
         }
 
+        /// <summary>
+        /// With the server's S3 vault (s3rver on a free port, reached through the SDK's endpoint
+        /// variable) and the option Use Vault Direct: Add checks the scene in with its file put into
+        /// the bucket; deleted here, Insert with Check out reads it back from there.
+        /// </summary>
+        [Fact]
+        public void WithAnS3VaultAddPutsTheFileIntoTheBucketAndInsertChecksItOutFromThere()
+        {
+            string bucket = Directory.CreateDirectory(Path.Combine(m_root, "s3")).FullName;
+            string root = AppDomain.CurrentDomain.BaseDirectory;
+            while (!File.Exists(Path.Combine(root, "stubs", "S3rver", "start.js")))
+                root = Path.GetDirectoryName(root.TrimEnd('/'));
+            System.Diagnostics.Process s3 = System.Diagnostics.Process.Start(new System.Diagnostics.ProcessStartInfo("node",
+                "stubs/S3rver/start.js -s -d \"" + bucket + "\" -a 127.0.0.1 -p 0 --configure-bucket vault")
+            { WorkingDirectory = root, UseShellExecute = false, RedirectStandardOutput = true });
+            try
+            {
+                string line;
+                while ((line = s3.StandardOutput.ReadLine()) != null && !line.StartsWith("S3rver listening on ")) { }
+                Assert.True(line != null, "s3rver did not start (npm ci --prefix stubs/S3rver installs it)");
+                Environment.SetEnvironmentVariable("AWS_ENDPOINT_URL_S3", "http://" + line.Substring(20));
+                s_server.S3Vault = new PELVILIN.Common.DF.Objects.CFileVault { VaultId = 1, VaultType = 2, Server = "vault", Region = "us-east-1", AccessKey = "S3RVER", SecretKey = "S3RVER", RootPath = "files", Current = true };
+                ICServerInfo.VaultInfo = null;
+                OptionUtil.UpdateOption(ICOptions.OPTION_NAME_USE_VAULT_DIRECT, "Yes");
+                ((IZDoc)m_app.ActivePage).SaveAs(Path.Combine(m_work, "flange.ics"));
+                LogIn();
+                string path = AddActiveScene();
+                byte[] added = File.ReadAllBytes(path);
+                Assert.Equal(added, File.ReadAllBytes(Directory.GetFiles(Path.Combine(bucket, "vault", "files"), "*._S3rver_object", SearchOption.AllDirectories).Single()));
+                File.SetAttributes(path, FileAttributes.Normal);
+                File.Delete(path);
+
+                CadHost.Page scene = m_app.Pages.Add();
+                CadHost.Shape assembly = scene.Shape.Shapes().Add(1);
+                scene.SelectItem(assembly);
+                FileSelectionDialog files = null;
+                UI.InsertOptionDialog options = null;
+                Run(() => Command("Insert").Click(),
+                    () => (files = Application.OpenForms.OfType<FileSelectionDialog>().FirstOrDefault()) != null,
+                    () => SelectFolder(files, 2),
+                    () => ((DocumentListControl)files.Controls.Find("ucDocumentList", true).Single()).SelectRow(DocumentUtil.GetDocByPath(path).DocId) && Press(files, "btnOK"),
+                    () => (options = Application.OpenForms.OfType<UI.InsertOptionDialog>().FirstOrDefault()) != null,
+                    () => (options.Controls.OfType<CheckBox>().Single(c => c.Text == "Check out").Checked = true) && Press(options, null),
+                    () => assembly.Shapes().Count == 1);
+                Assert.Empty(m_messages);
+                Assert.Equal(CheckOutState.cosCheckedInSameUser, DocumentUtil.GetCheckOutState(DocumentUtil.GetDocByPath(path)));
+                Assert.Equal(added, File.ReadAllBytes(path));
+            }
+            finally
+            {
+                s_server.S3Vault = null;
+                ICServerInfo.VaultInfo = null;
+                Environment.SetEnvironmentVariable("AWS_ENDPOINT_URL_S3", null);
+                s3.Kill();
+            }
+        }
+
         /// <summary>Show documents: the server's folder tree shows below the window's toolbar.</summary>
         [Fact]
         public void ShowDocsShowsTheFolderTreeBelowTheToolbar()

@@ -7,10 +7,13 @@
 // the User in the body: its Token must be one that Login handed out. An error is HTTP 500 with
 // {type,title,status,detail,traceId}; the client shows the detail, and the detail "The user
 // credential could not be verified." (unknown or ended session) makes it log out.
-// Files go through the API: the vault it names is no direct (S3) vault and no user may use one.
+// Files go through the API, unless the server is started with an S3 vault (S3Vault; --s3): then it
+// answers that vault (type 2), lets users use it directly, keeps no file bytes and only records the
+// upload status the client sets after putting a file into the bucket (UpdateUploadFiles).
 // Users (login = password): admin (company administrator), designer (edit right), viewer (view
 // right). Folders: "Vault" (the root) with "Parts" and "Assemblies".
-// Start: mono bin/PelvilinServer.exe [port]   (port 8031 unless given); the client's option "URL"
+// Start: mono bin/PelvilinServer.exe [port] [--s3 bucket,region,access key,secret key[,root path]]
+// (port 8031 unless given); the client's option "URL"
 // (SynergyOptions.dat) points at it, e.g. URL=http://127.0.0.1:8031/. Tests use the class (port 0
 // takes a free port). GET <url>share/<docId>, the link ShareDocument hands out, gives the file.
 using System;
@@ -50,6 +53,7 @@ namespace PelvilinServer
         {
             public long Id, DocId, RevisionId, UserId; public int RevisionNumber, IterationNumber, Size, Crc;
             public byte[] Content; public bool Uploaded; public DMState State; public DateTime Date;
+            public long VaultFileId; // with an S3 vault: the file whose object in the bucket holds the bytes
             public string Description, Computer, LocalPath;
         }
         class Document
@@ -91,6 +95,12 @@ namespace PelvilinServer
         }
 
         public string Url { get; }
+
+        /// <summary>
+        /// The S3 vault (type 2: bucket in Server, Region, AccessKey, SecretKey, RootPath) to answer
+        /// instead of the server's own vault; null: files go through the API.
+        /// </summary>
+        public CFileVault S3Vault { get; set; }
 
         public void Start()
         {
@@ -307,6 +317,9 @@ namespace PelvilinServer
                     {
                         Document doc = Doc(id);
                         FileVersion v = doc.Current;
+                        // With an S3 vault the record alone: the client reads the file from the bucket by its id.
+                        if (S3Vault != null && route == "DocumentRawFile")
+                            return new DocRawFile { DocId = doc.Id.ToString(), FileId = Uploaded(doc, v).VaultFileId.ToString(), FolderId = doc.FolderId.ToString(), VaultId = VAULT_ID.ToString(), DocName = doc.Name, UserId = v.UserId.ToString() };
                         byte[] content = FileOf(doc, v);
                         if (route == "DocumentFile")
                             return new DocFile { DocId = doc.Id.ToString(), FileId = v.Id.ToString(), FolderId = doc.FolderId.ToString(), VaultId = VAULT_ID.ToString(), DocName = doc.Name, UserId = v.UserId.ToString(), FileContent = Convert.ToBase64String(content) };
@@ -370,7 +383,7 @@ namespace PelvilinServer
                 UserId = user.Id.ToString(), Login = user.Login, UserType = user.UserType, CompanyId = "1",
                 FirstName = user.FirstName, LastName = user.LastName,
                 Rights = user.Rights.Select(r => new IDName { ID = r, Name = r == 1 ? "Edit documents" : "View documents" }).ToList(),
-                Token = token, ClientSession = Guid.NewGuid().ToString("N"), UseTimeZone = true,
+                Token = token, ClientSession = Guid.NewGuid().ToString("N"), UseTimeZone = true, AllowDirectVault = S3Vault != null,
             };
         }
 
@@ -533,7 +546,7 @@ namespace PelvilinServer
                     throw new ApiException("The document " + doc.Name + " is already released.");
                 if (doc.LockUserId != 0)
                     throw new ApiException(LockedMessage(doc) + " It must be checked in first.");
-                FileOf(doc, doc.Current);
+                Uploaded(doc, doc.Current);
             }
             List<DocItem> reply = new List<DocItem>();
             foreach (DocItem item in items)
@@ -568,6 +581,11 @@ namespace PelvilinServer
                 AddVersion(doc, user, item, NextId(), current.RevisionNumber + 1, 1);
                 if (current.Content != null && !doc.Current.Uploaded)
                     Store(doc.Current, current.Content);
+                else if (S3Vault != null && current.Uploaded)
+                {
+                    doc.Current.Uploaded = true;
+                    doc.Current.VaultFileId = current.VaultFileId;
+                }
                 doc.State = DMState.Design;
                 doc.UpdateUserId = user.Id;
                 doc.UpdateDate = DateTime.UtcNow;
@@ -578,7 +596,9 @@ namespace PelvilinServer
 
         /// <summary>
         /// The document and the documents it references; with checkout those that can be are
-        /// checked out to the user (the document itself must be), the others come read-only.
+        /// checked out to the user (the document itself must be), the others come read-only. Each
+        /// comes with GetFile set, as the client inserts their files; the content rides along only
+        /// with getFile, else the client reads it itself.
         /// </summary>
         DocBlob Insert(User user, Document doc, bool checkout, bool getFile)
         {
@@ -598,7 +618,7 @@ namespace PelvilinServer
                     d.LockUserId = user.Id;
                     d.LockDate = DateTime.UtcNow;
                 }
-                DocItem item = ToItem(d, getFile, getFile);
+                DocItem item = ToItem(d, getFile, true);
                 item.ReadOnly = d.LockUserId != user.Id;
                 reply.Add(item);
             }
@@ -632,7 +652,7 @@ namespace PelvilinServer
             };
             doc.Versions.Add(v);
             byte[] content = ConvertUtil.ToByteArray(item.DocContent);
-            if (content != null)
+            if (content != null && S3Vault == null)
                 Store(v, content);
         }
 
@@ -644,11 +664,19 @@ namespace PelvilinServer
             v.Uploaded = true;
         }
 
-        static byte[] FileOf(Document doc, FileVersion v)
+        byte[] FileOf(Document doc, FileVersion v)
+        {
+            Uploaded(doc, v);
+            if (S3Vault != null)
+                throw new ApiException("The file of the document " + doc.Name + " is in the S3 bucket " + S3Vault.Server + "; the client reads it from there.");
+            return v.Content;
+        }
+
+        static FileVersion Uploaded(Document doc, FileVersion v)
         {
             if (!v.Uploaded)
                 throw new ApiException("The file of the document " + doc.Name + " (version " + v.RevisionNumber + "." + v.IterationNumber + ") has not been uploaded.");
-            return v.Content;
+            return v;
         }
 
         void UpdateReference(DocReference sent, bool delete)
@@ -694,6 +722,8 @@ namespace PelvilinServer
             long userId = ConvertUtil.ToLong(Encoding.UTF8.GetString(parts["uid"]));
             if (!m_sessions.ContainsValue(userId))
                 throw new ApiException(MSG_NO_CREDENTIAL);
+            if (S3Vault != null)
+                throw new ApiException("Files go into the S3 bucket " + S3Vault.Server + " (the option Use Vault Direct), not to this server.");
             FileVersion v = Version(ConvertUtil.ToLong(Encoding.UTF8.GetString(parts["fid"])));
             if (v.Uploaded || v.UserId != userId)
                 throw new ApiException("The file " + v.Id + " is not waiting for an upload by this user.");
@@ -702,8 +732,9 @@ namespace PelvilinServer
         }
 
         /// <summary>
-        /// After a direct vault upload the client reports the files here; this server's vault takes
-        /// files only through UploadFile, so a file it does not hold yet is refused.
+        /// After a direct vault upload the client reports the files here: with an S3 vault the status
+        /// it sets is recorded (the file is then read from the bucket by its id); this server's own
+        /// vault takes files only through UploadFile, so a file it does not hold yet is refused.
         /// </summary>
         object UpdateUploadFiles(DocUploadBag bag)
         {
@@ -711,7 +742,14 @@ namespace PelvilinServer
             foreach (DocFileUpload item in bag.ItemList ?? new List<DocFileUpload>())
             {
                 FileVersion v = Version(ConvertUtil.ToLong(item.FileId));
-                if (!v.Uploaded)
+                if (S3Vault != null)
+                {
+                    v.Uploaded = item.Uploaded;
+                    v.VaultFileId = v.Id;
+                    v.Size = item.FileSize;
+                    v.Crc = item.FileCRC;
+                }
+                else if (!v.Uploaded)
                     throw new ApiException("The file " + v.Id + " has not reached the vault; upload it with UploadFile.");
             }
             return null;
@@ -885,11 +923,12 @@ namespace PelvilinServer
         }
 
         /// <summary>
-        /// Type 1 is no direct (S3, type 2) vault: the client sends and gets files through the API.
+        /// The S3 vault when one is set, else type 1, no direct vault: the client sends and gets files
+        /// through the API.
         /// </summary>
-        static CFileVault Vault()
+        CFileVault Vault()
         {
-            return new CFileVault { VaultId = VAULT_ID, Name = "Server vault", VaultType = 1, Server = "127.0.0.1", Current = true };
+            return S3Vault ?? new CFileVault { VaultId = VAULT_ID, Name = "Server vault", VaultType = 1, Server = "127.0.0.1", Current = true };
         }
 
         static DocBlob Blob(IEnumerable<DocItem> items)
@@ -960,9 +999,16 @@ namespace PelvilinServer
 
         static void Main(string[] args)
         {
-            PelvilinServer server = new PelvilinServer(args.Length > 0 ? int.Parse(args[0]) : 8031);
+            List<string> rest = args.ToList();
+            int s3 = rest.IndexOf("--s3");
+            string[] s3Args = s3 >= 0 ? (rest[s3 + 1] + ",,,,").Split(',') : null;
+            if (s3 >= 0)
+                rest.RemoveRange(s3, 2);
+            PelvilinServer server = new PelvilinServer(rest.Count > 0 ? int.Parse(rest[0]) : 8031);
+            if (s3Args != null)
+                server.S3Vault = new CFileVault { VaultId = VAULT_ID, Name = "S3 vault", VaultType = 2, Server = s3Args[0], Region = s3Args[1], AccessKey = s3Args[2], SecretKey = s3Args[3], RootPath = s3Args[4], Current = true };
             server.Start();
-            Console.WriteLine("Document server stand-in at " + server.Url + " (routes under " + server.Url + "webapi/; users admin, designer, viewer, each with its login as password; Ctrl+C stops)");
+            Console.WriteLine("Document server stand-in at " + server.Url + " (routes under " + server.Url + "webapi/; users admin, designer, viewer, each with its login as password" + (server.S3Vault != null ? "; files in the S3 bucket " + server.S3Vault.Server : "") + "; Ctrl+C stops)");
             Thread.Sleep(Timeout.Infinite);
         }
     }
