@@ -159,4 +159,19 @@ Public Class ExtensionObjectTests
         Assert.All(holes, Sub(h) Assert.False(h.Suppressed))
     End Sub
 
+    <Fact>
+    Public Sub TriballMove_OfADroppedBoltAfterSaveAndReopen_MovesItsHole()
+        Dim ctx = Start("Bolt", "IPROActivePart.EDOMoveCopy")
+        ctx.HitShape = ctx.Page.FindShape("Block")
+        CadHost.Hosted.Call(CadHost.Hosted.CreateObject(ctx.ProgId), "OnDrop", ctx)
+        Dim file = TempWorkbook()
+        CadHost.SceneFile.Save(ctx.Page, file)
+        Dim page = CadHost.SceneFile.Load(New CadHost.Application(), file)
+        Dim moved As New CadHost.EventContext(page.Application) With {.ProgId = ctx.ProgId, .Shape = page.FindShape("Bolt"), .HitShape = page.FindShape("Block"), .Point = {10.0, 0.0, 0.0}}
+        CadHost.Hosted.Call(CadHost.Hosted.CreateObject(ctx.ProgId), "OnPostTriballMove", moved)
+
+        Dim holes = page.FindShape("Plate").Shapes().Cast(Of CadHost.Shape)().Where(Function(s) s.Name.StartsWith("HOLE_"))
+        Assert.Equal({"50 30 5"}, holes.Select(Function(h) String.Join(" ", {1, 2, 3}.Select(Function(v) Math.Round(CDbl(h.Components(4).Item(1).Variable(v).Value), 6)))))
+    End Sub
+
 End Class

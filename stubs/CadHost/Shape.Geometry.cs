@@ -11,7 +11,7 @@ namespace CadHost
         private static int s_lastSystemID;
         private int m_systemID;
 
-        /// <summary>A number unique to the shape in this process, given on first use.</summary>
+        /// <summary>A number unique to the shape in this process, given on first use or kept in a scene file.</summary>
         public int SystemID
         {
             get
@@ -20,6 +20,14 @@ namespace CadHost
                 if (m_systemID == 0) m_systemID = Interlocked.Increment(ref s_lastSystemID);
                 return m_systemID;
             }
+        }
+
+        /// <summary>The system id given so far (0: none yet), as a scene file keeps it; one set on
+        /// load makes new ids continue after it.</summary>
+        internal int KeptSystemID
+        {
+            get => m_systemID;
+            set { m_systemID = value; if (value > s_lastSystemID) s_lastSystemID = value; }
         }
 
         /// <summary>The box of the size box (component 1: length, width, height along X, Y, Z) in

@@ -87,6 +87,7 @@ namespace CadHost
                 foreach (var t in tops) result.Adopt(t, (int)DordaTra.EyeShapeComponentTypes.eyeComponentGroup);
             }
             foreach (var s in result.Descendants()) s.Page = this;
+            foreach (var s in tops.SelectMany(t => t.Descendants().Prepend(t))) s.KeptSystemID = 0;   // new ids in this scene, as the host gives an import
             result.Name = Path.GetFileNameWithoutExtension(bstrModelFileName);
             if (vbAsLinked) result.ExternalLink = Path.GetFullPath(bstrModelFileName);
             m_modified = true;
