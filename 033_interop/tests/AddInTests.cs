@@ -104,19 +104,20 @@ namespace PELVILIN.Client.DALRAREL.Tests
 
         /// <summary>
         /// Insert: a cloud part linked under the selected assembly of a new scene; the tree shows
-        /// its status icon; selecting one of its features (the document's selection event) offers
-        /// its check-out, and Yes checks it out.
+        /// its status icon; selecting one of its features (the document's selection event, as the
+        /// addin start's select: step) offers its check-out, and Yes checks it out.
         /// </summary>
         [Fact]
         public void InsertLinksACloudPartUnderTheSelectedAssemblyAndSelectingItOffersTheCheckOut()
         {
-            m_app.ActivePage.Shape.Shapes().Add(3).Shapes().Add(5);
+            m_app.ActivePage.Shape.Shapes().Add(3).Shapes().Add(5).Name = "Extrude";
             ((IZDoc)m_app.ActivePage).SaveAs(Path.Combine(m_work, "plate.ics"));
             LogIn();
             string path = AddActiveScene();
 
             CadHost.Page scene = m_app.Pages.Add();
             CadHost.Shape assembly = scene.Shape.Shapes().Add(1);
+            assembly.Name = "Frame";
             scene.SelectItem(assembly);
             FileSelectionDialog files = null;
             UI.InsertOptionDialog options = null;
@@ -133,8 +134,11 @@ namespace PELVILIN.Client.DALRAREL.Tests
             Assert.True(linked);
             Assert.Equal(new[] { part }, m_app.TreeIcons().Keys);
 
+            // the addin start's step; the check-out is done when it returns, before the next step
             m_answer = DialogResult.Yes;
-            CheckOut(() => scene.SelectItem(part.Shapes()[1]), path, 1);
+            CheckOutState state = CheckOutState.Unknown;
+            CheckOut(() => { CadHost.UserSteps.Run(m_app, @"select:Frame\plate\Extrude"); state = DocumentUtil.GetCheckOutState(DocumentUtil.GetDocByPath(path)); }, path, 1);
+            Assert.Equal(CheckOutState.cosCheckedInSameUser, state);
             Assert.Equal(new[] { part }, m_app.TreeIcons().Keys);
         }
 

@@ -78,7 +78,8 @@ namespace CadHost
     public static class UserSteps
     {
         /// <summary>open:FILE opens a scene file, select:NAME selects a shape of the active scene
-        /// (name or path A\B), close closes the active document; false for any other word.</summary>
+        /// (name or path A\B), close closes the active document; false for any other word. A step
+        /// waits as a command click does (Program.cs).</summary>
         public static bool Run(Application app, string word)
         {
             int colon = word.IndexOf(':');
@@ -97,6 +98,7 @@ namespace CadHost
                 default:
                     return false;
             }
+            while (System.Windows.Forms.Application.OpenForms.Cast<System.Windows.Forms.Form>().Any(f => f.Visible)) { System.Windows.Forms.Application.DoEvents(); System.Threading.Thread.Sleep(20); }   // the host's loop runs while a window the step opened (the check-out offer's wait dialog) is open
             Console.WriteLine(word);
             return true;
         }

@@ -141,7 +141,7 @@ options:
                     + (c.Places.Count > 0 ? "  [" + string.Join(", ", c.Places) + "]" : ""));
                 foreach (var name in commands)
                 {
-                    if (UserSteps.Run(app, name)) continue;   // Part033b.cs: open:FILE, select:NAME, close
+                    if (UserSteps.Run(app, name)) continue;   // Part033b.cs: open:FILE, select:NAME, close (a step waits there as a click does below)
                     var command = app.Commands.FirstOrDefault(c => string.Equals(c.Name, name, StringComparison.OrdinalIgnoreCase) || string.Equals(c.Caption, name, StringComparison.OrdinalIgnoreCase))
                         ?? throw new ArgumentException("no command '" + name + "'");
                     Console.WriteLine("click " + command.Name);
