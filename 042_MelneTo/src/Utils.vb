@@ -177,7 +177,7 @@ Public Module Utils
 End Module
 
 ' The named parameters of a shape: the pairs of its variable component, name in Variable(1, n) and
-' value/expression in Variable(2, n).
+' value/expression in Variable(2, n), from n = 21 on (slots 1-20 hold the add-in's own data, SetData).
 Public Class ShapeParameters
     Private ReadOnly m_objComp As Object
     Private ReadOnly m_lIndexes As New List(Of Integer)
@@ -185,7 +185,7 @@ Public Class ShapeParameters
     Public Sub New(ByVal objComp As Object)
         m_objComp = objComp
         For Each objVar As Object In objComp.Variables
-            If CInt(objVar.Index) = 1 AndAlso CInt(objVar.Index2) > 0 AndAlso Not m_lIndexes.Contains(CInt(objVar.Index2)) Then
+            If CInt(objVar.Index) = 1 AndAlso CInt(objVar.Index2) > 20 AndAlso Not m_lIndexes.Contains(CInt(objVar.Index2)) Then
                 m_lIndexes.Add(CInt(objVar.Index2))
             End If
         Next

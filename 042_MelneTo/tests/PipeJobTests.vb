@@ -215,6 +215,21 @@ Public Class PipeJobTests
         Assert.Equal("PN-1", CStr(objShape.Name))
     End Sub
 
+    <Fact>
+    Public Sub Update_WritesNoCustomPropertyForTheAddInsOwnData()
+        Dim objShape As Object = Pipe(50)
+        Dim cActions = Drop(objShape)
+
+        cActions.Update(objShape)
+
+        Dim cProps = DirectCast(cActions.Element, IZElement).CustomPropMgr
+        Assert.Equal(60.3, CDbl(cProps.GetValueByName("D")), 6)
+        For i As Integer = 1 To 20
+            Dim strData As String = CStr(objShape.Components(34).Item(1).Variable(1, i).Value)
+            If strData <> "" Then Assert.Null(cProps.GetValueByName(strData))
+        Next
+    End Sub
+
     ''' <summary>OnDragDropModifySelection after its licence check: the modify dialog on the selected part.</summary>
     Private Function OpenModify(ByVal objShape As Object) As MelneTo.dlgModify
         m_page.SelectItem(objShape, 1)
@@ -445,6 +460,17 @@ Public Class PipeJobTests
         Finally
             IO.Directory.Delete(IO.Path.GetDirectoryName(strFolder), True)
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub CutTube_LibraryTabWithNoElement_OKLeavesTheTubeWholeAndNoPreview()
+        Dim dlg = OpenCutTube()
+        Dim tabs = CType(Ctl(dlg, "TabElements"), Infragistics.Win.UltraWinTabControl.UltraTabControl)
+        tabs.SelectedTab = tabs.Tabs(2)
+        CType(Ctl(dlg, "btnOK"), Button).PerformClick()
+
+        Dim objTube = Assert.Single(m_page.Shape.Shapes().Cast(Of CadHost.Shape)())
+        Assert.Equal(1000, objTube.SizeBoxValue(3), 6)
     End Sub
 
     <Fact>
