@@ -99,6 +99,8 @@ Partial Public Class dlgCutTube
                 Dim dTh As Double = GetElementParam(m_cLibCute.LibraryFlange1, "C", "H")
                 m_cLibCute.ApplyCut(dTh * 2, dTh, bAttach)
             Case Else
+                ' With no library element placed nothing is cut: the dialog is not accepted.
+                If m_cLibCute.LibraryUser.Element Is Nothing Then Exit Sub
                 m_cLibCute.ApplyCutForLibraryElement(bAttach)
         End Select
         m_bAccepted = True

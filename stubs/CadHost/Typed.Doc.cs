@@ -144,6 +144,14 @@ namespace CadHost
         public void HideSelectedElements() { foreach (var s in m_page.m_selection.OfType<Shape>()) s.IsHidden = true; }
         public void UnhideAllElements() { foreach (var s in m_page.AllShapes()) s.IsHidden = false; }
 
-        public CZInteractor CreateInteractor() => throw new NotSupportedException("CreateInteractor: the stand-in has no interactive view");
+        /// <summary>An interactor of the view; the stand-in has no interactive view, so starting and
+        /// stopping one (as 042 does to end the triball) changes nothing.</summary>
+        public CZInteractor CreateInteractor() => new Interactor();
+    }
+
+    public class Interactor : CZInteractor
+    {
+        public void Start() { }
+        public void Stop() { }
     }
 }
