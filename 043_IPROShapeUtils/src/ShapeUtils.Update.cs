@@ -61,15 +61,15 @@ namespace IPROShapeUtils
 		}
 
 		/// <summary>
-		/// True when the element has the IPROCodeGen extension object (asked for with creation, as
-		/// the PRO Active Manager does); False when it cannot be had.
+		/// True when the element carries the IPROCodeGen extension object (asked for without
+		/// creation, which would give it to every element); False when it cannot be had.
 		/// </summary>
 		private bool getCodeGenEDO(IZElement cIZelem)
 		{
 			try
 			{
 				IZExtensibility cIZExt = (IZExtensibility) cIZelem;
-				return cIZExt.GetExtensionObject("IPROCodeGen.IPROCodeGenEDO", true) != null;
+				return cIZExt.GetExtensionObject("IPROCodeGen.IPROCodeGenEDO", false) != null;
 			}
 			catch (Exception)
 			{

@@ -99,6 +99,23 @@ namespace IPROShapeUtils.Tests
         }
 
         [Fact]
+        public void UpdateSelection_WithShift_UpdatesOnlyTheCodeGeneratedPart()
+        {
+            foreach (var name in new[] { "Base", "Cover" }) m_app.ActivePage.SelectItem(m_app.ActivePage.FindShape(name));
+            var selected = (IZElement[])m_doc.SelectionMgr.GetSelectedElements();
+            using (var form = new dlgUpdateParts())
+            {
+                form.Show();
+                form.ProgressBar.Maximum = selected.Length;
+                var args = new object[] { m_app, null, 0, form };
+                foreach (var e in selected) { args[1] = e; Call("UpdateOnlyIPROCodeGenElements", args); }
+
+                Assert.Equal((1, 2), ((int)args[2], form.ProgressBar.Value));
+            }
+            Assert.Null(((IZExtensibility)m_app.ActivePage.FindShape("Base").Element).GetExtensionObject("IPROCodeGen.IPROCodeGenEDO", false));
+        }
+
+        [Fact]
         public void UpdateHook_StopsAtTheLicenceRefusal()
         {
             var seen = new System.Collections.Generic.List<string>();
