@@ -98,6 +98,7 @@ Friend Class MyFstDlg
 		If m_PartType = PartType.PIN Then
 			Me.Hide()
 			g_pDlgInstance.ctlTabs.SelectedIndex = Fastener.FastenerParts.PIN
+			UIHelper.LoadFormData(Fastener.FastenerParts.PIN)   ' the size boxes show the pin's defaults
 			g_pDlgInstance.ShowDialog()
 			Me.Close()
 			Exit Sub

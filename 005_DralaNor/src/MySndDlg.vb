@@ -49,9 +49,9 @@ Friend Class MySndDlg
             e.Cancel = True
         End If
     End Sub
-    Private Sub DataGrid1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles DataGrid1.Click
-        ' The list is hidden on any grid click or scroll so it never floats beside a cell it no
-        ' longer belongs to.
+    Private Sub DataGrid1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles DataGrid1.MouseDown
+        ' The list is hidden on any press in the grid or scroll so it never floats beside a cell it no
+        ' longer belongs to. A press comes before CellClick under Windows and Mono (Click does not).
         Me.ListMenu.Visible = False
         DataGrid1.Refresh()
     End Sub

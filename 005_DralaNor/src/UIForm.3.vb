@@ -416,14 +416,16 @@ Partial Friend Class UIForm
        '===============================================================
 
        Private Sub m_cPinServer_DependentFieldEvaluationPassed(ByRef Field As Object, ByRef UserID As Integer, ByRef Value As Double, ByRef ValueOK As Boolean) Handles m_cPinServer.DependentFieldEvaluationPassed
-           ' The pin server's verdict comes from the same range check as the other servers.
-           ' Unlike the bolt, nothing else is notified on success.
+           ' The pin server's verdict comes from the same range check as the other servers; as for
+           ' the bolt, an accepted size or length is kept for OK.
            ValueOK = UIHelper.ValidateInput(UserID, Value)
+           If ValueOK Then UIHelper.OnValidationSucceeded(UserID, Value)
        End Sub
 
 
        Private Sub m_cPinServer_FieldEvaluatedPassed(ByRef Field As Object, ByRef UserID As Integer, ByRef Value As Double, ByRef ValueOK As Boolean) Handles m_cPinServer.FieldEvaluatedPassed
            ValueOK = UIHelper.ValidateInput(UserID, Value)
+           If ValueOK Then UIHelper.OnValidationSucceeded(UserID, Value)
        End Sub
 
        Private Sub m_cPinServer_FieldFlagImplemented(ByRef Field As Object, ByRef UserID As Integer, ByRef Flag As Integer) Handles m_cPinServer.FieldFlagImplemented

@@ -322,8 +322,8 @@ Partial Friend Module UIHelper
 		End Select
 		SecDlgWasherCheck = GSndDlg.WasherCheckBox.Checked
 		If SecDlgWasherCheck And iPartType = PartType.BOLT Then SetBoltWasherData(Trim(grid.CurrentRow.Cells(0).Value.ToString))
-		' The thread size text "M10x50" that an edit finds the row by.
-		m_CurFasterThreadSizeInfo = Trim(grid.CurrentRow.Cells(0).Value.ToString) & "x" & CStr(Data(GetColumn(grid, "L")))
+		' The thread size text "M10x50" that an edit finds the row by; a nut's is "M8x6.8", its height, as its name.
+		m_CurFasterThreadSizeInfo = Trim(grid.CurrentRow.Cells(0).Value.ToString) & "x" & CStr(Data(GetColumn(grid, If(iPartType = PartType.NUT, "Height", "L"))))
 	End Sub
 
 	''' <summary>

@@ -47,16 +47,25 @@ Public Class FastenerJobTests
         Return DirectCast(dialog.Controls.Find(name, True)(0), T)
     End Function
 
+    ''' <summary>A left click on a cell as the window system gives it to the grid: the button's
+    ''' down and up messages at the cell's middle, so the grid raises its events in its own order.</summary>
+    Private Shared Sub ClickCell(grid As DataGridView, column As Integer, row As Integer)
+        Dim cell = grid.GetCellDisplayRectangle(column, row, False)
+        Dim at As New IntPtr((cell.Top + cell.Height \ 2) << 16 Or (cell.Left + cell.Width \ 2))
+        Dim wndProc = GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        wndProc.Invoke(grid, {Message.Create(grid.Handle, &H201, New IntPtr(1), at)})   ' WM_LBUTTONDOWN, MK_LBUTTON
+        wndProc.Invoke(grid, {Message.Create(grid.Handle, &H202, IntPtr.Zero, at)})     ' WM_LBUTTONUP
+    End Sub
+
     ''' <summary>In the size table: the row of a size, then a length from the list the length cell
     ''' opens, then OK.</summary>
     Private Shared Function PickSize(row As Integer, lengthIndex As Integer) As Tuple(Of String, Action(Of Form))
         Return [Step]("MySndDlg", Sub(d)
                                       Dim grid = Find(Of DataGridView)(d, "DataGrid1")
                                       Dim lengthColumn = grid.Columns("L").Index
-                                      grid.CurrentCell = grid(lengthColumn, row)
-                                      GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance) _
-                                          .Invoke(grid, {New DataGridViewCellEventArgs(lengthColumn, row)})
-                                      Find(Of ListBox)(d, "ListMenu").SelectedIndex = lengthIndex
+                                      ClickCell(grid, lengthColumn, row)
+                                      Dim list = Find(Of ListBox)(d, "ListMenu")
+                                      If list.Visible Then list.SelectedIndex = lengthIndex   ' a person picks from the list shown
                                       Find(Of Button)(d, "OKButton").PerformClick()
                                   End Sub)
     End Function
@@ -106,29 +115,69 @@ Public Class FastenerJobTests
         Assert.Null(bolt.Parent)
     End Sub
 
+    ''' <summary>In the size table: the row of a size, then OK.</summary>
+    Private Shared Function PickRow(row As Integer) As Tuple(Of String, Action(Of Form))
+        Return [Step]("MySndDlg", Sub(d)
+                                      Dim grid = Find(Of DataGridView)(d, "DataGrid1")
+                                      grid.CurrentCell = grid(0, row)
+                                      Find(Of Button)(d, "OKButton").PerformClick()
+                                  End Sub)
+    End Function
+
+    ''' <summary>The points of a path: its start, then the end of each curve ("x,y" each).</summary>
+    Private Shared Function Points(path As CadHost.Component) As String
+        Return String.Join(" ", Enumerable.Range(0, path.Curves.Count + 1).Select(Function(i) FormattableString.Invariant($"{path.Variable(1, i).Value},{path.Variable(2, i).Value}")))
+    End Function
+
     <Fact>
     Public Sub InsertsARingFromItsSizeTable()
-        RunEvent("DralaNor.Fastener", "OnDragDrop", Nothing, PickKind(4),
-                 [Step]("MySndDlg", Sub(d)
-                                        Dim grid = Find(Of DataGridView)(d, "DataGrid1")
-                                        grid.CurrentCell = grid(0, 1)
-                                        Find(Of Button)(d, "OKButton").PerformClick()
-                                    End Sub))
+        RunEvent("DralaNor.Fastener", "OnDragDrop", Nothing, PickKind(4), PickRow(1))   ' 12: d1 11, d2 13.8, H 1
 
         Dim ring = Assert.Single(ShapesOf(New DralaNor.Ring().ClassID))
         Assert.Equal(CInt(DralaNor.Fastener.RingTypes.ForAxile), CInt(ring.Components(25)(1).Variable(1, 1).Value))
+        Dim spin = m_page.AllShapes().Single(Function(s) s.Type = 6)
+        Assert.Equal("5.5,0 6.9,0 6.9,1 5.5,1 5.5,0", Points(spin.Components(15)(1).Profile.Components(3)(1)))   ' the ring's section
+    End Sub
+
+    <Fact>
+    Public Sub AWashersSizeTextIsItsRowsSizeAndThickness()
+        RunEvent("DralaNor.Fastener", "OnDragDrop", Nothing, PickKind(3), PickRow(1))   ' M10, H 2
+
+        Dim washer = Assert.Single(ShapesOf(New DralaNor.Washer().ClassID))
+        Assert.Equal("M10x2", CStr(washer.Components(DordaTra.EyeShapeComponentTypes.eyeCompUserData)(1).Variable(2, 8).Value))   ' its thread info
     End Sub
 
     <Fact>
     Public Sub InsertsAPinSizedOnTheFastenerForm()
+        Dim shownSizes As String = Nothing
         RunEvent("DralaNor.Fastener", "OnDragDrop", Nothing, PickKind(5),
                  [Step]("UIForm", Sub(d)
+                                      Dim size = Find(Of ComboBox)(d, "cboPSizeNSize"), length = Find(Of ComboBox)(d, "cboPSizeLength")
+                                      shownSizes = size.Text & " " & length.Text
+                                      Find(Of RadioButton)(d, "optMetric").Checked = True
                                       Find(Of RadioButton)(d, "optPTypesTaper").Checked = True
+                                      size.Focus() : size.Text = "6"                      ' typed, then on to the length
+                                      length.Focus() : length.Text = "30"
+                                      Dim ok = Find(Of Button)(d, "cmdOK")
+                                      ok.Focus() : ok.PerformClick()                      ' a click moves the focus to OK
+                                  End Sub))
+
+        Assert.Equal("0.25 1", shownSizes)                                        ' the pin's defaults
+        Dim pin = Assert.Single(ShapesOf(New DralaNor.Pin().ClassID))
+        Assert.Equal(CInt(DralaNor.Fastener.PinTypes.Taper), CInt(pin.Components(DordaTra.EyeShapeComponentTypes.eyeDataComp)(1).Variable(1, 1).Value))
+        Assert.EndsWith("M6x30", pin.Name)
+    End Sub
+
+    <Fact>
+    Public Sub InsertsACotterPin()
+        RunEvent("DralaNor.Fastener", "OnDragDrop", Nothing, PickKind(5),
+                 [Step]("UIForm", Sub(d)
+                                      Find(Of RadioButton)(d, "optPTypesCotter").Checked = True
                                       Find(Of Button)(d, "cmdOK").PerformClick()
                                   End Sub))
 
-        Dim pin = Assert.Single(ShapesOf(New DralaNor.Pin().ClassID))
-        Assert.Equal(CInt(DralaNor.Fastener.PinTypes.Taper), CInt(pin.Components(DordaTra.EyeShapeComponentTypes.eyeDataComp)(1).Variable(1, 1).Value))
+        Dim sweep = m_page.AllShapes().Single(Function(s) s.Type = 4)
+        Assert.Equal(3, sweep.Components(DordaTra.EyeShapeComponentTypes.IC_SWEEP_COMPONENT)(1).Profile.Components(3)(1).Curves.Count)   ' the legs and the eye
     End Sub
 
     <Fact>
@@ -165,6 +214,18 @@ Public Class FastenerJobTests
             Assert.Equal(expected.Item2 * 0.85, inner, 6)
             Assert.StartsWith(expected.Item3, CStr(fastener.IC2DProjectedThreads_Callout))
         Next
+    End Sub
+
+    <Fact>
+    Public Sub ANutsCalloutIsItsSizeAndHeightAsItsName()
+        RunEvent("DralaNor.Fastener", "OnDragDrop", Nothing, PickKind(2), PickRow(0))   ' M8, 6.8 high
+        Dim nut As Object = CadHost.Hosted.CreateObject("DralaNor.Nut")
+        Dim shape = ShapesOf(nut.ClassID).Single()
+
+        Assert.True(nut.IC2DProjectedThreads_Initialize(shape))
+
+        Assert.EndsWith("M8x6.8", shape.Name)
+        Assert.Equal("M8x6.8", CStr(nut.IC2DProjectedThreads_Callout))
     End Sub
 
     <Fact>

@@ -55,13 +55,15 @@ namespace CadHost
 
     public partial class ComponentList
     {
-        /// <summary>Every shape of the host has its position component (4) and size box (1), and every feature
-        /// (sweep 4, extrude 5, spin 6, loft 7) its solid component (14): the first one read from a
-        /// shape that has none yet is made then (005: Shapes.SetPosition, the head reshaping, a bolt assembly's size box).</summary>
+        /// <summary>Every shape of the host has its position component (4), transformation component (268) and
+        /// size box (1), and every feature (sweep 4, extrude 5, spin 6, loft 7) its solid component (14): the first
+        /// one read from a shape that has none yet is made then (005: Shapes.SetPosition, the head reshaping, a bolt
+        /// assembly's size box, the cotter pin's sweep).</summary>
         private Component HostItem(int index)
         {
             if (index != 1 || m_type == null || Count != 0) return null;
-            bool position = m_type == (int)DordaTra.EyeShapeComponentTypes.eyeComponentPosition;
+            bool position = m_type == (int)DordaTra.EyeShapeComponentTypes.eyeComponentPosition
+                || m_type == (int)DordaTra.EyeShapeComponentTypes.IC_TRANSFORMATION_COMPONENT;
             bool solid = m_type == (int)DordaTra.EyeShapeComponentTypes.eyeComponentSolid && m_shape.Type >= 4 && m_shape.Type <= 7;
             bool sizebox = m_type == (int)DordaTra.EyeShapeComponentTypes.eyeScmSizebox;
             return position || solid || sizebox ? Add() : null;
