@@ -526,7 +526,9 @@ shared_function_Error:
 
                         If bomConfigFields.Contains(CaptionName) Then
 
-                            If ds.Band.Columns(col).DataType.Name = "Double" Then
+                            If Convert.ToString(myvalue) = "" Then
+                                ' An empty cell (a virtual line has no size) is an empty field.
+                            ElseIf ds.Band.Columns(col).DataType.Name = "Double" Then
 
                                 Dim myFormat As String = "0."
                                 Dim myAppendDec As String = ""
@@ -994,9 +996,9 @@ shared_function_Error:
                 End If
             Next
 
-            ' The last block (rows 7-9 in that example) is drawn here, and only when it starts
-            ' before the last row.
-            If dRowStart < cGrid.Rows.Count - 1 Then
+            ' The last block (rows 7-9 in that example) is drawn here, also when it is the last
+            ' row alone.
+            If dRowStart <= cGrid.Rows.Count - 1 Then
 
                 Call WriteToDwg(cDXFModel, cGrid, dRowStart, cGrid.Rows.Count - 1)
 

@@ -87,6 +87,46 @@ Public Class BOMJobTests
     End Function
 
     <Fact>
+    Public Sub DWGExportOfTheStructuredBOM_DrawsTheLastItemToo()
+        CadHost.SceneFile.Load(m_app, "data/stand.scene")
+        CreateBOM("tsMenuItemBOM3")
+        Dim strFile As String = IO.Path.Combine(m_strPrefs, "stand.dwg")
+        ClickWithFileDialog("tsExportToDWG", strFile)
+        Dim strDrawing As String = IO.File.ReadAllText(strFile)
+        Assert.Contains("RO-20", strDrawing)
+        Assert.Contains("S-6", strDrawing)
+    End Sub
+
+    <Fact>
+    Public Sub CalculateWeight_OfAnAssembly_IsItsPartsVolumeTimesDensity()
+        Dim cPage = CadHost.SceneFile.Load(m_app, "data/stand.scene")
+        Open()
+        Item(Of Infragistics.Win.UltraWinTree.UltraTree)("TreeScene").GetNodeByKey(cPage.FindShape("Frame").TSID.ToString).Selected = True
+        Dim cTabs = Item(Of Infragistics.Win.UltraWinTabControl.UltraTabControl)("TabProperties")
+        cTabs.SelectedTab = cTabs.Tabs.Cast(Of Infragistics.Win.UltraWinTabControl.UltraTab)().First(Function(t) t.TabPage.Contains(Item(Of Button)("btnCalculateWeight")))
+        Item(Of Button)("btnCalculateWeight").PerformClick()
+        ' 200 x 50 x 10 mm of 7850 kg/m³ and 100 x 50 x 20 mm of 2700 kg/m³.
+        Assert.Equal(0.785 + 0.27, CDbl(Item(Of DataGridView)("GridGeneral").Rows(0).Cells(1).Value), 4)
+    End Sub
+
+    <Fact>
+    Public Sub SizeColumn_ShowsEachPartsHeight_AndTheERPTextLeavesAnEmptyCellEmpty()
+        ' The rod's part number is replaced by a virtual line, which has no size.
+        IO.File.WriteAllLines(IO.Path.Combine(m_strPrefs, "BOMConfigs", "Sizes.dat"), {"[OutputFile]", IO.Path.Combine(m_strPrefs, "erp.txt"), "[VirtualCode_Folder]", m_strPrefs, "Code|1||%s|1", "Name|2||%s|0", "Qty|0||%i|0", "Height|6||%f.2|0"})
+        IO.File.WriteAllLines(IO.Path.Combine(m_strPrefs, "RO-20.dat"), {"1;RO-21;Rod kit;0"})
+        CadHost.SceneFile.Load(m_app, "data/stand.scene")
+        Open()
+        Item(Of ToolStripComboBox)("tsComboConfig").SelectedItem = "Sizes"
+        Dim cGrid = CreateBOM("tsMenuItemBOM2")
+        Dim cHeights = cGrid.Rows.Cast(Of UltraGridRow)().ToDictionary(Function(r) r.Cells(0).Text, Function(r) r.Cells(3).Text)
+        Assert.Equal("10.00", cHeights("R-11"))
+        Assert.Equal("20.00", cHeights("L-12"))
+        Assert.Equal("30.00", cHeights("S-6"))
+        Item(Of ToolStripButton)("tsBtnExportToTrend").PerformClick()
+        Assert.Equal({"Code|Name|Qty|Height", "R-11|Rail|1|10.00", "L-12|Leg|1|20.00", "RO-21|Rod kit|1|", "S-6|Screw|2|30.00"}, IO.File.ReadAllLines(IO.Path.Combine(m_strPrefs, "erp.txt")))
+    End Sub
+
+    <Fact>
     Public Sub PartsOnlyBOM_CountsEachPartOnceWithItsQuantity_LeavesSuppressedOut()
         Dim cQty = Quantities(CreateBOM("tsMenuItemBOM2"))
         Assert.Equal("1", cQty("P-1"))

@@ -2,7 +2,8 @@
 // (014) asks of the typed API besides the rest: the material of a part (IZPartProperty; kept on the
 // shape and in the scene file), a part's body as far as its bounding box (the boxes of its solids,
 // or its own size box, in its frame, meters) and the camera of a scene (plain values; the stand-in
-// draws nothing).
+// draws nothing). For 040 a part's mass: its density (kg/m³, kept in the scene file) times the
+// volume of its body's boxes.
 using System;
 using System.Linq;
 using interop.ValvaVik;
@@ -13,6 +14,9 @@ namespace CadHost
     {
         /// <summary>The material name of a part ("" when none is set).</summary>
         public string Material { get; set; } = "";
+
+        /// <summary>The density of a part, kg/m³ (0 when none is set).</summary>
+        public double Density { get; set; }
     }
 
     public partial class PartElement : IZPartProperty
@@ -25,10 +29,17 @@ namespace CadHost
 
         public void SetMaterialName(string bstrMaterialName, bool vbOption) => Shape.Material = bstrMaterialName ?? "";
 
-        public double MassDensity => throw new NotSupportedException("MassDensity: the stand-in keeps no densities");
-        public double CalculatedMass => throw new NotSupportedException("CalculatedMass: the stand-in has no geometry");
+        public double MassDensity => Shape.Density;
+        /// <summary>The mass the user set: none is, so 0 (the host then computes it).</summary>
+        public double CalculatedMass => 0;
+        /// <summary>The body's volume (m³) and that times dDensity (kg); no strings.</summary>
         public void GetMassProperties(double dDensity, bool vbOption, double dAccuracy, out double pdVolume, out double pdMass, out object pvarDispString, out object pvarCGCString)
-            => throw new NotSupportedException("GetMassProperties: the stand-in has no geometry");
+        {
+            pdVolume = new Body(Shape).Volume;
+            pdMass = pdVolume * dDensity;
+            pvarDispString = null;
+            pvarCGCString = null;
+        }
         public double GetSurfaceArea(double dAccuracy, out double pdOut) => throw new NotSupportedException("GetSurfaceArea: the stand-in has no geometry");
         public double GetVolume(double dAccuracy, out double pdOut) => throw new NotSupportedException("GetVolume: the stand-in has no geometry");
     }
@@ -46,6 +57,21 @@ namespace CadHost
         /// <summary>Min X, Y, Z then max X, Y, Z, in meters, in the part's frame.</summary>
         public object GetBoundingBox()
         {
+            var boxes = Boxes();
+            double m = m_shape.Page.UnitsScale(DordaTra.EyeUnitTypes.eyeUTLength);
+            return new[]
+            {
+                boxes.Min(b => b.MinX) * m, boxes.Min(b => b.MinY) * m, boxes.Min(b => b.MinZ) * m,
+                boxes.Max(b => b.MaxX) * m, boxes.Max(b => b.MaxY) * m, boxes.Max(b => b.MaxZ) * m,
+            };
+        }
+
+        /// <summary>The sum of the volumes of the solid boxes, m³ (boxes that overlap count twice).</summary>
+        public double Volume => Boxes().Sum(b => (b.MaxX - b.MinX) * (b.MaxY - b.MinY) * (b.MaxZ - b.MinZ)) * Math.Pow(m_shape.Page.UnitsScale(DordaTra.EyeUnitTypes.eyeUTLength), 3);
+
+        /// <summary>The solids' boxes, in the part's frame and scene units.</summary>
+        private System.Collections.Generic.List<BoundingBox> Boxes()
+        {
             var boxes = m_shape.m_children.Select(c => c.BoundingBox).Where(b => b.MaxX > b.MinX && b.MaxY > b.MinY && b.MaxZ > b.MinZ).ToList();
             if (boxes.Count == 0)
             {
@@ -53,12 +79,7 @@ namespace CadHost
                 var own = m_shape.BoundingBox;
                 boxes.Add(new BoundingBox { MaxX = own.MaxX - own.MinX, MaxY = own.MaxY - own.MinY, MaxZ = own.MaxZ - own.MinZ });
             }
-            double m = m_shape.Page.UnitsScale(DordaTra.EyeUnitTypes.eyeUTLength);
-            return new[]
-            {
-                boxes.Min(b => b.MinX) * m, boxes.Min(b => b.MinY) * m, boxes.Min(b => b.MinZ) * m,
-                boxes.Max(b => b.MaxX) * m, boxes.Max(b => b.MaxY) * m, boxes.Max(b => b.MaxZ) * m,
-            };
+            return boxes;
         }
     }
 

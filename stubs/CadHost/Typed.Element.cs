@@ -281,8 +281,8 @@ namespace CadHost
     {
         internal PartElement(Shape shape) : base(shape) { }
 
-        /// <summary>The stand-in has no geometry kernel.</summary>
-        public eZKernelType KernelType => eZKernelType.Z_KERNEL_NOKERNEL;
+        /// <summary>The stand-in has no geometry kernel: its box bodies count as ACIS ones (040's weight counts a kernel's parts).</summary>
+        public eZKernelType KernelType => eZKernelType.Z_KERNEL_ACIS;
         public void Update() => Shape.Update();
         public ZSurfaceFinish SurfaceFinish => Shape.Component((int)DordaTra.EyeShapeComponentTypes.eyeComponentSurfaceFinish, true).SurfaceFinish;   // Part040b.cs
         public void GetActiveBodies(bool vbForceLoad, out object pvarZBodies) => throw new NotSupportedException("GetActiveBodies: the stand-in keeps no bodies");

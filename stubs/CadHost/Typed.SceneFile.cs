@@ -1,6 +1,6 @@
 // stubs/CadHost: a plain stand-in of the CAD host (not the host itself). The scene-file lines of
 // what the typed API keeps (see the format at the top of SceneFile.cs): custom properties, BOM
-// fields, hidden, the external link and link groups.
+// fields, hidden, the external link and link groups, a part's material and density.
 using System.Collections.Generic;
 using System.Globalization;
 using System.IO;
@@ -27,6 +27,7 @@ namespace CadHost
             if (s.IsHidden) w.WriteLine("  hidden");
             if (s.ExternalLink != "") w.WriteLine("  link " + Quote(s.ExternalLink));
             if (s.Material != "") w.WriteLine("  material " + Quote(s.Material)); // Part014.cs
+            if (s.Density != 0) w.WriteLine("  density " + s.Density.ToString("R", Inv)); // Part014.cs
             if (s.LinkGroup != null) w.WriteLine("  linkgroup " + s.LinkGroup.Number);
             WriteCustom(s.CustomProperties, w, "  ");
             WriteExtensionObjects(s, w); // Part041.cs
@@ -51,6 +52,7 @@ namespace CadHost
                 case "hidden": shape.IsHidden = true; return true;
                 case "link": shape.ExternalLink = t[1]; return true;
                 case "material": shape.Material = t[1]; return true; // Part014.cs
+                case "density": shape.Density = double.Parse(t[1], Inv); return true; // Part014.cs
                 case "edo": ReadExtensionObject(shape, t[1]); return true; // Part041.cs
                 case "linkgroup":
                     int n = int.Parse(t[1], Inv);

@@ -46,10 +46,11 @@ namespace Infragistics.Win.UltraWinDataSource
         public int Index => Column.Ordinal;
         public Type DataType => Column.DataType;
         public object Tag { get => Column.ExtendedProperties["Tag"]; set => Column.ExtendedProperties["Tag"] = value; }
+        /// <summary>Read-only for the bound grid's user only: the code still sets the cells.</summary>
         public DefaultableBoolean ReadOnly
         {
-            get => Column.ReadOnly ? DefaultableBoolean.True : DefaultableBoolean.False;
-            set => Column.ReadOnly = value == DefaultableBoolean.True;
+            get => Column.ExtendedProperties["ReadOnly"] is true ? DefaultableBoolean.True : DefaultableBoolean.False;
+            set => Column.ExtendedProperties["ReadOnly"] = value == DefaultableBoolean.True;
         }
         public DefaultableBoolean AllowDBNull
         {
