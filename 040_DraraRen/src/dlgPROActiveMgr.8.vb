@@ -50,6 +50,10 @@ Partial Class dlgPROActiveMgr
         My.Computer.FileSystem.CreateDirectory(m_strPreviewImageFolder)
 
         LabelLicenseExpired.Visible = Not m_bLicenseActive
+        ' Without a licence the trees still show the scene, but no command is available.
+        For Each cCommands As Control In New Control() {MenuStrip1, ToolStripTree, PanelBOMManagement, TabProperties, TabBOM}
+            cCommands.Enabled = m_bLicenseActive
+        Next
 
         ' StartApplication hands no page: the application object the host passes answers its
         ' active page late-bound (the tree shapes that suppression works on).

@@ -87,6 +87,20 @@ Public Class BOMJobTests
     End Function
 
     <Fact>
+    Public Sub WithoutLicence_ShowsTheLabel_NoBOMNorRename_AndCloses()
+        m_dialog = New DraraRen.dlgPROActiveMgr With {.ICApplication = m_app, .LicenseIsActive = False}
+        m_dialog.Show()
+        Assert.True(Item(Of Label)("LabelLicenseExpired").Visible)
+        Assert.False(Item(Of ToolStripButton)("tsBtnCreaBOM").Enabled)
+        ' The tree still selects; the element's page then shows, its rename not available.
+        Item(Of Infragistics.Win.UltraWinTree.UltraTree)("TreeScene").GetNodeByKey(m_page.FindShape("Plate").TSID.ToString).Selected = True
+        Assert.False(Item(Of ToolStripItem)("tsSetPartNameAsPartNumber").Enabled)
+        m_dialog.Close()
+        Assert.True(m_dialog.IsDisposed)
+        m_dialog = Nothing
+    End Sub
+
+    <Fact>
     Public Sub DWGExportOfTheStructuredBOM_DrawsTheLastItemToo()
         CadHost.SceneFile.Load(m_app, "data/stand.scene")
         CreateBOM("tsMenuItemBOM3")
