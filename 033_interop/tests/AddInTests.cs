@@ -119,15 +119,7 @@ namespace PELVILIN.Client.DALRAREL.Tests
             CadHost.Shape assembly = scene.Shape.Shapes().Add(1);
             assembly.Name = "Frame";
             scene.SelectItem(assembly);
-            FileSelectionDialog files = null;
-            UI.InsertOptionDialog options = null;
-            Run(() => Command("Insert").Click(),
-                () => (files = Application.OpenForms.OfType<FileSelectionDialog>().FirstOrDefault()) != null,
-                () => SelectFolder(files, 2),
-                () => ((DocumentListControl)files.Controls.Find("ucDocumentList", true).Single()).SelectRow(DocumentUtil.GetDocByPath(path).DocId) && Press(files, "btnOK"),
-                () => (options = Application.OpenForms.OfType<UI.InsertOptionDialog>().FirstOrDefault()) != null,
-                () => Press(options, null),
-                () => assembly.Shapes().Count == 1);
+            Insert(path, assembly, false);
             Assert.Empty(m_messages);
             CadHost.Shape part = assembly.Shapes()[1];
             Assert.Equal(path, ((IZPart)part.Element).GetExternallyLinkedInfo(out bool linked));
@@ -177,15 +169,7 @@ namespace PELVILIN.Client.DALRAREL.Tests
                 CadHost.Page scene = m_app.Pages.Add();
                 CadHost.Shape assembly = scene.Shape.Shapes().Add(1);
                 scene.SelectItem(assembly);
-                FileSelectionDialog files = null;
-                UI.InsertOptionDialog options = null;
-                Run(() => Command("Insert").Click(),
-                    () => (files = Application.OpenForms.OfType<FileSelectionDialog>().FirstOrDefault()) != null,
-                    () => SelectFolder(files, 2),
-                    () => ((DocumentListControl)files.Controls.Find("ucDocumentList", true).Single()).SelectRow(DocumentUtil.GetDocByPath(path).DocId) && Press(files, "btnOK"),
-                    () => (options = Application.OpenForms.OfType<UI.InsertOptionDialog>().FirstOrDefault()) != null,
-                    () => (options.Controls.OfType<CheckBox>().Single(c => c.Text == "Check out").Checked = true) && Press(options, null),
-                    () => assembly.Shapes().Count == 1);
+                Insert(path, assembly, true);
                 Assert.Empty(m_messages);
                 Assert.Equal(CheckOutState.cosCheckedInSameUser, DocumentUtil.GetCheckOutState(DocumentUtil.GetDocByPath(path)));
                 Assert.Equal(added, File.ReadAllBytes(path));
@@ -233,6 +217,21 @@ namespace PELVILIN.Client.DALRAREL.Tests
         }
 
         #region helpers
+
+        /// <summary>Insert: the document of path chosen in the file dialog, the options (Check out
+        /// ticked when checkOut) accepted, until it stands under the selected assembly.</summary>
+        void Insert(string path, CadHost.Shape assembly, bool checkOut)
+        {
+            FileSelectionDialog files = null;
+            UI.InsertOptionDialog options = null;
+            Run(() => Command("Insert").Click(),
+                () => (files = Application.OpenForms.OfType<FileSelectionDialog>().FirstOrDefault()) != null,
+                () => SelectFolder(files, 2),
+                () => ((DocumentListControl)files.Controls.Find("ucDocumentList", true).Single()).SelectRow(DocumentUtil.GetDocByPath(path).DocId) && Press(files, "btnOK"),
+                () => (options = Application.OpenForms.OfType<UI.InsertOptionDialog>().FirstOrDefault()) != null,
+                () => (!checkOut || (options.Controls.OfType<CheckBox>().Single(c => c.Text == "Check out").Checked = true)) && Press(options, null),
+                () => assembly.Shapes().Count == 1);
+        }
 
         void LogIn()
         {

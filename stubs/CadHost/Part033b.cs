@@ -98,9 +98,16 @@ namespace CadHost
                 default:
                     return false;
             }
-            while (System.Windows.Forms.Application.OpenForms.Cast<System.Windows.Forms.Form>().Any(f => f.Visible)) { System.Windows.Forms.Application.DoEvents(); System.Threading.Thread.Sleep(20); }   // the host's loop runs while a window the step opened (the check-out offer's wait dialog) is open
+            WaitForWindows();   // the check-out offer's wait dialog
             Console.WriteLine(word);
             return true;
+        }
+
+        /// <summary>The host's loop runs while a window that a step or a command click opened (a wait
+        /// dialog, a modeless form) is open.</summary>
+        internal static void WaitForWindows()
+        {
+            while (System.Windows.Forms.Application.OpenForms.Cast<System.Windows.Forms.Form>().Any(f => f.Visible)) { System.Windows.Forms.Application.DoEvents(); System.Threading.Thread.Sleep(20); }
         }
 
         /// <summary>The tree browser's view of the add-ins' icons: one line a shape that has one.</summary>

@@ -141,13 +141,13 @@ options:
                     + (c.Places.Count > 0 ? "  [" + string.Join(", ", c.Places) + "]" : ""));
                 foreach (var name in commands)
                 {
-                    if (UserSteps.Run(app, name)) continue;   // Part033b.cs: open:FILE, select:NAME, close (a step waits there as a click does below)
+                    if (UserSteps.Run(app, name)) continue;   // Part033b.cs: open:FILE, select:NAME, close (a step waits as a click does below)
                     var command = app.Commands.FirstOrDefault(c => string.Equals(c.Name, name, StringComparison.OrdinalIgnoreCase) || string.Equals(c.Caption, name, StringComparison.OrdinalIgnoreCase))
                         ?? throw new ArgumentException("no command '" + name + "'");
                     Console.WriteLine("click " + command.Name);
                     command.Update();
                     command.Click();
-                    while (System.Windows.Forms.Application.OpenForms.Cast<System.Windows.Forms.Form>().Any(f => f.Visible)) { System.Windows.Forms.Application.DoEvents(); System.Threading.Thread.Sleep(20); }   // the host's loop runs while a window the click opened (a wait dialog, a modeless form) is open
+                    UserSteps.WaitForWindows();   // Part033b.cs
                 }
                 UserSteps.WriteTreeIcons(app, Console.Out);   // Part033b.cs
                 var deinit = obj.GetType().GetMethod("DeInitSelf", Type.EmptyTypes);
