@@ -11,10 +11,21 @@ Public Class ManagerJobTests
     Private m_page As CadHost.Page
     Private ReadOnly m_timers As New List(Of Timer)
     Private ReadOnly m_guard As New ModalGuard
+    Private ReadOnly m_strPrefs As String = IO.Path.Combine(IO.Path.GetTempPath(), "DraraRenManager_" & Guid.NewGuid.ToString("N"))
+
+    ''' <summary>The preferences folder (saved searches) is a new temporary folder, as in BOMJobTests.</summary>
+    Public Sub New()
+        IO.Directory.CreateDirectory(m_strPrefs)
+        Using cKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\\Prirevo\\IronPROXT\\")
+            cKey.SetValue("PrefsDir", m_strPrefs)
+            cKey.Flush()
+        End Using
+    End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
         m_timers.ForEach(Sub(t) t.Dispose())
         If m_dialog IsNot Nothing Then m_dialog.Close()
+        IO.Directory.Delete(m_strPrefs, True)
         m_guard.Dispose()
     End Sub
 
@@ -187,7 +198,6 @@ Public Class ManagerJobTests
     <Fact>
     Public Sub SavedSearch_IsReadBackIntoTheConditions()
         Open()
-        IO.Directory.CreateDirectory(CStr(GetType(DraraRen.dlgPROActiveMgr).Assembly.GetType("DraraRen.Utils").GetMethod("GetPrefsFolder").Invoke(Nothing, Nothing)))
         EnterTwoConditions()
         Dim name = "test " & Guid.NewGuid.ToString("N")
         Answer(Sub(f) Type(f, name))
