@@ -121,6 +121,20 @@ Public Class BOMJobTests
         Item(Of Button)("btnCalculateWeight").PerformClick()
         ' 200 x 50 x 10 mm of 7850 kg/m³ and 100 x 50 x 20 mm of 2700 kg/m³.
         Assert.Equal(0.785 + 0.27, CDbl(Item(Of DataGridView)("GridGeneral").Rows(0).Cells(1).Value), 4)
+        ' The surfaces of their boxes, mm²: 2(200 x 50 + 50 x 10 + 10 x 200) + 2(100 x 50 + 50 x 20 + 20 x 100).
+        Assert.Equal(25000 + 16000, CDbl(Item(Of DataGridView)("GridGeneral").Rows(1).Cells(1).Value), 4)
+    End Sub
+
+    <Fact>
+    Public Sub StructuredBOM_WeightAreaAndVolume_OfThePartsAndTheAssembly()
+        IO.File.WriteAllLines(IO.Path.Combine(m_strPrefs, "BOMConfigs", "Mass.dat"), {"Code|1||%s|1", "Wt|10||%f.3|0", "Area|26||%f.1|0", "Vol|27||%f.1|0"})
+        CadHost.SceneFile.Load(m_app, "data/stand.scene")
+        Open()
+        Item(Of ToolStripComboBox)("tsComboConfig").SelectedItem = "Mass"
+        Dim cGrid = CreateBOM("tsMenuItemBOM3")
+        Dim cRows = cGrid.Rows.Cast(Of UltraGridRow)().Select(Function(r) String.Join("/", r.Cells.Cast(Of UltraGridCell)().Select(Function(c) c.Text))).ToList()
+        ' mm: the weight (kg) from each part's density, the area and volume of its box; the frame's the sums.
+        Assert.Equal({"F-10//1.055/41000.0/200000.0", "/R-11/0.785/25000.0/100000.0", "/L-12/0.270/16000.0/100000.0", "RO-20//0.120/24800.0/120000.0"}, cRows.Take(4))
     End Sub
 
     <Fact>

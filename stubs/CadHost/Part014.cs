@@ -3,7 +3,8 @@
 // shape and in the scene file), a part's body as far as its bounding box (the boxes of its solids,
 // or its own size box, in its frame, meters) and the camera of a scene (plain values; the stand-in
 // draws nothing). For 040 a part's mass: its density (kg/m³, kept in the scene file) times the
-// volume of its body's boxes.
+// volume of its body's boxes; its surface area and volume those of the boxes; an assembly's the sums
+// over its parts.
 using System;
 using System.Linq;
 using interop.ValvaVik;
@@ -40,8 +41,28 @@ namespace CadHost
             pvarDispString = null;
             pvarCGCString = null;
         }
-        public double GetSurfaceArea(double dAccuracy, out double pdOut) => throw new NotSupportedException("GetSurfaceArea: the stand-in has no geometry");
-        public double GetVolume(double dAccuracy, out double pdOut) => throw new NotSupportedException("GetVolume: the stand-in has no geometry");
+        /// <summary>The body's surface area (m²), returned and in pdOut.</summary>
+        public double GetSurfaceArea(double dAccuracy, out double pdOut) => pdOut = new Body(Shape).Area;
+        /// <summary>The body's volume (m³), returned and in pdOut.</summary>
+        public double GetVolume(double dAccuracy, out double pdOut) => pdOut = new Body(Shape).Volume;
+    }
+
+    /// <summary>An assembly's mass properties: the sums over the parts below it (each part's mass
+    /// with its own density; dDensity is not used).</summary>
+    public partial class AssemblyElement : IZAssemblyProperty
+    {
+        private System.Collections.Generic.IEnumerable<PartElement> Parts(Shape s)
+            => s.m_children.SelectMany(c => c.Element is PartElement p ? new[] { p } : c.Element is AssemblyElement ? Parts(c) : Enumerable.Empty<PartElement>());
+
+        public void GetMassProperties(double dDensity, bool vbOption, double dAccuracy, out double pdVolume, out double pdMass, out object pvarDispString, out object pvarCGCString)
+        {
+            pdVolume = Parts(Shape).Sum(p => new Body(p.Shape).Volume);
+            pdMass = Parts(Shape).Sum(p => new Body(p.Shape).Volume * p.Shape.Density);
+            pvarDispString = null;
+            pvarCGCString = null;
+        }
+        public double GetSurfaceArea(double dAccuracy, out double pdOut) => pdOut = Parts(Shape).Sum(p => new Body(p.Shape).Area);
+        public double GetVolume(double dAccuracy, out double pdOut) => pdOut = Parts(Shape).Sum(p => new Body(p.Shape).Volume);
     }
 
     /// <summary>The body of a part: its solids are its child shapes whose size box has a volume
@@ -68,6 +89,9 @@ namespace CadHost
 
         /// <summary>The sum of the volumes of the solid boxes, m³ (boxes that overlap count twice).</summary>
         public double Volume => Boxes().Sum(b => (b.MaxX - b.MinX) * (b.MaxY - b.MinY) * (b.MaxZ - b.MinZ)) * Math.Pow(m_shape.Page.UnitsScale(DordaTra.EyeUnitTypes.eyeUTLength), 3);
+
+        /// <summary>The sum of the surfaces of the solid boxes, 2(ab + bc + ca) each, m².</summary>
+        public double Area => Boxes().Sum(b => 2 * ((b.MaxX - b.MinX) * (b.MaxY - b.MinY) + (b.MaxY - b.MinY) * (b.MaxZ - b.MinZ) + (b.MaxZ - b.MinZ) * (b.MaxX - b.MinX))) * Math.Pow(m_shape.Page.UnitsScale(DordaTra.EyeUnitTypes.eyeUTLength), 2);
 
         /// <summary>The solids' boxes, in the part's frame and scene units.</summary>
         private System.Collections.Generic.List<BoundingBox> Boxes()

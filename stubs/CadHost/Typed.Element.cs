@@ -289,7 +289,7 @@ namespace CadHost
         public IZBody GetBody(bool vbForceLoad) => new Body(Shape); // Part014.cs
     }
 
-    public class AssemblyElement : Element, IZAssembly
+    public partial class AssemblyElement : Element, IZAssembly
     {
         internal AssemblyElement(Shape shape) : base(shape) { }
 
