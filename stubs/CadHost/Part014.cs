@@ -56,13 +56,18 @@ namespace CadHost
 
         public void GetMassProperties(double dDensity, bool vbOption, double dAccuracy, out double pdVolume, out double pdMass, out object pvarDispString, out object pvarCGCString)
         {
-            pdVolume = Parts(Shape).Sum(p => new Body(p.Shape).Volume);
-            pdMass = Parts(Shape).Sum(p => new Body(p.Shape).Volume * p.Shape.Density);
+            pdVolume = pdMass = 0;
+            foreach (var p in Parts(Shape))
+            {
+                p.GetMassProperties(p.MassDensity, vbOption, dAccuracy, out double dVolume, out double dMass, out _, out _);
+                pdVolume += dVolume;
+                pdMass += dMass;
+            }
             pvarDispString = null;
             pvarCGCString = null;
         }
-        public double GetSurfaceArea(double dAccuracy, out double pdOut) => pdOut = Parts(Shape).Sum(p => new Body(p.Shape).Area);
-        public double GetVolume(double dAccuracy, out double pdOut) => pdOut = Parts(Shape).Sum(p => new Body(p.Shape).Volume);
+        public double GetSurfaceArea(double dAccuracy, out double pdOut) => pdOut = Parts(Shape).Sum(p => p.GetSurfaceArea(dAccuracy, out _));
+        public double GetVolume(double dAccuracy, out double pdOut) => pdOut = Parts(Shape).Sum(p => p.GetVolume(dAccuracy, out _));
     }
 
     /// <summary>The body of a part: its solids are its child shapes whose size box has a volume
