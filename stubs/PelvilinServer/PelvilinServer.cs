@@ -8,8 +8,9 @@
 // {type,title,status,detail,traceId}; the client shows the detail, and the detail "The user
 // credential could not be verified." (unknown or ended session) makes it log out.
 // Files go through the API, unless the server is started with an S3 vault (S3Vault; --s3): then it
-// answers that vault (type 2), lets users use it directly, keeps no file bytes and only records the
-// upload status the client sets after putting a file into the bucket (UpdateUploadFiles).
+// answers that vault (type 2), lets users use it directly, records the upload status the client sets
+// after putting a file into the bucket (UpdateUploadFiles) and reads a file it hands out from the
+// bucket (031's AWSS3Direct; the SDK's endpoint variable AWS_ENDPOINT_URL_S3 points it at s3rver).
 // Users (login = password): admin (company administrator), designer (edit right), viewer (view
 // right). Folders: "Vault" (the root) with "Parts" and "Assemblies".
 // Start: mono bin/PelvilinServer.exe [port] [--s3 bucket,region,access key,secret key[,root path]]
@@ -26,6 +27,7 @@ using System.Text;
 using System.Text.RegularExpressions;
 using System.Threading;
 using Newtonsoft.Json;
+using PELVILIN.Client.Common.Vault;
 using PELVILIN.Common.DF.Objects;
 using PELVILIN.Common.DM.Objects;
 using VELVEVO.Common.Objects;
@@ -667,9 +669,12 @@ namespace PelvilinServer
         byte[] FileOf(Document doc, FileVersion v)
         {
             Uploaded(doc, v);
-            if (S3Vault != null)
-                throw new ApiException("The file of the document " + doc.Name + " is in the S3 bucket " + S3Vault.Server + "; the client reads it from there.");
-            return v.Content;
+            if (S3Vault == null)
+                return v.Content;
+            // The bucket is read as the client reads it (031's AWSS3Direct), by the version's file id.
+            AWSS3Direct s3 = new AWSS3Direct();
+            s3.SetInfo(S3Vault);
+            return s3.GetFile(v.VaultFileId) ?? throw new ApiException("The file of the document " + doc.Name + " (version " + v.RevisionNumber + "." + v.IterationNumber + ") could not be read from the S3 bucket " + S3Vault.Server + ".");
         }
 
         static FileVersion Uploaded(Document doc, FileVersion v)
