@@ -1,5 +1,6 @@
 using System;
 using System.Collections.Generic;
+using System.Drawing;
 using System.IO;
 using System.Linq;
 using System.Reflection;
@@ -88,18 +89,48 @@ namespace PELVILIN.Client.DALRAREL.Tests
             string path = AddActiveScene();
             Assert.True(Utils.DMSupportUtil.OpenFile(path));
             CheckOut(() => Command("CheckOut").Click(), path);
-            m_app.ActivePage.Shape.Shapes().Add(3);
-            ((IZDoc)m_app.ActivePage).Save();
-
-            CheckInDialog checkIn = null;
-            Run(() => Command("CheckIn").Click(),
-                () => (checkIn = Application.OpenForms.OfType<CheckInDialog>().FirstOrDefault()) != null,
-                () => Press(checkIn, "btnOK"),
-                () => DocumentUtil.GetCheckOutState(DocumentUtil.GetDocByPath(path)) == CheckOutState.cosCheckedIn && m_app.Pages.Count == 0);
+            CheckInAChange(path);
             Assert.Empty(m_messages);
             ProcessResult file = Utils.ICDocumentUtil.GetFileRawContent(DocumentUtil.GetDocByPath(path).DocId);
             Assert.Equal(File.ReadAllBytes(path), ((ICFile)file.ProcessObject).FileContent);
             Assert.Contains("type 3", File.ReadAllText(path));
+        }
+
+        /// <summary>
+        /// Synergy Documents (ShowDocs) on a scene checked in twice: at the window's opening size the
+        /// detail's version list shows both versions with its Get button, and Get on version 1.1
+        /// (confirmed) writes that version's file to the working folder.
+        /// </summary>
+        [Fact]
+        public void GetOnTheFirstVersionInTheDocumentsWindowWritesThatVersionsFile()
+        {
+            ((IZDoc)m_app.ActivePage).SaveAs(Path.Combine(m_work, "axle.ics"));
+            LogIn();
+            string path = AddActiveScene();
+            byte[] first = File.ReadAllBytes(path);
+            Assert.True(Utils.DMSupportUtil.OpenFile(path));
+            CheckOut(() => Command("CheckOut").Click(), path);
+            CheckInAChange(path);
+            Assert.NotEqual(first, File.ReadAllBytes(path));
+            string got = Path.Combine(m_work, "axle.ics");   // where Get writes a version
+            File.Delete(got);
+
+            UI.MainForm main = null;
+            DataGridView versions = null;
+            m_answer = DialogResult.Yes;
+            Run(() => Command("ShowDocs").Click(),
+                () => (main = Application.OpenForms.OfType<UI.MainForm>().FirstOrDefault()) != null && SelectFolder(main, 2),
+                () => ((DocumentListControl)main.Controls.Find("ucDocumentList", true).Single()).SelectRow(DocumentUtil.GetDocByPath(path).DocId),
+                () => (versions = (DataGridView)main.Controls.Find("utVersionList", true).Single().Controls.Find("m_grid", true).Single()).Rows.Count == 2,
+                () =>
+                {
+                    Assert.True(Shows(versions) && Shows(main.Controls.Find("btnGetVersion", true).Single()), "the version list or its Get button is hidden");
+                    versions.Rows.Cast<DataGridViewRow>().Single(r => (string)r.Cells[1].Value == "1.1").Selected = true;
+                    return Press(main, "btnGetVersion");
+                },
+                () => File.Exists(got) && File.ReadAllBytes(got).SequenceEqual(first),
+                () => { main.BeginInvoke((Action)main.Close); return true; });
+            Assert.Single(m_messages);
         }
 
         /// <summary>
@@ -259,6 +290,19 @@ namespace PELVILIN.Client.DALRAREL.Tests
             return path;
         }
 
+        /// <summary>The open scene of path (checked out) changed and saved, then checked in with
+        /// the dialog's OK, until the document is checked in and the scene closed.</summary>
+        void CheckInAChange(string path)
+        {
+            m_app.ActivePage.Shape.Shapes().Add(3);
+            ((IZDoc)m_app.ActivePage).Save();
+            CheckInDialog checkIn = null;
+            Run(() => Command("CheckIn").Click(),
+                () => (checkIn = Application.OpenForms.OfType<CheckInDialog>().FirstOrDefault()) != null,
+                () => Press(checkIn, "btnOK"),
+                () => DocumentUtil.GetCheckOutState(DocumentUtil.GetDocByPath(path)) == CheckOutState.cosCheckedIn && m_app.Pages.Count == 0);
+        }
+
         /// <summary>The check-out dialog that the action opens, pressed OK, until the document is
         /// checked out to this user; the message boxes shown on the way are counted.</summary>
         void CheckOut(Action action, string path, int messages = 0)
@@ -333,6 +377,16 @@ namespace PELVILIN.Client.DALRAREL.Tests
             if (node == null) return false;
             tree.Tree.SelectedNode = node;
             return tree.SelectedFolder != null;
+        }
+
+        /// <summary>Whether the whole control lies inside each of its parents, up to the window.</summary>
+        static bool Shows(Control control)
+        {
+            Rectangle bounds = control.RectangleToScreen(control.ClientRectangle);
+            for (Control parent = control.Parent; parent != null; parent = parent.Parent)
+                if (!parent.RectangleToScreen(parent.ClientRectangle).Contains(bounds))
+                    return false;
+            return control.Visible;
         }
 
         static bool Type(Form form, string box, string text)
