@@ -513,7 +513,7 @@ namespace DordaTra {
         /// </summary>
         [DispId(1)]
         [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall)]
-        void Close([In] ref bool Cancel);
+        void Close([In, Out] ref bool Cancel);
         
         [DispId(2)]
         [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall)]
