@@ -9,6 +9,7 @@ namespace SydatoInfoInterop
     [TypeIdentifier]
     [Guid("5DE840FC-C447-4DE7-8D90-DE3615F1497E")]
     [ComImport]
+    [InterfaceType(ComInterfaceType.InterfaceIsIDispatch)]
     public interface IDWGInfo
     {
         [DispId(3)]
