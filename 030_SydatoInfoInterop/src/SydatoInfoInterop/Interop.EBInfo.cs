@@ -9,6 +9,7 @@ namespace SydatoInfoInterop
     [TypeIdentifier]
     [Guid("6C8CD4C6-172B-4A33-A912-4D65ACCF01B6")]
     [ComImport]
+    [InterfaceType(ComInterfaceType.InterfaceIsIDispatch)]
     public interface IEBInfo
     {
         [DispId(2)]
