@@ -91,10 +91,9 @@ namespace PELVILIN.Client.Common.Objects {
         }
 
         public static void StringToStream(Stream stm, string data) {
-            // Encoding.Default is the machine's ANSI code page, so characters outside that page
-            // are lost. StreamToString reads with StreamReader's UTF-8 default, so text with
-            // non-ASCII characters may not come back unchanged.
-            byte[] b = System.Text.Encoding.Default.GetBytes(data);
+            // The text is written as UTF-8 without a byte order mark, matching StreamToString,
+            // which reads with StreamReader's UTF-8 default.
+            byte[] b = System.Text.Encoding.UTF8.GetBytes(data);
             stm.Write(b, 0, b.Length);
         }
 
