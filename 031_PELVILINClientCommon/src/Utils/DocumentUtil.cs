@@ -120,6 +120,7 @@ namespace PELVILIN.Client.Common.Utils
                             // The cache is cleared only after the server answers with a package,
                             // so a failed call leaves the loaded list intact.
                             DocumentList.Clear();
+                            SaveList();
                             // Force-save ensures the file is rewritten even when the package list
                             // is empty, which replaces the cache file with an empty text file.
                             UpdateDocumentList(pack.DocumentList, true);
@@ -347,7 +348,7 @@ namespace PELVILIN.Client.Common.Utils
         {
             if (cDoc != null)
             {
-                return GetDocCRC(GetFilePath(cDoc.Name));
+                return GetDocCRC(GetFilePath(cDoc));
             }
             return 0;
         }
