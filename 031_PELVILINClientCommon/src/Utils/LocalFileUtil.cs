@@ -179,7 +179,7 @@ namespace PELVILIN.Client.Common.Utils
         {
             if (cDoc != null)
             {
-                string filePathFrom = cDoc.LocalPath;
+                string filePathFrom = StringUtil.EmptyString(cDoc.LocalPath) ? cDoc.LocalPath : FileUtil.CheckFileName(cDoc.LocalPath, FileUtil.GetFileName(cDoc.Name));
                 // With no recorded LocalPath, the old location is worked out from the name alone.
                 if (StringUtil.EmptyString(filePathFrom))
                 {
