@@ -52,12 +52,16 @@ namespace PELVILIN.Client.Common.Utils
         }
 
         /// <summary>
-        /// Requires a logged-in user, since every field is copied from ICServerInfo.LoginUser. The
+        /// Does nothing when no user is logged in; otherwise every field is copied from ICServerInfo.LoginUser. The
         /// local user is cleared only after the post has been awaited, and the server response is
         /// ignored, so the local session ends even when the server call fails.
         /// </summary>
         public static async Task LogoutAsync()
         {
+            if (ICServerInfo.LoginUser == null)
+            {
+                return;
+            }
             DocUser user = new DocUser();
             user.Login = ICServerInfo.LoginUser.Login;
             user.UserId = ICServerInfo.LoginUser.UserId;
@@ -1037,8 +1041,7 @@ namespace PELVILIN.Client.Common.Utils
         }
 
         /// <summary>
-        /// LogoutAsync reads fields of ICServerInfo.LoginUser before posting, so if the user is
-        /// already null this throws instead of returning. Keep the exact message text in step with
+        /// LogoutAsync returns without posting if ICServerInfo.LoginUser is already null. Keep the exact message text in step with
         /// the server, because a change in wording on either side turns off the automatic logout.
         /// </summary>
         private static async Task VerifyProcessResultAuthentication(ProcessResult pr)
