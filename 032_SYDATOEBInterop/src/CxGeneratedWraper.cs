@@ -130,6 +130,39 @@ namespace SYDATO.EB.Interop
     public interface ICxCmdContext : ICxCmdBase
     {
         [MethodImpl(MethodImplOptions.InternalCall)]
+        [DispId(2147418113)]
+        new void SetTransaction([MarshalAs(UnmanagedType.Interface)] ICxTransaction i_pTransaction);
+
+        [MethodImpl(MethodImplOptions.InternalCall)]
+        [DispId(2147418114)]
+        new void Start();
+
+        [MethodImpl(MethodImplOptions.InternalCall)]
+        [DispId(2147418115)]
+        new void End();
+
+        [MethodImpl(MethodImplOptions.InternalCall)]
+        [DispId(2147418116)]
+        new void Active([In] bool i_bActive);
+
+        [MethodImpl(MethodImplOptions.InternalCall)]
+        [DispId(2147418117)]
+        [return: MarshalAs(UnmanagedType.IUnknown)]
+        new object GetCmdAccount();
+
+        [MethodImpl(MethodImplOptions.InternalCall)]
+        [DispId(2147418118)]
+        new CXEXESTATE GetExecuteState();
+
+        [MethodImpl(MethodImplOptions.InternalCall)]
+        [DispId(2147418119)]
+        new CXMSGSTATE GetMessageState();
+
+        [MethodImpl(MethodImplOptions.InternalCall)]
+        [DispId(2147418120)]
+        new CXCMDENDDETAIL GetCmdEndDetail();
+
+        [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(2147352580)]
         [return: MarshalAs(UnmanagedType.Interface)]
         ICxDocument GetDocument();
