@@ -136,8 +136,9 @@ namespace PELVILIN.Client.DALRAREL.Objects
             {
                 return null;
             }
-            // AddByName returning false means the file is already in the package. Returning null
-            // then also ends recursion, which stops cycles between files that link to each other.
+            // AddByName returning false means the file is already in the package. Its links are
+            // then not walked again, which stops cycles between files that link to each other,
+            // but the document is still returned so the caller records its own link to it.
             if (InternalPackage.AddByName(gDoc))
             {
                 if (FUtils.IsDALRARELFile(gDoc.Name))
@@ -301,7 +302,7 @@ namespace PELVILIN.Client.DALRAREL.Objects
                 // Return
                 return gDoc;
             }
-            return null;
+            return gDoc;
         }
         #endregion Public Methods
 
