@@ -233,6 +233,7 @@ namespace PELVILIN.Client.DALRAREL.UI
                     {
                         ucDocumentList.DocumentList = docList;
                         ucDocumentList.SetData(m_SeekDocumentId);
+                        m_SeekDocumentId = 0;
                     }
                 ));
             }
@@ -240,6 +241,7 @@ namespace PELVILIN.Client.DALRAREL.UI
             {
                 ucDocumentList.DocumentList = docList;
                 ucDocumentList.SetData(m_SeekDocumentId);
+                m_SeekDocumentId = 0;
             }
         }
 
