@@ -36,8 +36,7 @@ namespace PELVILIN.Client.DALRAREL.Utils
         /// </summary>
         public static void RefreshDraftButtons()
         {
-            // Also called from the check-out DoWork handler, so it runs on the worker thread
-            // there.
+            // Called on the UI thread only.
             RefreshButtons?.Invoke();
         }
         #endregion //--- End of UI/UX procedures ------------------
@@ -134,8 +133,8 @@ namespace PELVILIN.Client.DALRAREL.Utils
                                         {
                                             string value = attr.GetTag() + "|" + attr.GetValue();
                                             titleBlock.Add(value);
-                                            index++;
                                         }
+                                        index++;
                                     }
                                 }
                             }
@@ -551,7 +550,6 @@ namespace PELVILIN.Client.DALRAREL.Utils
                                 }
                             }
                         }
-                        RefreshDraftButtons();
                     }
                     else
                     {
@@ -579,13 +577,18 @@ namespace PELVILIN.Client.DALRAREL.Utils
                 ProcessResult result = e.Result as ProcessResult;
                 if (result != null)
                 {
-                    // A successful check-out shows no message. The buttons were already refreshed
-                    // in DoWork.
+                    // A successful check-out shows no message. The buttons are refreshed here on
+                    // the UI thread.
+                    RefreshDraftButtons();
                     if (!result.Good)
                     {
                         MessageUtil.ShowMessage(result.Message);
                     }
                 }
+            }
+            else
+            {
+                MessageUtil.ShowFormatedMessage(Resources.IDS_MSG_UNEXPECT_ERROR, e.Error.Message);
             }
         }
         #endregion //--- End of IC Background functions -----------
