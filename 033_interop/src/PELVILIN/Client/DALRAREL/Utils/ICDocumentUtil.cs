@@ -26,8 +26,7 @@ namespace PELVILIN.Client.DALRAREL.Utils
         /// <summary>
         /// One worker per operation kind, created on first use and reused after that.
         /// RunWorkerAsync throws InvalidOperationException if the same worker is still busy, so
-        /// starting a second check-in before the first completes raises an exception on the UI
-        /// thread.
+        /// CheckIn refuses to start a second check-in before the first completes.
         /// </summary>
         private static System.ComponentModel.BackgroundWorker m_checkinWorker;
         private static System.ComponentModel.BackgroundWorker m_checkoutWorker;
@@ -285,8 +284,13 @@ namespace PELVILIN.Client.DALRAREL.Utils
 
                         if (cDlg.ShowDialog() == System.Windows.Forms.DialogResult.OK)
                         {
-                            m_wDlg = UIUtil.ShowWaitDialog(DR.IDS_MSG_WAIT_CHECK_IN);
                             InitializeCheckInWorker();
+                            if (m_checkinWorker.IsBusy)
+                            {
+                                MessageUtil.ShowMessage(DR.IDS_MSG_WAIT_CHECK_IN);
+                                return;
+                            }
+                            m_wDlg = UIUtil.ShowWaitDialog(DR.IDS_MSG_WAIT_CHECK_IN);
                             Objects.ICProcessObject pObj =
                             new Objects.ICProcessObject
                             {
@@ -1116,7 +1120,7 @@ namespace PELVILIN.Client.DALRAREL.Utils
             // afterward.
             bool deleteLocal = pack.DeleteLocalFiles;
 
-            ProcessResult pr = await WebAPIUtil.CheckInAsync(pack);
+            ProcessResult pr = await CheckInAsync(pack);
 
             UIUtil.CloseWaitDialog(wDlg);
 
@@ -1130,7 +1134,12 @@ namespace PELVILIN.Client.DALRAREL.Utils
                 {
                     DocumentUtil.UpdateDocumentList(outPack.DocumentList);
 
-                    if (deleteLocal)
+                    if (pr.Result == ResultStatus.SUCCESS_EXCEPTION)
+                    {
+                        MessageUtil.ShowFormatedMessage(DR.IDS_MSG_DOC_CHECK_IN_BUT_FILE_ERROR,
+                                                    pr.Message);
+                    }
+                    else if (deleteLocal)
                     {
                         if (closeWin)
                         {
@@ -1165,6 +1174,7 @@ namespace PELVILIN.Client.DALRAREL.Utils
         {
             if (cDoc != null && cDoc.Id > 0)
             {
+                WaitDialog wDlg = null;
                 try
                 {
                     ProcessResult pr =
@@ -1180,7 +1190,7 @@ namespace PELVILIN.Client.DALRAREL.Utils
                             if (cDlg.ShowDialog() == System.Windows.Forms.DialogResult.OK)
                             {
                                 string msg = DR.IDS_MSG_WAIT_CHECK_OUT;
-                                WaitDialog wDlg = UIUtil.ShowWaitDialog(msg);
+                                wDlg = UIUtil.ShowWaitDialog(msg);
 
                                 // Flattened so references in nested assemblies are checked out
                                 // together with the top document.
@@ -1199,11 +1209,10 @@ namespace PELVILIN.Client.DALRAREL.Utils
                                     ICPackage outPack = pObj as ICPackage;
                                     if (outPack != null && outPack.HasDocument)
                                     {
-                                        // ConfigureAwait(false) lets the code after this await,
-                                        // including CloseWaitDialog, OpenFile and the message
-                                        // boxes, run on a thread-pool thread rather than the UI
+                                        // The code after this await, including CloseWaitDialog,
+                                        // OpenFile and the message boxes, resumes on the UI
                                         // thread.
-                                        pr = await UpdateFileContentAsync(outPack).ConfigureAwait(false);
+                                        pr = await UpdateFileContentAsync(outPack);
                                         if (pr.Good)
                                         {
                                             pr = LocalFileUtil.Save(outPack.DocumentList, true);
@@ -1215,6 +1224,7 @@ namespace PELVILIN.Client.DALRAREL.Utils
                                     }
                                 }
                                 UIUtil.CloseWaitDialog(wDlg);
+                                wDlg = null;
                                 if (pr.Good)
                                 {
                                     DMSupportUtil.OpenFile(DocumentUtil.GetFilePath(cDoc));
@@ -1246,6 +1256,7 @@ namespace PELVILIN.Client.DALRAREL.Utils
                 }
                 catch (Exception ex)
                 {
+                    if (wDlg != null) UIUtil.CloseWaitDialog(wDlg);
                     MessageUtil.ShowFormatedMessage(DR.IDS_MSG_UNEXPECT_ERROR, ex.Message);
                 }
             }
