@@ -112,7 +112,7 @@ namespace PELVILIN.Client.WinUI
             // 0. For example, a width of 1420 gives 1394.
             tabDocProperties.Width = Width * 697 / 710;
 
-            int tabtop = tabDocProperties.Location.Y - Location.Y;
+            int tabtop = tabDocProperties.Location.Y;
 
             // The tab control fills the height remaining below tabtop. For example, a height of
             // 500 with tabtop 200 gives 300.
