@@ -113,7 +113,7 @@ namespace PELVILIN.Client.WinUI
             if (row != null)
             {
                 string itemName = ConvertUtil.ToString(row.Cells[0].Value);
-                item = ItemList.GetItemByName(itemName);
+                item = ItemList != null ? ItemList.GetItemByName(itemName) : null;
                 if (item == null)
                 {
                     string itemValue = ConvertUtil.ToString(row.Cells[1].Value);
