@@ -225,6 +225,10 @@ namespace PELVILIN.Client.WinUI.UserControls
                         // Hidden, but SelectedItem still reads the id from this column.
                         gridContents.Columns[0].Visible = false;
                     }
+                    else
+                    {
+                        gridContents.DataSource = null;
+                    }
                 }
                 else
                 {
