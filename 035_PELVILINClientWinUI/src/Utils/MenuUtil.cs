@@ -123,11 +123,11 @@ namespace PELVILIN.Client.WinUI.Utils
                     cm.MenuItems.Add("-");
                     if (ICServerInfo.CanEdit)
                     {
-                        cm.MenuItems.Add(ResourceInfo.CreateMenuItem(ResourceInfo.ResourceAction.PDO, ehs[(int)MenuAction.OpenClick]));
+                        cm.MenuItems.Add(ResourceInfo.CreateMenuItem(ResourceInfo.ResourceAction.ADDREF, ehs[(int)MenuAction.NewRefClick]));
                     }
                     if (ICServerInfo.CanEdit)
                     {
-                        cm.MenuItems.Add(ResourceInfo.CreateMenuItem(ResourceInfo.ResourceAction.PDO, ehs[(int)MenuAction.OpenClick]));
+                        cm.MenuItems.Add(ResourceInfo.CreatePackageResMI(ehs[(int)MenuAction.CreateClick], ehs[(int)MenuAction.AddRstClick]));
                     }
                 }
             }
