@@ -46,7 +46,7 @@ namespace VELVEVO.Common.Utils
 
 		public static string FormatFileDate(DateTime fileDate)
 		{
-			return FormatDate(fileDate, "M/d/yyyy h:mm tt");
+			return FormatDate(fileDate, "{0:M/d/yyyy h:mm tt}");
 		}
 
 		public static string FormatDBDate(DateTime fileDate)
