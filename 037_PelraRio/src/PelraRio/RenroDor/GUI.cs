@@ -245,11 +245,10 @@ namespace PelraRio.RenroDor
         {
             InitializeComponent();
             nestInHolesChk.DataBindings.Add("Checked", RenroDor.Properties.Settings.Default, "AllowNestingInHoles");
-            // OnPropertyChanged pushes every Value change straight into the settings, including
-            // the unit conversion done on Load, so the stored spacing changes the moment the
-            // dialog opens.
-            partSpacingInput.DataBindings.Add("Value", RenroDor.Properties.Settings.Default, "PartSpacing", true, DataSourceUpdateMode.OnPropertyChanged);
-            sheetSpacingInput.DataBindings.Add("Value", RenroDor.Properties.Settings.Default, "SheetSpacing", true, DataSourceUpdateMode.OnPropertyChanged);
+            // Never keeps Value changes, including the unit conversion done on Load, out of the
+            // settings until btnOK_Click writes the millimetre values back.
+            partSpacingInput.DataBindings.Add("Value", RenroDor.Properties.Settings.Default, "PartSpacing", true, DataSourceUpdateMode.Never);
+            sheetSpacingInput.DataBindings.Add("Value", RenroDor.Properties.Settings.Default, "SheetSpacing", true, DataSourceUpdateMode.Never);
             nestingAlgorithmInput.DataBindings.Add("Value", RenroDor.Properties.Settings.Default, "NestingAlgorithmTime");
         }
 
@@ -257,8 +256,8 @@ namespace PelraRio.RenroDor
         {
             partSpacingLabel.Text = UnitsToUse;
             sheetSpacingLabel.Text = UnitsToUse;
-            // Stored spacings are in millimetres; this shows them in UnitsToUse. Through the
-            // binding above, the setting briefly holds the display-unit value.
+            // Stored spacings are in millimetres; this shows them in UnitsToUse. The settings
+            // keep the millimetre values until Apply.
             partSpacingInput.Value = (decimal)Convert((double)partSpacingInput.Value, "mm", UnitsToUse);
             sheetSpacingInput.Value = (decimal)Convert((double)sheetSpacingInput.Value, "mm", UnitsToUse);
         }
@@ -269,6 +268,8 @@ namespace PelraRio.RenroDor
             // whatever unit was shown.
             partSpacingInput.Value = (decimal)Convert((double)partSpacingInput.Value, UnitsToUse, "mm");
             sheetSpacingInput.Value = (decimal)Convert((double)sheetSpacingInput.Value, UnitsToUse, "mm");
+            partSpacingInput.DataBindings["Value"].WriteValue();
+            sheetSpacingInput.DataBindings["Value"].WriteValue();
             RenroDor.Properties.Settings.Default.Save();
             DialogResult = DialogResult.OK;
             Close();
