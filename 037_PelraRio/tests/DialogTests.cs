@@ -49,6 +49,13 @@ public class DialogTests
         Assert.Equal(5.0, (double)shownSheet, 6);
         Assert.Equal(50.8, (double)settings["PartSpacing"], 6);
         Assert.Equal(127.0, (double)settings["SheetSpacing"], 6);
+
+        // Cancel keeps the stored millimetres, though the dialog showed them in inches.
+        using (var form = new ProjectSettingsForm { UnitsToUse = "in" })
+        {
+            Show(form, () => Find<Button>(form, "cancelBtn").PerformClick());
+        }
+        Assert.Equal(50.8, (double)settings["PartSpacing"], 6);
     }
 
     [Fact]
