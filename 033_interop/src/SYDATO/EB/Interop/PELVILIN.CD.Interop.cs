@@ -188,6 +188,18 @@ namespace SYDATO.EB.Interop
     [ComImport]
     public interface ICxDbDraft : ICxDataBase
     {
+        [DispId(1878786069)]
+        new bool ModifyFlag
+        {
+            [DispId(1878786069)]
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
+            get;
+            [DispId(1878786069)]
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
+            [param: In]
+            set;
+        }
+
         /// <summary>
         /// Get the current paper Get the pointer to the Paper object
         /// </summary>
