@@ -162,6 +162,29 @@ namespace PELVILIN.Client.WinUI.Tests
             Assert.Equal(dlg.SelectedFolderId, parts.Children.List.Single().Id);
         }
 
+        [Fact]
+        public void RefreshingTheWorkingListDropsADocumentTheServerNoLongerHas()
+        {
+            Login();
+            ICDocument kept = CheckInNew("listed.ics");
+            File.WriteAllText(DocumentUtil.GetFilePath("gone.ics"), "gone");
+            DocumentUtil.DocumentList.Clear();
+            DocumentUtil.DocumentList.Add(DocumentUtil.CreateSimpleDoc(kept));
+            DocumentUtil.DocumentList.Add(new ICSimpleDoc { DocId = kept.Id + 1000, DocName = "gone.ics" });
+            Assert.True(DocumentUtil.SaveList());
+
+            SimpleDocumentListDialog dlg = new SimpleDocumentListDialog();
+            DataGridView grid = null;
+            object shown = null;
+            Drive(dlg,
+                () => (grid = Find<DataGridView>(dlg, "m_grid")).Rows.Count == 2 && (shown = grid.DataSource) != null && Press(dlg, "btnRefresh"),
+                () => grid.DataSource != shown && Close(dlg));
+
+            Assert.Equal(new[] { "listed.ics" }, grid.Rows.Cast<DataGridViewRow>().Select(r => (string)r.Cells[1].Value));
+            Assert.True(DocumentUtil.LoadList());
+            Assert.Equal(new[] { kept.Id }, DocumentUtil.DocumentList.List.Select(d => d.DocId));
+        }
+
         #region helpers
 
         /// <summary>
