@@ -32,6 +32,7 @@ namespace PELVILIN.Client.DALRAREL.Tests
         readonly CadHost.Application m_app = new CadHost.Application();
         readonly IZAddinServer m_addin;
         readonly string m_work;
+        ICReferenceList m_links;   // the links that Add's check-in dialog sent
 
         public AddInTests()
         {
@@ -94,6 +95,24 @@ namespace PELVILIN.Client.DALRAREL.Tests
             ProcessResult file = Utils.ICDocumentUtil.GetFileRawContent(DocumentUtil.GetDocByPath(path).DocId);
             Assert.Equal(File.ReadAllBytes(path), ((ICFile)file.ProcessObject).FileContent);
             Assert.Contains("type 3", File.ReadAllText(path));
+        }
+
+        /// <summary>
+        /// Add on a scene that links a part itself and through a sub-scene that links it too: the
+        /// package the check-in dialog sends holds both scenes' links to the part.
+        /// </summary>
+        [Fact]
+        public void AddingASceneChecksInTheLinksOfBothScenesThatLinkTheSamePart()
+        {
+            string pin = Path.Combine(m_work, "pin.ics"), hub = Path.Combine(m_work, "hub.ics");
+            ((IZDoc)m_app.ActivePage).SaveAs(pin);
+            m_app.ActivePage.Shape.Shapes().Add(3).ExternalLink = pin;
+            ((IZDoc)m_app.ActivePage).SaveAs(hub);
+            m_app.ActivePage.Shape.Shapes().Add(3).ExternalLink = hub;
+            ((IZDoc)m_app.ActivePage).SaveAs(Path.Combine(m_work, "wheel.ics"));
+            LogIn();
+            AddActiveScene();
+            Assert.Equal(new[] { "hub.ics", "wheel.ics" }, m_links.List.Where(r => r.Child.Name == "pin.ics").Select(r => r.Parent.Name).OrderBy(n => n));
         }
 
         /// <summary>
@@ -274,7 +293,8 @@ namespace PELVILIN.Client.DALRAREL.Tests
         }
 
         /// <summary>The Add command on the active scene (saved in the working folder) into the
-        /// folder Parts; the add-in closes it when done. Returns its path in the working folder.</summary>
+        /// folder Parts; the add-in closes it when done. Keeps the links the check-in dialog sends in
+        /// m_links. Returns its path in the working folder.</summary>
         string AddActiveScene()
         {
             string path = Path.Combine(m_work, "Parts", Path.GetFileName(((IZDoc)m_app.ActivePage).Name));
@@ -284,7 +304,11 @@ namespace PELVILIN.Client.DALRAREL.Tests
                 () => (folders = Application.OpenForms.OfType<FolderTreeDialog>().FirstOrDefault()) != null,
                 () => SelectFolder(folders, 2) && Press(folders, "btnOK"),
                 () => (checkIn = Application.OpenForms.OfType<CheckInDialog>().FirstOrDefault()) != null,
-                () => Press(checkIn, "btnOK"),
+                () =>
+                {
+                    m_links = checkIn.Package.ReferenceList;   // after OK the server's answer takes its place
+                    return Press(checkIn, "btnOK");
+                },
                 () => DocumentUtil.GetDocByPath(path) != null && m_app.Pages.Count == 0);
             Assert.Empty(m_messages);
             return path;
