@@ -6,9 +6,9 @@ Imports DordaTra
 Imports ICAOCommon
 
 ''' <summary>
-''' The field ids of UIForm's expression servers under the names UIForm.3 uses; the values are
-''' the FIELD_ constants of Utils. The bevel and helical radius ids follow the radius-type combo
-''' order (0 outside, 1 pitch, 2 root).
+''' The field ids of UIForm's expression servers under the names UIForm.SpurHelicalBevelEvents
+''' uses; the values are the FIELD_ constants of Utils. The bevel and helical radius ids follow
+''' the radius-type combo order (0 outside, 1 pitch, 2 root).
 ''' </summary>
 Public Enum FieldNumbers
     Fld_SpurThickness = FIELD_SPURGEAR_THICKNESS
