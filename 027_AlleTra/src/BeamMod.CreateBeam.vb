@@ -226,7 +226,7 @@ Partial Module BeamMod
 		Dim dblHFcrv As Double
 		Dim objICPosition As ICAOCommon.ICPosition
 		
-		Dim dblFlangeTemp As Double 'TFS Item #50613
+		Dim dblFlangeTemp As Double
 		
 		
 		objICPosition = New ICAOCommon.ICPosition
@@ -292,7 +292,6 @@ Partial Module BeamMod
 		objComp.AddFilletAt(12, dblFilletRadius)
 		objComp.AddFilletAt(14, dblFilletRadius)
 		
-		'TFS Item #50613
 		dblFlangeTemp = dblFlangeThickness - dblHFcrv
 		
 		' The tip fillet may not exceed the flange tip thickness. dblFilletRadius1 is ByRef, so
