@@ -486,7 +486,7 @@ Public Class dlgModify
             cIPROLibActions.SubKeyCode2 = ComboSubKey2.Text
             cIPROLibActions.SubKeyCode3 = ComboSubKey3.Text
 
-            ' Update the Shape parameters using Grid Values (Bug 010)
+            ' Update the Shape parameters using Grid Values
             cIPROLibActions.ApplyParameterUsingGrid(Me.GridParams, objList)
 
             ' Set the Third Key and BOM Informations
