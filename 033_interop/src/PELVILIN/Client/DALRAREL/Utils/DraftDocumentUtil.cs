@@ -506,7 +506,7 @@ namespace PELVILIN.Client.DALRAREL.Utils
                 ICPackage package = e.Argument as ICPackage;
                 // Only a non-empty package is sent. Otherwise the result stays a bool and the
                 // completed handler shows nothing.
-                if (package != null && package != null && package.HasDocument)
+                if (package != null && package.HasDocument)
                 {
                     // Flat list all children
                     package.DocumentList = ICObjectUtil.ConvertToFlatList(package.DocumentList);
