@@ -15,13 +15,6 @@ namespace SelroRo
     [ClassInterface(ClassInterfaceType.None)]
     public class CShapeArray
     {
-        private const EyeShapeTypes ParentShapeType1 = (EyeShapeTypes)1;
-        private const EyeShapeTypes ParentShapeType3 = (EyeShapeTypes)3;
-        private const EyeShapeTypes ParentShapeType12 = (EyeShapeTypes)12;
-        private const EyeShapeTypes ParentShapeType13 = (EyeShapeTypes)13;
-        private const EyeShapeComponentTypes ComponentType2 = (EyeShapeComponentTypes)2;
-        private const EyeShapeComponentTypes ComponentType23 = (EyeShapeComponentTypes)23;
-
         private object m_objParent;
         private int m_lShapes;
         private object[] m_objShapes;
@@ -92,21 +85,21 @@ namespace SelroRo
             {
                 object parentType = NewLateBinding.LateGet(m_objParent, null, "Type", new object[0], null, null, null);
                 // Any other parent type leaves obj null, so nothing gets added.
-                if (Operators.ConditionalCompareObjectEqual(parentType, ParentShapeType1, false))
+                if (Operators.ConditionalCompareObjectEqual(parentType, EyeShapeTypes.eyeAssemblyShape, false))
                 {
-                    obj = GetFirstComponent(ComponentType2);
+                    obj = GetFirstComponent(EyeShapeComponentTypes.eyeComponentGroup);
                 }
-                else if (Operators.ConditionalCompareObjectEqual(parentType, ParentShapeType3, false))
+                else if (Operators.ConditionalCompareObjectEqual(parentType, EyeShapeTypes.eyePartShape, false))
                 {
-                    obj = GetFirstComponent(ComponentType23);
+                    obj = GetFirstComponent(EyeShapeComponentTypes.eyeHistoryComponent);
                 }
-                else if (Operators.ConditionalCompareObjectEqual(parentType, ParentShapeType12, false))
+                else if (Operators.ConditionalCompareObjectEqual(parentType, EyeShapeTypes.EyeShapePattern, false))
                 {
-                    obj = GetFirstComponent(ComponentType23);
+                    obj = GetFirstComponent(EyeShapeComponentTypes.eyeHistoryComponent);
                 }
-                else if (Operators.ConditionalCompareObjectEqual(parentType, ParentShapeType13, false))
+                else if (Operators.ConditionalCompareObjectEqual(parentType, EyeShapeTypes.eyeCompoundShape, false))
                 {
-                    obj = GetFirstComponent(ComponentType23);
+                    obj = GetFirstComponent(EyeShapeComponentTypes.eyeHistoryComponent);
                 }
 
                 if (obj != null)
