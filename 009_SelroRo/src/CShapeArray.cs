@@ -38,9 +38,8 @@ namespace SelroRo
         /// </summary>
         public void Clear()
         {
-            int num = m_lShapes;
             int i = 1;
-            while (i <= num)
+            while (i <= m_lShapes)
             {
                 m_objShapes[i] = null;
                 checked { ++i; }
@@ -105,21 +104,19 @@ namespace SelroRo
                 if (obj != null)
                 {
                     int num = Conversions.ToInteger(NewLateBinding.LateGet(NewLateBinding.LateGet(obj, null, "Shapes", new object[0], null, null, null), null, "Count", new object[0], null, null, null));
-                    int num2 = num;
                     int i = 1;
-                    while (i <= num2)
+                    while (i <= num)
                     {
                         object shapes = NewLateBinding.LateGet(obj, null, "Shapes", new object[0], null, null, null);
-                        int index = i;
                         object obj2 = RuntimeHelpers.GetObjectValue(NewLateBinding.LateGet(shapes, null, "Item", new object[]
                         {
-                            index
+                            i
                         }, null, null, null));
                         Add(ref obj2);
                         // Writes the item back into the collection by reference after it is added.
                         NewLateBinding.LateSetComplex(shapes, null, "Item", new object[]
                         {
-                            index,
+                            i,
                             obj2
                         }, null, null, true, true);
                         checked { ++i; }
