@@ -79,45 +79,45 @@ namespace SelroRo
         public int GetShapesFromParent()
         {
             int result = 0;
-            object obj = null;
+            object component = null;
             if (m_objParent != null)
             {
                 object parentType = NewLateBinding.LateGet(m_objParent, null, "Type", new object[0], null, null, null);
-                // Any other parent type leaves obj null, so nothing gets added.
+                // Any other parent type leaves component null, so nothing gets added.
                 if (Operators.ConditionalCompareObjectEqual(parentType, EyeShapeTypes.eyeAssemblyShape, false))
                 {
-                    obj = GetFirstComponent(EyeShapeComponentTypes.eyeComponentGroup);
+                    component = GetFirstComponent(EyeShapeComponentTypes.eyeComponentGroup);
                 }
                 else if (Operators.ConditionalCompareObjectEqual(parentType, EyeShapeTypes.eyePartShape, false))
                 {
-                    obj = GetFirstComponent(EyeShapeComponentTypes.eyeHistoryComponent);
+                    component = GetFirstComponent(EyeShapeComponentTypes.eyeHistoryComponent);
                 }
                 else if (Operators.ConditionalCompareObjectEqual(parentType, EyeShapeTypes.EyeShapePattern, false))
                 {
-                    obj = GetFirstComponent(EyeShapeComponentTypes.eyeHistoryComponent);
+                    component = GetFirstComponent(EyeShapeComponentTypes.eyeHistoryComponent);
                 }
                 else if (Operators.ConditionalCompareObjectEqual(parentType, EyeShapeTypes.eyeCompoundShape, false))
                 {
-                    obj = GetFirstComponent(EyeShapeComponentTypes.eyeHistoryComponent);
+                    component = GetFirstComponent(EyeShapeComponentTypes.eyeHistoryComponent);
                 }
 
-                if (obj != null)
+                if (component != null)
                 {
-                    int num = Conversions.ToInteger(NewLateBinding.LateGet(NewLateBinding.LateGet(obj, null, "Shapes", new object[0], null, null, null), null, "Count", new object[0], null, null, null));
+                    int shapeCount = Conversions.ToInteger(NewLateBinding.LateGet(NewLateBinding.LateGet(component, null, "Shapes", new object[0], null, null, null), null, "Count", new object[0], null, null, null));
                     int i = 1;
-                    while (i <= num)
+                    while (i <= shapeCount)
                     {
-                        object shapes = NewLateBinding.LateGet(obj, null, "Shapes", new object[0], null, null, null);
-                        object obj2 = RuntimeHelpers.GetObjectValue(NewLateBinding.LateGet(shapes, null, "Item", new object[]
+                        object shapes = NewLateBinding.LateGet(component, null, "Shapes", new object[0], null, null, null);
+                        object shape = RuntimeHelpers.GetObjectValue(NewLateBinding.LateGet(shapes, null, "Item", new object[]
                         {
                             i
                         }, null, null, null));
-                        Add(ref obj2);
+                        Add(ref shape);
                         // Writes the item back into the collection by reference after it is added.
                         NewLateBinding.LateSetComplex(shapes, null, "Item", new object[]
                         {
                             i,
-                            obj2
+                            shape
                         }, null, null, true, true);
                         checked { ++i; }
                     }
