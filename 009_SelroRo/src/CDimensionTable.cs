@@ -33,9 +33,8 @@ namespace SelroRo
         /// </summary>
         public void MultiplyColumnValuesByValue(ref int Index, ref double Value)
         {
-            int num = m_lRows;
             int i = 1;
-            while (i <= num)
+            while (i <= m_lRows)
             {
                 m_dDimensions[i, Index] *= Value;
                 checked { ++i; }
@@ -57,17 +56,15 @@ namespace SelroRo
                 bool preserveTable = false;
                 // Resizing without preserving discards all current values before the copy.
                 SetTableDimensions(ref NumberOfRows, ref num2, ref preserveTable);
-                int num3 = NumberOfRows;
                 int i = 1;
-                while (i <= num3)
+                while (i <= NumberOfRows)
                 {
                     // Source row is StartRow+i-1; stop copying once it runs past the source's row
                     // count.
                     if (checked(i + (StartRow - 1)) <= num)
                     {
-                        int num4 = num2;
                         int j = 1;
-                        while (j <= num4)
+                        while (j <= num2)
                         {
                             int sourceRow = checked(i + (StartRow - 1));
                             double value = Table.GetValue(ref sourceRow, ref j);
@@ -93,11 +90,9 @@ namespace SelroRo
                 int j = Table.Columns;
                 bool preserveTable = false;
                 SetTableDimensions(ref i, ref j, ref preserveTable);
-                j = Table.Rows;
-                for (int k = 1; k <= j; k = checked(k + 1))
+                for (int k = 1; k <= Table.Rows; k = checked(k + 1))
                 {
-                    i = Table.Columns;
-                    for (int l = 1; l <= i; l = checked(l + 1))
+                    for (int l = 1; l <= Table.Columns; l = checked(l + 1))
                     {
                         double value = Table.GetValue(ref k, ref l);
                         SetValue(ref k, ref l, ref value);
@@ -124,19 +119,16 @@ namespace SelroRo
                 // The snapshot has to be taken before the array is replaced, since the new array
                 // starts zeroed.
                 CDimensionTable cDimensionTable = new CDimensionTable();
-                CDimensionTable obj = cDimensionTable;
                 CDimensionTable table = this;
-                obj.CopyDimensionTable(ref table);
+                cDimensionTable.CopyDimensionTable(ref table);
                 m_lRows = Rows;
                 m_lCols = Columns;
                 m_dDimensions = new double[checked(m_lRows + 1), checked(m_lCols + 1)];
-                int num = cDimensionTable.Rows;
                 int num2 = 1;
                 // SetValue drops cells outside the new bounds, so shrinking just truncates.
-                while (num2 <= num)
+                while (num2 <= cDimensionTable.Rows)
                 {
-                    int num3 = cDimensionTable.Columns;
-                    for (int i = 1; i <= num3; i = checked(i + 1))
+                    for (int i = 1; i <= cDimensionTable.Columns; i = checked(i + 1))
                     {
                         double value = cDimensionTable.GetValue(ref num2, ref i);
                         SetValue(ref num2, ref i, ref value);
