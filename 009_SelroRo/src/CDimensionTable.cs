@@ -50,21 +50,21 @@ namespace SelroRo
         {
             if (Table != null)
             {
-                int num = 0;
-                int num2 = 0;
-                Table.GetTableDimensions(ref num, ref num2);
+                int sourceRows = 0;
+                int sourceColumns = 0;
+                Table.GetTableDimensions(ref sourceRows, ref sourceColumns);
                 bool preserveTable = false;
                 // Resizing without preserving discards all current values before the copy.
-                SetTableDimensions(ref NumberOfRows, ref num2, ref preserveTable);
+                SetTableDimensions(ref NumberOfRows, ref sourceColumns, ref preserveTable);
                 int i = 1;
                 while (i <= NumberOfRows)
                 {
                     // Source row is StartRow+i-1; stop copying once it runs past the source's row
                     // count.
-                    if (checked(i + (StartRow - 1)) <= num)
+                    if (checked(i + (StartRow - 1)) <= sourceRows)
                     {
                         int j = 1;
-                        while (j <= num2)
+                        while (j <= sourceColumns)
                         {
                             int sourceRow = checked(i + (StartRow - 1));
                             double value = Table.GetValue(ref sourceRow, ref j);
@@ -86,10 +86,10 @@ namespace SelroRo
         {
             if (Table != null)
             {
-                int i = Table.Rows;
-                int j = Table.Columns;
+                int rows = Table.Rows;
+                int columns = Table.Columns;
                 bool preserveTable = false;
-                SetTableDimensions(ref i, ref j, ref preserveTable);
+                SetTableDimensions(ref rows, ref columns, ref preserveTable);
                 for (int k = 1; k <= Table.Rows; k = checked(k + 1))
                 {
                     for (int l = 1; l <= Table.Columns; l = checked(l + 1))
@@ -118,26 +118,26 @@ namespace SelroRo
             {
                 // The snapshot has to be taken before the array is replaced, since the new array
                 // starts zeroed.
-                CDimensionTable cDimensionTable = new CDimensionTable();
+                CDimensionTable snapshot = new CDimensionTable();
                 CDimensionTable table = this;
-                cDimensionTable.CopyDimensionTable(ref table);
+                snapshot.CopyDimensionTable(ref table);
                 m_lRows = Rows;
                 m_lCols = Columns;
                 m_dDimensions = new double[checked(m_lRows + 1), checked(m_lCols + 1)];
-                int num2 = 1;
+                int row = 1;
                 // SetValue drops cells outside the new bounds, so shrinking just truncates.
-                while (num2 <= cDimensionTable.Rows)
+                while (row <= snapshot.Rows)
                 {
-                    for (int i = 1; i <= cDimensionTable.Columns; i = checked(i + 1))
+                    for (int i = 1; i <= snapshot.Columns; i = checked(i + 1))
                     {
-                        double value = cDimensionTable.GetValue(ref num2, ref i);
-                        SetValue(ref num2, ref i, ref value);
+                        double value = snapshot.GetValue(ref row, ref i);
+                        SetValue(ref row, ref i, ref value);
                     }
 
-                    checked { ++num2; }
+                    checked { ++row; }
                 }
 
-                cDimensionTable = null;
+                snapshot = null;
             }
             else
             {
