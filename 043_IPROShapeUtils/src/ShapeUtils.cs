@@ -92,7 +92,6 @@ namespace IPROShapeUtils
 			catch(Exception exc3)
 			{
 				ProjectData.SetProjectError(exc3);
-				Exception ex3 = exc3;
 				ProjectData.ClearProjectError();
 			}
 		}
@@ -323,7 +322,6 @@ namespace IPROShapeUtils
 			catch(Exception exc3)
 			{
 				ProjectData.SetProjectError(exc3);
-				Exception ex3 = exc3;
 				ProjectData.ClearProjectError();
 			}
 		}
@@ -416,7 +414,6 @@ namespace IPROShapeUtils
 							catch(Exception exc)
 							{
 								ProjectData.SetProjectError(exc);
-								Exception ex = exc;
 								ProjectData.ClearProjectError();
 							}
 						}
@@ -427,7 +424,6 @@ namespace IPROShapeUtils
 				catch(Exception exc2)
 				{
 					ProjectData.SetProjectError(exc2);
-					Exception ex2 = exc2;
 					ProjectData.ClearProjectError();
 				}
 			}
@@ -439,8 +435,7 @@ namespace IPROShapeUtils
 		/// </summary>
 		private void RemoveElementFormList(ref ArrayList cList, int iID)
 		{
-			int ind2 = cList.Count - 1;
-			for (int z = ind2; z >= 0; z--)
+			for (int z = cList.Count - 1; z >= 0; z--)
 			{
 				IZElement cZE2 = (IZElement) cList[z];
 				try
@@ -453,7 +448,6 @@ namespace IPROShapeUtils
 				catch(Exception exc)
 				{
 					ProjectData.SetProjectError(exc);
-					Exception ex = exc;
 					ProjectData.ClearProjectError();
 				}
 			}
