@@ -212,8 +212,8 @@ namespace IPROShapeUtils
 						m_cDefaultPartTitles = Utils.getDefaultCustomPartNames();
 						m_cDefaultAssemblyTitles = Utils.getDefaultCustomAssemblyNames();
 					}
-					int ind2 =Conversions.ToInteger( Operators.SubtractObject(NewLateBinding.LateGet(oSelected, null, "length", new object[] { }, null, null, null), 1));
-					for (int z = 0; z <= ind2; z++)
+					int iLast =Conversions.ToInteger( Operators.SubtractObject(NewLateBinding.LateGet(oSelected, null, "length", new object[] { }, null, null, null), 1));
+					for (int z = 0; z <= iLast; z++)
 					{
 						cZElem = (IZElement) NewLateBinding.LateIndexGet(oSelected, new object[]{z}, null);
 						if (bShftPressed == true)
@@ -285,20 +285,20 @@ namespace IPROShapeUtils
 					// maximum is reset to the real list size.
 					if (bShftPressed == true)
 						cForm.ProgressBar.Maximum = cIZElemList.Count;
-					int ind2 = cIZElemList.Count - 1;
-					for (int z = 0; z <= ind2; z++)
+					int iLast = cIZElemList.Count - 1;
+					for (int z = 0; z <= iLast; z++)
 					{
-						IZElement cZE2 = (IZElement) cIZElemList[z];
+						IZElement cListElem = (IZElement) cIZElemList[z];
 						if (bShftPressed == true)
 						{
 							iCount = Conversions.ToInteger(oElementCount);
-							UpdateOnlyIPROCodeGenElements(System.Runtime.CompilerServices.RuntimeHelpers.GetObjectValue(oApp), cZE2, ref iCount, cForm);
+							UpdateOnlyIPROCodeGenElements(System.Runtime.CompilerServices.RuntimeHelpers.GetObjectValue(oApp), cListElem, ref iCount, cForm);
 							oElementCount = iCount;
 						}
 						else
 						{
 							iCount = Conversions.ToInteger(oElementCount);
-							UpdateAllIPROParts(System.Runtime.CompilerServices.RuntimeHelpers.GetObjectValue(oApp), cZE2, ref iCount, cForm, bRBDown);
+							UpdateAllIPROParts(System.Runtime.CompilerServices.RuntimeHelpers.GetObjectValue(oApp), cListElem, ref iCount, cForm, bRBDown);
 							oElementCount = iCount;
 						}
 					}
@@ -345,12 +345,12 @@ namespace IPROShapeUtils
 
 		private void GetOnlyIPROCodeGenElementsFromAssembly(IZElement cIZParent, ArrayList cList)
 		{
-			for (IZElement cIZE2 = cIZParent.GetFirstChild(); cIZE2 != null; cIZE2 = cIZParent.GetNextChild()) {
-				if (cIZE2 != null) {
-					if (getCodeGenEDO(cIZE2) == true)
-						cList.Add(cIZE2);
-					if (cIZE2.Type == eZElementType.Z_ELEMENT_ASSEMBLY)
-						GetOnlyIPROCodeGenElementsFromAssembly(cIZE2, cList);
+			for (IZElement cIZChild = cIZParent.GetFirstChild(); cIZChild != null; cIZChild = cIZParent.GetNextChild()) {
+				if (cIZChild != null) {
+					if (getCodeGenEDO(cIZChild) == true)
+						cList.Add(cIZChild);
+					if (cIZChild.Type == eZElementType.Z_ELEMENT_ASSEMBLY)
+						GetOnlyIPROCodeGenElementsFromAssembly(cIZChild, cList);
 				}
 			}
 		}
@@ -371,11 +371,11 @@ namespace IPROShapeUtils
 		}
 		private void GetElementsFromAssembly(IZElement cIZParent, ArrayList cList)
 		{
-			for (IZElement cIZE2 = cIZParent.GetFirstChild(); cIZE2 != null; cIZE2 = cIZParent.GetNextChild()) {
-				if (cIZE2 != null) {
-					cList.Add(cIZE2);
-					if (cIZE2.Type == eZElementType.Z_ELEMENT_ASSEMBLY)
-						GetElementsFromAssembly(cIZE2, cList);
+			for (IZElement cIZChild = cIZParent.GetFirstChild(); cIZChild != null; cIZChild = cIZParent.GetNextChild()) {
+				if (cIZChild != null) {
+					cList.Add(cIZChild);
+					if (cIZChild.Type == eZElementType.Z_ELEMENT_ASSEMBLY)
+						GetElementsFromAssembly(cIZChild, cList);
 				}
 			}
 		}
@@ -388,27 +388,27 @@ namespace IPROShapeUtils
 		/// </summary>
 		private void RemoveLinkedFromList(ref ArrayList cList)
 		{
-			// ind2 is fixed before any removals. The break below stops the loop once z reaches the
+			// iLast is fixed before any removals. The break below stops the loop once z reaches the
 			// end of the shrunken list, before the index goes past it.
-			int ind2 = cList.Count - 1;
-			for (int z = 0; z <= ind2; z++)
+			int iLast = cList.Count - 1;
+			for (int z = 0; z <= iLast; z++)
 			{
-				IZElement cIZE2 = (IZElement) cList[z];
+				IZElement cIZElem = (IZElement) cList[z];
 				try
 				{
 					// Elements that are not scene elements throw here. That element is skipped,
 					// and the scan continues.
-					IZSceneElement cZSceneElem = (IZSceneElement) cIZE2;
+					IZSceneElement cZSceneElem = (IZSceneElement) cIZElem;
 					object objLinkedElements = System.Runtime.CompilerServices.RuntimeHelpers.GetObjectValue(cZSceneElem.GetInternallyLinkedElements());
 					if (Conversions.ToBoolean(Operators.ConditionalCompareObjectGreater(NewLateBinding.LateGet(objLinkedElements, null, "length", new object[] { }, null, null, null), 1, false)))
 					{
-						int ind3 =Conversions.ToInteger(Operators.SubtractObject(NewLateBinding.LateGet(objLinkedElements, null, "length", new object[] { }, null, null, null), 1));
-						for (int i = 1; i <= ind3; i++)
+						int iLastLinked =Conversions.ToInteger(Operators.SubtractObject(NewLateBinding.LateGet(objLinkedElements, null, "length", new object[] { }, null, null, null), 1));
+						for (int i = 1; i <= iLastLinked; i++)
 						{
-							IZElement cZE2 = (IZElement) NewLateBinding.LateIndexGet(objLinkedElements, new object[]{i}, null);
+							IZElement cLinkedElem = (IZElement) NewLateBinding.LateIndexGet(objLinkedElements, new object[]{i}, null);
 							try
 							{
-								int eID = cZE2.Id;
+								int eID = cLinkedElem.Id;
 								RemoveElementFormList(ref cList, eID);
 							}
 							catch(Exception exc)
@@ -437,10 +437,10 @@ namespace IPROShapeUtils
 		{
 			for (int z = cList.Count - 1; z >= 0; z--)
 			{
-				IZElement cZE2 = (IZElement) cList[z];
+				IZElement cIZElem = (IZElement) cList[z];
 				try
 				{
-					if (cZE2.Id == iID) {
+					if (cIZElem.Id == iID) {
 						cList.RemoveAt(z);
 						break;
 					}
