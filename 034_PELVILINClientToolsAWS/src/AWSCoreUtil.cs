@@ -37,8 +37,8 @@ namespace PELVILIN.Client.Tools.AWS
             if (m_cred == null && m_info != null)
             {
                 //KEY
-                var accessKeyValue = (string)m_info.AccessKey;
-                var secretKeyValue = (string)m_info.SecretKey;
+                var accessKeyValue = m_info.AccessKey;
+                var secretKeyValue = m_info.SecretKey;
 
                 // Keys are read at first use only, so changing AccessKey or SecretKey on the
                 // stored info afterwards has no effect on the cached credentials.
