@@ -31,7 +31,7 @@ namespace VELVEVO.Common.Web
         /// </summary>
         public static bool IsNormalPort(Uri url)
         {
-            return url.Port == 80 || url.Port == 443;
+            return url.Port == WebConstants.WEB_URL_PORT || url.Port == WebConstants.WEB_URL_SECURE_PORT;
         }
 
         /// <summary>
