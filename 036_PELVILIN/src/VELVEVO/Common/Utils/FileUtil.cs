@@ -643,12 +643,12 @@ namespace VELVEVO.Common.Utils
 		public static double GetFileSizeMega(int length)
 		{
 			int digits = GetDecimalDigits(length / FILE_SIZE_MB);
-			return Math.Round((double)length / 1048576, digits);
+			return Math.Round((double)length / FILE_SIZE_MB, digits);
 		}
 		public static double GetFileSizeMega(long length)
 		{
 			int digits = GetDecimalDigits(length / FILE_SIZE_MB);
-			return Math.Round((double)length / 1048576, digits);
+			return Math.Round((double)length / FILE_SIZE_MB, digits);
 		}
 		/// <summary>
 		/// The thresholds map a whole-unit count to decimals: over 1000 gives 0, over 100 gives 1,
