@@ -68,8 +68,7 @@ namespace VELVEVO.Common.Utils
 		}
 		public static void WriteLog(string logMsg, string module, string method)
 		{
-			string str = module + "." + method;
-			WriteLog(logMsg, str);
+			WriteLog(logMsg, module + "." + method);
 		}
 		public static void WriteLogRaw(string logMsg)
 		{
@@ -88,9 +87,7 @@ namespace VELVEVO.Common.Utils
 		}
 		public static void LogError(Exception ex, string moduleName, string methodName)
 		{
-			string str = "Error: " + ex.Message;
-			string str2 = moduleName + "." + methodName;
-			WriteLog(str, str2);
+			WriteLog("Error: " + ex.Message, moduleName + "." + methodName);
 		}
 		public static void LogParameters(object[] parameters, string name = null)
 		{
