@@ -1,4 +1,5 @@
 using PELVILIN.Client.Common.Objects;
+using PELVILIN.Core.Objects;
 
 namespace PELVILIN.Client.Common.Vault
 {
@@ -15,7 +16,7 @@ namespace PELVILIN.Client.Common.Vault
         public static IVaultDirect GetVaultDirect()
         {
 
-            if (ICServerInfo.VaultInfo.VaultType == 2)
+            if (ICServerInfo.VaultInfo.VaultType == (int)VaultType.AWS)
             {
                 AWSS3Direct aws = new AWSS3Direct();
                 aws.SetInfo(ICServerInfo.VaultInfo);
