@@ -1,5 +1,6 @@
 using PELVILIN.Client.Common.Utils;
 using PELVILIN.Common.DM.Objects;
+using PELVILIN.Core.Objects;
 
 namespace PELVILIN.Client.Common.Objects
 {  
@@ -27,7 +28,7 @@ namespace PELVILIN.Client.Common.Objects
             if (InnerUser != null)
             {
                 // User types 3 and below can edit whatever their rights list holds.
-                if (InnerUser.UserType <= 3)
+                if (InnerUser.UserType <= (int)UserType.Admin)
                     return true;
                 if (ListUtil.ListContains(InnerUser.Rights, 1))
                     return true;
