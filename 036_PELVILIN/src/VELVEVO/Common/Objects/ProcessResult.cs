@@ -149,9 +149,9 @@ namespace VELVEVO.Common.Objects
             get { return Create(ResultStatus.E_NO_RESULT); }
         }
 
-        private static ProcessResult CreateInstance(ResultStatus sucess, string msg, object obj)
+        private static ProcessResult CreateInstance(ResultStatus result, string msg, object obj)
         {
-            return new ProcessResult(sucess, msg, obj);
+            return new ProcessResult(result, msg, obj);
         }
 
         /// <summary>
