@@ -67,34 +67,34 @@ namespace PELVILIN.Common.DM.Objects
         {
             DocItemList children = new DocItemList();
 
-            foreach (DocReference obj in List)
+            foreach (DocReference reference in List)
             {
                 if (bChild)
                 {
-                    if (obj.Parent.EntityId == item.EntityId)
+                    if (reference.Parent.EntityId == item.EntityId)
                     {
                         // These properties are added to the shared child DocItem on every call,
                         // without a duplicate check. Repeated calls stack entries, and
                         // PropertyValue returns the first one added.
-                        obj.Child.AddProperty(DocProperty.DM_REF_PROP_NAME_REFERENCE_ID, obj.EntityId);
-                        obj.Child.AddProperty(DocProperty.DM_REF_PROP_NAME_REFERENCE_TYPE, obj.ReferenceType);
-                        if (obj.BiDirectional)
+                        reference.Child.AddProperty(DocProperty.DM_REF_PROP_NAME_REFERENCE_ID, reference.EntityId);
+                        reference.Child.AddProperty(DocProperty.DM_REF_PROP_NAME_REFERENCE_TYPE, reference.ReferenceType);
+                        if (reference.BiDirectional)
                         {
                             // The BiDirectional property is added only when it is true. Its
                             // absence means false.
-                            obj.Child.AddProperty(DocProperty.DM_REF_PROP_NAME_BI_DIRECTIONAL, obj.BiDirectional);
+                            reference.Child.AddProperty(DocProperty.DM_REF_PROP_NAME_BI_DIRECTIONAL, reference.BiDirectional);
 
                         }
-                        children.Add(obj.Child, true);
+                        children.Add(reference.Child, true);
                     }
                 }
                 else
                 {
-                    if (obj.Child.EntityId == item.EntityId)
+                    if (reference.Child.EntityId == item.EntityId)
                     {
                         // Parents are added without the uniqueness check, so a parent linked twice
                         // appears twice.
-                        children.Add(obj.Parent);
+                        children.Add(reference.Parent);
                     }
                 }
 
@@ -109,24 +109,24 @@ namespace PELVILIN.Common.DM.Objects
         {
             DocItemList children = new DocItemList();
 
-            foreach (DocReference obj in List)
+            foreach (DocReference reference in List)
             {
-                if (obj.Level == 0)
+                if (reference.Level == 0)
                 {
                     if (bChild)
                     {
-                        if (StringUtil.StringLongEqual(obj.Parent.EntityId, docId, true))
+                        if (StringUtil.StringLongEqual(reference.Parent.EntityId, docId, true))
                         {
-                            children.Add(obj.Parent, true);
+                            children.Add(reference.Parent, true);
                         }
                         else
                         {
-                            children.Add(obj.Child, true);
+                            children.Add(reference.Child, true);
                         }
                     }
                     else
                     {
-                        children.Add(obj.Child, true);
+                        children.Add(reference.Child, true);
                     }
                 }
             }
@@ -142,36 +142,36 @@ namespace PELVILIN.Common.DM.Objects
         {
             DocItemList children = new DocItemList();
 
-            foreach (DocReference obj in List)
+            foreach (DocReference reference in List)
             {
-                if (obj.Parent.EntityId == item.EntityId)
+                if (reference.Parent.EntityId == item.EntityId)
                 {
                     // The allList check comes before tagging, so a document reached twice keeps
                     // the reference properties from its first link.
-                    if (allList.GetItemById(obj.Child.EntityId) == null)
+                    if (allList.GetItemById(reference.Child.EntityId) == null)
                     {
-                        obj.Child.AddProperty(DocProperty.DM_REF_PROP_NAME_REFERENCE_ID, obj.EntityId);
-                        obj.Child.AddProperty(DocProperty.DM_REF_PROP_NAME_REFERENCE_TYPE, obj.ReferenceType);
-                        if (obj.BiDirectional)
+                        reference.Child.AddProperty(DocProperty.DM_REF_PROP_NAME_REFERENCE_ID, reference.EntityId);
+                        reference.Child.AddProperty(DocProperty.DM_REF_PROP_NAME_REFERENCE_TYPE, reference.ReferenceType);
+                        if (reference.BiDirectional)
                         {
-                            obj.Child.AddProperty(DocProperty.DM_REF_PROP_NAME_BI_DIRECTIONAL, obj.BiDirectional);
+                            reference.Child.AddProperty(DocProperty.DM_REF_PROP_NAME_BI_DIRECTIONAL, reference.BiDirectional);
                         }
-                        allList.Add(obj.Child, true);
-                        children.Add(obj.Child, true);
+                        allList.Add(reference.Child, true);
+                        children.Add(reference.Child, true);
                     }
                 }
-                else if (obj.Child.EntityId == item.EntityId)
+                else if (reference.Child.EntityId == item.EntityId)
                 {
-                    if (obj.BiDirectional)
+                    if (reference.BiDirectional)
                     {
-                        if (allList.GetItemById(obj.Parent.EntityId) == null)
+                        if (allList.GetItemById(reference.Parent.EntityId) == null)
                         {
-                            obj.Parent.AddProperty(DocProperty.DM_REF_PROP_NAME_REFERENCE_ID, obj.EntityId);
-                            obj.Parent.AddProperty(DocProperty.DM_REF_PROP_NAME_REFERENCE_TYPE, obj.ReferenceType);
+                            reference.Parent.AddProperty(DocProperty.DM_REF_PROP_NAME_REFERENCE_ID, reference.EntityId);
+                            reference.Parent.AddProperty(DocProperty.DM_REF_PROP_NAME_REFERENCE_TYPE, reference.ReferenceType);
                             // BiDirectional is always true on this path.
-                            obj.Parent.AddProperty(DocProperty.DM_REF_PROP_NAME_BI_DIRECTIONAL, obj.BiDirectional);
-                            allList.Add(obj.Parent, true);
-                            children.Add(obj.Parent, true);
+                            reference.Parent.AddProperty(DocProperty.DM_REF_PROP_NAME_BI_DIRECTIONAL, reference.BiDirectional);
+                            allList.Add(reference.Parent, true);
+                            children.Add(reference.Parent, true);
                         }
                     }
                 }
