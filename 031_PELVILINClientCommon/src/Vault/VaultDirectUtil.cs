@@ -215,8 +215,7 @@ namespace PELVILIN.Client.Common.Vault
                 pr = await WebAPIUtil.GetDocumentRawFileAsync(docId);
                 if (pr.Good)
                 {
-                    object result = pr.ProcessObject;
-                    if (result is DocRawFile rawFile)
+                    if (pr.ProcessObject is DocRawFile rawFile)
                     {
                         long fileId = ConvertUtil.ToLong(rawFile.FileId);
                         if (fileId > 0)
