@@ -984,8 +984,7 @@ namespace VELVEVO.Common.Utils
 			}
 			foreach (char letter in forbiddenChars)
 			{
-				string ss = letter.ToString();
-				fileName = fileName.Replace(ss, replacement);
+				fileName = fileName.Replace(letter.ToString(), replacement);
 			}
 			return fileName;
 		}
