@@ -141,12 +141,12 @@ namespace PELVILIN.Client.WinUI.Dialogs
             // The header caption moves onto the checkbox and is cleared here so it is not drawn
             // twice.
             cell.Value = "";
-            int height = m_headerBox.Height;                //width
+            int width = m_headerBox.Height;
             m_headerBox.Height -= 2;
-            height += WinControlUtil.MeasureStringWidth(m_headerBox.Text, m_headerBox.Font);
+            width += WinControlUtil.MeasureStringWidth(m_headerBox.Text, m_headerBox.Font);
             // The box height stands in for the tick glyph width. Height 24 and text width 50 give
             // Width 24 + 50 + 5 = 79.
-            m_headerBox.Width = height + 5;
+            m_headerBox.Width = width + 5;
             RelocateHeaderbox();
 
             m_headerBox.CheckedChanged += Cb_CheckedChanged;
@@ -158,7 +158,7 @@ namespace PELVILIN.Client.WinUI.Dialogs
             if (m_headerBox != null)
             {
                 //Update documents
-                bool teat = m_headerBox.Checked;
+                bool check = m_headerBox.Checked;
                 foreach (DataGridViewRow row in m_docGrid.Rows)
                 {
                     // Rows that cannot be checked in keep their current value.
@@ -167,7 +167,7 @@ namespace PELVILIN.Client.WinUI.Dialogs
                         var cd = row.Cells[CHECK_IN_COL] as DataGridViewCheckBoxCell;
                         if (cd != null)
                         {
-                            cd.Value = teat;
+                            cd.Value = check;
                             // Pushes the new value into a cell that is in edit mode, so the
                             // visible tick matches.
                             m_docGrid.RefreshEdit();
