@@ -83,16 +83,16 @@ namespace PELVILIN.Client.WinUI.UserControls
 
         #region Private Functions
 
-        private ICVersion GetICVersionByByRowIndex(int id)
+        private ICVersion GetICVersionByByRowIndex(int index)
         {
-            var rowData = m_grid.Rows[id];
+            var rowData = m_grid.Rows[index];
             if (rowData != null)
             {
-                var unicodeId = ConvertUtil.ToInt(rowData.Cells[0].Value);
+                var rowId = ConvertUtil.ToInt(rowData.Cells[0].Value);
                 // An id that is not positive means no version, and the lookup is skipped.
-                if (unicodeId > 0)
+                if (rowId > 0)
                 {
-                    return VersionList.GetItemById(unicodeId);
+                    return VersionList.GetItemById(rowId);
                 }
             }
 
