@@ -190,10 +190,10 @@ namespace PELVILIN.Client.WinUI.UserControls
         private void SetPathText()
         {
             StringBuilder sb = new StringBuilder();
-            foreach (LongIDNamePair del in m_folderList)
+            foreach (LongIDNamePair folder in m_folderList)
             {
                 // Folders A then B give "/A/B".
-                sb.AppendFormat("/{0}", del.Name);
+                sb.AppendFormat("/{0}", folder.Name);
             }
             txtPath.Text = sb.ToString();
         }
