@@ -114,7 +114,7 @@ namespace PELVILIN.Client.WinUI.UserControls
 #if DEBUG
                     Trace.WriteLine(folder);
 #endif
-                    this.SelectedFolder = (ICFolder)folder;
+                    this.SelectedFolder = folder;
                 }
                 this.OnTreeNodeSelectionChanged(this.SelectedFolder);
             }
