@@ -84,8 +84,7 @@ namespace PELVILIN.Client.WinUI.Utils
 
         private static ContextMenu CreateContextMenu()
         {
-            ContextMenu menu = new ContextMenu();
-            return menu;
+            return new ContextMenu();
         }
 
         private static TreeNode GetPackageNode(ICPackage package)
@@ -157,8 +156,7 @@ namespace PELVILIN.Client.WinUI.Utils
 
         public TreeNode GetRootNode()
         {
-            TreeNode node = NodeUtil.GetFolderNode(true, false, false);
-            return node;
+            return NodeUtil.GetFolderNode(true, false, false);
         }
 
         public static int SetImageIndex(ICDocument doc)
