@@ -3,7 +3,6 @@ using System.Collections.Generic;
 using System.Runtime.InteropServices;
 
 using interop.ValvaVik;
-using interop.ValvaVik;
 
 using VELVEVO.Common.Objects;
 using VELVEVO.Common.Utils;

@@ -3,7 +3,6 @@ using Microsoft.Win32;
 using System.Windows.Forms;
 
 using interop.ValvaVik;
-using interop.ValvaVik;
 using PELVILIN.Client.DALRAREL.Utils;
 
 namespace PELVILIN.Client.DALRAREL
