@@ -215,7 +215,7 @@ namespace PELVILIN.Client.DALRAREL
                     ZControls sceneTools = null;
                     if (envActiveSceneworking != null)
                     {
-                        sceneToolbar = (ZRibbonBar)envActiveSceneworking.GetRibbonBar(eZRibbonBarType.Z_RIBBONBAR);
+                        sceneToolbar = envActiveSceneworking.GetRibbonBar(eZRibbonBarType.Z_RIBBONBAR);
 
                         // add a tool bar and get interface to allow Controls to be added
                         ZControlBar controlBarScene = envActiveSceneworking.AddControlBar(m_izAddinSite, Properties.Resources.IDS_ADDIN_BTN_NAME_RIBBON_BAR);
@@ -230,7 +230,7 @@ namespace PELVILIN.Client.DALRAREL
                     ZControls drawingTools = null;
                     if (envActiveDrawing != null)
                     {
-                        drawingToolbar = (ZRibbonBar)envActiveDrawing.GetRibbonBar(eZRibbonBarType.Z_RIBBONBAR);
+                        drawingToolbar = envActiveDrawing.GetRibbonBar(eZRibbonBarType.Z_RIBBONBAR);
 
                         ZControlBar controlBarDrawing = envActiveDrawing.AddControlBar(m_izAddinSite, Properties.Resources.IDS_ADDIN_BTN_NAME_RIBBON_BAR);
                         if (controlBarDrawing != null)
