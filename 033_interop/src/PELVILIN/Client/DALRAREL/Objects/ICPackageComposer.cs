@@ -144,19 +144,19 @@ namespace PELVILIN.Client.DALRAREL.Objects
                 if (FUtils.IsDALRARELFile(gDoc.Name))
                 {
                     ZUtility myZUtil = (ZUtility)HostObjectUtil.CreateByCLSID(new System.Guid("4120EDCC-793E-4315-AE83-27E6083EC282"));
-                    object FileName1;
+                    object fileName;
                     // Linked files are searched relative to the working folder. A null result,
                     // which includes any result that is not a string array, means there are no
                     // links to follow.
-                    string[] myLinkedIronCADFilesList = myZUtil.FindLinkedFilesOfHardDriveFile(filePath, true, workingFolder, out FileName1) as string[];
+                    string[] myLinkedIronCADFilesList = myZUtil.FindLinkedFilesOfHardDriveFile(filePath, true, workingFolder, out fileName) as string[];
                     if (myLinkedIronCADFilesList != null)
                     {
                         if (FUtils.IsICSFile(gDoc.Name))
                         {
-                            foreach (string filePath1 in myLinkedIronCADFilesList)
+                            foreach (string linkedFilePath in myLinkedIronCADFilesList)
                             {
-                                ICDocument gDoc1 = ComposeDocument(filePath1, folderPath, withContent);
-                                if (gDoc1 != null)
+                                ICDocument gDocLinked = ComposeDocument(linkedFilePath, folderPath, withContent);
+                                if (gDocLinked != null)
                                 {
                                     ICReference gRef = new ICReference()
                                     {
@@ -166,14 +166,14 @@ namespace PELVILIN.Client.DALRAREL.Objects
                                     // the linked one. When a scene links any other file type, the
                                     // other file becomes the parent and the link is marked
                                     // bidirectional.
-                                    if (FUtils.IsICSFile(gDoc1.Name))
+                                    if (FUtils.IsICSFile(gDocLinked.Name))
                                     {
                                         gRef.Parent = gDoc.CloneForReference();
-                                        gRef.Child = gDoc1.CloneForReference();
+                                        gRef.Child = gDocLinked.CloneForReference();
                                     }
                                     else
                                     {
-                                        gRef.Parent = gDoc1.CloneForReference();
+                                        gRef.Parent = gDocLinked.CloneForReference();
                                         gRef.Child = gDoc.CloneForReference();
                                         gRef.BiDirectional = true;
                                     }
@@ -187,17 +187,17 @@ namespace PELVILIN.Client.DALRAREL.Objects
                         }
                         else if (FUtils.IsICDFile(gDoc.Name))
                         {
-                            foreach (string filePath1 in myLinkedIronCADFilesList)
+                            foreach (string linkedFilePath in myLinkedIronCADFilesList)
                             {
-                                ICDocument gDoc1 = ComposeDocument(filePath1, folderPath, withContent);
-                                if (gDoc1 != null)
+                                ICDocument gDocLinked = ComposeDocument(linkedFilePath, folderPath, withContent);
+                                if (gDocLinked != null)
                                 {
                                     // A drawing is always the parent of whatever it links, and the
                                     // link is bidirectional.
                                     ICReference gRef = new ICReference()
                                     {
                                         Parent = gDoc.CloneForReference(),
-                                        Child = gDoc1.CloneForReference(),
+                                        Child = gDocLinked.CloneForReference(),
                                         ReferenceType = ReferenceType.Normal,
                                         BiDirectional = true
                                     };
