@@ -77,7 +77,7 @@ namespace PELVILIN.Client.DALRAREL.Utils
         ICFileUploadList fileList = rst.ProcessObject as ICFileUploadList;
         if (fileList != null)
         {
-          if ((fileList != null) && (fileList.Count > 0))
+          if (fileList.Count > 0)
           {
             if (MessageUtil.AskConfirmation(Resources.IDS_MSG_UPLOAD_PROMPT))
             {
