@@ -154,8 +154,7 @@ namespace PELVILIN.Client.DALRAREL.Utils
     public static bool ShowDocumentSaveDialog(interop.ValvaVik.IZDoc zDoc, ICFolder folder)
     {
       PELVILIN.Client.DALRAREL.UI.DocumentSaveDialog dlg = new PELVILIN.Client.DALRAREL.UI.DocumentSaveDialog() { Document = zDoc, Folder = folder };
-      bool bSave = (dlg.ShowDialog() == DialogResult.OK);
-      return bSave;
+      return (dlg.ShowDialog() == DialogResult.OK);
     }
     public static WaitDialog ShowWaitDialog(String message)
     {
