@@ -209,8 +209,7 @@ namespace PELVILIN.Client.DALRAREL.Utils
                                         IsAdd = true
                                     };
 
-                                    if (cDlg.ShowDialog() == System.Windows.Forms.DialogResult.OK &&
-                                        cFolder != null)
+                                    if (cDlg.ShowDialog() == System.Windows.Forms.DialogResult.OK)
                                     {
                                         // Folder ids of zero or less are ignored, and the add then
                                         // stops without any message.
@@ -491,8 +490,7 @@ namespace PELVILIN.Client.DALRAREL.Utils
         public static ProcessResult UpdateFileContent(ICDocument cDoc)
         {
             if (cDoc != null && cDoc.GetFile &&
-                !cDoc.Version.File.HasContent &&
-                !cDoc.Version.File.HasContent && cDoc.GetFile)
+                !cDoc.Version.File.HasContent)
             {
                 if (DocumentUtil.NeedGetFileFromServer(cDoc))
                 {
@@ -775,7 +773,7 @@ namespace PELVILIN.Client.DALRAREL.Utils
         public static async Task<ProcessResult> UpdateFileContentAsync(ICDocument cDoc)
         {
             if (cDoc != null && cDoc.GetFile &&
-                !cDoc.Version.File.HasContent && cDoc.GetFile)
+                !cDoc.Version.File.HasContent)
             {
                 if (DocumentUtil.NeedGetFileFromServer(cDoc))
                 {
@@ -1435,7 +1433,7 @@ namespace PELVILIN.Client.DALRAREL.Utils
                                 {
                                     if (closeWin)
                                     {
-                                        if (pObj.Package != null && pObj.Package.HasDocument)
+                                        if (pObj.Package.HasDocument)
                                         {
                                             ProcessResult lpr = LocalFileUtil.Delete(pObj.Package.DocumentList);
                                             if (!lpr.Good)
@@ -1490,8 +1488,7 @@ namespace PELVILIN.Client.DALRAREL.Utils
             {
                 // A non-ProcessResult value, which the completion handler ignores.
                 e.Result = false;
-                if (e.Argument is ICPackage pack && pack != null &&
-                    pack != null && pack.HasDocument)
+                if (e.Argument is ICPackage pack && pack.HasDocument)
                 {
                     pack.DocumentList = ICObjectUtil.ConvertToFlatList(pack.DocumentList);
 
