@@ -1006,8 +1006,7 @@ namespace PELVILIN.Client.DALRAREL.Utils
 
         public static async Task<ProcessResult> GetUnloadDocumentListAsync()
         {
-            ProcessResult pr = await WebAPIUtil.GetUnUploadFilesAsync();
-            return pr;
+            return await WebAPIUtil.GetUnUploadFilesAsync();
         }
 
         /// <summary>
@@ -1112,8 +1111,7 @@ namespace PELVILIN.Client.DALRAREL.Utils
         /// <param name="pack">The package of docuemnts, which are going to be checked in</param>
         public static async Task CheckInAsync(ICPackage pack, IZDoc zDoc)
         {
-            string msg = DR.IDS_MSG_WAIT_CHECK_IN;
-            WaitDialog wDlg = UIUtil.ShowWaitDialog(msg);
+            WaitDialog wDlg = UIUtil.ShowWaitDialog(DR.IDS_MSG_WAIT_CHECK_IN);
             // Read before the request, because pr.ProcessObject is replaced by the server package
             // afterward.
             bool deleteLocal = pack.DeleteLocalFiles;
@@ -1187,8 +1185,7 @@ namespace PELVILIN.Client.DALRAREL.Utils
 
                             if (cDlg.ShowDialog() == System.Windows.Forms.DialogResult.OK)
                             {
-                                string msg = DR.IDS_MSG_WAIT_CHECK_OUT;
-                                wDlg = UIUtil.ShowWaitDialog(msg);
+                                wDlg = UIUtil.ShowWaitDialog(DR.IDS_MSG_WAIT_CHECK_OUT);
 
                                 // Flattened so references in nested assemblies are checked out
                                 // together with the top document.
