@@ -412,8 +412,7 @@ namespace PELVILIN.Client.DALRAREL.UI
                     var dlg = new CheckInDialog { Package = composer.InternalPackage };
                     if (dlg.ShowDialog() == DialogResult.OK)
                     {
-                        var str = Properties.Resources.IDS_MSG_WAIT_CHECK_IN;
-                        var dlgWait = UIUtil.ShowWaitDialog(str);
+                        var dlgWait = UIUtil.ShowWaitDialog(Properties.Resources.IDS_MSG_WAIT_CHECK_IN);
                         ProcessResult pRes = await ICDocumentUtil.CheckInAsync(dlg.Package);
                         // The wait dialog is closed before any result handling, so messages are
                         // not hidden behind it.
@@ -471,8 +470,7 @@ namespace PELVILIN.Client.DALRAREL.UI
                         var dlg = new CheckOutDialog { Package = package };
                         if (dlg.ShowDialog() == DialogResult.OK)
                         {
-                            var str = Properties.Resources.IDS_MSG_WAIT_CHECK_OUT;
-                            var dlgWait = UIUtil.ShowWaitDialog(str);
+                            var dlgWait = UIUtil.ShowWaitDialog(Properties.Resources.IDS_MSG_WAIT_CHECK_OUT);
 
                             // convert the document list from tree structure to a flat structure
                             package.DocumentList = ICObjectUtil.ConvertToFlatList(package.DocumentList);
@@ -522,8 +520,7 @@ namespace PELVILIN.Client.DALRAREL.UI
             {
                 var package = new ICPackage();
                 package.Add(cDoc);
-                var str = Properties.Resources.IDS_MSG_WAIT_UNDO_CHECK_OUT;
-                var dlgWait = UIUtil.ShowWaitDialog(str);
+                var dlgWait = UIUtil.ShowWaitDialog(Properties.Resources.IDS_MSG_WAIT_UNDO_CHECK_OUT);
                 var pRes = await ICDocumentUtil.UndoCheckOutAsync(package);
                 UIUtil.CloseWaitDialog(dlgWait);
                 if (pRes.Good)
@@ -553,8 +550,7 @@ namespace PELVILIN.Client.DALRAREL.UI
             var cDoc = SelectedDocument;
             if (cDoc != null && cDoc.Id > 0)
             {
-                var str = Properties.Resources.IDS_MSG_WAIT_VIEW_DOC;
-                var dlgWait = UIUtil.ShowWaitDialog(str);
+                var dlgWait = UIUtil.ShowWaitDialog(Properties.Resources.IDS_MSG_WAIT_VIEW_DOC);
                 var pRes = await ICDocumentUtil.ViewDocumentAsync(cDoc.Id);
                 UIUtil.CloseWaitDialog(dlgWait);
                 // An Info result is treated like success, and the local file is still opened.
@@ -580,8 +576,7 @@ namespace PELVILIN.Client.DALRAREL.UI
             var cDoc = SelectedDocument;
             if (cDoc != null && cDoc.Id > 0)
             {
-                var str = Properties.Resources.IDS_MSG_WAIT_SHARE_DOC;
-                var dlgWait = UIUtil.ShowWaitDialog(str);
+                var dlgWait = UIUtil.ShowWaitDialog(Properties.Resources.IDS_MSG_WAIT_SHARE_DOC);
                 var pRes = await ICDocumentUtil.ShareDocumentAsync(cDoc.Id);
                 UIUtil.CloseWaitDialog(dlgWait);
                 if (pRes.Good)
