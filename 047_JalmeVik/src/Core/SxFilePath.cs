@@ -25,8 +25,8 @@ namespace JalmeVik.Core
 
 					// Cuts off the last folder name to go up one level. Example: "C:\A\bin\"
 					// becomes "C:\A\bin", then "C:\A".
-					int a = _AppPath.LastIndexOf("\\");
-					_AppPath = _AppPath.Substring(0, a);
+					int lastSeparator = _AppPath.LastIndexOf("\\");
+					_AppPath = _AppPath.Substring(0, lastSeparator);
 				}
 				return _AppPath;
 			}
