@@ -98,10 +98,9 @@ namespace Uninstall.Utilities
         /// </summary>
         public static string GetAbsoultePath(string path)
         {
-            string str = path;
             if (path.StartsWith("//"))
             {
-                return str;
+                return path;
             }
 
             if (path.StartsWith("/"))
