@@ -91,6 +91,7 @@ Module ReadGbColdSteelFile
         Exit Sub
 
 ErrFunction:
+        If Not objStreamRead Is Nothing Then objStreamRead.Close()
 
     End Sub
 
@@ -122,7 +123,7 @@ ErrFunction:
             Do
                 strLine = objStreamRead.ReadLine()
 
-                If "#" = Left(strLine, 1) Then
+                If strLine Is Nothing OrElse "#" = Left(strLine, 1) Then
                     Exit Do
                 End If
                 BeamMod.objCFSForm1.List1.Items.Insert(iRow, Trim(strLine))
@@ -138,6 +139,7 @@ ErrFunction:
         Exit Sub
 
 ErrFunction:
+        If Not objStreamRead Is Nothing Then objStreamRead.Close()
 
     End Sub
 
@@ -167,9 +169,9 @@ ErrFunction:
             strLine = objStreamRead.ReadLine()
 
             If "#" = Left(Trim(strLine), 1) Then
-                ' Only the position is checked, so "C160" also matches "#C1600"; the first match
-                ' in the file wins.
-                If InStr(strLine, strContentStd) = 2 Then
+                ' The designation must follow "#" and be followed by the comma, so "C160" does not
+                ' match "#C1600"; the first match in the file wins.
+                If InStr(strLine, strContentStd) = 2 AndAlso Left(Trim(Mid(strLine, 2 + Len(strContentStd))), 1) = "," Then
                     strDelimit = InStr(strLine, ",")
                     strLine = Right(strLine, Len(strLine) - strDelimit)
                     strLine = Trim(strLine)
@@ -185,7 +187,7 @@ ErrFunction:
         If bFind = True Then
             ReDim m_strLines(m_RecordNum - 1)
 
-            ' Ends after RecordNum lines, at "#" in column one, or at end of file; unfilled slots
+            ' Ends after RecordNum lines, at a "#" line, or at end of file; unfilled slots
             ' stay Nothing.
             Do
                 strLine = objStreamRead.ReadLine()
@@ -194,7 +196,7 @@ ErrFunction:
                     Exit Do
                 End If
 
-                Trim(strLine)
+                If Not strLine Is Nothing Then strLine = Trim(strLine)
 
                 If "#" = Left(strLine, 1) Then
                     Exit Do
@@ -213,6 +215,10 @@ ErrFunction:
         Exit Sub
 
 ErrFunction:
+        If Not objStreamRead Is Nothing Then objStreamRead.Close()
+        m_RecordNum = 0
+        ReDim m_strLines(-1)
+        Err.Raise(Err.Number, Err.Source, Err.Description)
 
     End Sub
 
@@ -244,7 +250,7 @@ ErrFunction:
             Else
                 iRow = iRow + 1
 
-                If InStr(strCntList, Trim(strLine)) = 1 Then
+                If Trim(strLine) <> "" AndAlso InStr(strCntList, Trim(strLine)) = 1 Then
                     iIndex = iRow
                     Exit Do
                 End If
