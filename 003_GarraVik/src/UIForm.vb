@@ -140,9 +140,8 @@ Friend Class UIForm
     Dim VariableValue As Double
     Dim UnitUtilObj As UnitUtils
 
-    ' With Resume Next a failing step is skipped and the next one runs. The test below only sees
-    ' errors from Validate and the two constructors.
-    On Error Resume Next
+    ' A failing step jumps to ErrorHandler, which reports the error and leaves the dialog open.
+    On Error GoTo ErrorHandler
 
     ' Raises txtLength_Validating, so a typed expression is evaluated into field 1 before it is
     ' read below.
@@ -205,6 +204,10 @@ ContinueBeamCreation:
     End If
 
     On Error GoTo 0
+    Exit Sub
+
+ErrorHandler:
+    MessageBox.Show(Err.Description, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 
   End Sub
 
@@ -229,7 +232,9 @@ ContinueBeamCreation:
 
     BeamMod.DrawDynamicText(g, MyBrush, PictureBox.Font, cPosition, objStandard)
 
+    Dim oldImg As Image = PictureBox.Image
     PictureBox.Image = Img
+    If oldImg IsNot Nothing Then oldImg.Dispose()
     MyBrush.Dispose()
     g.Dispose()
 
