@@ -48,8 +48,12 @@ Public Class _DataSource
                 iRow = m_DataTable.NewRow
                 ' do all columns
                 For nField = LBound(varData, 2) To UBound(varData, 2)
-                    ' Each value is converted to a trimmed string before it is stored.
-                    iRow(nField) = Trim(CStr(varData(nRow, nField)))
+                    ' Each non-null value is converted to a trimmed string before it is stored; nulls stay null.
+                    If IsDBNull(varData(nRow, nField)) Then
+                        iRow(nField) = DBNull.Value
+                    Else
+                        iRow(nField) = Trim(CStr(varData(nRow, nField)))
+                    End If
                 Next nField
                 ' Save record
                 m_DataTable.Rows.Add(iRow)
