@@ -115,6 +115,7 @@ Public Class Hole
         dHoleDepth = m_pHoleData.HoleDepth
         dCounterboreDepth = m_pHoleData.CounterboreDepth
         dCounterboreDiameter = m_pHoleData.CounterboreDiameter
+        ' A countersink's diameter is kept in the counterbore diameter variable, Number[3].
         dCountersinkDiameter = m_pHoleData.CounterboreDiameter
         dCountersinkAngle = m_pHoleData.CountersinkAngle(IIf(bWantAnglesInDegrees = True, False, True))
         dBottomAngle = m_pHoleData.BottomAngle(Not (bWantAnglesInDegrees))
@@ -130,6 +131,10 @@ Public Class Hole
             lRet = ThreadDirectionValid Or HoleDepthValid
 
             Select Case m_pHoleData.Shapetype
+                Case HoleShapeTypes.holeShapeCounterbore
+                    lRet = lRet Or HoleHasCounterbore
+                Case HoleShapeTypes.holeShapeCountersink
+                    lRet = lRet Or HoleHasCountersink
                 Case HoleShapeTypes.holeShapeCounterboreCountersink
                     lRet = lRet Or HoleHasCounterbore Or HoleHasCountersink
                 Case HoleShapeTypes.holeShapeTapered
@@ -179,6 +184,7 @@ Public Class Hole
         m_pHoleData = New HoleData
         If (m_pHoleData.LoadFromShape(Shape, False) = False) Then
             m_pHoleData = Nothing
+            Return False
         End If
         Return True
     End Function
@@ -238,7 +244,7 @@ Public Class Hole
             bOK = IC2DProjectedThreads_Initialize(Shape)
         End If
 
-        If (bOK And (m_pHoleData.ThreadType = -1)) Then
+        If (bOK AndAlso (m_pHoleData.ThreadType = -1)) Then
             'If we are an asterisk, then return false
             Return False
         End If
