@@ -425,6 +425,8 @@ Module HoleConstants
 Nextline:
         Loop
 
+        objRead.Close()
+
         'check TempArray
         nCount = TempArray.Count
         If nCount > 0 Then
@@ -589,6 +591,8 @@ Nextline:
 
 Nextline:
         Loop
+
+        objRead.Close()
 
         'check TempArray
         nCount = TempArray.Count
