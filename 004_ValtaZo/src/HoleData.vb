@@ -340,10 +340,10 @@ Public Class HoleData
 
                         pVariableSC.Variable(1, i - 1).Value = m_dVariableValues(i)
 
-                        ' Whatever value was saved, the units variable is forced to 1.
+                        ' The units variable is restored to its saved value.
                         ' LoadFromShape reads any nonzero units value as metric.
                         If (i = VARIABLE_UNITS + 1) Then
-                            pVariableSC.Variable(1, i - 1).Value = 1
+                            pVariableSC.Variable(1, i - 1).Value = m_dVariableValues(i)
                         End If
 
                         ' An empty saved expression leaves the shape's current expression in
@@ -393,8 +393,8 @@ Public Class HoleData
     Public Sub SaveThreadsPerInch()
 
         If m_bMetric Then
-            ' Metric holes store pitch instead of threads per inch, as 25.4 / TPI. 20 TPI stores
-            ' 1.27.
+            ' For a metric hole ThreadsPerInch was given the pitch in mm (the metric standard's
+            ' thread count), stored as threads per inch, 25.4 / pitch: a 1.5 pitch stores 16.93.
             If m_pVariableSC.Variable(1, VARIABLE_THREADS_PER_INCH).Value <> 25.4 / m_dThreadsPerInch Then
                 m_pVariableSC.Variable(1, VARIABLE_THREADS_PER_INCH).Value = 25.4 / m_dThreadsPerInch
             End If
@@ -682,9 +682,9 @@ Public Class HoleData
                     m_iFitType = m_pVariableSC.Variable(1, VARIABLE_FIT_OBJECT_TYPE).Value
                 End If
 
-                ' This step does not test bCanApplyVersioning, so old data is always marked
-                ' version 6 and written back to the shape.
-                If Version < HOLE_VERSION_FIT_TYPE Then
+                ' Like the earlier steps, this step runs only when bCanApplyVersioning is True, so
+                ' old data is marked version 6 only after all earlier steps have been applied.
+                If Version < HOLE_VERSION_FIT_TYPE AndAlso bCanApplyVersioning Then
                     If (pShape.Components(EyeShapeComponentTypes.eyeBehaviorShapeComponent).Count > 0) Then
                         pThreadingBehaviorSC = pShape.Components(EyeShapeComponentTypes.eyeBehaviorShapeComponent).Item(1)
 
