@@ -175,7 +175,7 @@ Module Initialize
         Else
             objForm.cboUnits.SelectedIndex = 0
         End If
-        InitializingUnits = True
+        InitializingUnits = False
     End Sub
 
     Public Sub DetermineThread(ByRef objForm As UIForm, ByVal CThread As Short)
@@ -253,7 +253,7 @@ Module Initialize
             If AfxCDbl(objText) = 180 Then
                 objForm.optBottomFlat.Checked = True
                 objForm.cboBottomAngle.Text = ""
-                For counter = 0 To objForm.cboBottomAngle.Items.Count - 1
+                For counter = objForm.cboBottomAngle.Items.Count - 1 To 0 Step -1
                     pVal = AfxCDbl(objForm.cboBottomAngle.Items(counter))
                     If pVal = 180 Then
                         objForm.cboBottomAngle.Items.RemoveAt(counter)
