@@ -88,8 +88,8 @@ Module Macros
 
 		Start = 1
 
-		'Make the string lowercase 
-		CString = LCase(CString)
+		'Make the string lowercase, keeping the case of queries already inserted 
+		CString = LCase(CString).Replace("variable\number[", "Variable\Number[")
 
 		Select Case (CVariable)
             Case "d"
@@ -124,7 +124,7 @@ Module Macros
                 Else
                     CodeCurrent = 0
                 End If
-				If Not ((CodeCurrent > 64) And (CodeCurrent < 91)) Then
+				If Not ((CodeCurrent > 64) And (CodeCurrent < 123)) Then
 					' With "2*d+1" and d at 3: Left keeps "2*", Right keeps 5-3-0 = 2 characters
 					' "+1", giving "2*(Variable\Number[18])+1".
 					CString = Left$(CString, Segment - 1) + CQuery + Right$(CString, (Len(CString) - Segment) - (Len(CVariable) - 1))
@@ -467,7 +467,7 @@ Module Macros
             Case "cboHDiameter"
                 HoleVariables.Variable(1, 18).Expression = CCString
                 HoleVariables.Variable(1, 18).Value = HoleVariables.Variable(1, 18).Value
-                SetNumMacro = HoleVariables.Variable(1, 1).Value
+                SetNumMacro = HoleVariables.Variable(1, 18).Value
                 ' The tooltip carries the numeric-expression marker that CheckExpressions looks
                 ' for.
                 Title = My.Resources.IDS_TOOLTIP_NUMERIC_EXPRESSION & " : " & CString
@@ -661,7 +661,9 @@ Module Macros
                                 End If
                                 X = False
                             Else
-                                If (((Asc(Temp) >= Asc("a")) And (Asc(Temp) <= Asc("z"))) Or ((Asc(Temp) >= Asc("A")) And (Asc(Temp) <= Asc("z")))) Then
+                                If Temp = "" Then
+                                    X = False
+                                ElseIf (((Asc(Temp) >= Asc("a")) And (Asc(Temp) <= Asc("z"))) Or ((Asc(Temp) >= Asc("A")) And (Asc(Temp) <= Asc("z")))) Then
                                     Compare += 1 'Compare accumulator
                                     ' Three letters in a row before any digit end the search after
                                     ' this sign. Other characters are skipped.
