@@ -7,7 +7,7 @@ Friend Class SettingsForm
 	Inherits System.Windows.Forms.Form
 	
 	''' <summary>
-	''' Set only by the buttons; any other close returns its last value.
+	''' Set only by the buttons; any other close returns False.
 	''' </summary>
 	Dim bOK As Boolean
 
@@ -46,6 +46,7 @@ Friend Class SettingsForm
 		' middle.
 		Left = objMainForm.Left + ((objMainForm.Width - Width) / 2)
 		
+		bOK = False
 		ShowDialog()
 		
 		' Read after ShowDialog returns; Close ends the modal loop without disposing, so the text
