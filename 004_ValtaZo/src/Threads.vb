@@ -162,8 +162,10 @@ Module Threads
 
                 ' Pitch text lies between the dash and the character before the "u", so the space
                 ' is dropped: "1/4-20 UNC" gives "u" at 8, dash at 4, and Mid(s, 5, 2) = "20".
-                cPoint = Mid(strLower, nPitchStart, nPntNdx - nPitchStart)
-                nThreadsPerInch = UIHelper.AfxCDbl(cPoint)
+                If nPitchStart > 0 Then
+                    cPoint = Mid(strLower, nPitchStart, nPntNdx - nPitchStart)
+                    nThreadsPerInch = UIHelper.AfxCDbl(cPoint)
+                End If
             End If
         ElseIf LCase(Left(strDesignation, 1)) = "m" Then
             strLower = LCase(strDesignation)
