@@ -104,7 +104,7 @@ Partial Friend Class UIForm
 
     Private Sub cboBottomAngle_Leave(eventSender As Object, eventArgs As EventArgs) Handles cboBottomAngle.Leave
         DropBoxValue = cboBottomAngle.Text
-        If (DropBoxValue <= 0 Or DropBoxValue > 180) Then
+        If (Not IsNumeric(DropBoxValue) OrElse CDbl(DropBoxValue) <= 0 OrElse CDbl(DropBoxValue) > 180) Then
             ' Out-of-range entries are rebuilt from hole variable (1,6). For example, a stored 31
             ' gives 180 - 2 × 31 = 118.
             AddToBox(cboBottomAngle, AfxCDbl(String.Format("{0:#.####}", 180 - Initialize.HoleVariables.Variable(1, 6).Value * 2)), Me)
@@ -160,7 +160,7 @@ Partial Friend Class UIForm
         If nHoleType = 5 Then
             ' For taper-threaded holes the hole depth must stay greater than the thread depth.
             ' cboThreadDepth_Leave checks the same pair from the other side.
-            If IsNumeric(DropBoxValue) AndAlso CDbl(DropBoxValue) <= CDbl(cboThreadDepth.Text) Then
+            If IsNumeric(DropBoxValue) AndAlso IsNumeric(cboThreadDepth.Text) AndAlso CDbl(DropBoxValue) <= CDbl(cboThreadDepth.Text) Then
                 MessageBox.Show(My.Resources.IDS_TP_INVALID_INPUT, My.Resources.IDS_MB_INVALID_INPUT_TITLE, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 cboHDepth.Focus()
             End If
@@ -393,7 +393,8 @@ Partial Friend Class UIForm
     End Sub
 
     Private Sub cmdOK_Click(eventSender As Object, eventArgs As EventArgs) Handles cmdOK.Click
-        If (Errors(Me) = 0) Then SetValues(Me)
+        If (Errors(Me) <> 0) Then Return
+        SetValues(Me)
 
         If (chkThread.CheckState = CheckState.Checked) Then ThreadRatio(Me)
         m_bFormClosedDirectly = False  'leave the CAD document with hole
@@ -634,7 +635,7 @@ Partial Friend Class UIForm
         If (sIndex.Equals(String.Empty) Or cboFitTypes.SelectedIndex < 0) Then
             'do nothing
         Else
-            sIndex.Trim()
+            sIndex = sIndex.Trim()
             If sIndex.IndexOf("M") >= 0 Or sIndex.IndexOf("ST") >= 0 Then
                 Dim strValue As String
                 Dim dBasicSize As Double = 0
