@@ -212,8 +212,8 @@ Module UIHelper
                 ' C'bore depth elements
                 pDlg.lblCBDepth.Enabled = False
                 pDlg.cboCBDepth.Enabled = False
-                pDlg.cboCBDiameter.BackColor = SystemColors.Window
-                pDlg.ToolTip1.SetToolTip(pDlg.cboCBDiameter, "")
+                pDlg.cboCBDepth.BackColor = SystemColors.Window
+                pDlg.ToolTip1.SetToolTip(pDlg.cboCBDepth, "")
                 ' C'sink angle elements
                 pDlg.lblCSAngle.Enabled = False
                 pDlg.cboCSAngle.Enabled = False
@@ -452,7 +452,7 @@ Module UIHelper
                 If pDlg.optBottomVShape.Checked = True Then
                     'Bottom shape of hole = VShape
                     If pDlg.chkTaper.CheckState = CheckState.Checked Then
-                        pDlg.pctDiagram.Image = My.Resources.bmp128
+                        pDlg.pctDiagram.Image = My.Resources.bmp126
                     Else
                         pDlg.pctDiagram.Image = My.Resources.bmp115
                     End If
@@ -546,7 +546,7 @@ Module UIHelper
                 If pDlg.optBottomVShape.Checked = True Then
                     ' Bottom shape of hole = VShape
                     If pDlg.chkTaper.CheckState = CheckState.Checked Then
-                        pDlg.pctDiagram.Image = My.Resources.bmp103
+                        pDlg.pctDiagram.Image = My.Resources.bmp130
                     Else
                         pDlg.pctDiagram.Image = My.Resources.bmp116
                     End If
