@@ -640,7 +640,7 @@ Imports DralaNor.Shapes
         Else
             ' With a threaded middle, the End section is at DiaEnd, then DiaMid runs for
             ' dblLength, then DiaFst runs to the bolt end.
-            If nFlag3 And True Then
+            If (flag3 <> -1) And (nFlag3 And True) Then
                 If dblLength < dblBoltLengthInPageUnits Then
                     tempx.SetStartPoint(0, 0)
                     tempx.AddLineTo(m_BoltData.m_DiaEnd / 2, 0)
@@ -692,7 +692,7 @@ Imports DralaNor.Shapes
                 dblZPoint = PageUnitsToCent(-dblBoltLengthInPageUnits / 2)
             End If
         Else
-            If nFlag3 And True Then
+            If (flag3 <> -1) And (nFlag3 And True) Then
                 dblXPoint = PageUnitsToCent(m_BoltData.m_DiaMid / 2)
                 dblYPoint = dblXPoint
                 ' For a middle thread the point lies LenFst plus half the thread length above the
@@ -1559,7 +1559,7 @@ Imports DralaNor.Shapes
             ' expected to start with it and the spec name must contain none. With "ABCM10x1.5|..."
             ' nCount is 4 and the spec name is "ABC".
             nCount = InStr(Trim(objString), "M")
-            m_BoltData.m_SpecName = Trim(Left(objString, (nCount - 1)))
+            m_BoltData.m_SpecName = Trim(Left(objString, Math.Max(nCount - 1, 0)))
             If m_BoltData.m_SpecName <> "" Then
                 Dim B As String
                 Dim tempcount As Short
