@@ -41,8 +41,8 @@ Module Defaults
     End Sub
     ''' <summary>
     ''' The file is read as pairs: a marker line such as "//pitch", then one line of tab-separated
-    ''' values. The built-in tables are loaded only when the file is not found. If the file exists
-    ''' but lacks a section, that array keeps whatever it held before.
+    ''' values. The built-in tables are loaded only when the file is not found or cannot be opened.
+    ''' If the file exists but lacks a section, that array keeps whatever it held before.
     ''' </summary>
     Public Sub ReadDefaultsFile(ByVal strFileName As String)
 
@@ -57,8 +57,8 @@ Module Defaults
         If theApp.DoesFileExist(strFileName) = True Then
             lngFileNumber = FreeFile()
             On Error Resume Next
+            inFile = New System.IO.StreamReader(strFileName)
             If Err.Number = 0 Then
-                inFile = New System.IO.StreamReader(strFileName)
                 ' The loop ends when ReadLine returns Nothing. That includes reading the data line
                 ' after a marker that sits on the last line.
                 Do
