@@ -446,9 +446,9 @@ Public Sub EditBolt(ByVal objBolt As Object)
         dblBodyDiameter = objFastener.BodyDiameter
         lngUnits = 1
     ElseIf blnMetric = True Then
-        dblThreadsPerInch = objFastener.ThreadsPerInch
+        dblThreadsPerInch = 25.4 / objFastener.ThreadsPerInch
         ' Stored sizes are in inches and are shown in millimetres, e.g. 0.375 * 25.4 = 9.525.
-        ' ThreadsPerInch is passed through unchanged in both unit modes.
+        ' ThreadsPerInch becomes a pitch in millimetres, as for screws and nuts.
         dblNominalSize = objFastener.NominalSize * 25.4
         dblLength = objFastener.Length * 25.4
         dblBodyDiameter = objFastener.BodyDiameter * 25.4
