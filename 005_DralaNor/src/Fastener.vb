@@ -358,9 +358,10 @@ Public Class DataSource
                             ' ignored. LenCnt - 1 is then the last filled entry.
                             Do While LenStr <> ""
                                 LenCnt = LenCnt + 1
+                                If LenCnt > UBound(LenData, 2) Then Exit Do
                                 LenStr = Trim(LenData(i, LenCnt))
                             Loop
-                            LenStr = Trim(LenData(i, LenCnt - 1))
+                            LenStr = Trim(LenData(i, Math.Max(LenCnt - 1, 0)))
                             If LenStr <> "" Then
                                 LenStrPos = InStr(LenStr, "(")
                                 If LenStrPos > 0 Then
@@ -404,9 +405,10 @@ Public Class DataSource
                             LenCnt = 0
                             Do While LenStr <> ""
                                 LenCnt = LenCnt + 1
+                                If LenCnt > UBound(LenData, 2) Then Exit Do
                                 LenStr = Trim(LenData(i, LenCnt))
                             Loop
-                            LenStr = Trim(LenData(i, LenCnt - 1))
+                            LenStr = Trim(LenData(i, Math.Max(LenCnt - 1, 0)))
                             If LenStr <> "" Then
                                 LenStrPos = InStr(LenStr, "(")
                                 If LenStrPos > 0 Then
@@ -450,9 +452,10 @@ Public Class DataSource
                             LenCnt = 0
                             Do While LenStr <> ""
                                 LenCnt = LenCnt + 1
+                                If LenCnt > UBound(LenData, 2) Then Exit Do
                                 LenStr = Trim(LenData(i, LenCnt))
                             Loop
-                            LenStr = Trim(LenData(i, LenCnt - 1))
+                            LenStr = Trim(LenData(i, Math.Max(LenCnt - 1, 0)))
                             If LenStr <> "" Then
                                 LenStrPos = InStr(LenStr, "(")
                                 If LenStrPos > 0 Then
@@ -491,9 +494,10 @@ Public Class DataSource
                             LenCnt = 0
                             Do While LenStr <> ""
                                 LenCnt = LenCnt + 1
+                                If LenCnt > UBound(LenData, 2) Then Exit Do
                                 LenStr = Trim(LenData(i, LenCnt))
                             Loop
-                            LenStr = Trim(LenData(i, LenCnt - 1))
+                            LenStr = Trim(LenData(i, Math.Max(LenCnt - 1, 0)))
                             If LenStr <> "" Then
                                 LenStrPos = InStr(LenStr, "(")
                                 If LenStrPos > 0 Then
@@ -536,10 +540,10 @@ Public Class DataSource
     End Sub
 
     ''' <summary>
-    ''' m_DataTable is not replaced, so GetDataTable keeps returning this same disposed instance.
+    ''' m_DataTable is not replaced, so GetDataTable keeps returning this same instance, now emptied.
     ''' </summary>
     Public Sub Clear()
-        m_DataTable.Dispose()
+        m_DataTable.Reset()
     End Sub
 
 End Class
