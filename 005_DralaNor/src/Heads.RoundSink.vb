@@ -156,11 +156,12 @@ Partial Module Heads
         objShape.Update()
         objShape.ResetSizeBox()
 
-        tHead.dblHeadDiameter = dblR * 2
+        tHead.dblHeadDiameter = dblHeadDia
         '-- set the position to the top of the head
-        tPosition.dblZpos = tPosition.dblZpos + dblShoulderHeight
-        ' tPosition was raised by the shoulder height only, and it is passed ByRef, so the
-        ' caller's position moves too. For Z = 1.0 and a shoulder of 0.1, both become 1.1.
+        tPosition.dblZpos = tPosition.dblZpos + dblShoulderHeight + dblHeight
+        ' tPosition is raised by the shoulder and head height, and it is passed ByRef, so the
+        ' caller's position moves too: for Z = 1.0, a shoulder of 0.1 and a head of 0.2, both become
+        ' 1.3. The caller (Screw.CreateHead) adds the 0.065 band on top.
         SetPositionsEqual(tHead.tPositionAtTop, tPosition)
 
         CreatePlainWithShoulder = tHead
@@ -227,9 +228,10 @@ Partial Module Heads
         objShape.ResetSizeBox()
 
         '-- set head data
-        tHead.dblHeadDiameter = dblR * 2
-        ' tPosition is not changed here, so the returned position is the one passed in.
-        SetPositionsEqual(tHead.tPositionAtTop, tPosition)
+        tHead.dblHeadDiameter = dblHeadDia
+        ' tPosition is not changed here; the returned position is raised to the top of the band.
+        tOrientation.dblZpos = tPosition.dblZpos + dblHeight + 0.065
+        SetPositionsEqual(tHead.tPositionAtTop, tOrientation)
 
         CreateLargePlain = tHead
 
