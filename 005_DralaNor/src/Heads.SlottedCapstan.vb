@@ -155,9 +155,9 @@ Partial Module Heads
 		tHoleNewPosition.dblRotAngle = oUnitUtil.ConvertUnits(objPage, -90, ICAOCommon.UnitUtils.ICUnit.icUnitAngleRadian, ICAOCommon.UnitUtils.ICUnit.icUnitAngleDegree)
 		CreateSlottedCapstanHole(objParent, dblDiaOfHole, dblHeadHeight, 0, tHoleNewPosition)
 
-		' The second hole gets Y set to 0, X shifted by one head diameter, and is turned about Y
-		' instead of X.
-		tHoleNewPosition.dblYPos = 0
+		' The second hole gets Y set back to the head's Y, X shifted by one head diameter, and is
+		' turned about Y instead of X.
+		tHoleNewPosition.dblYPos = tNewPosition.dblYPos
 		tHoleNewPosition.dblXPos = tHoleNewPosition.dblXPos + dblHeadDia
 		tHoleNewPosition.dblXRot = 0
 		tHoleNewPosition.dblYRot = 1
@@ -242,7 +242,7 @@ Partial Module Heads
 		oHeadData = CreateCounterSunk1(objParent, dblFlatWidth, dblHeadHeight, dblNeckdia, tPosition)
 		' The neck is built from the same tPosition as the countersunk head.
 		CreateSquareNeck(objParent, dblNeckHeight, dblHeadHeight, tPosition)
-		Return objCounterSunkSquareSolid
+		Return oHeadData
 	End Function
 
 End Module
