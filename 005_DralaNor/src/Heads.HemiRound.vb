@@ -92,7 +92,7 @@ Partial Module Heads
         Shapes.SetPositionsEqual(tExtShapePosiiton, tPosition)
         ' Rotation is about X only. The Y offset then moves the nib by half the hole diameter.
         tExtShapePosiiton.dblXRot = 1
-        tExtShapePosiiton.dblRotAngle = oUnits.ConvertUnits(Globals_Renamed.objPage, 90, UnitUtils.ICUnit.icRadians, UnitUtils.ICUnit.icDegrees)
+        tExtShapePosiiton.dblRotAngle = oUnits.ConvertUnits(Globals_Renamed.objPage, 90, UnitUtils.ICUnit.icDegrees, UnitUtils.ICUnit.icRadians)
         tExtShapePosiiton.dblYPos = tExtShapePosiiton.dblYPos + (UIHelper.m_BoltData.m_HoleDia / 2)
         Shapes.SetPosition(oneNibShape, tExtShapePosiiton)
 
