@@ -106,10 +106,10 @@ Partial Module Heads
         ShapePart = Extrude(objParent)
         ShapePart.Name = My.Resources.IDS_SN_TWO_NIBS_SHAPE
 
-        If (ShapePart.Components(EyeShapeComponentTypes.eyeShapeCircularPatternComponentType).Count = 0) Then
-            Translate = ShapePart.Components(EyeShapeComponentTypes.eyeShapeCircularPatternComponentType).Add
+        If (ShapePart.Components(EyeShapeComponentTypes.eyeShapePositionAndAnchorComponent).Count = 0) Then
+            Translate = ShapePart.Components(EyeShapeComponentTypes.eyeShapePositionAndAnchorComponent).Add
         Else
-            Translate = ShapePart.Components(EyeShapeComponentTypes.eyeShapeCircularPatternComponentType).Item(1)
+            Translate = ShapePart.Components(EyeShapeComponentTypes.eyeShapePositionAndAnchorComponent).Item(1)
         End If
         ' Offsets are zeroed, so the bar's placement comes only from SetPosition.
         Translate.Variable(EyePositionAndAnchorComponentVariables.eyePositionAndAnchorXValue).Value = 0
