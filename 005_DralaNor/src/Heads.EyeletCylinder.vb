@@ -85,6 +85,8 @@ Partial Module Heads
         objShape.Update()
         objShape.ResetSizeBox()
 
+        Return objShape
+
     End Function 'CreateEyeletCylinder1
 
 End Module
