@@ -166,7 +166,7 @@ Partial Module Heads
         ''计算Fillister Head自身高度和大小
 		CreateFillister.dblHeadDiameter = dblDiameter
 		SetPositionsEqual(CreateFillister.tPositionAtTop, tPosition)
-		CreateFillister.tPositionAtTop.dblZpos = CreateFillister.tPositionAtTop.dblZpos
+		CreateFillister.tPositionAtTop.dblZpos = CreateFillister.tPositionAtTop.dblZpos + dblHeadHeight
 
     End Function
 
