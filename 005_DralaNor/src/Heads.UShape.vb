@@ -101,7 +101,7 @@ Partial Module Heads
 		dblEllipticalRatio = GetEllipticalRatioFromAngle(90 + dblEllipticalAngle * 180 / 3.14159265358979, (dblFlatWidth + dblDiameter) / 2)
 		Dim x As Double
 		Dim z As Double
-		x = (dblHeadHeight - dblDiameter / 2) - dblDiameter / 2 / Math.Atan(dblEllipticalAngle)
+		x = (dblHeadHeight - dblDiameter / 2) - dblDiameter / 2 / Math.Tan(dblEllipticalAngle)
 		z = dblDiameter / 2
 
 		objPosition.SetStartPoint(0, 0)
