@@ -38,7 +38,10 @@ Partial Module Heads
             .AddLineTo(dblDiameter / 2 - dblChamfer, dblHeadHeight)
             .AddLineTo(dblDiameter / 2, dblHeadHeight - dblChamfer)
             .AddLineTo(dblDiameter / 2, 0)
+            .AddLineTo(0, 0)
         End With
+        objSpin.Update()
+        objSpin.ResetSizeBox()
 
         With tHeadData
             .dblHeadDiameter = dblDiameter
@@ -91,7 +94,7 @@ Partial Module Heads
         With tHeadData
             .dblHeadDiameter = dblDiameter
             Call SetPositionsEqual(.tPositionAtTop, tPosition)
-            .tPositionAtTop.dblZpos = .tPositionAtTop.dblZpos
+            .tPositionAtTop.dblZpos = .tPositionAtTop.dblZpos + dblHeadHeight
         End With
         Return tHeadData
     End Function
