@@ -66,9 +66,9 @@ Partial Module Heads
         'Orient the square to the bottom of the cylinder.
         SetPositionsEqual(tShape, tPosition)
         If m_PartType = 0 Then
-            ' For part type 0 the neck also drops by the stored bolt head height, so it sits one
-            ' head height further below the position. Other types drop only by the square depth.
-            tShape.dblZpos = tPosition.dblZpos - dblSquareDepth - m_BoltData.m_HeadHeight
+            ' For part type 0 the neck drops by the square depth, so it sits directly below the
+            ' position. Other types also drop only by the square depth.
+            tShape.dblZpos = tPosition.dblZpos - dblSquareDepth
         Else
             tShape.dblZpos = tPosition.dblZpos - dblSquareDepth
         End If
@@ -125,7 +125,7 @@ Partial Module Heads
 
         'Orient the square properly.
         SetPositionsEqual(tShape, tPosition)
-        ' This offset is the square depth alone for every part type, unlike the neck placement
+        ' This offset is the square depth alone for every part type, matching the neck placement
         ' above.
         tShape.dblZpos = tPosition.dblZpos - dblSquareDepth
         tShape.dblXRot = 1
