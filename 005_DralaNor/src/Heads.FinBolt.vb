@@ -160,7 +160,7 @@ Module Heads
         ' A half turn about Z makes the second fin point away from the first.
         objOtherFinExtrude.Rotate(EyePositionAndAnchorComponentVariables.eyePositionZ, PI)
 
-        Call CreateRound(objParent, dblDiameter, dblHeight, tPosition)
+        CreateFinBolt = CreateRound(objParent, dblDiameter, dblHeight, tPosition)
 
     End Function
 
