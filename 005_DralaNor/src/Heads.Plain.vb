@@ -40,7 +40,7 @@ Partial Module Heads
 		objSpin.Update()
 		objSpin.ResetSizeBox()
 
-		CreatePlain.dblHeadDiameter = dblRadius * 2 'Diameter of Circle
+		CreatePlain.dblHeadDiameter = dblHeadDia 'Diameter of Circle
 
 		SetPositionsEqual(CreatePlain.tPositionAtTop, tPosition)
 
