@@ -559,7 +559,7 @@ Module Hole
         objSectionCircle.AddLineTo(dblWidth / 2, -(dblLen1 - dblLen2))
         objSectionCircle.AddArcTo(-dblWidth / 2, -(dblLen1 - dblLen2), 0.5)
         objSectionCircle.AddLineTo(-dblWidth / 2, 0)
-        objSectionCircle.AddArcTo(dblWidth / 2, 0, -0.5)
+        objSectionCircle.AddArcTo(dblWidth / 2, 0, 0.5)
 
         'SetPosition for Extrude Component
         '----------------------------------
