@@ -291,6 +291,7 @@ Module Initialize
 			' its size.
 			GFstDlg.SetBounds(0, 0, 0, 0, BoundsSpecified.X Or BoundsSpecified.Y)
 			GFstDlg.ShowDialog()
+			GFstDlg.Dispose()
 
 		Catch ex As Exception
 			MessageBox.Show(String.Format(My.Resources.IDS_EXCEPT_MESSAGE, ex.Message))
@@ -435,15 +436,16 @@ Module Initialize
 			dblNormalZ = hitElement.DirectionZ
 
 		ElseIf (hook.HitElement.GeometryType = EyeGeometryTypes.EYE_GEOMETRY_LINE _
-		 Or hook.HitElement.GeometryType = EyeGeometryTypes.EYE_GEOMETRY_ARC) Then
+		 Or hook.HitElement.GeometryType = EyeGeometryTypes.EYE_GEOMETRY_ARC _
+		 Or hook.HitElement.GeometryType = EyeGeometryTypes.EYE_GEOMETRY_CIRCLE) Then
 
 
 			dblNormalX = hitElement.NormalX
 			dblNormalY = hitElement.NormalY
 			dblNormalZ = hitElement.NormalZ
 		Else
-			' Only point hits and line or arc edges carry a usable direction. A circle hit on a
-			' face parent leaves here, so Diameter and ShapeOrigin keep their earlier values.
+			' Only point hits and line, arc or circle edges carry a usable direction. Other hits
+			' leave here, so Diameter and ShapeOrigin keep their earlier values.
 			Exit Sub
 		End If
 
