@@ -691,13 +691,13 @@ Partial Public Class Nut
         'Set the standard naming convention of shape
         SetNamingConvention(pPart, Ab / 25.4, dblNominalSize, My.Resources.IDS_SN_WINGS_NUT, Metric)
 
-        ' Rl steps with the nominal size: under 5 gives 1, under 10 gives 2, under 16 gives 3, and
+        ' Rl steps with the nominal size in millimetres: under 5 gives 1, under 10 gives 2, under 16 gives 3, and
         ' anything else gives 4. For example, size 8 with InsideDia 20 gives Rl 2 and Ad 18.
-        If dblNominalSize < 5 Then
+        If dblNominalSize * 25.4 < 5 Then
           Rl = 1
-        ElseIf dblNominalSize < 10 Then
+        ElseIf dblNominalSize * 25.4 < 10 Then
           Rl = 2
-        ElseIf dblNominalSize < 16 Then
+        ElseIf dblNominalSize * 25.4 < 16 Then
           Rl = 3
         Else
           Rl = 4
@@ -1092,7 +1092,7 @@ Partial Public Class Nut
         'Find the seperate character
         intPos = CShort(Trim(InStr(m_szSpecAndCallout, "M")))
         'Get the spec name
-        m_NutData.m_SpecName = Trim(Left(m_szSpecAndCallout, intPos - 1))
+        m_NutData.m_SpecName = Trim(Left(m_szSpecAndCallout, Math.Max(intPos - 1, 0)))
         'Get the callout
         m_szThreadDesignation = Trim(Right(m_szSpecAndCallout, Len(m_szSpecAndCallout) - intPos + 1))
         ' This copy keeps the height and swaps every "|" for "x", so "M10x1.5|8" becomes
