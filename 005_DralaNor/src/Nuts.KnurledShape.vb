@@ -27,7 +27,7 @@ Partial Module Nuts
         'Create New Shape
         objShape = Shapes.Spin(objParent)
 
-        objShape.Name(My.Resources.IDS_SN_KNURLLED_NUT) 'Set Name
+        objShape.Name = My.Resources.IDS_SN_KNURLLED_NUT 'Set Name
 
         ' Assumes the spin shape already holds an item under component type 14. Item(1) is read
         ' without a count check.
