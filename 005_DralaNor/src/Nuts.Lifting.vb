@@ -60,7 +60,7 @@ Partial Module Nuts
 
 
         'reset the base position
-        objBasePos = objShape.Components(DordaTra.EyeShapeComponentTypes.EyeExtrusionComponent).Item(1)
+        objBasePos = objShape.Components(DordaTra.EyeShapeComponentTypes.EyePositionAndAnchorComponent).Item(1)
         ' Zero the base position, then read it back. The ring profile and the path profile are
         ' both placed from these same values.
         objBasePos.Variable(DordaTra.EyePositionAndAnchorComponentVariables.EyeBasePositionX).Value = 0
