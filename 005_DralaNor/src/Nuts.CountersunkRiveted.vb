@@ -192,7 +192,7 @@ Partial Module Nuts
         Dim cbtTips
 
         ' The steps again match CreateCountersunkHeadRiveted; only the shape name resource
-        ' differs.
+        ' and the countersink slope differ.
         shapeLines = Shapes.Spin(objParent)
 
         shapeLines.Name = My.Resources.IDS_SN_SMALLCOUNTERSUNKHEADRIVETED120DEGREE_NUT
@@ -215,11 +215,11 @@ Partial Module Nuts
         Shapes.SetPosition(shapeLines, tPosition)
 
         parallelSegment = ICADPart.Components(CType(3, EyeShapeComponentTypes)).Add
-        ' The countersink line here uses the same 45° slope as the other two builders.
+        ' The countersink line here uses a 30° slope, giving a 120° included countersink.
         parallelSegment.SetStartPoint(dNutData2 / 2, 0)
         parallelSegment.AddLineTo(dNutData2 / 2, dNutData3)
-        'draw 45 degree countersink sides
-        parallelSegment.AddLineTo(dblNominalSize / 2, dNutData3 + (((dNutData2 - dblNominalSize) * Math.Tan(45 * (pi / 180))) / 2))
+        'draw 120 degree countersink sides
+        parallelSegment.AddLineTo(dblNominalSize / 2, dNutData3 + (((dNutData2 - dblNominalSize) * Math.Tan(30 * (pi / 180))) / 2))
         parallelSegment.AddLineTo(dblNominalSize / 2, dblHeight)
         parallelSegment.AddLineTo(dblFlatWidth / 2, dblHeight)
         parallelSegment.AddLineTo(dblFlatWidth / 2, dNutData4)
