@@ -145,6 +145,7 @@ Partial Module Nuts
                 tposReshaping.dblZpos = tposReshaping.dblZpos + dblHeight
                 Call Heads.CreateHeadReshaping(objParent, dblFlatWidth - 2 * Unit, halfFlatW * 2, 45, tposReshaping)   '可能是C 長度
 
+                Call SetPositionsEqual(tposReshaping2, tPosition)
                 tposReshaping2.dblXRot = 1
                 ' A 180 degree turn about X flips the second recess onto the bottom face.
                 tposReshaping2.dblRotAngle = oUtil.ConvertUnits(objPage, 180, ICAOCommon.UnitUtils.ICUnit.icuDEG, ICAOCommon.UnitUtils.ICUnit.icuRAD)
@@ -189,6 +190,7 @@ Partial Module Nuts
                 ' The top recess here uses a 30 degree angle, while the bottom one below uses 45.
                 Call Heads.CreateHeadReshaping(objParent, dblFlatWidth - 2 * Unit, halfFlatW * 2, 30, tposReshaping)
 
+                Call SetPositionsEqual(tposReshaping2, tPosition)
                 tposReshaping2.dblXRot = 1
                 tposReshaping2.dblRotAngle = oUtil.ConvertUnits(objPage, 180, ICAOCommon.UnitUtils.ICUnit.icuDEG, ICAOCommon.UnitUtils.ICUnit.icuRAD)
 
@@ -220,6 +222,7 @@ Partial Module Nuts
                     Unit = 0.8
                 End If
 
+                Call SetPositionsEqual(tposReshaping2, tPosition)
                 tposReshaping2.dblXRot = 1
                 tposReshaping2.dblRotAngle = oUtil.ConvertUnits(objPage, 180, ICAOCommon.UnitUtils.ICUnit.icuDEG, ICAOCommon.UnitUtils.ICUnit.icuRAD)
                 Call Heads.CreateHeadReshaping(objParent, dblFlatWidth - 2 * Unit, halfFlatW * 2, 30, tposReshaping2)
@@ -302,6 +305,7 @@ Partial Module Nuts
                 tposReshaping.dblZpos = tposReshaping.dblZpos + dblHeight
                 Call Heads.CreateHeadReshaping(objParent, dblFlatWidth - 2 * Unit, halfFlatW * 2, 45, tposReshaping)
 
+                Call SetPositionsEqual(tposReshaping2, tPosition)
                 tposReshaping2.dblXRot = 1
                 tposReshaping2.dblRotAngle = oUtil.ConvertUnits(objPage, 180, ICAOCommon.UnitUtils.ICUnit.icuDEG, ICAOCommon.UnitUtils.ICUnit.icuRAD)
 
@@ -357,6 +361,7 @@ Partial Module Nuts
                     Unit = 0.8
                 End If
 
+                Call SetPositionsEqual(tposReshaping2, tPosition)
                 tposReshaping2.dblXRot = 1
                 tposReshaping2.dblRotAngle = oUtil.ConvertUnits(objPage, 180, ICAOCommon.UnitUtils.ICUnit.icuDEG, ICAOCommon.UnitUtils.ICUnit.icuRAD)
 
@@ -386,6 +391,7 @@ Partial Module Nuts
                     Unit = 0.8
                 End If
 
+                Call SetPositionsEqual(tposReshaping2, tPosition)
                 tposReshaping2.dblXRot = 1
                 tposReshaping2.dblRotAngle = oUtil.ConvertUnits(objPage, 180, ICAOCommon.UnitUtils.ICUnit.icuDEG, ICAOCommon.UnitUtils.ICUnit.icuRAD)
 
