@@ -160,7 +160,7 @@ Partial Module Nuts
         ' The flange starts at the same original Z as the standard nut.
         tHeadPos.dblZpos = tHeadPos.dblZpos - dblHeight
         tHeadPos.dblRotAngle = objUtils.ConvertUnits(objPage, 180.0#, _
-                                 ICAOCommon.UnitUtils.ICUnit.icRad, ICAOCommon.UnitUtils.ICUnit.icDegree)
+                                 ICAOCommon.UnitUtils.ICUnit.icDegree, ICAOCommon.UnitUtils.ICUnit.icRad)
         AddFlange(objParent, dblFlatWidth, dblHeight, dblWrenchingWidth, dblWrenchingHeight, tHeadPos)
     End Sub
 
