@@ -30,7 +30,7 @@ Partial Module Nuts
 		Else
 			IcFacet1 = obIC.Components(CType(14, DordaTra.EyeShapeComponentTypes)).Item(1)
 		End If
-		IcFacet1.Variable(DordaTra.EyeSolidComponentVariables.icSFV_extrusionType).Value = DordaTra.EyeShapeOperationTypes.icShapeAdd
+		IcFacet1.Variable(DordaTra.EyeSolidComponentVariables.icSFV_extrusionType).Value = DordaTra.EyeShapeOperationTypes.eyeShapeOperationTypeRemove
 		IcFacet1.Variable(DordaTra.EyeSolidComponentVariables.icSFV_extrusionDepth).Value = dRoundData2
 		If obIC.Components(CType(15, DordaTra.EyeShapeComponentTypes)).Count = 0 Then
 			objProfileComponent = obIC.Components(CType(15, DordaTra.EyeShapeComponentTypes)).Add
