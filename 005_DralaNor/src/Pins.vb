@@ -172,8 +172,9 @@ Module Pins
         objComponent.AddArcTo(-(dblNominalSize / 2), dblLength + dblProngLength, -(dblHeadDiameter / dblNominalSize))
         objComponent.AddLineTo((-dblNominalSize / 2), dblProngLength)
 
-        ' Update the Z position of the shape.
-        objUserData.Variable(DordaTra.EyePositionAndAnchorComponentVariables.IC_TRANS_POINT_Z).Value = dblLength + _
+        ' Set the position of the shape, then update its Z position.
+        Shapes.SetPosition(objShape, tPosition)
+        objUserData.Variable(DordaTra.EyePositionAndAnchorComponentVariables.IC_TRANS_POINT_Z).Value = tPosition.dblZpos + dblLength + _
             dblProngLength
 
         ' Update the shape.
@@ -300,7 +301,7 @@ Module Pins
         objComponent = objProfile.Components(DordaTra.EyeShapeComponentTypes.IC_ARC_PROFILE_COMPONENT).Add
 
         ' Calculate the height of the chamfer step.
-        dblBumpHeight = (dblNominalSize - dblChamferDiameter) / 2
+        dblBumpHeight = (dblChamferDiameter - dblNominalSize) / 2 + dblStockThickness
 
         ' Define the sections of the pin. Start at the first point (dblChamferDiameter / 2, 0).
         objComponent.SetStartPoint(dblChamferDiameter / 2, 0)
@@ -311,10 +312,10 @@ Module Pins
         ' Create the outside edge and the chamfer at the other end.
         objComponent.AddLineTo(dblNominalSize / 2, -(dblLength - dblChamferLength))
         ' The inner wall radius is dblChamferDiameter / 2 - dblBumpHeight, which equals
-        ' dblChamferDiameter - dblNominalSize / 2. The wall is therefore dblNominalSize -
-        ' dblChamferDiameter thick. For 0.25 and 0.22 the outer radius is 0.125, the inner 0.095
-        ' and the wall 0.03. The inner wall stays off the axis only while dblChamferDiameter is
-        ' more than half the nominal size.
+        ' dblNominalSize / 2 - dblStockThickness. The wall is therefore dblStockThickness
+        ' thick. For 0.25 and a stock of 0.03 the outer radius is 0.125, the inner 0.095
+        ' and the wall 0.03. The inner wall stays off the axis only while dblStockThickness is
+        ' less than half the nominal size.
         objComponent.AddLineTo(dblChamferDiameter / 2, -dblLength)
         objComponent.AddLineTo((dblChamferDiameter / 2) - dblBumpHeight, -(dblLength - dblChamferLength))
 
