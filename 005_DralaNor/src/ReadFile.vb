@@ -51,6 +51,7 @@ Module ReadFile
 
         Exit Sub
 ErrLbl:
+        If Not objStrReader Is Nothing Then objStrReader.Close()
     End Sub
 
     '------------------------------------------------------------------------------
@@ -204,8 +205,9 @@ ErrLbl:
                             End If
                         Next
                 End Select
-                ' i is the index of the first matching item. For a part type without a Case, i
-                ' keeps its default of 0.
+                ' i is the index of the first matching item, or 0 when none matches. For a part
+                ' type without a Case, i keeps its default of 0.
+                If i >= GFstDlg.ListType.Items.Count Then i = 0
                 GFstDlg.ListType.SelectedIndex = i
             Else
                 GFstDlg.ListType.SelectedIndex = 0
@@ -218,6 +220,7 @@ ErrLbl:
         Exit Sub
 
 ErrLbl:
+        If Not objStrReader Is Nothing Then objStrReader.Close()
     End Sub
 
     '------------------------------------------------------------------------------
@@ -306,9 +309,9 @@ ErrLbl:
                 If strFileLine = "" Then
                     Exit Do
                 End If
-                Trim(strFileLine)
+                strFileLine = Trim(strFileLine)
 
-                ' Only a '#' in the first column ends the record block.
+                ' Only a '#' as the first non-blank character ends the record block.
                 If "#" = Microsoft.VisualBasic.Left(strFileLine, 1) Then Exit Do
                 m_strLines(lLineNum) = strFileLine
                 lLineNum = lLineNum + 1
@@ -320,6 +323,7 @@ ErrLbl:
 
         Exit Sub
 ErrLbl:
+        If Not ObjStrReader Is Nothing Then ObjStrReader.Close()
 
     End Sub
 
