@@ -182,9 +182,9 @@ Public Class Ring
         Select Case lngRingType
             ' Types 7 to 11 match neither case, so their nominal size and outer diameter stay 0;
             ' their sizes come from UIHelper.m_RingData further down.
-            Case 1 To 4, 6
+            Case 1, 2, 4, 6
                 dblRingDiameter = Me.dblShaftDiameter
-            Case 5
+            Case 3, 5
                 dblRingDiameter = Me.dblHousingDiameter
         End Select
 
