@@ -232,7 +232,7 @@ Partial Module Rings
             ' inner circle.
             a = dblInsideDiameter / 2 + UIHelper.m_RingData.m_A
             alfa2 = Math.Atan(UIHelper.m_RingData.m_B1 / Math.Sqrt(4 * a ^ 2 - UIHelper.m_RingData.m_B1 ^ 2))
-            w2 = w1 + UIHelper.m_RingData.m_A
+            w2 = a * Math.Cos(alfa2)
 
             alfa3 = Atan(UIHelper.m_RingData.m_L / Sqrt(4 * a ^ 2 - UIHelper.m_RingData.m_L ^ 2))
             v3 = UIHelper.m_RingData.m_L / 2
