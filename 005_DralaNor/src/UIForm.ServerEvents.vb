@@ -146,10 +146,9 @@ Partial Friend Class UIForm
            Dim Cancel As Boolean = eventArgs.Cancel
            Dim bEvaluated As Boolean
            m_cNutServer.EvaluateField(9, bEvaluated, False)
-           ' Unlike every other field, the nut size never holds focus: bEvaluated is ignored and
-           ' Cancel is always False, so the user can leave the box whatever the nut server
-           ' decided.
-           Cancel = False
+           ' As with every other field, the nut size holds focus until the nut server can
+           ' evaluate the entry.
+           Cancel = Not bEvaluated
            eventArgs.Cancel = Cancel
        End Sub
 
