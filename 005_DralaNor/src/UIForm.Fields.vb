@@ -463,8 +463,9 @@ Partial Friend Class UIForm
     Private Sub cmdOK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdOK.Click
         On Error Resume Next
         Me.Validate()
+        Dim lValidateErr As Integer = Err.Number
         On Error GoTo 0
-        If Err.Number = 0 Then
+        If lValidateErr = 0 Then
             UIHelper.ClickOK()
         End If
     End Sub
