@@ -18,7 +18,7 @@ Partial Friend Class UIForm
         fraBHeadTypes.Text = My.Resources.IDS_DG_FRAME_HEAD_TYPES ' IDS_DG_FRAME_HEAD_TYPES
         fraBBodyTypes.Text = My.Resources.IDS_DG_FRAME_BODY_TYPES ' IDS_DG_FRAME_BODY_TYPES
         fraBParameters.Text = My.Resources.IDS_DG_FRAME_PARAMETERS ' IDS_DG_FRAME_PARAMETERS
-        fraSHeadTypes.Text = My.Resources.IDS_DG_TAB_BOLTS ' IDS_DG_TAB_BOLTS
+        fraSHeadTypes.Text = My.Resources.IDS_DG_FRAME_HEAD_TYPES ' IDS_DG_FRAME_HEAD_TYPES
         fraSBodyTypes.Text = My.Resources.IDS_DG_FRAME_BODY_TYPES ' IDS_DG_FRAME_BODY_TYPES
         fraSCrossRecesses.Text = My.Resources.IDS_DG_FRAME_CROSS_RECESSES ' IDS_DG_FRAME_CROSS_RECESSES
         fraSParameters.Text = My.Resources.IDS_DG_FRAME_PARAMETERS ' IDS_DG_FRAME_PARAMETERS
