@@ -415,7 +415,7 @@ Partial Friend Module UIHelper
 			XRet = dPartLen - A * (dPartLen - 5.5 - 22 * A) - 5.5
 		ElseIf InStr(str_Renamed, "b63") > 0 Then
 			A = Sign(dPartLen, 51) / (dPartLen - 51)
-			XRet = 5.5 + A * (dPartLen - 5 - 22 * A) - 3
+			XRet = 5.5 + A * (dPartLen - 5.5 - 22 * A) - 3
 		ElseIf InStr(str_Renamed, "b64") > 0 Then
 			A = Sign(dPartLen, 51) / (dPartLen - 51)
 			XRet = dPartLen - A * (dPartLen - 7 - 26 * A) - 7
