@@ -187,7 +187,7 @@ Partial Module Washers
 
             ' Offsets the block along Y by m_L - m_H.
             tPosition2.dblYPos = m_WasherData.m_L - m_WasherData.m_H
-            Dim dblRotation As Double = uu.ConvertUnits(objPage, -90, ICAOCommon.UnitUtils.ICUnit.ict_RADIANS, ICAOCommon.UnitUtils.ICUnit.ict_DEGREES)
+            Dim dblRotation As Double = uu.ConvertUnits(objPage, -90, ICAOCommon.UnitUtils.ICUnit.ict_DEGREES, ICAOCommon.UnitUtils.ICUnit.ict_RADIANS)
             tPosition2.dblXRot = 1
             tPosition2.dblRotAngle = tPosition2.dblRotAngle + dblRotation
 
