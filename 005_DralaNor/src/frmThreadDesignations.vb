@@ -56,6 +56,7 @@ Friend Class frmThreadDesignations
 
 		m_bCancelled = False
 		SetDesignationSize()
+		Me.DialogResult = System.Windows.Forms.DialogResult.OK
 		Me.Close()
 	End Sub
 
@@ -89,7 +90,7 @@ Friend Class frmThreadDesignations
 	Private Sub frmThreadDesignations_FormClosing(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 		Dim Cancel As Boolean = eventArgs.Cancel
 		Dim UnloadMode As System.Windows.Forms.CloseReason = eventArgs.CloseReason
-		If UnloadMode = System.Windows.Forms.CloseReason.UserClosing Then
+		If UnloadMode = System.Windows.Forms.CloseReason.UserClosing AndAlso Me.DialogResult <> System.Windows.Forms.DialogResult.OK Then
 			m_bCancelled = True
 		End If
 		eventArgs.Cancel = Cancel
@@ -135,6 +136,7 @@ Friend Class frmThreadDesignations
 		m_bCancelled = False
 
 		SetDesignationSize()
+		Me.DialogResult = System.Windows.Forms.DialogResult.OK
 		Me.Close()
 	End Sub
 End Class
