@@ -65,6 +65,7 @@ Public Class Hole
         End If
         HoleForm.ShownForInitialDrop = False
         HoleForm.ShowDialog()
+        HoleForm.Dispose()
         DecrementUpdateLocks()
         CleanupObjects()
     End Sub
@@ -90,6 +91,7 @@ Public Class Hole
         End If
         HoleForm.ShownForInitialDrop = True '* Allows the UIForm to do site specific initializations.
         HoleForm.ShowDialog()
+        HoleForm.Dispose()
         ' Parent and behavior are read after the dialog closes, since the dialog decides whether
         ' the drop was cancelled.
         p = CShape.Parent
@@ -214,7 +216,7 @@ Public Class Hole
         If (m_pHoleData.LoadFromShape(Shape, False) = False) Then
             m_pHoleData = Nothing
         End If
-        IC2DProjectedThreads_Initialize = True
+        IC2DProjectedThreads_Initialize = (m_pHoleData IsNot Nothing)
     End Function
 
     '****************************************************************
