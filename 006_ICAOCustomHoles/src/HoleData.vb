@@ -724,9 +724,11 @@ Public Class HoleData
                     If bCanApplyVersioning Then
                         ' The update event is set to default and the post-update event to running
                         ' the add-on.
-                        pUIBehaviorSC = pShape.Components(DordaTra.EyeShapeComponentTypes.triUIBehavior).Item(1)
-                        pUIBehaviorSC.Variable(DordaTra.EyeBehaviorComponentVariables.triUpdateEvent).Value = DordaTra.EyeEventActions.triDefault
-                        pUIBehaviorSC.Variable(DordaTra.EyeBehaviorComponentVariables.triPostUpdateEvent).Value = DordaTra.EyeEventActions.triExecuteAddOn
+                        If pShape.Components(DordaTra.EyeShapeComponentTypes.triUIBehavior).Count > 0 Then
+                            pUIBehaviorSC = pShape.Components(DordaTra.EyeShapeComponentTypes.triUIBehavior).Item(1)
+                            pUIBehaviorSC.Variable(DordaTra.EyeBehaviorComponentVariables.triUpdateEvent).Value = DordaTra.EyeEventActions.triDefault
+                            pUIBehaviorSC.Variable(DordaTra.EyeBehaviorComponentVariables.triPostUpdateEvent).Value = DordaTra.EyeEventActions.triExecuteAddOn
+                        End If
 
 
                         'So update the variable expression for the outside diameter variable
@@ -745,7 +747,8 @@ Public Class HoleData
                 End If 'version less than HOLE_VERSION_POST_IRONCAD_3_BETA_2
 
                 ' This step and the next run even when bCanApplyVersioning is False, and both
-                ' write the version variable. For holes below version 4, this step also puts the
+                ' write the version variable once the hole is at version 4 or above. For holes
+                ' below version 4, this step also puts the
                 ' update event back to running the add-on after the step above set it to default.
                 If Version < HOLE_VERSION_THROUGH_ALL Then
                     If pShape.Components(DordaTra.EyeShapeComponentTypes.triUIBehavior).Count > 0 Then
@@ -753,8 +756,10 @@ Public Class HoleData
                         pUIBehaviorSC.Variable(DordaTra.EyeBehaviorComponentVariables.triUpdateEvent).Value = DordaTra.EyeEventActions.triExecuteAddOn
                     End If
 
-                    m_dVersion = HOLE_VERSION_THROUGH_ALL
-                    m_pVariableSC.Variable(1, VARIABLE_VERSION).Value = HOLE_VERSION_THROUGH_ALL
+                    If Version >= HOLE_VERSION_POST_IRONCAD_3_BETA_2 Then
+                        m_dVersion = HOLE_VERSION_THROUGH_ALL
+                        m_pVariableSC.Variable(1, VARIABLE_VERSION).Value = HOLE_VERSION_THROUGH_ALL
+                    End If
                 End If
 
 
@@ -765,10 +770,12 @@ Public Class HoleData
                     End If
 
                     'Everything changed for this version's bump
-                    m_dVersion = HOLE_VERSION_THREAD_DEPOFFSET
+                    If Version >= HOLE_VERSION_POST_IRONCAD_3_BETA_2 Then
+                        m_dVersion = HOLE_VERSION_THREAD_DEPOFFSET
 
 
-                    m_pVariableSC.Variable(1, VARIABLE_VERSION).Value = HOLE_VERSION_THREAD_DEPOFFSET
+                        m_pVariableSC.Variable(1, VARIABLE_VERSION).Value = HOLE_VERSION_THREAD_DEPOFFSET
+                    End If
                     ' Holes from before version 6 start with the include-counter flag off.
                     m_pVariableSC.Variable(1, VARIABLE_BOOL_THREADDEPTH_INCLUDE_COUNTER).Value = 0.0
                     m_bThreadDepthIncludeCounter = False
