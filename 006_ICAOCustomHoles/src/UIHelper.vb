@@ -266,7 +266,7 @@ Module UIHelper
                 pDlg.cboCSAngle.Enabled = True
                 If pDlg.optBottomVShape.Checked Then
                     If pDlg.chkTaper.CheckState = CheckState.Checked Then
-                        pDlg.pctDiagram.Image = My.Resources.bmp128
+                        pDlg.pctDiagram.Image = My.Resources.bmp126
                     Else
                         pDlg.pctDiagram.Image = My.Resources.bmp115
                     End If
@@ -316,7 +316,7 @@ Module UIHelper
                 pDlg.cboCSAngle.Enabled = True
                 If pDlg.optBottomVShape.Checked Then
                     If pDlg.chkTaper.CheckState = CheckState.Checked Then
-                        pDlg.pctDiagram.Image = My.Resources.bmp103
+                        pDlg.pctDiagram.Image = My.Resources.bmp130
                     Else
                         pDlg.pctDiagram.Image = My.Resources.bmp116
                     End If
