@@ -101,7 +101,7 @@ Friend Module Helix
 #Region "Lofted handlers"
     ''' <summary>
     ''' Order matters: profiles are added or removed, then repositioned, then their cross sections
-    ''' rebuilt, then the operation type set, and only after that the anchor, size box and stored
+    ''' rebuilt, then the operation type set, and only after that the size box, anchor and stored
     ''' data are updated.
     ''' </summary>
     Public Sub DispatchHelixLoft(ByRef cNewData As CHelixData, ByRef cOldData As CHelixData)
@@ -205,6 +205,9 @@ Friend Module Helix
             cNewData.Helix.Update()
         End If
 
+        ' Runs on every dispatch, before the anchor is reset.
+        UpdateSizebox(cNewData)
+
         'if the sizebox needs to be moved do that easy thing here...
         If cNewData.ResetAnchor = True Then
             ResetAnchor(cNewData, bProfileMirrored)
@@ -212,9 +215,6 @@ Friend Module Helix
             ' anchor again.
             cNewData.ResetAnchor = False
         End If
-
-        ' Runs on every dispatch, after the anchor has been reset.
-        UpdateSizebox(cNewData)
 
         UIHelper.SetDisplayText(My.Resources.IDS_SB_FACETTING)
         ' Runs last, once the geometry, anchor and size box have been updated.
@@ -627,7 +627,7 @@ Friend Module Helix
 
 
         ' In the sweep path the size box is updated before the anchor is reset. The loft path uses
-        ' the opposite order.
+        ' the same order.
         UpdateSizeboxSweep(cNewData)
 
         privateLeftPosition = cNewData.DirectionReversed
@@ -777,10 +777,10 @@ Friend Module Helix
         'if there isn't already a solid component, create one.
         'we know there can only be one solid component because it is a sweep loft
 
-        If cData.Helix.Components(DordaTra.EyeShapeComponentTypes.eiShapeComponentTypeFacet).Count = 0 Then
-            iSolidComp = cData.Helix.Components(DordaTra.EyeShapeComponentTypes.eiShapeComponentTypeFacet).Add
+        If cData.Helix.Components(DordaTra.EyeShapeComponentTypes.eiShapeComponentTypeSolid).Count = 0 Then
+            iSolidComp = cData.Helix.Components(DordaTra.EyeShapeComponentTypes.eiShapeComponentTypeSolid).Add
         Else
-            iSolidComp = cData.Helix.Components(DordaTra.EyeShapeComponentTypes.eiShapeComponentTypeFacet).Item(1)
+            iSolidComp = cData.Helix.Components(DordaTra.EyeShapeComponentTypes.eiShapeComponentTypeSolid).Item(1)
         End If
 
         If cData.RemoveMaterial Then
