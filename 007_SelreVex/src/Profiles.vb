@@ -607,6 +607,9 @@ Module Profiles
 
         ' Positions the single sweep profile with the same placement rules that PositionProfiles
         ' uses for each cross-section.
+        ' The sweep profile sits at the helix start, the first of a start and end pair.
+        i = 1
+        lngProfileCount = 2
         objProfileArray = cData.Helix.Components(CType(15, EyeShapeComponentTypes)).Item(1).Profile
         tmpComponent = objProfileArray.Components(CType(4, EyeShapeComponentTypes)).Item(1)
         dblHeight = GetHeight(cData.Pitch(ICHelix_Pitches.ICPitch_Initial), cData.Pitch(ICHelix_Pitches.ICPitch_Final), i, lngProfileCount, cData.Height)
