@@ -519,11 +519,11 @@ Friend Class UIForm
         On Error Resume Next
 
         ' Validate form on OK
-        Me.Validate()
+        Dim bValid As Boolean = Me.Validate()
         ' Under On Error Resume Next, any exception raised during Validate is swallowed and leaves
-        ' Err.Number non-zero, which skips ClickOK. The Boolean that Validate returns is not read,
-        ' so ClickOK runs whenever Validate completes without raising an error.
-        If Err.Number = 0 Then
+        ' Err.Number non-zero, which skips ClickOK. The Boolean that Validate returns is also read,
+        ' so ClickOK runs only when Validate completes without error and reports success.
+        If Err.Number = 0 AndAlso bValid Then
             UIHelper.ClickOK(Me)
         End If
     End Sub
