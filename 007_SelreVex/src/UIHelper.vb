@@ -451,6 +451,8 @@ Module UIHelper
                 objForm.txtXSecSize.Enabled = True
                 objForm.txtXSecSize2.Enabled = False
 
+                objForm.RemoveFieldFlag(FIELD_CROSSSEC_DIM_1, 1)
+
                 'second dimension not used
                 objForm.AddFieldFlag(FIELD_CROSSSEC_DIM_2, 1)
 
