@@ -384,8 +384,11 @@ Module Pattern
         End Select
 
         OldPattern.intRowNum = OldPattern.intRowNum - typHandles.intChange
-        ' Rebuilds the grid from the shapes that remain.
-        SetPositions(OldPattern)
+        ' Rebuilds the grid from the shapes that remain. If that fails the grid is empty, so the
+        ' requested settings are matched to the applied ones and the later steps do not run.
+        If Not SetPositions(OldPattern) Then
+            CurrentPattern.ClonePattern(OldPattern)
+        End If
 
     End Sub
 
@@ -587,6 +590,7 @@ Module Pattern
         ' new spacing.
         OldPattern.dblColSpc = typNewPattern.dblColSpc
         OldPattern.dblRowSpc = typNewPattern.dblRowSpc
+        OldPattern.dblStagger = typNewPattern.dblStagger
         OldPattern.intStaggerRow = typNewPattern.intStaggerRow
     End Sub
 
