@@ -84,6 +84,10 @@ Module ShapeDropped
                 objRemoveShape = objDefinitionShape.Components(EyeShapeComponentTypes.eComponentBlock).Item(1)
             Case EyeShapeTypes.eTorusShape
                 objRemoveShape = objDefinitionShape.Components(EyeShapeComponentTypes.eComponentSolidBoolean).Item(1)
+            Case Else
+                Call SetVariable(11, ADD_MATERIAL)
+                System.Windows.Forms.Cursor.Current = Cursors.Default
+                Exit Sub
         End Select
 
         ' The dropped shape's own add or remove mode is recorded before SetAddMaterial overwrites
