@@ -884,7 +884,7 @@ Partial Module BallBearings
         dblDimensionsTable(3, icr.Increment) = 20
         dblDimensionsTable(3, icr.Increment) = 24
         dblDimensionsTable(3, icr.Increment) = 35
-        dblDimensionsTable(3, icr.Increment) = 32
+        dblDimensionsTable(3, icr.Increment) = 42
 
         dblDimensionsTable(3, icr.Increment) = 10
         dblDimensionsTable(3, icr.Increment) = 16
