@@ -162,7 +162,7 @@ Partial Module BallBearings
         dblDimensionsTable(3, objIncrement.Increment()) = 25
         dblDimensionsTable(3, objIncrement.Increment()) = 37
         dblDimensionsTable(3, objIncrement.Increment()) = 26
-        dblDimensionsTable(3, objIncrement.Increment()) = 41
+        dblDimensionsTable(3, objIncrement.Increment()) = 39
         dblDimensionsTable(3, objIncrement.Increment()) = 28
         dblDimensionsTable(3, objIncrement.Increment()) = 41
         dblDimensionsTable(3, objIncrement.Increment()) = 30
