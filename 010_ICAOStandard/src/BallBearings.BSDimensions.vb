@@ -190,7 +190,7 @@ Partial Module BallBearings
 		dblDimensionsTable(2, p_clsIncrement.Increment) = 80
 		dblDimensionsTable(2, p_clsIncrement.Increment) = 90
 		dblDimensionsTable(2, p_clsIncrement.Increment) = 90
-		dblDimensionsTable(2, p_clsIncrement.Increment) = 100
+		dblDimensionsTable(2, p_clsIncrement.Increment) = 110
 		dblDimensionsTable(2, p_clsIncrement.Increment) = 85
 		dblDimensionsTable(2, p_clsIncrement.Increment) = 85
 		dblDimensionsTable(2, p_clsIncrement.Increment) = 100
