@@ -545,7 +545,7 @@ Partial Module Beams
         dblDimensionsTable(1, 59) = 12 / 16 - tBeamDesignationArray(59).Third
 
         '5x 3
-        dblDimensionsTable(1, 60) = 16 / 16 - tBeamDesignationArray(60).Third
+        dblDimensionsTable(1, 60) = 18 / 16 - tBeamDesignationArray(60).Third
 
         dblDimensionsTable(1, 61) = 16 / 16 - tBeamDesignationArray(61).Third
         dblDimensionsTable(1, 62) = 15 / 16 - tBeamDesignationArray(62).Third
