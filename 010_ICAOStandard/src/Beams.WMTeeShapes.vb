@@ -1117,7 +1117,7 @@ Partial Module Beams
                 dblDimensionsTable(4, 115) = 15.89
                 dblDimensionsTable(4, 116) = 15.8
                 dblDimensionsTable(4, 117) = 15.71
-                dblDimensionsTable(4, 118) = 16.65
+                dblDimensionsTable(4, 118) = 15.65
                 dblDimensionsTable(4, 119) = 15.565
                 dblDimensionsTable(4, 120) = 15.5
                 dblDimensionsTable(4, 121) = 14.725
