@@ -256,7 +256,7 @@ Partial Module Beams
 		dblDimensionsTable(6,12) = 0.5625
 		dblDimensionsTable(6,13) = 0.5625
 		dblDimensionsTable(6,14) = 0.6875
-		dblDimensionsTable(6,15) = 0.625
+		dblDimensionsTable(6,15) = 0.6875
 		dblDimensionsTable(6,16) = 0.5
 		dblDimensionsTable(6,17) = 0.5
 		dblDimensionsTable(6,18) = 0.5
