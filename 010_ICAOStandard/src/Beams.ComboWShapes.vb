@@ -728,7 +728,7 @@ Partial Module Beams
 		dblDimensionsTable(7, 29) = 1.4375 - LargestComboFlangeHeight(29)
 		dblDimensionsTable(7, 30) = 1.375 - LargestComboFlangeHeight(30)
 		dblDimensionsTable(7, 31) = 1.4375 - LargestComboFlangeHeight(31)
-		dblDimensionsTable(7, 32) = 1.125 - LargestComboFlangeHeight(32)
+		dblDimensionsTable(7, 32) = 1.375 - LargestComboFlangeHeight(32)
 		dblDimensionsTable(7, 33) = 1.4375 - LargestComboFlangeHeight(33)
 		dblDimensionsTable(7, 34) = 1.375 - LargestComboFlangeHeight(34)
 		dblDimensionsTable(7, 35) = 1.4375 - LargestComboFlangeHeight(35)
