@@ -50,6 +50,7 @@ Partial Module Beams
                 ' Only a lowercase "x" splits the name. For example, "12x26x3" gives 12, 26 and 3,
                 ' and parts past the third are ignored.
                 splitName = ICAOCommon.StringUtils.RemoveLetterTillNumber(fileItem.Name).Split("x"c)
+                designation = New Dimensions.tBeamDesignation()
 
                 If splitName.Length > 0 Then
                     designation.First = ICAOCommon.StringUtils.StringToDouble(splitName(0))
