@@ -525,7 +525,7 @@ Module BoltHeads
         dblDimensionsTable(5, 1) = 0.438
         dblDimensionsTable(5, 2) = 0.5
         dblDimensionsTable(5, 3) = 0.625
-        dblDimensionsTable(5, 4) = 0.875
+        dblDimensionsTable(5, 4) = 0.75
         dblDimensionsTable(5, 5) = 0.875
         dblDimensionsTable(5, 6) = 1.062
         dblDimensionsTable(5, 7) = 1.25
