@@ -173,12 +173,14 @@ Module Dimensions
                     Exit For
 
                 Else
+                    ' Rows of the current block that remain from the matched row onward.
+                    lngNumberOfRows = lngStartingRow + lngNumberOfRows - intSortValues(intRow)
                     lngStartingRow = intSortValues(intRow)
                     ' The run starts at the matched row because the search returns the first equal
                     ' row. The next key is then searched only inside this run.
-                    lngNumberOfRows = GetNumberOfIdenticalValues((CShort(intRow)),
+                    lngNumberOfRows = Math.Min(lngNumberOfRows, GetNumberOfIdenticalValues((CShort(intRow)),
                                                                 lngStartingRow,
-                                                                False)
+                                                                False))
                 End If
 
             Next intRow
@@ -239,10 +241,10 @@ Module Dimensions
                         ' row after it, gives the full run of equal keys on each side. Repeated
                         ' keys, that is rows that differ only in later columns, are then averaged
                         ' rather than one of them being picked.
-                        lngValueCount(1) = GetNumberOfIdenticalValues((CShort(intRow)), lngExactMatch, True)
+                        lngValueCount(1) = Math.Min(GetNumberOfIdenticalValues((CShort(intRow)), lngExactMatch, True), lngExactMatch - lngStartIndex + 1)
 
                         ' The upper run starts at the row after the lower bracket row.
-                        lngValueCount(2) = GetNumberOfIdenticalValues((CShort(intRow)), lngExactMatch + 1, False)
+                        lngValueCount(2) = Math.Min(GetNumberOfIdenticalValues((CShort(intRow)), lngExactMatch + 1, False), lngEndIndex - lngExactMatch)
 
                         ' The lower run ends at lngExactMatch, so it starts lngValueCount(1) - 1
                         ' rows earlier. For example, a count of 3 ending at row 12 averages rows
@@ -1780,7 +1782,7 @@ Module Dimensions
                 '********************************
                 ' Search the table to find the record of interest.
 
-                For intRow = 1 To UBound(tBeamDesignationArray)
+                For intRow = 1 To CShort(UBound(tBeamDesignationArray) / 2)
                     ' Records occupy the first half of tBeamDesignationArray, and the entry UBound
                     ' / 2 further on holds each record's third and fourth numbers. With UBound 40,
                     ' record 3 pairs with entry 23. And evaluates every operand, so the paired
@@ -1816,7 +1818,7 @@ Module Dimensions
                 ' Search the table to find the record of interest.
                 '
 
-                For intRow = 1 To UBound(tBeamDesignationArray)
+                For intRow = 1 To CShort(UBound(tBeamDesignationArray) / 2)
                     ' Same pairing as parse type 3, with the paired entry's Third holding the
                     ' fifth number.
                     If ((dblOneDimension = tBeamDesignationArray(intRow).First) And
