@@ -31,6 +31,7 @@ Public Class FileData
         For i = 1 To strs.Length - 1
             m_data.Add(ICAOCommon.StringUtils.StringToDouble(strs(i)))
         Next
+        Return True
     End Function
 End Class
 ''' <summary>
