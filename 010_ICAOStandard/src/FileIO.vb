@@ -25,10 +25,14 @@ Module FileIO
             MkDir(szLeft)
             iChar = InStr(iChar + 1, szPath, "\")
         Loop
+        On Error GoTo L0
         iFile = FreeFile()
         FileOpen(iFile, szPath, OpenMode.Output)
 
         OpenFileForWrite = iFile
+        Exit Function
+L0:
+        OpenFileForWrite = 0
     End Function
     
     ''' <summary>
@@ -109,6 +113,7 @@ L0:
                 Next jINdex
             End If
         Loop
+        ReadTable = True
     End Function
 
     ''' <summary>
