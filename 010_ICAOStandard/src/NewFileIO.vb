@@ -126,8 +126,9 @@ Module NewFileIO
         If FileExists(filePath) Then
             Try
                 Using sr As TextReader = File.OpenText(filePath)
-                    line = sr.ReadLine().Trim()
-                    Do While line <> Nothing
+                    line = sr.ReadLine()
+                    Do While line IsNot Nothing
+                        line = line.Trim()
                         If inSection Then
                             If line.IndexOf("|") > -1 Then
                                 dataItem = New FileData
@@ -143,7 +144,7 @@ Module NewFileIO
                                 inSection = True
                             End If
                         End If
-                        line = sr.ReadLine().Trim()
+                        line = sr.ReadLine()
                     Loop
                 End Using
             Catch ex As Exception
@@ -175,6 +176,7 @@ Module NewFileIO
             shapeType = objStd.ShapeType
             beamType = objStd.BeamType
 
+            Directory.CreateDirectory(GetDataFolderPath())
             filePath = GetDataFilePathByName(fileName)
             Using fstream As FileStream = File.Open(filePath, FileMode.Append)
                 Using fs As TextWriter = New StreamWriter(fstream)
@@ -205,6 +207,7 @@ Module NewFileIO
                 End Using
                 fstream.Close()
             End Using
+            Return True
         End If
     End Function
 
@@ -249,6 +252,7 @@ Module NewFileIO
                 End Using
                 fstream.Close()
             End Using
+            Return True
         End If
     End Function
 
