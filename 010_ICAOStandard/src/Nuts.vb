@@ -882,7 +882,7 @@ Module Nuts
         dblDimensionsTable(1, 5) = 0.25
         dblDimensionsTable(1, 6) = 0.3125
         dblDimensionsTable(1, 7) = 0.375
-        dblDimensionsTable(1, 8) = 0.435
+        dblDimensionsTable(1, 8) = 0.4375
         dblDimensionsTable(1, 9) = 0.5
         dblDimensionsTable(1, 10) = 0.5625
         dblDimensionsTable(1, 11) = 0.625
