@@ -144,7 +144,7 @@ Partial Module RollerBearings
             dblDimensionsTable(4, .Increment) = 2
             dblDimensionsTable(4, .Increment) = 1.5
             dblDimensionsTable(4, .Increment) = 1.5
-            dblDimensionsTable(4, .Increment) = 15
+            dblDimensionsTable(4, .Increment) = 1.5
             dblDimensionsTable(4, .Increment) = 3
             dblDimensionsTable(4, .Increment) = 5
             dblDimensionsTable(4, .Increment) = 1.5
@@ -320,7 +320,7 @@ Partial Module RollerBearings
             dblDimensionsTable(4, .Increment) = 2.5
             dblDimensionsTable(4, .Increment) = 2
             dblDimensionsTable(4, .Increment) = 3
-            dblDimensionsTable(4, .Increment) = 66
+            dblDimensionsTable(4, .Increment) = 6
             dblDimensionsTable(4, .Increment) = 4
             dblDimensionsTable(4, .Increment) = 5
             dblDimensionsTable(4, .Increment) = 2.5
