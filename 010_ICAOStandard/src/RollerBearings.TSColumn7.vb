@@ -115,7 +115,7 @@ Partial Module RollerBearings
         dblDimensionsTable(7, Increment.Increment()) = 19
         ' Each assignment converts its literal to Double as it stores it. Whole numbers and
         ' decimals such as 13.5 or 53.975 land in the table as Double either way.
-        dblDimensionsTable(7, Increment.Increment()) = 195
+        dblDimensionsTable(7, Increment.Increment()) = 19.5
         dblDimensionsTable(7, Increment.Increment()) = 20.5
         dblDimensionsTable(7, Increment.Increment()) = 16
         dblDimensionsTable(7, Increment.Increment()) = 15.5
