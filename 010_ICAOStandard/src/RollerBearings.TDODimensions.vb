@@ -522,7 +522,7 @@ Partial Module RollerBearings
         dblDimensionsTable(3, intIndex.Increment) = 120
         dblDimensionsTable(3, intIndex.Increment) = 95
         dblDimensionsTable(3, intIndex.Increment) = 110
-        dblDimensionsTable(3, intIndex.Increment) = 216
+        dblDimensionsTable(3, intIndex.Increment) = 116
         dblDimensionsTable(3, intIndex.Increment) = 132
         dblDimensionsTable(3, intIndex.Increment) = 120
         dblDimensionsTable(3, intIndex.Increment) = 98
@@ -551,7 +551,7 @@ Partial Module RollerBearings
         dblDimensionsTable(3, intIndex.Increment) = 92
         dblDimensionsTable(3, intIndex.Increment) = 104
         dblDimensionsTable(3, intIndex.Increment) = 124
-        dblDimensionsTable(3, intIndex.Increment) = 266
+        dblDimensionsTable(3, intIndex.Increment) = 166
         dblDimensionsTable(3, intIndex.Increment) = 92
         dblDimensionsTable(3, intIndex.Increment) = 104
         dblDimensionsTable(3, intIndex.Increment) = 126
@@ -992,7 +992,7 @@ Partial Module RollerBearings
         dblDimensionsTable(6, intIndex.Increment) = 12
         dblDimensionsTable(6, intIndex.Increment) = 17
         dblDimensionsTable(6, intIndex.Increment) = 12
-        dblDimensionsTable(6, intIndex.Increment) = 1
+        dblDimensionsTable(6, intIndex.Increment) = 12
         dblDimensionsTable(6, intIndex.Increment) = 15
         dblDimensionsTable(6, intIndex.Increment) = 30
         dblDimensionsTable(6, intIndex.Increment) = 12
