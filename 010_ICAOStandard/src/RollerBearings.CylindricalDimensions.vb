@@ -116,7 +116,7 @@ Partial Module RollerBearings
         dblDimensionsTable(3, ICII.Index) = 15.0
         dblDimensionsTable(4, ICII.Index) = 31.2
         dblDimensionsTable(5, ICII.Index) = 42.4
-        dblDimensionsTable(6, ICII.Index) = 17.5
+        dblDimensionsTable(6, ICII.Index) = 27.5
         dblDimensionsTable(7, ICII.Index) = 1.1
         dblDimensionsTable(8, ICII.Index) = 0.6
 
@@ -2268,9 +2268,9 @@ Partial Module RollerBearings
         dblDimensionsTable(7, ICII.Index) = 6.0
         dblDimensionsTable(8, ICII.Index) = 6.0
 
-        'Set d2 to .7 of the OD
+        'Set d2, the roller height (column 9), to .7 of the width
         For lngCount = 1 To ICII.Index
-            dblDimensionsTable(9, lngCount) = dblDimensionsTable(1, 3) * 0.7
+            dblDimensionsTable(9, lngCount) = dblDimensionsTable(3, lngCount) * 0.7
         Next
 
         ' The loop above is the last reader of ICII.Index, so the reference is released only after
