@@ -840,8 +840,8 @@ Partial Module RollerBearings
         Dimensions.dblDimensionsTable(7, plngCounter.Increment) = 11.1
         Dimensions.dblDimensionsTable(7, plngCounter.Increment) = 16.7
         Dimensions.dblDimensionsTable(7, plngCounter.Increment) = 11.1
-        Dimensions.dblDimensionsTable(7, plngCounter.Increment) = 22.3
-        Dimensions.dblDimensionsTable(7, plngCounter.Increment) = 22.3
+        Dimensions.dblDimensionsTable(7, plngCounter.Increment) = 16.7
+        Dimensions.dblDimensionsTable(7, plngCounter.Increment) = 16.7
         Dimensions.dblDimensionsTable(7, plngCounter.Increment) = 22.3
         Dimensions.dblDimensionsTable(7, plngCounter.Increment) = 8.3
         Dimensions.dblDimensionsTable(7, plngCounter.Increment) = 13.9
