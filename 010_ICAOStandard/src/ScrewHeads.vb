@@ -484,7 +484,7 @@ Module ScrewHeads
         dblDimensionsTable(2, 8) = 0.735
         dblDimensionsTable(2, 9) = 0.827
         dblDimensionsTable(2, 10) = 0.919
-        dblDimensionsTable(2, 11) = 0.62295
+        dblDimensionsTable(2, 11) = 1.103
         'height
         dblDimensionsTable(3, 1) = 0.08449999999999999
         dblDimensionsTable(3, 2) = 0.1275
@@ -557,7 +557,7 @@ Module ScrewHeads
         dblDimensionsTable(1, 20) = 0.625
         dblDimensionsTable(1, 21) = 0.75
         'diameter
-        dblDimensionsTable(2, 1) = 0.35
+        dblDimensionsTable(2, 1) = 0.035
         dblDimensionsTable(2, 2) = 0.055999999999999994
         dblDimensionsTable(2, 3) = 0.077
         dblDimensionsTable(2, 4) = 0.0895
@@ -1363,7 +1363,7 @@ Module ScrewHeads
             dblDimensionsTable(2, 10) = 0.36250000000000004
             dblDimensionsTable(2, 11) = 0.4135
             dblDimensionsTable(2, 12) = 0.47950000000000004
-            dblDimensionsTable(2, 13) = 0.6165
+            dblDimensionsTable(2, 13) = 0.6014999999999999
             dblDimensionsTable(2, 14) = 0.7235
             dblDimensionsTable(2, 15) = 0.7675000000000001
             dblDimensionsTable(2, 16) = 0.825
