@@ -294,7 +294,7 @@ Partial Module Beams
                 dblDimensionsTable(6, 18) = 0.375
                 dblDimensionsTable(6, 19) = 0.375
                 dblDimensionsTable(6, 20) = 0.3125
-                dblDimensionsTable(6, 21) = 1
+                dblDimensionsTable(6, 21) = 0.3125
                 dblDimensionsTable(6, 22) = 0.3125
                 dblDimensionsTable(6, 23) = 0.3125
                 ' Zero is stored for several of the smaller sizes, so code reading this row can
