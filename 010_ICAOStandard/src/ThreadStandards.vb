@@ -2293,6 +2293,7 @@ Private Sub ReadHoleTypeFile(ByRef fileName   As String,
             End If
         End If
     Loop
+    objSR.Close()
 
     'Redimension the thread arrays
     lValLen = subArray.Count
