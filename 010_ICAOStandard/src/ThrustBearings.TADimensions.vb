@@ -216,7 +216,7 @@ Partial Module ThrustBearings
         dblDimensionsTable(2, increment.Increment) = 85
         dblDimensionsTable(2, increment.Increment) = 95
         dblDimensionsTable(2, increment.Increment) = 110
-        dblDimensionsTable(2, increment.Increment) = 140
+        dblDimensionsTable(2, increment.Increment) = 130
         dblDimensionsTable(2, increment.Increment) = 90
         dblDimensionsTable(2, increment.Increment) = 100
         dblDimensionsTable(2, increment.Increment) = 115
@@ -553,7 +553,7 @@ Partial Module ThrustBearings
         dblDimensionsTable(4, increment.Increment) = 245
         dblDimensionsTable(4, increment.Increment) = 295
         dblDimensionsTable(4, increment.Increment) = 237
-        dblDimensionsTable(4, increment.Increment) = 365
+        dblDimensionsTable(4, increment.Increment) = 265
         dblDimensionsTable(4, increment.Increment) = 247
         dblDimensionsTable(4, increment.Increment) = 275
         dblDimensionsTable(4, increment.Increment) = 335
