@@ -1715,7 +1715,7 @@ Partial Module ThrustBearings
 
         Dimensions.dblDimensionsTable(8, iRow.Increment) = 74
 
-        Dimensions.dblDimensionsTable(8, iRow.Increment) = 1110
+        Dimensions.dblDimensionsTable(8, iRow.Increment) = 111
 
         Dimensions.dblDimensionsTable(8, iRow.Increment) = 76
 
