@@ -37,7 +37,7 @@ Module Washers
     ''' </summary>
     Public Const W_TBL_DOUBLECOIL_TOTALHEIGHT As Short = 5
     Public Const W_TBL_ROUNDTAPER_INSIDE As Short = 2
-    Public Const W_TBL_ROUNDTAPER_OUTSIDE As Short = 4
+    Public Const W_TBL_ROUNDTAPER_OUTSIDE As Short = 3
     Public Const W_TBL_ROUNDTAPER_THICKNESS As Short = 4
     Public Const W_TBL_EXTERNALTEETH_INSIDE As Short = 2
     Public Const W_TBL_EXTERNALTEETH_OUTSIDE As Short = 3
