@@ -105,10 +105,11 @@ Friend Class UIForm
 
     Private Sub cmdOK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdOK.Click
 
-        ' Any run-time error in this handler is resumed past. Err.Number is checked only once,
-        ' right after Validate, so a failure there leaves the form open with nothing changed.
+        ' A run-time error in Validate is resumed past and Err.Number is checked right after it,
+        ' so a failure there, or a failed validation, leaves the form open with nothing changed.
+        ' A run-time error while the new beam is built is reported and the form stays open.
         On Error Resume Next
-        Me.Validate()
+        If Not Me.Validate() Then Exit Sub
 
         Dim Item As Object
         Dim colItem As Object
@@ -163,6 +164,7 @@ Friend Class UIForm
 
 CreateBeam:
 
+            On Error GoTo BeamFailed
             Call CreateBeam(objStandard)
 
 FormUnload:
@@ -174,6 +176,10 @@ FormUnload:
 
         End If
         On Error GoTo 0
+        Exit Sub
+
+BeamFailed:
+        MessageBox.Show(Err.Description, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
 
     End Sub
 
@@ -201,7 +207,9 @@ FormUnload:
             DrawDynamicText(objGrp, objBrush, .Font, cPosition, objStandard)
 
         End With
+        Dim objOldImage As Image = PictureBox.Image
         PictureBox.Image = objImage
+        If objOldImage IsNot Nothing Then objOldImage.Dispose()
         objBrush.Dispose()
         objGrp.Dispose()
 
