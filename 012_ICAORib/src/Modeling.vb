@@ -33,8 +33,8 @@ Module Modeling
     Public Const FACE_FIRST_HIT As Short = 1
 
     ''' <summary>
-    ''' Checks every element from LBound, including element 0. Unlike the other face checks here, it
-    ''' does not skip index 0.
+    ''' Checks every element from LBound, skipping element 0. Like the other face checks here, it
+    ''' skips index 0 when the lower bound is 0.
     ''' </summary>
     Public Function DoAllFacesExist(ByRef objFaces() As Object) As Boolean
         ' Purpose:  check to see if all faces are present
@@ -49,6 +49,10 @@ Module Modeling
 
         lngStartBound = LBound(objFaces)
         lngEndBound = UBound(objFaces)
+
+        If lngStartBound = 0 Then
+            lngStartBound = 1
+        End If
 
         bAllFacesExist = True
 
