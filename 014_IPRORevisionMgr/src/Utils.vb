@@ -31,11 +31,16 @@ Module Utils
         regKey = My.Computer.Registry.CurrentUser.OpenSubKey("Software")
         ApplDir = Nothing
         If Not regKey Is Nothing Then
+            Dim parentKey As Microsoft.Win32.RegistryKey = regKey
             regKey = regKey.OpenSubKey("Prirevo")
+            parentKey.Close()
             If Not regKey Is Nothing Then
+                parentKey = regKey
                 regKey = regKey.OpenSubKey("IronPROXT")
+                parentKey.Close()
                 If Not regKey Is Nothing Then
                     ApplDir = regKey.GetValue("ApplDir")
+                    regKey.Close()
                 End If
             End If
         End If
@@ -54,6 +59,7 @@ Module Utils
         regKey = My.Computer.Registry.CurrentUser.OpenSubKey("Software\\Prirevo\\IronPROXT\\")
         If Not regKey Is Nothing Then
             ApplDir = regKey.GetValue("PrefsDir")
+            regKey.Close()
 
             ' Only the %APPDATA% token is expanded; other environment variables stay as written.
             If ApplDir IsNot Nothing AndAlso ApplDir.Contains("%APPDATA%") Then
@@ -79,11 +85,16 @@ Module Utils
         regKey = My.Computer.Registry.CurrentUser.OpenSubKey("Software")
 
         If Not regKey Is Nothing Then
+            Dim parentKey As Microsoft.Win32.RegistryKey = regKey
             regKey = regKey.OpenSubKey("IronCAD")
+            parentKey.Close()
             If Not regKey Is Nothing Then
+                parentKey = regKey
                 regKey = regKey.OpenSubKey("IronCAD")
+                parentKey.Close()
                 If Not regKey Is Nothing Then
                     IronCADVersion = regKey.GetValue("ProductVersion")
+                    regKey.Close()
                 End If
             End If
         End If
@@ -95,9 +106,11 @@ Module Utils
         Dim bitmapArray As Byte() = Nothing
         Try
             Using memstr As MemoryStream = New MemoryStream
-                ' Keeps the image's original encoding; returns Nothing on any failure, including a
-                ' null image.
-                imageToConvert.Save(memstr, imageToConvert.RawFormat)
+                ' Keeps the image's original encoding, or PNG for an image made in memory; returns
+                ' Nothing on any failure, including a null image.
+                Dim saveFormat As System.Drawing.Imaging.ImageFormat = imageToConvert.RawFormat
+                If saveFormat.Guid = System.Drawing.Imaging.ImageFormat.MemoryBmp.Guid Then saveFormat = System.Drawing.Imaging.ImageFormat.Png
+                imageToConvert.Save(memstr, saveFormat)
                 bitmapArray = memstr.ToArray
             End Using
         Catch ex As Exception
@@ -110,9 +123,9 @@ Module Utils
         Dim newImage As Image = Nothing
         Try
             ' A null or unreadable array returns Nothing instead of throwing.
-            Using memstr As MemoryStream = New MemoryStream(byteArrayIn)
-                newImage = Image.FromStream(memstr)
-            End Using
+            Dim memstr As MemoryStream = New MemoryStream(byteArrayIn)
+            newImage = Image.FromStream(memstr)
+            ' The stream stays open for the image's lifetime, as Image.FromStream requires.
         Catch ex As Exception
             newImage = Nothing
         End Try
