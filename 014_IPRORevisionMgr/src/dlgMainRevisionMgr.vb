@@ -1004,7 +1004,7 @@ Public Class dlgMainRevisionMgr
                 Dim cNodeElm As Infragistics.Win.UltraWinTree.UltraTreeNode = TreeScene.GetNodeByKey(cLinkedElm.Id.ToString)
 
                 If Not cNodeElm Is Nothing Then
-                    For i = 0 To cNodeElm.LeftImages.Count - 1
+                    For i = cNodeElm.LeftImages.Count - 1 To 0 Step -1
                         Dim iImage As Image = cNodeElm.LeftImages.Item(i)
                         If iImage.Tag = "Revision" Then
                             cNodeElm.LeftImages.Remove(iImage)
@@ -1249,7 +1249,8 @@ Public Class dlgMainRevisionMgr
     Private Sub ExportRevisionToSheet(ByVal cWorkbook As Workbook, ByVal cIZelement As IZElement)
         Dim cExportImage As ExportImage = New ExportImage(m_cIZBaseApp)
 
-        ' Repoints m_cIPRORevision to this element, and it stays there after the export.
+        ' Repoints m_cIPRORevision to this element for the export; the selected element is set
+        ' again at the end.
         m_cIPRORevision.SetElement(cIZelement)
 
         Dim cListRevisions As List(Of IPRORevisionMgr.Revision) = m_cIPRORevision.GetRevisions
@@ -1326,7 +1327,8 @@ Public Class dlgMainRevisionMgr
                                     ' The stream is left open because an Image loaded with
                                     ' FromStream needs its stream for as long as the image is
                                     ' used.
-                                    Dim cFST As FileStream = New FileStream(strfoto, System.IO.FileMode.Open, System.IO.FileAccess.Read)
+                                    Dim cFST As MemoryStream = New MemoryStream(File.ReadAllBytes(strfoto))
+                                    File.Delete(strfoto)
                                     Dim cImage As Image = Drawing.Image.FromStream(CType(cFST, System.IO.Stream))
 
 
@@ -1380,7 +1382,8 @@ Public Class dlgMainRevisionMgr
 
                                     SaveImage(strfoto, cPicture)
 
-                                    Dim cFST As FileStream = New FileStream(strfoto, System.IO.FileMode.Open, System.IO.FileAccess.Read)
+                                    Dim cFST As MemoryStream = New MemoryStream(File.ReadAllBytes(strfoto))
+                                    File.Delete(strfoto)
                                     Dim cImage As Image = Drawing.Image.FromStream(CType(cFST, System.IO.Stream))
 
 
@@ -1409,6 +1412,10 @@ Public Class dlgMainRevisionMgr
                 End Try
 
             End If
+        End If
+
+        If Not (m_cIZElmSelected Is Nothing) Then
+            m_cIPRORevision.SetElement(m_cIZElmSelected)
         End If
     End Sub
 
