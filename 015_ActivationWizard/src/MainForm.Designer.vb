@@ -428,6 +428,7 @@
 		resources.ApplyResources(Me.labelRegion, "labelRegion")
 		Me.labelRegion.ForeColor = System.Drawing.SystemColors.WindowText
 		Me.labelRegion.Name = "labelRegion"
+		Me.labelRegion.ReadOnly = True
 		Me.labelRegion.TabStop = False
 		'
 		'txtStreet2
