@@ -45,7 +45,7 @@ Public Class IC2DLine
                                                  ByVal X As Double, _
                                                  ByVal Y As Double) _
     As Boolean
-        If (Math.Tan(Angle * SCALE_DEG) >= VERTICAL_LINE_SLOPE) Then
+        If (Math.Abs(Math.Tan(Angle * SCALE_DEG)) >= VERTICAL_LINE_SLOPE) Then
             m_dSlope = VERTICAL_LINE_SLOPE
         Else
             m_dSlope = (Math.Tan(Angle * SCALE_DEG))
