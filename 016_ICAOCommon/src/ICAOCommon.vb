@@ -47,6 +47,7 @@ Public Class ICColumn
 
         ' Indexes outside 1..count leave the column unchanged.
         If Index >= 1 And Index <= m_lElements Then
+            RemoveAt = True
             If m_lElements = 1 Then
                 Me.NumberOfElements = 0
             Else
@@ -90,7 +91,7 @@ Public Class ICColumn
         End If
     End Function
     Public Function Add(ByRef Element As Object) As Boolean
-        Add = Me.SetAtGrow(m_lElements, Element)
+        Add = Me.SetAtGrow(m_lElements + 1, Element)
     End Function
     Public Function SetAtGrow(ByVal Index As Integer, ByRef Element As Object) As Boolean
         '***********************************************************
@@ -464,19 +465,19 @@ Public Class ICColumn
         Dim lIndex As Integer
 
         For lIndex = LBound(Values) To UBound(Values)
-            SetAt(lIndex + LBound(Values) - 1, Values(lIndex))
+            SetAt(lIndex, Values(lIndex))
         Next lIndex
     End Sub
     Public Sub SetObjectValues(ByRef Values() As Object)
         Dim lIndex As Integer
         For lIndex = LBound(Values) To UBound(Values)
-            SetAt(lIndex + LBound(Values) - 1, Values(lIndex))
+            SetAt(lIndex, Values(lIndex))
         Next lIndex
     End Sub
     Public Sub SetStringValues(ByRef Values() As String)
         Dim lIndex As Integer
         For lIndex = LBound(Values) To UBound(Values)
-            SetAt(lIndex + LBound(Values) - 1, Values(lIndex))
+            SetAt(lIndex, Values(lIndex))
         Next lIndex
     End Sub
     '! LCOV_EXCL_STOP
@@ -550,7 +551,7 @@ Public Class ICColumn
                     SetAt = False
                 End If
             Case ICColumnTypes.ICColumnType_String
-                If vType = VariantType.String Then
+                If vType = VariantType.String Or Element Is Nothing Then
                     m_szValues(Index) = Element
                 Else
                     SetAt = False
@@ -884,6 +885,7 @@ Public Class ICColumnSet
         iLBoundColumnOrder = LBound(ColumnOrder)
         iUBoundColumnOrder = UBound(ColumnOrder)
         bSwap = True
+        SortWithSpanContext = True
         ' A single argument that is an Object, Integer or Short array is read as the whole column
         ' order. Otherwise each argument is taken as one column number.
         If iLBoundColumnOrder = 0 And iUBoundColumnOrder = 0 Then
