@@ -40,6 +40,10 @@ Public Class ICImports
 
         If m_cBSplineForm.NotCanceled = True Then
             BSplineData = GetBSplineDataFromFile(m_cBSplineForm.Filename)
+            If BSplineData Is Nothing Then
+                AfxMessageBox(My.Resources.IDS_MB_IMPORT_BSPLINE_BAD_FILE)
+                Exit Sub
+            End If
 
             bSizeOK = True
             ' Coordinates are multiplied by the page's factor for unit type 2 before the limit
@@ -120,6 +124,7 @@ Public Class ICImports
             If reader IsNot Nothing Then
                 reader.Close()
             End If
+            BSplineData = Nothing
         End Try
 
         Return BSplineData
