@@ -115,10 +115,10 @@ Partial Public Class ICMatrix4d
 
     Dim curDeterminant As Double
     curDeterminant = Me.Determinant
-    ' Every determinant below 0.000001 takes this branch, including zero and tiny positive values.
+    ' Only a negative determinant takes this branch.
     ' The same saved value decides the restore below, so the matrix always gets back its original
     ' row 0.
-    If curDeterminant < 0.000001 Then
+    If curDeterminant < 0.0# Then
       ' Negative determinant: negate the first row of the matrix, which negates the determinant
       Me.m_dblMatrix(0, 0) = Me.m_dblMatrix(0, 0) * -1.0#
       Me.m_dblMatrix(0, 1) = Me.m_dblMatrix(0, 1) * -1.0#
@@ -175,7 +175,7 @@ Partial Public Class ICMatrix4d
     End If
 
     ' negated determinant...
-    If curDeterminant < 0.000001 Then
+    If curDeterminant < 0.0# Then
       ' Undoes the row 0 negation so the caller's matrix is unchanged. It must run before the
       ' early exit paths that could be added below.
       Me.m_dblMatrix(0, 0) = Me.m_dblMatrix(0, 0) * -1.0#
@@ -274,6 +274,8 @@ Partial Public Class ICMatrix4d
       bNegatedDeterminant = True
       Dim lngR As Integer
       Dim lngC As Integer
+      Dim dblSaved(3, 3) As Double
+      MatrixMath.SetMatricesEqual(dblSaved, Me.m_dblMatrix)
 
       ' The determinant is zero: scale the matrix up and get the determinant again
       For lngR = 0 To 3
@@ -286,6 +288,7 @@ Partial Public Class ICMatrix4d
       dblDeterminant = Me.GetAdjoint(iMatrix4d)
       If dblDeterminant = 0.0# Then
         ' it's still degenerate, e.g., infinite inverse
+        MatrixMath.SetMatricesEqual(Me.m_dblMatrix, dblSaved)
         dblReturn = 0.0#
         GoTo CleanupAndLeave
       End If
@@ -574,8 +577,8 @@ CleanupAndLeave:
     Select Case Axis
       Case 1 ' X Axis
         Matrix(0, 0) = 1.0#
-        Matrix(1, 1) = dblCos : Matrix(1, 2) = -dblSin
-        Matrix(2, 1) = dblSin : Matrix(2, 2) = dblCos
+        Matrix(1, 1) = dblCos : Matrix(1, 2) = dblSin
+        Matrix(2, 1) = -dblSin : Matrix(2, 2) = dblCos
         Matrix(3, 3) = 1.0#
       Case 2 ' Y Axis
         Matrix(0, 0) = dblCos : Matrix(2, 0) = dblSin
