@@ -220,6 +220,7 @@ Public Class ICSystemUtils
                 End If
             Next objControl
 
+            objSysDefaultFont.Dispose()
             objSysDefaultFont = Nothing
 
             Err.Clear()
