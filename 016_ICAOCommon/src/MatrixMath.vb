@@ -16,7 +16,7 @@ Module MatrixMath
         If (Number = 1) Then
             ACos = 0
         ElseIf Math.Sqrt(-Number * Number + 1) = 0 Then
-            ACos = 0
+            ACos = Math.PI
         Else
             ' Uses acos(x) = π/2 − atan(x / √(1 − x²)), with 2·Atan(1) as π/2; for 0.5 that is
             ' 1.5708 − 0.5236 = 1.0472.
@@ -26,7 +26,7 @@ Module MatrixMath
 
     Public Function ASin(ByVal Number As Double) As Double
         If (Number = 1) Then
-            ASin = dblPI
+            ASin = dblPI / 2
         Else
             ' Inputs beyond ±1 are not clamped here and give NaN; 0.5 gives atan(0.5 / 0.8660) =
             ' 0.5236.
