@@ -64,6 +64,7 @@ Module Registry
                 If Not subKey Is Nothing Then
                     ' Any other lType writes nothing but still creates the subkey and reports
                     ' ERROR_SUCCESS.
+                    Try
                     Select Case lType
                         Case REG_SZ 'String value
                             subKey.SetValue(sValueName, sValue)
@@ -72,7 +73,9 @@ Module Registry
                             ' and the Catch reports ERROR_ERROR.
                             subKey.SetValue(sValueName, CType(sValue, Integer))
                     End Select
-                    subKey.Close()
+                    Finally
+                        subKey.Close()
+                    End Try
                 Else
                     lngError = ERROR_ERROR
                 End If
