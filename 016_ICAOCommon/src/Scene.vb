@@ -42,6 +42,7 @@ Module Scene
         ' Start the Scene Analysis
 
         objScene = objPage
+        lngShapes = 0
 
         objSeneForm = New frmScene
         ' ShowDialog blocks until the dialog is closed.
@@ -171,9 +172,9 @@ Module Scene
 
                     ' Profile Grouping Pattern
                     objComponents = objShape.Components(DordaTra.EyeShapeComponentTypes.eyeProfileComponent).Item(1)
-                    ' Under a parent, a profile node key ends in "Profile" instead of a name and
-                    ' position.
-                    strShapeKey = strParentKey & "Profile" & strBack
+                    ' Under a parent, a profile node key ends in the shape's name and position
+                    ' followed by "Profile".
+                    strShapeKey = strParentKey & objShape.Name & "-" & lngNumber & "Profile" & strBack
 
 
                     ' Add the Shape to the View
@@ -569,6 +570,7 @@ Module Scene
 
             ' Errors from Variable() are swallowed so the loop keeps probing all MAX_VARIABLES
             ' indices. Components may have gaps or fewer variables.
+            objVariable = Nothing
             On Error Resume Next
             objVariable = objComponent.Item(1).Variable(shtVariable)
             On Error GoTo 0
