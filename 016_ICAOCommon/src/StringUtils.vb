@@ -17,7 +17,7 @@ Public Module StringUtils
     ''' </summary>
     Public Function StringToDouble(ByVal input As String) As Double
         ' Convert to specified decimal point.
-        FixDecimalString(input)
+        If (input IsNot Nothing) Then FixDecimalString(input)
 
         Dim dResult As Double
         If (Double.TryParse(input, dResult)) Then
