@@ -288,7 +288,7 @@ Module GlobalUtils
             objPath = objProfile.Components(EyeShapeComponentTypes.eyeProfileComponent).Item(1)
             For i = 1 To objPath.NumberOfCurves
                 ' Construction geometry is skipped, so only a real circular arc sets a diameter.
-                If objPath.Curves.Item(1).Type = EyeCurveTypes.eyeCircularArc And objPath.Construction = EyeScalarBTypes.eyeScalarFalse Then
+                If objPath.Curves.Item(i).Type = EyeCurveTypes.eyeCircularArc And objPath.Construction = EyeScalarBTypes.eyeScalarFalse Then
                     ' The width variable holds the radius, so it is doubled. A width of 5 gives a
                     ' diameter of 10.
                     dDiam = objPath.Variable(EyePathComponentVariables.eyePathComponentVariable_Width, 1).Value * 2
