@@ -70,10 +70,10 @@ Module Initialize
 
     ''' <summary>
     ''' Records a suppression value per child shape, walking each shape's children right after the
-    ''' shape itself. index is passed by value, so the caller's counter does not advance with the
+    ''' shape itself. index is passed by reference, so the caller's counter advances with the
     ''' recursive call.
     ''' </summary>
-    Private Sub traverseSceneGettingSuppressedState(ByVal pChildShapes As Object, ByVal index As Short)
+    Private Sub traverseSceneGettingSuppressedState(ByVal pChildShapes As Object, ByRef index As Short)
         Dim ichild As Short
 
 
@@ -363,9 +363,9 @@ Module Initialize
         GlobalUtils.objDialogBOM.TxtPathName.Text = sCaption
         GlobalUtils.objDialogBOM.ToolTip1.SetToolTip(GlobalUtils.objDialogBOM.TxtPathName, sCaption)
         'Display file size
-        If objPage.FullName <> "" Then
-            ' FileLen reads the file on disk, so FullName must point to an existing file. No error
-            ' handler is set up in this routine.
+        If objPage.FullName <> "" AndAlso System.IO.File.Exists(objPage.FullName) Then
+            ' FileLen reads the file on disk, so the size is shown only when the file exists. No
+            ' error handler is set up in this routine.
             lFileLen = FileLen(objPage.FullName)
             If lFileLen > 0 Then
                 ' Uses 1000, not 1024, and rounds into the Integer: 123456 bytes shows as 123 KB.
@@ -387,10 +387,23 @@ Module Initialize
                 GlobalUtils.SetGridTextMatrix(GlobalUtils.objDialogBOM.GridDocProperty, iCount - 1, 1, cDocProperty.Property(cDocProperty.PropertyNameByIndex(iCount)))
             Next iCount
         Else    'extract the generic custom properties from the registry
-            ' This fallback search starts at 11.0, not at 14.0 as in initComboCustom. The first
+            ' This fallback search starts at 14.0, as in initComboCustom. The first
             ' key with a non-zero CustListCount is used.
-            Dim lpath As String = "Software\IronCAD\IronCAD 11.0\CustPropList"
+            Dim lpath As String = "Software\IronCAD\IronCAD 14.0\CustPropList"
             icIronCADUtilities.ReadRegistryLongValue(ICAOCommon.ICSystemUtils.ICRegistryKeys.CurrentUser, lpath, "CustListCount", iProps)
+
+            If iProps = 0 Then
+                lpath = "Software\IronCAD\IronCAD 13.0\CustPropList"
+                icIronCADUtilities.ReadRegistryLongValue(ICAOCommon.ICSystemUtils.ICRegistryKeys.CurrentUser, lpath, "CustListCount", iProps)
+            End If
+            If iProps = 0 Then
+                lpath = "Software\IronCAD\IronCAD 12.0\CustPropList"
+                icIronCADUtilities.ReadRegistryLongValue(ICAOCommon.ICSystemUtils.ICRegistryKeys.CurrentUser, lpath, "CustListCount", iProps)
+            End If
+            If iProps = 0 Then
+                lpath = "Software\IronCAD\IronCAD 11.0\CustPropList"
+                icIronCADUtilities.ReadRegistryLongValue(ICAOCommon.ICSystemUtils.ICRegistryKeys.CurrentUser, lpath, "CustListCount", iProps)
+            End If
 
             If iProps = 0 Then
                 lpath = "Software\IronCAD\IronCAD 10.0\CustPropList"
