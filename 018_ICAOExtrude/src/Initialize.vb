@@ -122,7 +122,7 @@ Module Initialize
             objUIform.ShowDialog()
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, String.Empty, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
