@@ -376,7 +376,7 @@ Module Interface_Renamed
 
         ' Called when the "thinwall" checkbox is checked/unchecked
 
-		Dim bInProcess As Boolean
+		Static bInProcess As Boolean
 
 		If Not bInProcess Then
 
