@@ -427,9 +427,9 @@ Friend Class UIForm
 	''' AcceptButton.
 	''' </summary>
 	Private Sub cmdOK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdOK.Click
-        ' From here on, a runtime error in any following line, ClickOK included, is skipped and
-        ' execution continues at the next statement.
-        On Error Resume Next
+        ' A runtime error in any following line, ClickOK included, is shown in a message box and
+        ' leaves the dialog open.
+        On Error GoTo ErrorHandler
 
         If Err.Number Then Exit Sub
 
@@ -439,6 +439,10 @@ Friend Class UIForm
 
         ' As with Cancel, the context is set before ClickOK runs.
         ClickOK()
+        Exit Sub
+
+ErrorHandler:
+        MessageBox.Show(Err.Description, My.Resources.IDS_MB_ERROR_TITLE, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 
     End Sub
 
