@@ -110,6 +110,8 @@ Friend Class frmEdit
     Dim cICSystemUtils As New ICAOCommon.ICSystemUtils
     Call cICSystemUtils.SetDefaultSystemFont(Me, True)
     Call cDialogUtils.GetStartPosition(ICAOCommon.DialogUtils.ICToolDialogs.EDIT_DIALOG, lLeft, lTop)
+    Me.Left = lLeft
+    Me.Top = lTop
   End Sub
 
   Private Sub frmEdit_FormClosed(ByVal eventSender As Object, ByVal eventArgs As FormClosedEventArgs) Handles MyBase.FormClosed
