@@ -230,6 +230,8 @@ Public Class ICExtrude
         'determine location in the scene to add the extrude
         If objParent.Type = EyeShapeTypes.eyeShapeTypeShape Then
             objShapeHistory = cSceneUtils.GetShapeHistory(objParent)
+        Else
+            objShapeHistory = objParent
         End If
 
         'start creating the extrude
@@ -529,14 +531,13 @@ Public Class ICExtrude
                 objExtrudeSolid.Variable(EyeSolidComponentVariables.eyeVariableDepth2).Value = dblDepth2
         End Select
 
-                ' This works on objNewExtrude, the shape stored by the last Create on this
-                ' instance, not on objExtrudeShape. Create must have run first.
+                ' This works on objExtrudeShape, the shape passed in.
                 If bNeedRotation Then
                     'need to rotate shape and profile data because
                     'when the extrude was created this flag was false but a
                     'reverse direction was required.
-                    objNewExtrude.Rotate(EyePositionAndAnchorComponentVariables.eyeVariableStartingX, 3.14159265358979)
-                    objOldProfile = objNewExtrude.Components(EyeShapeComponentTypes.eyeComponentSketch).Item(1).Profile
+                    objExtrudeShape.Rotate(EyePositionAndAnchorComponentVariables.eyeVariableStartingX, 3.14159265358979)
+                    objOldProfile = objExtrudeShape.Components(EyeShapeComponentTypes.eyeComponentSketch).Item(1).Profile
                     'delete all the paths of the old profile
                     Call DeletePaths(objOldProfile.Components(EyeShapeComponentTypes.eyeComponentPath))
                     Call MirrorProfileAboutAxis(1, cProfileData)
