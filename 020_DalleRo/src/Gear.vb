@@ -42,7 +42,7 @@ Public Class Gear
             cGear.DblClick(CShape, X, Y)
 
         Catch ex As Exception
-
+            Microsoft.VisualBasic.MsgBox(ex.Message, Microsoft.VisualBasic.MsgBoxStyle.Exclamation)
         End Try
         cGear = Nothing
         CShape = Nothing
