@@ -293,8 +293,8 @@ Partial Module GearMod
 
         Dim objUnitUtils As New UnitUtils
 
-        ' Any failure while finding or updating the shapes is caught and ignored, leaving the
-        ' status bar at its last message.
+        ' Any failure while finding or updating the shapes is caught and shown in a message box,
+        ' leaving the status bar at its last message.
         Try
             SetDisplayText(My.Resources.IDS_SB_CHANGING_THE_THICKNESS)
 
@@ -348,6 +348,7 @@ Partial Module GearMod
             objGearShape.Update()
             objPage.Update()
         Catch ex As Exception
+            MessageBox.Show(ex.Message, My.Resources.IDS_MB_ERROR_TITLE, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End Try
     End Sub
 
