@@ -139,6 +139,7 @@ Public Class RackGear
             m_objForm.ShowDialog()
 
         Catch Exc As Exception
+            MsgBox(Exc.Message, MsgBoxStyle.Exclamation)
         End Try
 
         ' The Catch takes every exception, so these references are released and cleanup runs even
