@@ -306,9 +306,9 @@ Partial Friend Class UIForm
 			Else
 				OnCmdOKEdit()
 			End If
-			' Under Resume Next, an error raised inside OnCmdOK or OnCmdOKEdit does not prevent
-			' the close.
-			Me.Close()
+			' Under Resume Next, an error raised inside OnCmdOK or OnCmdOKEdit is shown and leaves
+			' the dialog open.
+			If Err.Number = 0 Then Me.Close() Else MessageBox.Show(Err.Description, My.Resources.IDS_MB_ERROR_TITLE, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 		End If
 		On Error GoTo 0
 		
