@@ -430,6 +430,7 @@ Public Class dlgGroove
         m_cGroove.t = Val(txtT.Text.Replace(",", "."))
         m_cGroove.t1 = Val(txtT1.Text.Replace(",", "."))
         m_cGroove.a = Val(txtA.Text.Replace(",", "."))
+        m_cGroove.Pitch = Val(txtPitch.Text.Replace(",", "."))
 
 
         ' The first Apply creates the grooves and sets OnEdit, so every later Apply or Ok updates
