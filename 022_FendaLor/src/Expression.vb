@@ -294,9 +294,11 @@ Public Class Expression
                     'Update the length of the expression parsing.-----------'
                     lCurLen = Len(m_szExpression)
                     'End update---------------------------------------------'
+                    m_bDirty = True
+                    lPos1 = lPos1 + lLen2 - 1
                 End If
-                ' Searching resumes one past the match start, which lies inside the inserted
-                ' text.
+                ' Searching resumes just after the inserted text, or one past the match start
+                ' when nothing was replaced.
                 lPos1 = lPos1 + 1
             End If
         Loop
