@@ -867,6 +867,7 @@ Public Class ExpressionServer
             ' A field that names itself counts as circular. No value is compiled while the error
             ' is set.
             lError = 1
+            ClearFieldDependencies(lField)
             RaiseEvent CircularDependency(m_objFields(lField), m_lUserIDs(lField))
         Else
             ' Flag rules are checked only when no cycle was found, so at most one of the two
@@ -1001,6 +1002,7 @@ Public Class ExpressionServer
                         Exit For
                     Else
                         bResult = IsFieldCircularlyDependent(lQueryField, lIndex)
+                        If bResult Then Exit For
                     End If
                 End If
             Next
