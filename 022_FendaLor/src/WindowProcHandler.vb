@@ -97,6 +97,14 @@ Public Class WindowProcHandler
             l = m_lWindowData(WINDOW_DATA_HWND, lIndex1)
             m_lWindowData(WINDOW_DATA_HWND, lIndex1) = m_lWindowData(WINDOW_DATA_HWND, lIndex2)
             m_lWindowData(WINDOW_DATA_HWND, lIndex2) = l
+
+            l = m_lWindowData(WINDOW_DATA_OLD_WIN_PROC, lIndex1)
+            m_lWindowData(WINDOW_DATA_OLD_WIN_PROC, lIndex1) = m_lWindowData(WINDOW_DATA_OLD_WIN_PROC, lIndex2)
+            m_lWindowData(WINDOW_DATA_OLD_WIN_PROC, lIndex2) = l
+
+            l = m_lWindowData(WINDOW_DATA_NEW_WIN_PROC, lIndex1)
+            m_lWindowData(WINDOW_DATA_NEW_WIN_PROC, lIndex1) = m_lWindowData(WINDOW_DATA_NEW_WIN_PROC, lIndex2)
+            m_lWindowData(WINDOW_DATA_NEW_WIN_PROC, lIndex2) = l
         End If
     End Sub
 
