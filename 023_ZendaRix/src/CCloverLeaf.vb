@@ -174,9 +174,9 @@ Imports FendaLor
                     ValueOK = False
                 End If
             Case FIELD_ANGLE
-                ' The angle is converted to degrees with the punch's ratio; 0 and 90 are both
-                ' accepted.
-                If (Not ((Value * m_cPunch.AngleToDegreeRatio) >= 0 And (Value * m_cPunch.AngleToDegreeRatio) <= 90)) Then
+                ' The angle is converted to degrees with the punch's ratio; 0 is accepted and
+                ' 90 is not.
+                If (Not ((Value * m_cPunch.AngleToDegreeRatio) >= 0 And (Value * m_cPunch.AngleToDegreeRatio) < 90)) Then
                     strError = My.Resources.RESOURCE_ERROR_LESS_THAN_90_DEG
                     ValueOK = False
                 End If
