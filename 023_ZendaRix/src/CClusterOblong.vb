@@ -176,6 +176,10 @@ Imports FendaLor
             m_cPunch.FieldUsesPageLengthUnits(FIELD_INDENT) = True
 
             m_cPunch.Update()
+        Else
+            'Display error and abort
+            DisplayInitializationError()
+            ISMExtrude_OnUpdate = 1
         End If
         ' Releasing the engine unhooks its event handler, and clearing the path collection drops
         ' the reference to the shape's output. Cleanup runs whether or not initialization
