@@ -108,7 +108,7 @@ Imports ICAOCommon
             ' 2 and fails the test, while 3 passes.
             Case FIELD_ROWS, FIELD_COLS
                 ' validate whole number (using CSHORT)
-                If CShort(Value) = Value Then
+                If Value >= Short.MinValue AndAlso Value <= Short.MaxValue AndAlso CShort(Value) = Value Then
 
                     ' whole - check for 0 or less
                     If Not Value > 0 Then
