@@ -37,10 +37,10 @@ Imports SelroRo
 
         ' A cone deeper than the sheet is capped at the thickness, and the outer diameter is
         ' rebuilt from the same angle so the slope is kept. Example: the case above on a 1.5 sheet
-        ' gives depth 1.5 and OD 1.5 * 1 * 2 + 6 = 9.
+        ' gives depth 1.5 and OD 1.5 / 1 * 2 + 6 = 9.
         If CornerDepth > SheetThickness Then
             CornerDepth = SheetThickness
-            ODim = CornerDepth * Math.Tan(ADim / 2 * 0.017453292519943278) * 2 + IDim
+            ODim = CornerDepth / Math.Tan(ADim / 2 * 0.017453292519943278) * 2 + IDim
         End If
 
         ObjProfileComponents = Utils.RemoveGeneralPathComponents(FormingShapeArray.GetShape(FormingShape))
