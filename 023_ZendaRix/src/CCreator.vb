@@ -88,12 +88,13 @@ TableIDError:
 		Dim oCatalog As Object = Nothing
 		oCatalog = oApp.Catalogs.Item("SM_New")
 		If oCatalog Is Nothing Then
-			' A catalog created here is not given the name "SM_New" by this code.
+			' A catalog created here is given the name "SM_New" so later calls find it.
 			oCatalog = oApp.Catalogs.Add
 			If oCatalog Is Nothing Then
 				MsgBox("GetSMCatalogEntries: Cant get/create catalog!")
 				Return Nothing
 			End If
+			oCatalog.Name = "SM_New"
 		End If
 
 		Return oCatalog.Entries
