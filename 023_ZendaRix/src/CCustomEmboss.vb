@@ -216,6 +216,7 @@ Public Class CCustomEmboss
             m_cForm.FieldDescription(FIELD_BOT_BLEND) = My.Resources.Resources.RESOURCE_BOT_BLEND_DESCR
 
             ISMForm_OnEdit = m_cForm.Edit()
+            m_cForm.CleanupObjects()
         Else
             DisplayFormingInitializationError()
             m_cForm.CleanupObjects()
