@@ -481,6 +481,7 @@ Imports System.Runtime.InteropServices
 
         m_cEditFormInstance.ShowDialog()
 
+        m_cEditFormInstance.Dispose()
         m_cEditFormInstance = Nothing
         ' The result is whatever TransactionFlags holds once the dialog has closed.
         Edit = m_iTransactionFlags
