@@ -204,7 +204,7 @@ Public Class CPartialBridgeLance
             ' The side shape sits at the remove outline's full-width edge, half the total length
             ' back from the anchor.
             oPositionComponent.Variable(2).Value = dX - dTotalLength / 2
-            oPositionComponent.Variable(3).Value = -SheetThickness
+            oPositionComponent.Variable(3).Value = dZ - SheetThickness
             oPositionComponent.Variable(4).Value = 1
             oPositionComponent.Variable(7).Value = Dimensions.GetValue(1, FIELD_SIDE_ANGLE)
 
@@ -234,11 +234,14 @@ Public Class CPartialBridgeLance
         Dim dY_Top As Double
         Dim dZ_Top As Double
 
-        ' The remove shape only gets its extrude depth here, and its outline is kept. Side and top
-        ' are rebuilt because their sizes depend on thickness.
+        ' All three shapes get their extrude depth here and are rebuilt because their sizes
+        ' depend on thickness.
         SetExtrudeDistance(FormingShapeArray.GetShape(FORMING_SHAPE_REMOVE), SheetThickness)
         SetExtrudeDistance(FormingShapeArray.GetShape(FORMING_SHAPE_SIDE), SheetThickness)
         SetExtrudeDistance(FormingShapeArray.GetShape(FORMING_SHAPE_TOP), SheetThickness)
+
+        'Update Remove Shape
+        UpdateProfileGeometry(FormingShapeArray, FORMING_SHAPE_REMOVE, Dimensions, SheetThickness)
 
         'Update Side Shape
         UpdateProfileGeometry(FormingShapeArray, FORMING_SHAPE_SIDE, Dimensions, SheetThickness)
@@ -251,8 +254,9 @@ Public Class CPartialBridgeLance
 
         oPositionComponent = GetPositionComponent(FormingShapeArray.GetShape(FORMING_SHAPE_SIDE))
         If Not oPositionComponent Is Nothing Then
-            ' Only the depth of the side shape and the length and depth of the top shape are
-            ' refreshed. The other position variables keep the values set by the last full update.
+            ' Only the length and depth of the side and top shapes are refreshed. The other
+            ' position variables keep the values set by the last full update.
+            oPositionComponent.Variable(2).Value = dX - GetTotalLength(Dimensions, SheetThickness) / 2
             oPositionComponent.Variable(3).Value = dZ - SheetThickness
             oPositionComponent = Nothing
         End If
