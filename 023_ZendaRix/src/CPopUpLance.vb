@@ -32,8 +32,8 @@ Public Class CPopUpLance
         W = Dimensions.GetValue(1, 2)
         A1 = Dimensions.GetValue(1, 3)
         ' Converts A1 from degrees to radians. The inset shrinks each end of the far edge. For
-        ' example, L=10 and A1=30 give ProtrusionLen=5.
-        ProtrusionLen = L * Sin(A1 * 0.017453292519943278)
+        ' example, L=10 and A1=30 give ProtrusionLen=5.77.
+        ProtrusionLen = L * Tan(A1 * 0.017453292519943278)
 
         ' Each call clears the shape's old path and then adds a fresh closed trapezoid to it.
         Profile = Utils.RemoveExtrudePathComponents(FormingShapeArray.GetShape(FormingShape))
