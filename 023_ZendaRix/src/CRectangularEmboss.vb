@@ -172,7 +172,7 @@ Public Class CRectangularEmboss
         filletpos = GetPositionComponent(Obj)
         If Not filletpos Is Nothing Then
             filletpos.Variable(arCYC_C4V_C).Value = baseY + Length / 2 - Radius
-            filletpos.Variable(arCYC_C4V_CZ).Value = 0
+            filletpos.Variable(arCYC_C4V_CZ).Value = baseX
             ' Every forming shape sits one sheet thickness below the reference Z.
             filletpos.Variable(arCYC_C4V_Z).Value = BaseZ - SheetThickness
             filletpos = Nothing
