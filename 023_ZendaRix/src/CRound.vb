@@ -128,11 +128,13 @@ Public Class CRound
             m_cPunch.FieldUserName(FIELD_DIAMETER) = My.Resources.RESOURCE_DIAMETER
             m_cPunch.FieldVariableName(FIELD_DIAMETER) = My.Resources.RESOURCE_D
             m_cPunch.FieldDescription(FIELD_DIAMETER) = My.Resources.RESOURCE_DESCR_DIAM_CIRC
-            Return m_cPunch.Edit()
+            ISMExtrude_OnEdit = m_cPunch.Edit()
         Else
             DisplayInitializationError()
-            Return 1
+            ISMExtrude_OnEdit = 1
         End If
+        ' Cleanup runs whether or not initialization succeeded.
+        m_cPunch.CleanupObjects()
 
     End Function
 
