@@ -211,6 +211,7 @@ Public Class CRoundDimple
             ' On a failed edit, objects are cleaned up here. On success, Edit is returned without
             ' calling cleanup here.
             m_cForm.CleanupObjects()
+            Return 1
         End If
 
     End Function
