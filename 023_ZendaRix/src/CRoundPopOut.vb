@@ -59,12 +59,12 @@ Public Class CRoundPopOut
 		dx2 = (dHoleDiam / 2 + SheetThickness) * Sin(0.17453292519943278)
 		dy2 = (dHoleDiam / 2 + SheetThickness) * Cos(0.17453292519943278)
 
-		' Divides by 2 * dStartx, which is zero only for a zero diameter; ValidateField rejects
-		' that. In the diameter 10, thickness 1 example: dRad2 ≈ (6 - 5.909) / 1.737 ≈ 0.052 and
-		' dRad3 ≈ (5 - 1.042) / 9.848 ≈ 0.402.
-		dRad2 = ((dSpindleDiam / 2) - dy2) / (2 * dStartx)
+		' Divides by 2 * dx2, which is zero only when diameter and thickness are both zero;
+		' ValidateField rejects a zero diameter. In the diameter 10, thickness 1 example:
+		' dRad2 ≈ (6 - 5.909) / 2.084 ≈ 0.044 and dRad3 ≈ (5 - 0.868) / 9.848 ≈ 0.420.
+		dRad2 = ((dSpindleDiam / 2) - dy2) / (2 * dx2)
 
-		dRad3 = ((dHoleDiam / 2) - dx2) / (2 * dStarty)
+		dRad3 = ((dHoleDiam / 2) - dStartx) / (2 * dStarty)
 
 
 		vProfiles = RemoveGeneralPathComponents(FormingShapeArray.GetShape(FormingShape))
