@@ -141,6 +141,7 @@ Imports SelroRo
             RetVal = ISMReturn.ISMReturnOK
         End If
 
+        m_cPunch.CleanupObjects()
         Return RetVal
     End Function
 End Class
