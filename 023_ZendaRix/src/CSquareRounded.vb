@@ -196,6 +196,8 @@ Public Class CSquareRounded
             iReturnCode = 1
         End If
 
+        m_cPunch.CleanupObjects()
+
         Return iReturnCode
     End Function
 
