@@ -151,6 +151,7 @@ Public Class CTrapezoid
         If m_cPunch.InitializeUpdate(Shape) Then
             m_cPunch.FieldUsesPageLengthUnits(FIELD_LENGTH) = True
             m_cPunch.FieldUsesPageLengthUnits(FIELD_HEIGHT) = True
+            m_cPunch.FieldUsesPageLengthUnits(FIELD_RADIUS) = True
 
             m_cPunch.Update()
         End If
