@@ -108,6 +108,8 @@ Imports FendaLor
 			' Reports an error that has already been shown to the user.
 			ISMExtrude_OnEdit = Utils.ercErrorReportedStay
 		End If
+		
+		m_cPunch.CleanupObjects()
 	End Function
 	
 End Class
