@@ -636,7 +636,8 @@ Public Class CKeywayOut
                 ExpressionServer.FieldValue(FIELD_DIAMETER) = dDiameter
                 ' The key's end half-width, W/2 minus the taper offset, must not go below
                 ' zero, or the two tapered sides would cross; equality leaves a pointed end.
-                blnAngleOK = dWidth >= dTaperOffset
+                ' The angle must also be from 0 to below 90 degrees, or the sides flare out.
+                blnAngleOK = dWidth >= dTaperOffset And dAngle >= 0 And dAngle < 90
             Else
                 blnAngleOK = False
             End If
