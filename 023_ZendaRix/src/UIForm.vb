@@ -154,7 +154,11 @@ Friend Class UIForm
         Else
             'Get index of selected item
             'Items start at 0 for .net
-            nStandardIndex = lvwStandards.FocusedItem.Index + 1
+            If lvwStandards.SelectedItems.Count > 0 Then
+                nStandardIndex = lvwStandards.SelectedItems(0).Index + 1
+            Else
+                nStandardIndex = lvwStandards.FocusedItem.Index + 1
+            End If
 
             ' Reselecting the punch's current standard counts as no change, so the geometry is not
             ' rebuilt.
