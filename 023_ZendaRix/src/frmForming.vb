@@ -425,7 +425,11 @@ Friend Class frmForming
 
 				'See if the current state is custom (based only on the dimensions)
 				'If it is, let the user switch it to standard
-				lFormat = lvwStandards.FocusedItem.Index() + 1
+				If lvwStandards.SelectedItems.Count > 0 Then
+					lFormat = lvwStandards.SelectedItems(0).Index() + 1
+				Else
+					lFormat = lvwStandards.FocusedItem.Index() + 1
+				End If
 
 				' Picking the standard already in use gives status 1, the same as no change.
 				' lFormat is the 1-based row number.
