@@ -41,11 +41,16 @@ Module Program
         Dim tmpReg As RegistryKey = My.Computer.Registry.CurrentUser.OpenSubKey("Software")
         Dim AppPath As String = Nothing
         If Not (tmpReg Is Nothing) Then
+            Dim prevReg As RegistryKey = tmpReg
             tmpReg = tmpReg.OpenSubKey("Prirevo")
+            prevReg.Close()
             If Not (tmpReg Is Nothing) Then
+                prevReg = tmpReg
                 tmpReg = tmpReg.OpenSubKey("IronPROXT")
+                prevReg.Close()
                 If Not (tmpReg Is Nothing) Then
                     AppPath = tmpReg.GetValue("ApplDir")
+                    tmpReg.Close()
                 End If
             End If
         End If
