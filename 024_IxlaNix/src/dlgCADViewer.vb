@@ -82,10 +82,11 @@ Public Class dlgCADViewer
 
     Private Sub dlgCADViewer_FormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
         'Save Position
-        SaveSetting("IxlaNix", "Dialog", "Top", Me.Top)
-        SaveSetting("IxlaNix", "Dialog", "Left", Me.Left)
-        SaveSetting("IxlaNix", "Dialog", "Width", Me.Width)
-        SaveSetting("IxlaNix", "Dialog", "Height", Me.Height)
+        Dim savedBounds As Rectangle = If(Me.WindowState = FormWindowState.Minimized, Me.RestoreBounds, Me.Bounds)
+        SaveSetting("IxlaNix", "Dialog", "Top", savedBounds.Top)
+        SaveSetting("IxlaNix", "Dialog", "Left", savedBounds.Left)
+        SaveSetting("IxlaNix", "Dialog", "Width", savedBounds.Width)
+        SaveSetting("IxlaNix", "Dialog", "Height", savedBounds.Height)
     End Sub
 
     Private Sub dlgCADViewer_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
@@ -115,6 +116,7 @@ Public Class dlgCADViewer
             Cursor.Current = Cursors.WaitCursor
 
             IproCtrlCADViewer.CADFile = strNewFile
+            tsLabel.Text = strNewFile
             IproCtrlCADViewer.PopulateComboLayout(tsComboLayout)
             IproCtrlCADViewer.FitToScreen()
             IproCtrlCADViewer.Invalidate()
