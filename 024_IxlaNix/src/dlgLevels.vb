@@ -103,13 +103,16 @@ Public Class dlgLevels
                 ' The row index is stored here for ColorPickerLevel_ColorChanged, which reads it
                 ' back to find the layer.
                 ColorPickerLevel.Tag = e.RowIndex
+                bOnInit = True
                 ColorPickerLevel.Color = GridLevels.Rows(e.RowIndex).Cells(2).Style.BackColor
+                bOnInit = False
                 ColorPickerLevel.Visible = True
             End If
         End If
     End Sub
 
     Private Sub ColorPickerLevel_ColorChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ColorPickerLevel.ColorChanged
+        If bOnInit Then Exit Sub
         ' Tag holds the row set by the last colour cell click.
         Dim iRow As Integer = ColorPickerLevel.Tag
         Dim cLayer As DxfLayer = m_cCADViewerCtrl.DxfModel.Layers(iRow)
