@@ -56,6 +56,7 @@ Imports System.Runtime.InteropServices
 		End If
 		' Show the form
 		objForm.ShowDialog()
+		objForm.Dispose()
 
 		' Destroy the objects
 		objShapeParent = Nothing
