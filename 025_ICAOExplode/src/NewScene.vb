@@ -74,7 +74,7 @@ Module NewScene
     ' Purpose: saving original scene
     Public Function SaveOriginal() As Boolean
 
-        ' False only when no file name was chosen, in which case nothing is saved.
+        ' False when no file name was chosen or when saving under the chosen name failed.
         Dim bSuccess As Boolean = True
 
         objForm.lblStatus.Text = My.Resources.IDS_SB_SAVING_ORIGINAL_SCENE
@@ -101,6 +101,7 @@ Module NewScene
                 Catch excError As Exception
                     ' error saving this scene
                     MessageBox.Show(My.Resources.IDS_MB_SAVE_SCENE_FAIL_1 & Environment.NewLine & My.Resources.IDS_MB_SAVE_SCENE_FAIL_2 & Environment.NewLine & My.Resources.IDS_MB_SAVE_SCENE_FAIL_3, My.Resources.IDS_MB_SAVE_SCENE_FAIL_TITLE, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                    bSuccess = False
                 End Try
             End If
             ' a scene has been passed in so check to see if it is the master or not
@@ -117,6 +118,7 @@ Module NewScene
                 Catch excError As Exception
                     ' error saving this scene
                     MessageBox.Show(My.Resources.IDS_MB_ERROR_NUMBER & Err.Number & Environment.NewLine & My.Resources.IDS_MB_ERROR_DESCRIPTION & Err.Description & Environment.NewLine & My.Resources.IDS_MB_ERROR_SOURCE & Err.Source)
+                    bSuccess = False
                 End Try
             End If
         End If
