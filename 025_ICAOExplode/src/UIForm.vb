@@ -248,6 +248,8 @@ Public Class UIForm
             If chkNewScene.CheckState = CheckState.Checked Then
                 ' A failed save of the original scene stops before anything is exploded.
                 If NewScene.SaveOriginal() = False Then
+                    cmdExit.Enabled = True
+                    lblStatus.Text = String.Empty
                     Exit Sub
                 End If
             End If
