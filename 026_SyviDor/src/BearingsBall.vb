@@ -908,7 +908,7 @@ GetBallBearingIntersection(dblBallDiameter, (dblInsideRingOuterDiameter + dblOut
                 ' ShapePosition is repointed at that copy before its fields are set.
                 ShapePosition.Shape = objCirclesForDoubleRow(i).Copy(CType(True, Object))
                 'shift the roller
-                ShapePosition.PosZ = Thickness - (dblOffset + BallDiameter)
+                ShapePosition.PosZ = Thickness - (2 * dblOffset + BallDiameter)
                 'Do we slide the ring over or not, for double ring bearings?
                 If bShiftAngle Then
                     'Shift angle of second set of balls to provide better roller retention
