@@ -452,7 +452,7 @@ Friend Module BearingsRoller
         tPoint.Y = dblHeight
         ' tPoint2 is the lower end of the outer-ring raceway. The outer ring profile and the later
         ' recalculation of this point use the same offset and must change with it.
-        tPoint2.X = tPoint.X + (System.Math.Atan(dblContactAngle) * dblOutsideRingHeight)
+        tPoint2.X = tPoint.X + (System.Math.Tan(dblContactAngle) * dblOutsideRingHeight)
         tPoint2.Y = dblHeight - dblOutsideRingHeight
 
         'Get line that runs through the outside ring
@@ -506,13 +506,13 @@ Friend Module BearingsRoller
         objPath.SetStartPoint(dblSID / 2.0#, dblHeight)
         objPath.AddLineTo(dblOutsideDiameter / 2.0#, dblHeight)
         objPath.AddLineTo(dblOutsideDiameter / 2.0#, (dblHeight - dblOutsideRingHeight))
-        objPath.AddLineTo((dblSID / 2.0# + ((System.Math.Atan(dblContactAngle)) * dblOutsideRingHeight)), (dblHeight - dblOutsideRingHeight))
+        objPath.AddLineTo((dblSID / 2.0# + ((System.Math.Tan(dblContactAngle)) * dblOutsideRingHeight)), (dblHeight - dblOutsideRingHeight))
         objPath.AddLineTo(dblSID / 2.0#, dblHeight)
         objPath.AddFilletAt(2, dblRadius3)
         Utils.UpdateSpinShape(shpSpinShape)
 
         'Fetch the bearing point after fillet
-        tPoint.X = tPoint.X + (System.Math.Atan(dblContactAngle) * dblOutsideRingHeight)
+        tPoint.X = tPoint.X + (System.Math.Tan(dblContactAngle) * dblOutsideRingHeight)
         tPoint.Y = dblHeight - dblOutsideRingHeight
         dblTopWidth = Utils.GetPointDistance(tPoint, tEdgePoint)
 
