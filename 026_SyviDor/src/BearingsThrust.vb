@@ -131,7 +131,7 @@ Public Sub CreateTDA(ByRef Parent As Object, ByRef dblBoreDiameter As Double, By
     Call UpdateSpinShape(udtProf)
 
     dblMiddleBallCenterHeight = dblBallDiameter - dblBallRadius + dblTopRingHeight - (dblHeight / 2 - dblMiddleRingThickness / 2)
-    dblMiddleBallRadius = ((dblBallDiameter / 2) ^ 0.5 - (dblBallDiameter / 2 - dblMiddleBallCenterHeight) ^ 0.5) ^ 0.5
+    dblMiddleBallRadius = ((dblBallDiameter / 2) ^ 2 - (dblBallDiameter / 2 - dblMiddleBallCenterHeight) ^ 2) ^ 0.5
     ' Same depth-over-chord ratio, with the chord being 2 * dblMiddleBallRadius.
     dblMiddleBallCenterDisp = dblMiddleBallCenterHeight / (dblMiddleBallRadius * 2)
 
