@@ -32,6 +32,7 @@ Friend Module Initialize
 
         GetUIFormInstance()
         m_objUIForm.ShowDialog()
+        m_objUIForm.Dispose()
         ' ShowDialog blocks, so the edited bearing is released only after the dialog closes.
         objEditBearing = Nothing
     End Sub
@@ -112,6 +113,7 @@ Friend Module Initialize
 
             GetUIFormInstance()
             m_objUIForm.ShowDialog()
+            m_objUIForm.Dispose()
 
         Catch ex As Exception
             ' Any failure ends the drop silently. If it happens after the delete, the dropped
