@@ -153,14 +153,16 @@ Public Class dlgCADViewer
         Dim Key As RegistryKey = My.Computer.Registry.CurrentUser.OpenSubKey("Software")
         Dim str As String = Nothing
         If Not (Key Is Nothing) Then
-
+            Dim prevKey As RegistryKey = Key
             Key = Key.OpenSubKey("Prirevo")
+            prevKey.Close()
             If Not (Key Is Nothing) Then
-
+                prevKey = Key
                 Key = Key.OpenSubKey("IronPROXT")
+                prevKey.Close()
                 ' In VB a Nothing string equals "", so a missing key or value falls through to
                 ' the default folder.
-                If Not (Key Is Nothing) Then str = Key.GetValue("ApplDir")
+                If Not (Key Is Nothing) Then str = Key.GetValue("ApplDir") : Key.Close()
             End If
         End If
         If str = "" Then str = "C:\IronPROXT\"
@@ -177,6 +179,7 @@ Public Class dlgCADViewer
                     ' If the key is missing, Key is Nothing and the exception is swallowed,
                     ' which leaves strThreadFile empty and uses the file association.
                     strThreadFile = Key.GetValue("ThreadFile")
+                    Key.Close()
                 Catch ex As Exception
 
                 End Try
