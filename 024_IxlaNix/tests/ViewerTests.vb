@@ -101,6 +101,34 @@ Public Class ViewerTests
         Assert.Equal("255;0;128;0;Green", GetSetting("IxlaNix", "Settings", "ConvertElementsToColor", ""))
     End Sub
 
+    ''' <summary>A click on a layer's colour cell only shows the picker over it: the layer keeps
+    ''' its colour index until a colour is chosen.</summary>
+    <Fact>
+    Public Sub Levels_AClickOnAColourCell_LeavesTheLayerColour()
+        Dim viewer As New dlgCADViewer With {.CADFile = Drawing}
+        Dim ctrl As IPROCtrlCADViewer = Nothing
+
+        ShowAndRun(viewer,
+            Function()
+                ctrl = DirectCast(viewer.Controls("IproCtrlCADViewer"), IPROCtrlCADViewer)
+                ToolButton(viewer, "tsBtnLevels").PerformClick()
+                viewer.Close()
+                Return True
+            End Function,
+            Function()
+                Dim levels As dlgLevels = OpenForm(Of dlgLevels)()
+                If levels Is Nothing Then Return False
+                Dim grid = DirectCast(levels.Controls("GridLevels"), DataGridView)
+                Dim iHoles As Integer = grid.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(0).Value) = "HOLES").Index
+                GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).
+                    Invoke(grid, {New DataGridViewCellEventArgs(2, iHoles)})
+                levels.Close()
+                Return True
+            End Function)
+
+        Assert.Equal("Index 5", ctrl.DxfModel.Layers.First(Function(l) l.Name = "HOLES").Color.ToString())
+    End Sub
+
     <Fact>
     Public Sub Settings_OkStoresTheColours_TheViewerAndTheDialogReadThemBack()
         Dim viewer As New dlgCADViewer With {.CADFile = Drawing}
