@@ -96,6 +96,45 @@ Public Class BearingJobTests
         Assert.Equal(outside / 2, OutsideRadius(bearing), 9)
     End Sub
 
+    ''' <summary>The outline spun into the ring named ring of the bearing named bearing.</summary>
+    Private Function RingPath(bearing As String, ring As String) As CadHost.Component
+        Dim part = m_page.AllShapes().First(Function(s) s.Name = ring AndAlso s.Parent.Name = bearing)
+        Return m_page.AllShapes().First(Function(s) s.Parent Is part).Component(15).Profile.Components(3).Cast(Of CadHost.Component)().First()
+    End Function
+
+    ''' <summary>The radius of the first arc of a path: its chord from the point before, its depth S1 x chord.</summary>
+    Private Shared Function GrooveRadius(path As CadHost.Component) As Double
+        Dim i = Enumerable.Range(1, path.Curves.Count).First(Function(n) path.Curves(n).Type = 2)
+        Dim a = Math.Abs(CDbl(path.Variable(1, i).Value) - CDbl(path.Variable(1, i - 1).Value)) / 2
+        Dim h = CDbl(path.Variable(9, i).Value) * 2 * a
+        Return (a * a + h * h) / (2 * h)
+    End Function
+
+    ''' <summary>The balls and rollers fit their rings: a 30BK (width 20, balls 7.7) has its two rows
+    ''' one gap (20 - 2 x 7.7) / 3 from the bottom and from the top; a 60TDA's middle ring has grooves
+    ''' of the balls' radius, as its top ring has; a 25TS's outer raceway slopes at the table's contact
+    ''' angle, 12 degrees from the axis.</summary>
+    <Fact>
+    Public Sub TheRingsFitTheBallsAndRollers()
+        For Each item In {(0, "_optBallBearing_4", "30"), (2, "_optThrustBearing_1", "60"), (1, "_optRollerBearing_5", "25")}
+            Assert.Empty(RunDialog("SyviDor.Bearing", "Drop", DroppedItem(),
+                                   Sub(dialog)
+                                       Find(Of TabControl)(dialog, "tabBearingTypes").SelectedIndex = item.Item1
+                                       Find(Of RadioButton)(dialog, item.Item2).Checked = True
+                                       Type(dialog, "txtBoreDiameter", item.Item3)
+                                   End Sub, "cmdOK"))
+        Next
+
+        Dim gap = (20 - 2 * 7.7) / 3
+        Dim ball = m_page.AllShapes().First(Function(s) s.Name = "Ball" AndAlso s.Parent.Parent.Name = "30BK Bearing")
+        Assert.Equal(gap, CDbl(ball.Component(4).Variable(3).Value), 9)
+        Assert.Equal(gap + 7.7, m_page.AllShapes().Where(Function(s) s.Parent Is ball).Max(Function(s) CDbl(s.Component(4).Variable(3).Value)), 9)
+        Assert.Equal(GrooveRadius(RingPath("60TDA Bearing", "Top Ring")), GrooveRadius(RingPath("60TDA Bearing", "Middle Ring")), 9)
+        Dim race = RingPath("25TS Bearing", "Outside Ring")
+        Dim n = race.Curves.Count - 1
+        Assert.Equal(12.0, Math.Atan((CDbl(race.Variable(1, n).Value) - CDbl(race.Variable(1, 0).Value)) / (CDbl(race.Variable(2, 0).Value) - CDbl(race.Variable(2, n).Value))) * 180 / Math.PI, 9)
+    End Sub
+
     <Fact>
     Public Sub EditingABearingRebuildsItAsTheNewType()
         Dim old As New SyviDor.BallBearing With {.BearingType = SyviDor.BallBearing.BallBearings.BL, .BoreDiameter = 30, .PosX = 20}
