@@ -206,6 +206,7 @@ Public Class dlgCADViewer
     Private Sub tsBtnSettings_Click(sender As Object, e As EventArgs) Handles tsBtnSettings.Click
         Dim dlgSettings As New dlgSettings()
         dlgSettings.ShowDialog()
+        dlgSettings.Dispose()
 
         ' This raises SelectedIndexChanged, so the view goes back to the first layout, but
         ' only when the index was not already 0. It needs the combo to hold at least one item.
@@ -270,6 +271,7 @@ Public Class dlgCADViewer
             Dim dlgLevel As New dlgLevels()
             dlgLevel.IxlaNix = IproCtrlCADViewer
             dlgLevel.ShowDialog()
+            dlgLevel.Dispose()
         End If
     End Sub
 End Class
