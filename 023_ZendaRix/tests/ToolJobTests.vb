@@ -193,4 +193,30 @@ Public Class ToolJobTests
         Next
         Assert.Equal(-0.05, CDbl(app.ActivePage.FindShape("Interior").Components(4).Item(1).Variable(3).Value), 9)
     End Sub
+
+    <Fact>
+    Public Sub EditKeepingTheStandardInUse_KeepsIt()
+        Messages.Clear()
+        ' A punch and a form each use their standard 2, which shows selected; the user presses OK
+        ' without touching the list: nothing changes.
+        Dim app = Scene("round.scene")
+        Dim t = FillAndOk("UIForm", Sub(f)
+                                    End Sub)
+        Dim result = Run(app, "ZendaRix.CRound", "Round", "ISMExtrude_OnEdit")
+        t.Dispose()
+        Assert.Equal(1, CInt(result))
+        Assert.Equal(1, app.ActivePage.FindShape("Round").Components(63).Item(1).RowIndex)
+
+        app = Scene("dimple.scene")
+        Dim form As Object = app.ActivePage.FindShape("Dimple").Components(64).Item(1)
+        form.TableUsed = True
+        form.RowIndex = 1
+        t = FillAndOk("frmForming", Sub(f)
+                                    End Sub)
+        result = Run(app, "ZendaRix.CDimple", "Dimple", "ISMForm_OnEdit")
+        t.Dispose()
+        Assert.Equal(1, CInt(result))
+        Assert.Equal(1, form.RowIndex)
+        Assert.Empty(Messages)
+    End Sub
 End Class
