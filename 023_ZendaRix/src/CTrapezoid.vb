@@ -152,6 +152,7 @@ Public Class CTrapezoid
             m_cPunch.FieldUsesPageLengthUnits(FIELD_LENGTH) = True
             m_cPunch.FieldUsesPageLengthUnits(FIELD_HEIGHT) = True
             m_cPunch.FieldUsesPageLengthUnits(FIELD_RADIUS) = True
+            m_cPunch.FieldUsesPageAngleUnits(FIELD_ANGLE) = True
 
             m_cPunch.Update()
         End If
