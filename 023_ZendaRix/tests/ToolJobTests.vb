@@ -219,4 +219,27 @@ Public Class ToolJobTests
         Assert.Equal(1, form.RowIndex)
         Assert.Empty(Messages)
     End Sub
+
+    <Fact>
+    Public Sub TrapezoidPunchUpdate_RoundsTheCornersAndSlopesTheSidesInPageUnits()
+        Messages.Clear()
+        Dim app = Scene("round.scene")
+        Dim round As Object = app.ActivePage.FindShape("Round")
+        ' Custom dimensions as stored (meters, radians): length 40, height 10, radius 2 mm, 45 degrees.
+        Dim dims As New SelroRo.CDimensionTable
+        dims.SetTableDimensions(1, 4, False)
+        Dim values = {0.04, 0.01, 0.002, Math.PI / 4}
+        For c = 1 To 4 : dims.SetValue(1, c, values(c - 1)) : Next
+        round.Components(63).Item(1).CurrentToolParams = dims
+
+        Run(app, "ZendaRix.CTrapezoid", "Round", "ISMExtrude_OnUpdate")
+
+        Assert.Empty(Messages)
+        ' Each corner's fillet has radius 2 mm; the bottom edge is pulled in by 10 * tan 45 = 10.
+        Dim outline As Object = Paths(round).Item(1)
+        For Each i In {1, 3, 5, 7}
+            Assert.Equal(2.0, CDbl(outline.Variable(3, i).Value), 9)
+        Next
+        Assert.Equal(10.0, CDbl(outline.Variable(1, 5).Value), 9)
+    End Sub
 End Class
