@@ -242,4 +242,23 @@ Public Class ToolJobTests
         Next
         Assert.Equal(10.0, CDbl(outline.Variable(1, 5).Value), 9)
     End Sub
+
+    <Fact>
+    Public Sub CountersinkDeeperThanTheSheet_KeepsItsSlope()
+        Messages.Clear()
+        Dim app = Scene("dimple.scene")
+        ' Custom dimensions as stored: inside 6, outside 10 mm, 60 degrees, then the maximum and
+        ' minimum sheet thickness; the cone (2 * tan 30 = 1.15 deep) is capped at the 1 mm sheet.
+        Dim dims As New SelroRo.CDimensionTable
+        dims.SetTableDimensions(1, 5, False)
+        Dim values = {0.006, 0.01, Math.PI / 3, -1.0, -1.0}
+        For c = 1 To 5 : dims.SetValue(1, c, values(c - 1)) : Next
+        app.ActivePage.FindShape("Dimple").Components(64).Item(1).CurrentToolParams = dims
+
+        Run(app, "ZendaRix.CCountersink", "Dimple", "ISMForm_OnUpdate")
+
+        Assert.Empty(Messages)
+        ' The rim is rebuilt on the same slope: radius 3 + 1 / tan 30 = 4.732.
+        Assert.Equal(3 + 1 / Math.Tan(Math.PI / 6), CDbl(Paths(app.ActivePage.FindShape("Disc")).Item(1).Variable(1, 1).Value), 9)
+    End Sub
 End Class
