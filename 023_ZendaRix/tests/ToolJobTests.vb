@@ -261,4 +261,19 @@ Public Class ToolJobTests
         ' The rim is rebuilt on the same slope: radius 3 + 1 / tan 30 = 4.732.
         Assert.Equal(3 + 1 / Math.Tan(Math.PI / 6), CDbl(Paths(app.ActivePage.FindShape("Disc")).Item(1).Variable(1, 1).Value), 9)
     End Sub
+
+    <Fact>
+    Public Sub RectangularEmbossUpdate_CentresTheSpanOnTheMovedCut()
+        Messages.Clear()
+        Dim app = Scene("rectemboss.scene")
+        ' The cut (the reference) has been moved 5 across the width (its Y).
+        app.ActivePage.FindShape("Remove").Components(4).Item(1).Variable(2).Value = 5.0
+
+        Run(app, "ZendaRix.CRectangularEmboss", "RectEmboss", "ISMForm_OnUpdate")
+
+        Assert.Empty(Messages)
+        ' The span follows it across, as the ribs and corners do (rib: 5 + 20 / 2 - 3).
+        Assert.Equal(5.0, CDbl(app.ActivePage.FindShape("Span").Components(4).Item(1).Variable(2).Value), 9)
+        Assert.Equal(12.0, CDbl(app.ActivePage.FindShape("RightRib").Components(4).Item(1).Variable(2).Value), 9)
+    End Sub
 End Class
