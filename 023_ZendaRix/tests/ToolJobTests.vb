@@ -276,4 +276,22 @@ Public Class ToolJobTests
         Assert.Equal(5.0, CDbl(app.ActivePage.FindShape("Span").Components(4).Item(1).Variable(2).Value), 9)
         Assert.Equal(12.0, CDbl(app.ActivePage.FindShape("RightRib").Components(4).Item(1).Variable(2).Value), 9)
     End Sub
+
+    <Fact>
+    Public Sub PopUpLanceUpdate_NarrowsTheFarEdgeByTheTopAngle()
+        Messages.Clear()
+        Dim app = Scene("dimple.scene")
+        ' Length 10, width 20 mm, top angle 30, side angle 45 degrees, then the sheet limits.
+        Dim dims As New SelroRo.CDimensionTable
+        dims.SetTableDimensions(1, 6, False)
+        Dim values = {0.01, 0.02, Math.PI / 6, Math.PI / 4, -1.0, -1.0}
+        For c = 1 To 6 : dims.SetValue(1, c, values(c - 1)) : Next
+        app.ActivePage.FindShape("Dimple").Components(64).Item(1).CurrentToolParams = dims
+
+        Run(app, "ZendaRix.CPopUpLance", "Dimple", "ISMForm_OnUpdate")
+
+        Assert.Empty(Messages)
+        ' The far edge ends 10 * tan 30 in from each side: x = 10 - 5.774.
+        Assert.Equal(10 - 10 * Math.Tan(Math.PI / 6), CDbl(Paths(app.ActivePage.FindShape("Disc")).Item(1).Variable(1, 2).Value), 9)
+    End Sub
 End Class
