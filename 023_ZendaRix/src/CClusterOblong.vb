@@ -129,9 +129,8 @@ Imports FendaLor
         Select Case Field
             Case FIELD_ROWS, FIELD_COLS
                 ' CShort rounds, so any fractional value fails the equality; values outside the
-                ' Short range make CShort throw an OverflowException instead of reaching the
-                ' check.
-                If CShort(Value) = Value Then
+                ' Short range fail before CShort is reached.
+                If Value >= Short.MinValue AndAlso Value <= Short.MaxValue AndAlso CShort(Value) = Value Then
                     ' Zero and negative counts are rejected; a count of 0 would produce no
                     ' oblongs.
                     If Not (Value > 0) Then

@@ -94,7 +94,7 @@ Imports SelroRo
             ' numbers pass.
             Case FIELD_ROWS, FIELD_COLS
                 ' validate whole number (using CSHORT)
-                If CShort(Value) = Value Then
+                If Value >= Short.MinValue AndAlso Value <= Short.MaxValue AndAlso CShort(Value) = Value Then
 
                     ' whole - check for 0 or less
                     If Not Value > 0 Then
