@@ -348,6 +348,7 @@ Public Class CPunch
 
 
         'Empty pointers
+        m_cEditFormInstance.Dispose()
         m_cEditFormInstance = Nothing
 
         ' The form receives Me in InitializeFields, so this value reflects any TransactionFlags
