@@ -225,10 +225,11 @@ Imports FendaLor
             m_cPunch.FieldDescription(FIELD_SLOT_WIDTH) = My.Resources.RESOURCE_DESCR_CLOVERLEAF_SW
             m_cPunch.FieldDescription(FIELD_ANGLE) = My.Resources.RESOURCE_DESCR_CLOVERLEAF_A
 
-            Return m_cPunch.Edit()
+            ISMExtrude_OnEdit = m_cPunch.Edit()
         Else
             DisplayInitializationError()
-            Return 1
+            ISMExtrude_OnEdit = 1
         End If
+        m_cPunch.CleanupObjects()
     End Function
 End Class

@@ -90,12 +90,13 @@ Inherits SelroRo.ISMExtrude
            m_cPunch.FieldVariableName(FIELD_WIDTH) = My.Resources.RESOURCE_W
            m_cPunch.FieldDescription(FIELD_RADIUS) = My.Resources.RESOURCE_DESCR_RADIUS_RADII
            m_cPunch.FieldDescription(FIELD_WIDTH) = My.Resources.RESOURCE_DESCR_CIRCLED_WIDTH
-           Return m_cPunch.Edit()
+           ISMExtrude_OnEdit = m_cPunch.Edit()
        Else
            Utils.DisplayInitializationError()
            ' 1 is returned when initialization fails. The error has already been shown to the user
            ' at this point.
-           Return 1
+           ISMExtrude_OnEdit = 1
        End If
+       m_cPunch.CleanupObjects()
    End Function
 End Class

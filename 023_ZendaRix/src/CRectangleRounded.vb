@@ -115,10 +115,11 @@ Inherits SelroRo.ISMExtrude
            m_cPunch.FieldDescription(FIELD_LENGTH) = My.Resources.RESOURCE_DESCR_RECT_L
            m_cPunch.FieldDescription(FIELD_WIDTH) = My.Resources.RESOURCE_DESCR_RECT_W
            m_cPunch.FieldDescription(FIELD_RADIUS) = My.Resources.RESOURCE_DESCR_RADIUS
-           Return m_cPunch.Edit()
+           ISMExtrude_OnEdit = m_cPunch.Edit()
        Else
            Utils.DisplayInitializationError()
-           Return 1
+           ISMExtrude_OnEdit = 1
        End If
+       m_cPunch.CleanupObjects()
    End Function
 End Class

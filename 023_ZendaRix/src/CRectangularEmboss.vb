@@ -382,6 +382,7 @@ Public Class CRectangularEmboss
             m_cForm.FieldDescription(FIELD_DEPTH) = My.Resources.RESOURCE_DESCR_EMBOSS_H
 
             ISMForm_OnEdit = m_cForm.Edit()
+            m_cForm.CleanupObjects()
         Else
             DisplayFormingInitializationError()
             m_cForm.CleanupObjects()

@@ -205,11 +205,10 @@ Public Class CRoundDimple
             m_cForm.FieldDescription(FIELD_DIAMETER) = My.Resources.RESOURCE_DESCR_DIMPLE_D
             m_cForm.FieldDescription(FIELD_HEIGHT) = My.Resources.RESOURCE_DESCR_DIMPLE_H
 
-            Return m_cForm.Edit
+            ISMForm_OnEdit = m_cForm.Edit
+            m_cForm.CleanupObjects()
         Else
             DisplayFormingInitializationError()
-            ' On a failed edit, objects are cleaned up here. On success, Edit is returned without
-            ' calling cleanup here.
             m_cForm.CleanupObjects()
             Return 1
         End If

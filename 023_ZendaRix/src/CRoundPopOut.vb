@@ -233,10 +233,9 @@ Public Class CRoundPopOut
             m_cForm.FieldDescription(FIELD_DIAMETER) = My.Resources.RESOURCE_DESCR_POPOUT_D
 
             ISMForm_OnEdit = m_cForm.Edit()
+            m_cForm.CleanupObjects()
         Else
             DisplayFormingInitializationError()
-            ' Cleanup runs here only on the failure path; after a successful Edit it is not called
-            ' in this method.
             m_cForm.CleanupObjects()
         End If
     End Function

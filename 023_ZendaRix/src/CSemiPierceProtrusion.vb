@@ -222,8 +222,8 @@ Imports FendaLor
 #Region "ISMForm Class Overrides"
 
     ''' <summary>
-    ''' A new CForm is made for each call. Here cleanup runs only when initialization fails, and the
-    ''' function returns 0 in that case.
+    ''' A new CForm is made for each call, and its objects are cleaned up on both paths. The
+    ''' function returns 0 when initialization fails.
     ''' </summary>
     Public Overrides Function ISMForm_OnEdit(ByRef Shape As Object) As Integer
         m_cForm = New CForm()
@@ -249,6 +249,7 @@ Imports FendaLor
             m_cForm.FieldDescription(FIELD_PIERCE_HEIGHT) = My.Resources.RESOURCE_DESCR_PIERCE_ROUND_PH
 
             ISMForm_OnEdit = m_cForm.Edit()
+            m_cForm.CleanupObjects()
         Else
             DisplayFormingInitializationError()
             m_cForm.CleanupObjects()

@@ -199,6 +199,8 @@ Public Class CTrapezoid
             iReturnCode = 1
         End If
 
+        m_cPunch.CleanupObjects()
+
         Return iReturnCode
     End Function
 End Class

@@ -161,7 +161,6 @@ Public Class CHexagon
             Else
                 DisplayInitializationError()
                 ISMExtrude_OnEdit = 1
-                Exit Function
             End If
 
         End With
@@ -434,7 +433,6 @@ Public Class CKeywayIn
             Else
                 DisplayInitializationError()
                 ISMExtrude_OnEdit = POUNCH_ERROR
-                Exit Function
             End If
 
         End With
@@ -757,7 +755,6 @@ Public Class CKeywayOut
             Else
                 DisplayInitializationError()
                 ISMExtrude_OnEdit = POUNCH_ERROR
-                Exit Function
             End If
 
         End With
