@@ -386,7 +386,7 @@ Public Class CBead                                                      ' Class 
 
     ''' <summary>
     ''' A new CForm is made on every call and cleaned up on both paths. When initialization
-    ''' fails, the error is shown and the function returns 0.
+    ''' fails, the error is shown and the function returns 1.
     ''' </summary>
     Public Overrides Function ISMForm_OnEdit(ByRef Shape As Object) As Integer
         ' The OnEdit function is called when the ISMForm needs to be edited.
@@ -432,6 +432,7 @@ Public Class CBead                                                      ' Class 
         Else
             ' The common initialization function returned False.  Display a common error message.
             Call DisplayFormingInitializationError()
+            ISMForm_OnEdit = 1
         End If
 
         ' Cleanup Objects

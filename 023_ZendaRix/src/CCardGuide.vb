@@ -440,9 +440,10 @@ Imports DordaTra
 			iReturn = m_cForm.Edit()
 		Else
 			Utils.DisplayFormingInitializationError()
+			iReturn = 1
 		End If
 		' CleanupObjects runs whether or not initialization succeeded. If initialization fails,
-		' the return value is the Integer default of 0.
+		' 1 is returned.
 		m_cForm.CleanupObjects()
 		Return iReturn
 	End Function

@@ -159,10 +159,10 @@ Imports SelroRo
 
         Else
             Utils.DisplayFormingInitializationError()
+            ISMForm_OnEdit = 1
         End If
 
-        ' Runs on both paths. When initialization fails, no result is assigned and the function
-        ' returns 0.
+        ' Runs on both paths. When initialization fails, the function returns 1.
         m_cForm.CleanupObjects()
 
     End Function

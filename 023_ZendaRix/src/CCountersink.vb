@@ -169,6 +169,7 @@ Imports SelroRo
 
         Else
             Utils.DisplayFormingInitializationError()
+            ISMForm_OnEdit = 1
         End If
 
         ' Runs whether or not initialization succeeded.

@@ -188,7 +188,7 @@ Public Class CCustomEmboss
 
     ''' <summary>
     ''' If initialization fails, the error is shown, the form's objects are cleaned up and the
-    ''' function returns 0.
+    ''' function returns 1.
     ''' </summary>
     Public Overrides Function ISMForm_OnEdit(ByRef Shape As Object) As Integer
 
@@ -219,6 +219,7 @@ Public Class CCustomEmboss
             m_cForm.CleanupObjects()
         Else
             DisplayFormingInitializationError()
+            ISMForm_OnEdit = 1
             m_cForm.CleanupObjects()
         End If
     End Function

@@ -231,10 +231,11 @@ Public Class CDimple
             m_cForm.FieldDescription(FIELD_DEPTH) = My.Resources.RESOURCE_DESCR_DIMPLE_H
             m_cForm.FieldDescription(FIELD_ANGLE) = My.Resources.RESOURCE_DESCR_DIMPLE_A
 
-            ' When initialization fails, the function returns the Integer default of 0.
+            ' When initialization fails, the function returns 1.
             ISMForm_OnEdit = m_cForm.Edit
         Else
             Call DisplayFormingInitializationError()
+            ISMForm_OnEdit = 1
         End If
 
         ' Cleanup runs on both the success path and the failure path.

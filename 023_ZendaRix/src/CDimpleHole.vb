@@ -182,7 +182,7 @@ Public Class CDimpleHole
 
     ''' <summary>
     ''' A new CForm is created for each call, and CleanupObjects runs whether or not initialization
-    ''' succeeded. No return value is assigned, so the function returns 0.
+    ''' succeeded. A failed initialization returns 1; otherwise the function returns 0.
     ''' </summary>
     Public Overrides Function ISMForm_OnEdit(ByRef Shape As Object) As Integer
 
@@ -209,6 +209,7 @@ Public Class CDimpleHole
             m_cForm.Edit()
         Else
            DisplayFormingInitializationError()
+           ISMForm_OnEdit = 1
         End If
         m_cForm.CleanupObjects()
     End Function

@@ -309,6 +309,7 @@ Public Class CDoubleLance
             ISMForm_OnEdit = m_cForm.Edit()
         Else
             DisplayFormingInitializationError()
+            ISMForm_OnEdit = 1
         End If
 
         ' Runs on both the success and failure paths.

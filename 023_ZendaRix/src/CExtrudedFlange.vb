@@ -160,8 +160,8 @@ Imports DordaTra
     End Sub
 
     ''' <summary>
-    ''' Returns the result of CForm.Edit. If initialization fails, only the error is shown and the
-    ''' function returns 0. CleanupObjects runs on both paths.
+    ''' Returns the result of CForm.Edit. If initialization fails, the error is shown and the
+    ''' function returns 1. CleanupObjects runs on both paths.
     ''' </summary>
     Public Overrides Function ISMForm_OnEdit(ByRef Shape As Object) As Integer
 
@@ -178,6 +178,7 @@ Imports DordaTra
             ISMForm_OnEdit = m_cForm.Edit
         Else
             DisplayFormingInitializationError()
+            ISMForm_OnEdit = 1
         End If
 
         'Release objects

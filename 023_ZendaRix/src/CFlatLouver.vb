@@ -448,6 +448,7 @@ Public Class CFlatLouver
             ' Unable to initialize form
             '
             Call DisplayFormingInitializationError()
+            ISMForm_OnEdit = 1
         End If
         '
         ' Clean up

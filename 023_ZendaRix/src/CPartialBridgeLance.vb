@@ -359,10 +359,11 @@ Public Class CPartialBridgeLance
             m_cForm.FieldDescription(4) = My.Resources.RESOURCE_DESCR_LANCE_A1
             m_cForm.FieldDescription(5) = My.Resources.RESOURCE_DESCR_LANCE_A2
 
-            ' If initialization fails, the function returns the Integer default of 0.
+            ' If initialization fails, the function returns 1.
             ISMForm_OnEdit = m_cForm.Edit
         Else
             Call DisplayFormingInitializationError()
+            ISMForm_OnEdit = 1
         End If
 
         ' This runs on both the success and the failure path.

@@ -200,8 +200,8 @@ Public Class CPopUpLance
     Public Overrides Function ISMForm_OnEdit(ByRef Shape As Object) As Integer
 
         ' A new form is created on each call, and WithEvents moves the handlers over to it.
-        ' CleanupObjects runs whether or not initialization succeeded. These functions always
-        ' return 0.
+        ' CleanupObjects runs whether or not initialization succeeded. These functions return 0,
+        ' except an edit whose initialization fails, which returns 1.
         m_cForm = New CForm
 
         If (m_cForm.InitializeEdit(Shape) = True) Then
@@ -228,6 +228,7 @@ Public Class CPopUpLance
         Else
 
             Utils.DisplayFormingInitializationError()
+            ISMForm_OnEdit = 1
 
         End If
 

@@ -385,6 +385,7 @@ Public Class CRectangularEmboss
             m_cForm.CleanupObjects()
         Else
             DisplayFormingInitializationError()
+            ISMForm_OnEdit = 1
             m_cForm.CleanupObjects()
         End If
     End Function

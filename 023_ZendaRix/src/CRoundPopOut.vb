@@ -220,7 +220,7 @@ Public Class CRoundPopOut
     End Sub
 
     ''' <summary>
-    ''' If initialization fails, the return value is left unassigned, so the function returns 0.
+    ''' If initialization fails, the error is shown and the function returns 1.
     ''' </summary>
     Public Overrides Function ISMForm_OnEdit(ByRef Shape As Object) As Integer
         m_cForm = New CForm
@@ -236,6 +236,7 @@ Public Class CRoundPopOut
             m_cForm.CleanupObjects()
         Else
             DisplayFormingInitializationError()
+            ISMForm_OnEdit = 1
             m_cForm.CleanupObjects()
         End If
     End Function

@@ -268,6 +268,7 @@ Imports System.Runtime.InteropServices
             m_cForm.Edit()
         Else
             Utils.DisplayFormingInitializationError()
+            ISMForm_OnEdit = 1
         End If
         m_cForm.CleanupObjects()
     End Function

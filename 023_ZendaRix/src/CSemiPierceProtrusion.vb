@@ -223,7 +223,7 @@ Imports FendaLor
 
     ''' <summary>
     ''' A new CForm is made for each call, and its objects are cleaned up on both paths. The
-    ''' function returns 0 when initialization fails.
+    ''' function returns 1 when initialization fails.
     ''' </summary>
     Public Overrides Function ISMForm_OnEdit(ByRef Shape As Object) As Integer
         m_cForm = New CForm()
@@ -252,6 +252,7 @@ Imports FendaLor
             m_cForm.CleanupObjects()
         Else
             DisplayFormingInitializationError()
+            ISMForm_OnEdit = 1
             m_cForm.CleanupObjects()
         End If
     End Function

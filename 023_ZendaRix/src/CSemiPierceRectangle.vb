@@ -206,7 +206,7 @@ Imports DordaTra
     ''' <summary>
     ''' Each edit creates a fresh CForm, and assigning it to the WithEvents field wires this class's
     ''' handlers to it. CleanupObjects runs whether or not initialisation succeeded. If
-    ''' initialisation fails, RetVal keeps the default value of ISMReturn.
+    ''' initialisation fails, 1 is returned.
     ''' </summary>
     Public Overrides Function ISMForm_OnEdit(ByRef Shape As Object) As Integer
         Dim RetVal As ISMReturn
@@ -245,6 +245,7 @@ Imports DordaTra
 
         Else
             Call DisplayFormingInitializationError()
+            RetVal = 1
         End If
 
         ' Unhook the events

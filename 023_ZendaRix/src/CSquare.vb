@@ -112,7 +112,7 @@ Imports SelroRo
     End Function
 
     ''' <summary>
-    ''' A failed initialisation shows an error and returns ISMReturnOK.
+    ''' A failed initialisation shows an error and returns 1.
     ''' </summary>
     Public Overrides Function ISMExtrude_OnEdit(ByRef Shape As Object) As Integer
         Dim RetVal As ISMReturn
@@ -138,7 +138,7 @@ Imports SelroRo
 
         Else
             Call DisplayInitializationError()
-            RetVal = ISMReturn.ISMReturnOK
+            RetVal = 1
         End If
 
         m_cPunch.CleanupObjects()
