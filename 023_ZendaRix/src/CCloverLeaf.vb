@@ -197,6 +197,9 @@ Imports FendaLor
             m_cPunch.FieldUsesPageLengthUnits(FIELD_SLOT_WIDTH) = True
             m_cPunch.FieldUsesPageAngleUnits(FIELD_ANGLE) = True
             m_cPunch.Update()
+        Else
+            DisplayInitializationError()
+            ISMExtrude_OnUpdate = 1
         End If
         m_cPunch.CleanupObjects()
     End Function

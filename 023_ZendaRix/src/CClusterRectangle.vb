@@ -143,8 +143,7 @@ Imports ICAOCommon
     End Sub
 
     ''' <summary>
-    ''' No return value is assigned, so the function returns 0. A failed InitializeUpdate shows no
-    ''' error, unlike OnEdit.
+    ''' A failed InitializeUpdate shows the error and returns 1, as OnEdit does; otherwise 0.
     ''' </summary>
     Public Overrides Function ISMExtrude_OnUpdate(ByRef Shape As Object) As Integer
         m_cPunch = New CPunch
@@ -158,6 +157,9 @@ Imports ICAOCommon
 
             ' update
             m_cPunch.Update()
+        Else
+            Utils.DisplayInitializationError()
+            ISMExtrude_OnUpdate = 1
         End If
         ' This runs whether or not initialization succeeded, and releases the host objects held
         ' for this call.

@@ -130,8 +130,7 @@ Imports SelroRo
     End Sub
 
     ''' <summary>
-    ''' No return value is assigned, so the function returns 0. A failed InitializeUpdate shows no
-    ''' error.
+    ''' A failed InitializeUpdate shows the error and returns 1, as OnEdit does; otherwise 0.
     ''' </summary>
     Public Overrides Function ISMExtrude_OnUpdate(ByRef Shape As Object) As Integer
         m_cPunch = New CPunch
@@ -145,6 +144,9 @@ Imports SelroRo
             ' update
             m_cPunch.Update()
 
+        Else
+            Utils.DisplayInitializationError()
+            ISMExtrude_OnUpdate = 1
         End If
         ' This runs even when initialization failed, dropping the engine and the host path
         ' collection held for this call.

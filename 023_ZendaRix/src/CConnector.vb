@@ -179,6 +179,9 @@ Imports System.Drawing
 			m_cPunch.FieldUsesPageLengthUnits(FIELD_INNER_RADIUS) = True
 			
 			Call m_cPunch.Update()
+		Else
+			Call Utils.DisplayInitializationError()
+			ISMExtrude_OnUpdate = 1
 		End If
 		
 		Call m_cPunch.CleanupObjects()

@@ -88,6 +88,9 @@ Public Class CDoubleD
          m_cPunch.FieldUsesPageLengthUnits(FIELD_WIDTH) = True
 
          m_cPunch.Update()
+      Else
+         DisplayInitializationError()
+         ISMExtrude_OnUpdate = CLng(1)
       End If
       m_cPunch.CleanupObjects()
    End Function

@@ -72,10 +72,12 @@ Inherits SelroRo.ISMExtrude
            m_cPunch.FieldUsesPageLengthUnits(FIELD_RADIUS) = True
            m_cPunch.FieldUsesPageLengthUnits(FIELD_WIDTH) = True
            m_cPunch.Update()
+       Else
+           Utils.DisplayInitializationError()
+           ISMExtrude_OnUpdate = 1
        End If
 
-       ' CleanupObjects runs even when initialization fails. The function assigns no return value,
-       ' so it returns 0.
+       ' CleanupObjects runs even when initialization fails (the function then returns 1).
        m_cPunch.CleanupObjects()
    End Function
 

@@ -63,10 +63,12 @@ Inherits SelroRo.ISMExtrude
            m_cPunch.FieldUsesPageLengthUnits(FIELD_LENGTH) = True
            m_cPunch.FieldUsesPageLengthUnits(FIELD_WIDTH) = True
            m_cPunch.Update()
+       Else
+           Utils.DisplayInitializationError()
+           ISMExtrude_OnUpdate = 1
        End If
 
-       ' Cleanup runs whether or not initialization succeeded. With no assigned return value, the
-       ' function returns 0.
+       ' Cleanup runs whether or not initialization succeeded; a failed one returns 1.
        m_cPunch.CleanupObjects()
    End Function
 

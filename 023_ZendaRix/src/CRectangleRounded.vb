@@ -94,9 +94,12 @@ Inherits SelroRo.ISMExtrude
            m_cPunch.FieldUsesPageLengthUnits(FIELD_WIDTH) = True
            m_cPunch.FieldUsesPageLengthUnits(FIELD_RADIUS) = True
            m_cPunch.Update()
+       Else
+           Utils.DisplayInitializationError()
+           ISMExtrude_OnUpdate = 1
        End If
 
-       ' Cleanup runs even when initialization fails, and 0 is returned.
+       ' Cleanup runs even when initialization fails, and 1 is returned then.
        m_cPunch.CleanupObjects()
    End Function
 

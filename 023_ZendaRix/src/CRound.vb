@@ -104,6 +104,9 @@ Public Class CRound
             ' The units flag is set after initialization and before Update runs.
             m_cPunch.FieldUsesPageLengthUnits(FIELD_DIAMETER) = True
             m_cPunch.Update()
+        Else
+            DisplayInitializationError()
+            ISMExtrude_OnUpdate = 1
         End If
         ' Cleanup runs whether or not initialization succeeded.
         m_cPunch.CleanupObjects()

@@ -106,7 +106,7 @@ Imports SelroRo
     End Sub
 
     ''' <summary>
-    ''' If initialisation fails, nothing is shown here, but CleanupObjects still runs.
+    ''' If initialisation fails, the error is shown and 1 returned, and CleanupObjects still runs.
     ''' </summary>
     Public Overrides Function ISMExtrude_OnUpdate(ByRef Shape As Object) As Integer
 
@@ -120,6 +120,9 @@ Imports SelroRo
 
             ' Recompute Shape
             m_cPunch.Update()
+        Else
+            Call DisplayInitializationError()
+            ISMExtrude_OnUpdate = 1
         End If
 
         m_cPunch.CleanupObjects()

@@ -93,7 +93,7 @@ Imports SelroRo
     End Sub
 
     ''' <summary>
-    ''' A failed initialisation is silent here, and CleanupObjects runs either way.
+    ''' A failed initialisation shows an error and returns 1, and CleanupObjects runs either way.
     ''' </summary>
     Public Overrides Function ISMExtrude_OnUpdate(ByRef Shape As Object) As Integer
 
@@ -106,6 +106,9 @@ Imports SelroRo
 
             ' Recompute Shape
             m_cPunch.Update()
+        Else
+            Call DisplayInitializationError()
+            ISMExtrude_OnUpdate = 1
         End If
 
         m_cPunch.CleanupObjects()

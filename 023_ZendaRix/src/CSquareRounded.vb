@@ -159,6 +159,9 @@ Public Class CSquareRounded
             m_cPunch.FieldUsesPageLengthUnits(1) = True
             m_cPunch.FieldUsesPageLengthUnits(2) = True
             m_cPunch.Update()
+        Else
+            Utils.DisplayInitializationError()
+            ISMExtrude_OnUpdate = 1
         End If
         ' CleanupObjects runs even when InitializeUpdate fails.
         m_cPunch.CleanupObjects()

@@ -155,6 +155,9 @@ Public Class CTrapezoid
             m_cPunch.FieldUsesPageAngleUnits(FIELD_ANGLE) = True
 
             m_cPunch.Update()
+        Else
+            Utils.DisplayInitializationError()
+            ISMExtrude_OnUpdate = 1
         End If
         m_cPunch.CleanupObjects()
     End Function

@@ -72,13 +72,16 @@ Imports FendaLor
 	Public Overrides Function ISMExtrude_OnUpdate(ByRef Shape As Object) As Integer
 		m_cPunch = New CPunch
 		
-		' When initialization fails, nothing is drawn and no error is shown. The function returns
-		' 0.
+		' When initialization fails, nothing is drawn, the error is shown and the function returns
+		' ercErrorReportedStay.
 		If m_cPunch.InitializeUpdate(Shape) Then
 			
 			m_cPunch.FieldUsesPageLengthUnits(FIELD_LENGTH) = True
 			m_cPunch.FieldUsesPageLengthUnits(FIELD_WIDTH) = True
 			m_cPunch.Update()
+		Else
+			DisplayInitializationError()
+			ISMExtrude_OnUpdate = Utils.ercErrorReportedStay
 		End If
 		
 		m_cPunch.CleanupObjects()

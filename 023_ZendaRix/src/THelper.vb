@@ -112,7 +112,7 @@ Public Class CHexagon
 #Region " Interface Functions "
 
     ''' <summary>
-    ''' The function result is never assigned, so it always returns 0.
+    ''' A failed initialization shows the error and returns 1; otherwise 0.
     ''' </summary>
     Public Overrides Function ISMExtrude_OnUpdate(ByRef Shape As Object) As Integer
 
@@ -129,6 +129,9 @@ Public Class CHexagon
 
                 .Update()
 
+            Else
+                DisplayInitializationError()
+                ISMExtrude_OnUpdate = 1
             End If
 
         End With
@@ -392,6 +395,9 @@ Public Class CKeywayIn
 
                 .Update()
 
+            Else
+                DisplayInitializationError()
+                ISMExtrude_OnUpdate = POUNCH_ERROR
             End If
 
         End With
@@ -714,6 +720,9 @@ Public Class CKeywayOut
 
                 .Update()
 
+            Else
+                DisplayInitializationError()
+                ISMExtrude_OnUpdate = POUNCH_ERROR
             End If
 
         End With
