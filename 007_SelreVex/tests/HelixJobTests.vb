@@ -40,8 +40,8 @@ Public Class HelixJobTests
         Return helix.Components(29).Item(1).Shapes().Count
     End Function
 
-    Private Shared Function LoadHelix(app As CadHost.Application) As CadHost.Shape
-        CadHost.SceneFile.Load(app, IO.Path.Combine(CadHost.Hosted.Folder, "data", "helix.scene"))
+    Private Shared Function LoadHelix(app As CadHost.Application, Optional scene As String = "helix.scene") As CadHost.Shape
+        CadHost.SceneFile.Load(app, IO.Path.Combine(CadHost.Hosted.Folder, "data", scene))
         Return app.ActivePage.FindShape("Helix")
     End Function
 
@@ -126,6 +126,26 @@ Public Class HelixJobTests
         Assert.Equal({"Invalid Cross-Section: The selected profile is not closed. Select a closed profile."}, messages)
         Assert.Equal(0.0, Slot(helix, 6))                   ' still circular
         Assert.Equal(10, Sections(helix))
+    End Sub
+
+    ''' <summary>data/sweep.scene: the same helix built as a sweep of one section.</summary>
+    <Fact>
+    Public Sub DblClick_SweepRemoveMaterialAndPitch_CutsWithTheSectionAtTheStart()
+        Dim app As New CadHost.Application()
+        Dim helix = LoadHelix(app, "sweep.scene")
+        Script(Function()
+                   Dim dialog = OpenForm("UIForm")
+                   If dialog Is Nothing Then Return False
+                   Find(Of CheckBox)(dialog, "chkRemoveMaterial").Checked = True
+                   Type(dialog, "txtPitchInitial", "5")
+                   Find(Of Button)(dialog, "cmdOK").PerformClick()
+                   Return True
+               End Function)
+        CallEvent(app, helix, "DblClick")
+
+        Assert.Equal(2, CInt(helix.Components(14).Item(1).Variable(1).Value))       ' the solid cuts
+        Dim section = helix.Components(15).Item(1).Profile.Components(4).Item(1)
+        Assert.Equal(0.0, CDbl(section.Variable(2).Value), 9)                      ' at the start, not 10 up
     End Sub
 
 End Class
