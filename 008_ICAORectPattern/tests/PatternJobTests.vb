@@ -188,4 +188,18 @@ Public Class PatternJobTests
         Assert.Equal(2, pattern.Components(14)(1).Variable(1).Value)                    ' the pattern cuts
     End Sub
 
+    <Fact>
+    Public Sub APartDroppedOnThePatternLeavesTheMembersAsTheyWere()
+        Load("ring.scene")
+        Dim pattern = m_page.FindShape("Ring\Pattern")
+        Dim part = m_page.Shape.Components(2)(1).Shapes().Add(DordaTra.EyeShapeTypes.igPart)    ' not a solid primitive
+
+        Dim messages = Run("DroppedOn", New CadHost.EventContext(m_app) With {.Shape = pattern, .HitShape = part}, {}, "Yes")
+
+        Assert.Single(messages)
+        Assert.Equal("0,0 15,0", Places(pattern))
+        Assert.All(Members(pattern), Sub(m) Assert.Equal("Block", m.Name))
+        Assert.Equal(2.0, PatternVariable(pattern, 11))                                ' set back as the pattern had it
+    End Sub
+
 End Class
