@@ -425,7 +425,9 @@ Module Pattern
         End Select
 
         OldPattern.intColNum = OldPattern.intColNum - typHandles.intChange
-        SetPositions(OldPattern)
+        If Not SetPositions(OldPattern) Then
+            CurrentPattern.ClonePattern(OldPattern)
+        End If
 
     End Sub
 
@@ -490,7 +492,9 @@ Module Pattern
         End Select
 
         OldPattern.intRowNum = OldPattern.intRowNum + typHandles.intChange
-        SetPositions(OldPattern)
+        If Not SetPositions(OldPattern) Then
+            CurrentPattern.ClonePattern(OldPattern)
+        End If
 
     End Sub
 
