@@ -99,10 +99,10 @@ Friend Class UIForm
         ' will kick in, then call OK button processing.
         On Error Resume Next
         ' Validate raises Validating on the focused field. ClickOK runs only if no error was
-        ' raised while validating.
-        Me.Validate()
+        ' raised while validating and the field passed.
+        Dim bValid As Boolean = Me.Validate()
 
-        If Err.Number = 0 Then
+        If Err.Number = 0 AndAlso bValid Then
             Call ClickOK()
         End If
 		
