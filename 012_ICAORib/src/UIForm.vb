@@ -85,12 +85,12 @@ Friend Class UIForm
 
 	Private Sub cmdOK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdOK.Click
 		Dim iErr As Integer
-		' Only a raised error blocks ClickOK. Validate's Boolean result is not read.
+		' A raised error or a failed validation blocks ClickOK.
 		On Error Resume Next
 
-		Me.Validate()
+		Dim bValid As Boolean = Me.Validate()
 		iErr = Err.Number
-		If iErr = 0 Then
+		If iErr = 0 And bValid Then
             UIHelper.ClickOK()
 		End If
 	End Sub
