@@ -95,7 +95,9 @@ Friend Class GbColdSteelbarForm1
 		End Select
 		ls3dimage = ls3dimage & str
 		' FromFile keeps the image file open while the Image object lives.
+		Dim oldImg As System.Drawing.Image = Picture1.Image
 		Picture1.Image = System.Drawing.Image.FromFile(ls3dimage.Replace("\"c, IO.Path.DirectorySeparatorChar))
+		If oldImg IsNot Nothing Then oldImg.Dispose()
 		myAppUtils = Nothing
    '-----------------------------------------------------------------------------
 	End Sub
