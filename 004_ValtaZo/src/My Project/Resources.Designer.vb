@@ -436,6 +436,12 @@ Namespace My.Resources
             End Get
         End Property
 
+        Friend ReadOnly Property bmp126() As Global.System.Drawing.Bitmap
+            Get
+                Return CType(ResourceManager.GetObject("bmp126", resourceCulture), Global.System.Drawing.Bitmap)
+            End Get
+        End Property
+
         Friend ReadOnly Property bmp127() As Global.System.Drawing.Bitmap
             Get
                 Return CType(ResourceManager.GetObject("bmp127", resourceCulture), Global.System.Drawing.Bitmap)
@@ -451,6 +457,12 @@ Namespace My.Resources
         Friend ReadOnly Property bmp129() As Global.System.Drawing.Bitmap
             Get
                 Return CType(ResourceManager.GetObject("bmp129", resourceCulture), Global.System.Drawing.Bitmap)
+            End Get
+        End Property
+
+        Friend ReadOnly Property bmp130() As Global.System.Drawing.Bitmap
+            Get
+                Return CType(ResourceManager.GetObject("bmp130", resourceCulture), Global.System.Drawing.Bitmap)
             End Get
         End Property
 
