@@ -51,6 +51,7 @@ Public Class Hole
         End If
         newForm.ShownForInitialDrop = False
         newForm.ShowDialog()
+        newForm.Dispose()
         DecrementUpdateLocks()
         Call CleanupObjects()
     End Sub
@@ -68,6 +69,7 @@ Public Class Hole
         End If
         newForm.ShownForInitialDrop = True
         newForm.ShowDialog()
+        newForm.Dispose()
         ' After the first dialog closes, the regeneration component of the shape is set to
         ' complete.
         CShape.Components(CType(25, EyeShapeComponentTypes)).Item(1).Variable(EyeBehaviorComponentVariables.CompRegen).Value = EyeEventActions.eventActionComplete
