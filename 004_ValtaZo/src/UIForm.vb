@@ -579,7 +579,7 @@ Partial Friend Class UIForm
     Private Sub cboFitObjectSize_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboFitObjectSize.SelectedIndexChanged
         ' get the name of the fit object
         DropBoxValue = cboFitObjectSize.Text
-        DropBoxValue.Trim()
+        DropBoxValue = DropBoxValue.Trim()
         ' The size text starts with "M" or "ST". Substring strips that prefix, so "M6" gives 6 and
         ' "ST4.2" gives 4.2.
         If DropBoxValue.IndexOf("M") >= 0 Or DropBoxValue.IndexOf("ST") >= 0 Then
