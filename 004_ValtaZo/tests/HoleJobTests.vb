@@ -215,4 +215,17 @@ Public Class HoleJobTests
         Assert.Equal(1.0, Var(11))
     End Sub
 
+    <Fact>
+    Public Sub AMetricThreadIsStoredAsThreadsPerInch()
+        RunEvent("Drop", [Step]("UIForm", Sub(d)
+                                              DirectCast(Find(d, "chkThread"), CheckBox).Checked = True
+                                              Dim types = DirectCast(Find(d, "cboThreadType"), ComboBox)
+                                              types.SelectedIndex = types.Items.IndexOf("M10 x 1.5")
+                                          End Sub),
+                 [Step]("UIForm", Sub(d) Click(d, "cmdOK")))
+
+        Assert.Equal(0.0, Var(15))                       ' the first thread of a 10 mm hole
+        Assert.Equal(25.4 / 1.5, Var(20), 9)             ' a 1.5 mm pitch: 16.93 threads per inch
+    End Sub
+
 End Class
