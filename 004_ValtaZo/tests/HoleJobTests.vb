@@ -228,4 +228,15 @@ Public Class HoleJobTests
         Assert.Equal(25.4 / 1.5, Var(20), 9)             ' a 1.5 mm pitch: 16.93 threads per inch
     End Sub
 
+    <Theory>
+    <InlineData(2, ValtaZo.HoleProjectionFlags.HoleHasCounterbore)>
+    <InlineData(3, ValtaZo.HoleProjectionFlags.HoleHasCountersink)>
+    Public Sub TheDrawingIsToldOfACounterboreOrCountersink(shapeType As Integer, flag As Integer)
+        m_hole.Components(34)(1).Variable(1, 11).Value = shapeType
+        Dim hole As New ValtaZo.Hole()
+
+        Assert.True(hole.IC2DProjectedThreads_Initialize(m_hole))
+        Assert.Equal(flag, hole.IC2DProjectedThreads_HoleInformationFlags And flag)
+    End Sub
+
 End Class
