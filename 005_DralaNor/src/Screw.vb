@@ -1437,7 +1437,7 @@ Public Class Screw
                 ' name and the designation starts at that "M". For example, "ABC M6x1|1|0|0|12|5"
                 ' gives spec "ABC" and the designation "M6x1".
                 i = Trim(InStr(CStr(sScrewCalloutForDrawing), "M"))
-                UIHelper.m_ScrewData.m_SpecName = Trim(Left(CStr(sScrewCalloutForDrawing), i - 1))
+                UIHelper.m_ScrewData.m_SpecName = Trim(Left(CStr(sScrewCalloutForDrawing), Math.Max(i - 1, 0)))
                 If UIHelper.m_ScrewData.m_SpecName <> "" Then
                     sData = Trim(Right(CStr(sScrewCalloutForDrawing), Len(sScrewCalloutForDrawing) - i + 1))
                     ' The fields are taken in the order SetScrewData writes them: designation,
@@ -1468,8 +1468,8 @@ Public Class Screw
                     ' read as LenEnd.
                     UIHelper.m_ScrewData.m_LenEnd = Val(Trim(Right(sData, Len(sData) - i)))
                 Else
-                    ' With an empty spec name the "M" is the first character, so i is 1 and the
-                    ' whole stored text becomes the designation.
+                    ' With an empty spec name the "M" is the first character (i is 1) or there is
+                    ' none (i is 0); either way the whole stored text becomes the designation.
                     m_szThreadDesignation = Trim(Right(CStr(sScrewCalloutForDrawing), Len(sScrewCalloutForDrawing) - i + 1))
                 End If
                 UIHelper.m_CurFasterThreadSizeInfo = m_szThreadDesignation
