@@ -131,7 +131,7 @@ Partial Module Heads
         tShape.dblXRot = 1
         'Rotate the square 180 degrees to fit the 77 series drawings.
         'Fix for G-2463
-        tShape.dblRotAngle = IUnit.ConvertUnits(Globals.objPage, 180, ICUnit.icUnitRadians, ICUnit.icUnitSystemDefault)
+        tShape.dblRotAngle = IUnit.ConvertUnits(Globals.objPage, 180, ICUnit.icUnitAngleDegree, ICUnit.icUnitSystemDefault)
         'Apply reshaping command.
         'Fix for G-2237
         'Orient the flats on the square head

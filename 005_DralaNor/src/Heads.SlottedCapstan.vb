@@ -151,8 +151,8 @@ Partial Module Heads
 		tHoleNewPosition.dblYPos = tHoleNewPosition.dblYPos - dblHeadDia
 		tHoleNewPosition.dblXRot = 1
 		tHoleNewPosition.dblZpos = tHoleNewPosition.dblZpos - dblHeadHeight + dblZPositionOfHole
-		' put the values in degree as this values will be converted in CreateSlottedCapstanHole() under UnitUtils.ConvertUnits()
-		tHoleNewPosition.dblRotAngle = oUnitUtil.ConvertUnits(objPage, -90, ICAOCommon.UnitUtils.ICUnit.icUnitAngleRadian, ICAOCommon.UnitUtils.ICUnit.icUnitAngleDegree)
+		' A quarter turn, -90 degrees in radians; CreateSlottedCapstanHole passes it on unchanged.
+		tHoleNewPosition.dblRotAngle = oUnitUtil.ConvertUnits(objPage, -90, ICAOCommon.UnitUtils.ICUnit.icUnitAngleDegree, ICAOCommon.UnitUtils.ICUnit.icUnitAngleRadian)
 		CreateSlottedCapstanHole(objParent, dblDiaOfHole, dblHeadHeight, 0, tHoleNewPosition)
 
 		' The second hole gets Y set back to the head's Y, X shifted by one head diameter, and is

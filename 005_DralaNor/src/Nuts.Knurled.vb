@@ -132,7 +132,7 @@ Partial Module Nuts
 		Call Shapes.SetPositionsEqual(tHeadPosition, tPosition)
 		' The knurl shape starts at the top face, one height above the base.
 		tHeadPosition.dblZpos = tHeadPosition.dblZpos + dblHeight
-		tHeadPosition.dblRotAngle = uUtil.ConvertUnits(objPage, 90, ICAOCommon.UnitUtils.ICUnit.ICRADIANS, ICAOCommon.UnitUtils.ICUnit.ICDEGREES)
+		tHeadPosition.dblRotAngle = uUtil.ConvertUnits(objPage, 90, ICAOCommon.UnitUtils.ICUnit.ICDEGREES, ICAOCommon.UnitUtils.ICUnit.ICRADIANS)
 		
 		Call CreateKnurlledShape(objParent, dblFlatWidth, dblHeight, dNutData1, dNutData2, dNutData3, dNutData4, dNutData5, dblNominalSize, tHeadPosition)
 		
@@ -153,7 +153,7 @@ Partial Module Nuts
 		' Together with the half-turn angle, this flips the second reshaping about X, so it works
 		' on the face opposite the one handled above.
 		tHeadPosition.dblXRot = 1 
-		tHeadPosition.dblRotAngle = uUtil.ConvertUnits(objPage, 180, ICAOCommon.UnitUtils.ICUnit.ICRADIANS, ICAOCommon.UnitUtils.ICUnit.ICDEGREES)
+		tHeadPosition.dblRotAngle = uUtil.ConvertUnits(objPage, 180, ICAOCommon.UnitUtils.ICUnit.ICDEGREES, ICAOCommon.UnitUtils.ICUnit.ICRADIANS)
 		
 		Call CreateHeadReshaping(objParent, dblFlatWidth - 2 * dChamfer, dblRadius * 2, 45, tHeadPosition)
 		
