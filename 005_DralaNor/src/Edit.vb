@@ -324,6 +324,7 @@ Public Sub DispatchEditProcess(ByVal intFastener As Short, ByVal objShape As Obj
         ' is. ShowDialog then blocks until the dialog closes.
         GSndDlg.SetBounds(0, 0, 0, 0, BoundsSpecified.Location)
         GSndDlg.ShowDialog()
+        GSndDlg.Dispose()
     Else
         ' No size table (a pin, or a fastener without a standard): the fastener form, on the one
         ' tab left visible, edits it.

@@ -117,6 +117,7 @@ Friend Class MyFstDlg
 			Me.Hide()
 			GSndDlg.SetBounds(0, 0, 0, 0, BoundsSpecified.Location)
 			GSndDlg.ShowDialog()
+			GSndDlg.Dispose()
 			Me.Close()
 		Catch ex As Exception
 			MessageBox.Show(String.Format(My.Resources.IDS_EXCEPT_MESSAGE, ex.Message))
