@@ -181,6 +181,20 @@ Public Class FastenerJobTests
     End Sub
 
     <Fact>
+    Public Sub ASpringPinsWallIsItsStockThickness()
+        RunEvent("DralaNor.Fastener", "OnDragDrop", Nothing, PickKind(5),
+                 [Step]("UIForm", Sub(d)
+                                      Find(Of RadioButton)(d, "optPTypesSpring").Checked = True
+                                      Find(Of Button)(d, "cmdOK").PerformClick()
+                                  End Sub))
+
+        Dim spin = m_page.AllShapes().Single(Function(s) s.Type = 6)
+        Dim section = spin.Components(15)(1).Profile.Components(3)(1)
+        ' the 1/4 in pin's outer wall (point 1) less its inner wall (point 4): the table's stock, 0.048 in
+        Assert.Equal(0.048 * 25.4, CDbl(section.Variable(1, 1).Value) - CDbl(section.Variable(1, 4).Value), 6)
+    End Sub
+
+    <Fact>
     Public Sub ABoltsWasherTakesTheWasherTableRowOfItsSize()
         InsertBolt(1, 2, [Step]("MySndDlg", Sub(d) Find(Of CheckBox)(d, "WasherCheckBox").Checked = True))
 
