@@ -195,6 +195,34 @@ Public Class FastenerJobTests
     End Sub
 
     <Fact>
+    Public Sub AScrewsSlotIsCutFromTheTopOfItsHead()
+        ' A size table of three screws, heads 15 (oval), 12 (fillister) and 26 (plain with shoulder).
+        Dim data = IO.Path.Combine(IO.Path.GetTempPath(), "DralaNorTestsData")
+        Dim folder = IO.Path.Combine(data, "CadHost", "Fasteners", "Screws")
+        Dim images = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData), "CadHost", "Fasteners", "Screws", "Cruciform Slot", "Second")
+        IO.Directory.CreateDirectory(IO.Path.Combine(folder, "Cruciform Slot", "Second"))
+        IO.File.Copy(IO.Path.Combine(images, "Images0.jpg"), IO.Path.Combine(folder, "Cruciform Slot", "Second", "Images0.jpg"))
+        IO.File.WriteAllText(IO.Path.Combine(folder, "SubType.txt"), "Slotted" & vbLf)
+        IO.File.WriteAllText(IO.Path.Combine(folder, "SubTypeList.txt"), "#Slotted" & vbLf & "ISO 2010" & vbLf)
+        IO.File.WriteAllText(IO.Path.Combine(folder, "Data0.txt"), "Size|HeadDia|HeadHeight|HoleLen|ChamferLen1|Dia|L|HeadType|SlotWidth|SlotDepth|SlotLength" & vbLf & "#ISO 2010,3" & vbLf &
+                             "M5|9.3|2.5|1|0|5|15|1.2|1|9.3 / 10" & vbLf & "M6|10|3|2|0|6|12|1.6|1|10 / 10" & vbLf & "M8|12|2|0|0.5|8|26|2|1|12 / 10" & vbLf)
+        Dim saved = Environment.GetEnvironmentVariable("XDG_DATA_HOME")   ' the local application data folder
+        Environment.SetEnvironmentVariable("XDG_DATA_HOME", data)
+        Try
+            For row = 0 To 2
+                RunEvent("DralaNor.Fastener", "OnDragDrop", Nothing, PickKind(1), PickSize(row, 0))
+            Next
+        Finally
+            Environment.SetEnvironmentVariable("XDG_DATA_HOME", saved)
+            IO.Directory.Delete(data, True)
+        End Try
+
+        ' The slot (1 deep) reaches down from the head's top: 2.5, 3 and 0.5 + 2 + the 0.065 band.
+        Dim slots = m_page.AllShapes().Where(Function(s) s.Name = "Recess").Select(Function(s) CDbl(s.Components(4)(1).Variable(3).Value) + 1)
+        Assert.Equal({2.5, 3, 2.565}, slots.Select(Function(z) Math.Round(z, 6)).ToArray())
+    End Sub
+
+    <Fact>
     Public Sub ABoltsWasherTakesTheWasherTableRowOfItsSize()
         InsertBolt(1, 2, [Step]("MySndDlg", Sub(d) Find(Of CheckBox)(d, "WasherCheckBox").Checked = True))
 
