@@ -12,6 +12,7 @@ Module Utils
             regKey = My.Computer.Registry.CurrentUser.OpenSubKey("Software\\Prirevo\\IronPROXT\\")
             If Not regKey Is Nothing Then
                 sLangSetting = regKey.GetValue("Language")
+                regKey.Close()
             End If
 
             If sLangSetting <> "" Then
