@@ -869,7 +869,7 @@ quit_sub:
   End Sub
 
 
-  Public Sub traverseSceneResettingSuppressedState(ByVal pChildShapes As Object, ByVal index As Short)
+  Public Sub traverseSceneResettingSuppressedState(ByVal pChildShapes As Object, ByRef index As Short)
     Dim iShape As Short
     Dim iMaxShape As Short
 
