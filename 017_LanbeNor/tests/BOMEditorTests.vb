@@ -71,7 +71,7 @@ Public Class BOMEditorTests
     ''' <summary>Copies the scene files to the test's folder, saves the scene (frame.scene unless named)
     ''' there as Frame.ics (so the page has a file, as a saved page has) and opens the editor on it with
     ''' drive.</summary>
-    Private Function RunEditor(drive As Action(Of Form, CadHost.Page), Optional scene As String = "frame.scene") As CadHost.Page
+    Private Function RunEditor(drive As Action(Of Form, CadHost.Page), Optional scene As String = "frame.scene", Optional prepare As Action(Of CadHost.Page) = Nothing) As CadHost.Page
         Directory.CreateDirectory(m_folder)
         For Each f In Directory.GetFiles(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "data"))
             File.Copy(f, Path.Combine(m_folder, Path.GetFileName(f)))
@@ -79,6 +79,7 @@ Public Class BOMEditorTests
         Dim app As New CadHost.Application()
         Dim page = CadHost.SceneFile.Load(app, Path.Combine(m_folder, scene))
         If scene = "frame.scene" Then page.FindShape("Bracket").ExternalLink = Path.Combine(m_folder, "bracket.scene")
+        If prepare IsNot Nothing Then prepare(page)
         page.FullName = Path.Combine(m_folder, "Frame.ics")
         CadHost.SceneFile.Save(page, page.FullName)
 
@@ -253,6 +254,17 @@ Public Class BOMEditorTests
                   End Sub)
         Assert.Equal("BOM of: Head", title)
         Assert.Equal("P-310" & vbTab & "1" & vbTab & "Beam", rows(1))
+    End Sub
+
+    ''' <summary>Isolating a part and closing the editor gives every shape its suppression from the
+    ''' start again, also a part after an assembly's children.</summary>
+    <Fact>
+    Public Sub IsolateAPartThenClose_RestoresEachShapesSuppression()
+        Dim page = RunEditor(Sub(form, scene)
+                                 ClickNode(form, "Base")
+                                 ClickTool(form, "ToolbarCMD", 0)      ' suppress all others
+                             End Sub, prepare:=Sub(p) p.FindShape("Cover").Suppressed = True)
+        Assert.Equal({"Cover"}, page.AllShapes().Where(Function(s) s.Suppressed).Select(Function(s) s.Name))
     End Sub
 
 End Class
