@@ -39,7 +39,7 @@ Public Module StringUtils
 
     Public Function StringToShort(ByVal input As String) As Short
         ' Convert to specified decimal point.
-        FixDecimalString(input)
+        If (input IsNot Nothing) Then FixDecimalString(input)
 
         Dim iResult As Short
         If (Short.TryParse(input, iResult)) Then
