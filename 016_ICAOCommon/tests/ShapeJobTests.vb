@@ -115,6 +115,13 @@ Public Class ShapeJobTests
     End Sub
 
     <Fact>
+    Public Sub ICVector4d_AngleBetweenOppositeVectors_IsAHalfTurn()
+        Dim a As New ICVector4d, b As New ICVector4d
+        a.SetPosition(1, 0, 0) : b.SetPosition(-2, 0, 0)
+        Assert.Equal(180.0, a.AngleBetween(b))
+    End Sub
+
+    <Fact>
     Public Sub ICTreeView_ListsTheShapesOfTheSceneWithTheirDepth()
         Dim app As New CadHost.Application()
         Dim page = app.ActivePage
