@@ -122,6 +122,15 @@ Public Class ShapeJobTests
     End Sub
 
     <Fact>
+    Public Sub ICColumn_AddThenRemoveAt_KeepsTheOtherValuesInOrder()
+        Dim column As New ICColumn With {.ColumnType = ICColumn.ICColumnTypes.ICColumnType_String}
+        Assert.True({"a", "b", "c"}.All(Function(v) column.Add(CObj(v))))
+        Assert.True(column.RemoveAt(1))
+        Assert.Equal({"b", "c"}, {column.GetAt(1), column.GetAt(2)})
+        Assert.Equal(2, column.NumberOfElements)
+    End Sub
+
+    <Fact>
     Public Sub ICTreeView_ListsTheShapesOfTheSceneWithTheirDepth()
         Dim app As New CadHost.Application()
         Dim page = app.ActivePage
