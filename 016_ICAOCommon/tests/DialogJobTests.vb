@@ -103,6 +103,28 @@ Public Class DialogJobTests
         Assert.Equal(CStr(page.Shape.SystemID), shapeID)
     End Sub
 
+    <Fact>
+    Public Sub SceneAnalysis_OpenedAgainOnAnotherScene_ShowsThatScene()
+        For Each name In {"Pump", "Frame"}
+            Dim app As New CadHost.Application()
+            Dim page = app.ActivePage
+            page.Shape.Type = 1
+            page.Shape.Name = name
+            page.Shape.Components(2).Add().Shapes().Add(3)              ' a part in its group
+            Dim shown = ""
+            Script(Function()
+                       Dim form = OpenForm("frmScene")
+                       If form Is Nothing Then Return False
+                       shown = form.Controls("fraShapeFrame").Text      ' the top shape's name
+                       DirectCast(form.Controls("cmdOK"), Button).PerformClick()
+                       Return True
+                   End Function)
+            Dim dialogs As New DialogUtils With {.Page = page}
+            dialogs.GetCLSID(DialogUtils.ICToolDialogs.ictdFineGrid, 321)
+            Assert.Equal(name, shown)
+        Next
+    End Sub
+
     Private Shared Sub CollectNodes(nodes As TreeNodeCollection, texts As List(Of String))
         For Each node As TreeNode In nodes
             texts.Add(node.Text)
