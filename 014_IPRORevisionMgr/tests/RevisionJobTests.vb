@@ -215,6 +215,25 @@ Public Class RevisionJobTests
     End Sub
 
     <Fact>
+    Public Sub ExportToExcel_Assembly_ThenAddNewRevision_GoesToTheAssembly()
+        Dim app As New CadHost.Application()
+        Dim page = Load(app)
+        Dim dlg = Start(app)
+        SelectNode(dlg, page.FindShape("Motor").TSID.ToString)
+        Dim file = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName() & ".xlsx")
+        Script("Revision manager - Select XLSX file to save",
+               Sub(f) f.Controls.OfType(Of ComboBox)().First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle <> ComboBoxStyle.DropDownList).Text = file,
+               Sub(f) f.Controls.OfType(Of Button)().First(Function(b) b.Text = "Save").PerformClick())
+        Click(dlg, "ToolStripTree", "tsExportToExcel")          ' the motor, its rotor and its stator
+
+        EnterRevision("Rewound", "")
+        Click(dlg, "ToolStripRevision", "tsAddNewRevision")
+
+        Assert.Equal("Rewound", Revisions(page.FindShape("Motor")).Single().ShortDescr)
+        Assert.Empty(Revisions(page.FindShape("Motor\Stator")))
+    End Sub
+
+    <Fact>
     Public Sub ElementRevisionsHook_OlderDialog_ShowsTheBOMFieldsAndAddsARevision()
         Dim app As New CadHost.Application()
         Dim page = Load(app)
