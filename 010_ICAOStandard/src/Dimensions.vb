@@ -215,8 +215,8 @@ Module Dimensions
                     ' Extrapolate using the first table value.
                     ' Y = AX
 
-                    lngValueCount(1) = GetNumberOfIdenticalValues((CShort(intRow)),
-                                                                 lngStartIndex, False)
+                    lngValueCount(1) = Math.Min(GetNumberOfIdenticalValues((CShort(intRow)),
+                                                                 lngStartIndex, False), lngNumberOfRows)
                     dblAverageValue(1) = CDbl(GetColumnAverage(intColumn,
                                                               lngStartIndex,
                                                               lngValueCount(1)))
@@ -263,7 +263,7 @@ Module Dimensions
                     ElseIf dblInterpolatedValue > dblDimensionsTable(intRow, lngEndIndex) Then
                         ' We can extrapolate using the last table value.
                         ' Y = AX
-                        lngValueCount(1) = GetNumberOfIdenticalValues((CShort(intRow)), lngEndIndex, True)
+                        lngValueCount(1) = Math.Min(GetNumberOfIdenticalValues((CShort(intRow)), lngEndIndex, True), lngNumberOfRows)
                         ' Above the block, the value is scaled through the origin from the average
                         ' of the last run of equal keys, counted backwards from lngEndIndex.
                         ' Example: last key 50 with average 20 gives slope 0.4, so 60 yields 24.
