@@ -226,6 +226,7 @@ Module NewFileIO
         If Dimensions.dblDimensionsTable.Length > 0 Then
             upperBound = Dimensions.dblDimensionsTable.GetUpperBound(0)
             jUpperBound = Dimensions.dblDimensionsTable.GetUpperBound(1)
+            Directory.CreateDirectory(GetDataFolderPath())
             filePath = GetDataFilePathByName(fileName)
 
             iNumDesigs = objStd.Designations
