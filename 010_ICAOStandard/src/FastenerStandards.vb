@@ -456,10 +456,13 @@ Public Class FastenerStandards
             Return False
         Else
             ReadFromFile = True
-            FileIO.ReadTable(fn)
-            ' fn is a file number from OpenFileForRead. It must be released with FileClose after
-            ' reading, or that number stays in use.
-            FileClose(fn)
+            Try
+                FileIO.ReadTable(fn)
+            Finally
+                ' fn is a file number from OpenFileForRead. It must be released with FileClose
+                ' after reading, also when a field fails to convert, or that number stays in use.
+                FileClose(fn)
+            End Try
         End If
     End Function
     ''' <summary>
