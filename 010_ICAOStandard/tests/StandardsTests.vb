@@ -67,6 +67,20 @@ Public Class StandardsTests
                      std.GetDimension(BearingStandards.BearingDimensions.Radius3, exact))
     End Sub
 
+    ' A bore, outside diameter and width typed as in 026's dialog for a cylindrical (RU) bearing.
+    <Fact>
+    Public Sub Bearing_CylindricalRollerTable()
+        Dim std As New BearingStandards With {
+            .TypeOfBearing = BearingStandards.BearingTypes.RollerBearing,
+            .Bearing = BearingStandards.RollerBearingTypes.RU,
+            .BoreDiameter = 20, .OutsideDiameter = 52, .Thickness = 15}
+        std.SetDimensionsTable()
+        Dim exact As Boolean
+        Assert.Equal(27.5, std.GetDimension(BearingStandards.BearingDimensions.FlatEdgeDiameter, exact))
+        ' The rollers are 0.7 of the width long, so they fit inside the rings.
+        Assert.Equal(10.5, std.GetDimension(BearingStandards.BearingDimensions.RollerHeight, exact), 9)
+    End Sub
+
     <Fact>
     Public Sub Fastener_EnglishTablesForTheHostLanguage()
         Dim std As New FastenerStandards
