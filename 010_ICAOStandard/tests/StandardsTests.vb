@@ -81,6 +81,25 @@ Public Class StandardsTests
         Assert.Equal(10.5, std.GetDimension(BearingStandards.BearingDimensions.RollerHeight, exact), 9)
     End Sub
 
+    ' Sizes between or beside the table's rows are taken from the rows of the typed bore only.
+    <Fact>
+    Public Sub Bearing_SizeBetweenTableRows()
+        Dim std As New BearingStandards With {
+            .TypeOfBearing = BearingStandards.BearingTypes.RollerBearing,
+            .Bearing = BearingStandards.RollerBearingTypes.RU,
+            .BoreDiameter = 17, .OutsideDiameter = 45}
+        std.SetDimensionsTable()
+        Dim exact As Boolean
+        ' Between 17x40 (22.1) and 17x47 (24.2).
+        Assert.Equal(23.6, std.GetDimension(BearingStandards.BearingDimensions.FlatEdgeDiameter, exact), 9)
+        Assert.False(exact)
+        ' 17x47x18 is not in the table (20x47x18 is).
+        std.OutsideDiameter = 47
+        std.Thickness = 18
+        std.GetDimension(BearingStandards.BearingDimensions.FlatEdgeDiameter, exact)
+        Assert.False(exact)
+    End Sub
+
     <Fact>
     Public Sub Fastener_EnglishTablesForTheHostLanguage()
         Dim std As New FastenerStandards
