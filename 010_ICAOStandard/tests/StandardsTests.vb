@@ -101,6 +101,18 @@ Public Class StandardsTests
     End Sub
 
     <Fact>
+    Public Sub Bearing_DoubleRowTaperedRollerTable()
+        Dim std As New BearingStandards With {
+            .TypeOfBearing = BearingStandards.BearingTypes.RollerBearing,
+            .Bearing = BearingStandards.RollerBearingTypes.TDO,
+            .BoreDiameter = 150, .OutsideDiameter = 225, .Thickness = 116}
+        std.SetDimensionsTable()
+        Dim exact As Boolean
+        Assert.Equal(98.0, std.GetDimension(BearingStandards.BearingDimensions.CupThickness, exact))
+        Assert.True(exact)
+    End Sub
+
+    <Fact>
     Public Sub Fastener_EnglishTablesForTheHostLanguage()
         Dim std As New FastenerStandards
         Assert.Equal(FastenerStandards.StandardSystem.ANSI_English, std.StandardType)
