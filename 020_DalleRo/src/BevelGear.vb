@@ -197,7 +197,7 @@ Public Class BevelGear
 
     ''' <summary>
     ''' This loads the clicked gear into shared editing state and shows the dialog modally. Errors
-    ''' are swallowed, and cleanup runs once the dialog closes or setup fails.
+    ''' are shown in a message box, and cleanup runs once the dialog closes or setup fails.
     ''' </summary>
     Public Sub DblClick(ByVal objShape As Object, ByVal X As Integer, ByVal Y As Integer)
 
@@ -232,7 +232,7 @@ Public Class BevelGear
 
             m_objForm.ShowDialog()
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation)
         End Try
 
         objBevelGear = Nothing

@@ -129,8 +129,8 @@ Option Explicit On
     Public Sub DblClick(ByVal objShape As Object, ByVal X As Integer, ByVal Y As Integer)
         Dim objSceneUtils As New ICAOCommon.SceneUtils
 
-        ' Any error, including one raised while the dialog is open, is ignored. The cleanup below
-        ' still runs.
+        ' Any error, including one raised while the dialog is open, is shown in a message box. The
+        ' cleanup below still runs.
         Try
             ICAOCommon.ICSystemUtils.SetUiCulture()
 
@@ -154,6 +154,7 @@ Option Explicit On
             ' Blocks until the dialog closes; the references are released only after that.
             m_objForm.ShowDialog()
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation)
         End Try
         objWorm = Nothing
         objShape = Nothing

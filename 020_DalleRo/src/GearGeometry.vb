@@ -444,6 +444,7 @@ Public Class HelicalGear
             SetUpForm()
             m_objForm.ShowDialog()
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation)
         End Try
         objHelicalGear = Nothing
         GearMod.CleanupObjects()
