@@ -90,6 +90,28 @@ Public Class ExpressionServerTests
     End Sub
 
     <Fact>
+    Public Sub ACycleThroughAThirdFieldIsRefusedAndLeavesNoStaleReference()
+        Using f As New FieldsForm
+            Dim txtC As New TextBox With {.Text = "1", .Top = 60}
+            f.Controls.Add(txtC)
+            f.Server.AddField(txtC, 3, "c")
+            RunDialog(f, Sub()
+                             Assert.True(f.Evaluate(3))
+                             f.txtA.Text = "c"
+                             Assert.True(f.Evaluate(1))
+                             ' c -> a -> c, found although c's later reference b leads nowhere.
+                             txtC.Text = "a+b"
+                             Assert.False(f.Evaluate(3))
+                             ' The refused c no longer counts as referring to a.
+                             f.txtB.Text = "a"
+                             Assert.True(f.Evaluate(2))
+                         End Sub)
+            Assert.Equal(3, f.Circular)
+            Assert.Equal(1.0, f.Server.FieldValue(2))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub AFieldFlaggedDisabledCannotBeReferenced()
         Using f As New FieldsForm
             RunDialog(f, Sub()
