@@ -105,4 +105,16 @@ Public Class GrooveJobTests
         Assert.Equal(7.8, CDbl(path.Variable(2, 3).Value), 9)               ' from the bore's end at z = 0 up
     End Sub
 
+    <Fact>
+    Public Sub APitchTypedForAThreadUndercutIsKept()
+        DropOn("OnDragDropGroove", "Bore", 0, Sub(dialog)
+                                                  Find(Of ComboBox)(dialog, "ComboNormative").SelectedIndex = 1     ' DIN 76, form A: pitch 1.5
+                                                  Find(Of TextBox)(dialog, "txtPitch").Text = "1.25"
+                                                  Press(dialog, "btnOk")
+                                              End Sub)
+
+        Dim groove = m_page.AllShapes().Single(Function(s) s.Type = 6)
+        Assert.Equal(1.25, groove.Components(34)(1).Variable(2, 10).Value)    ' Pitch
+    End Sub
+
 End Class
