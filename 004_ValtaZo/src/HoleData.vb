@@ -340,11 +340,8 @@ Public Class HoleData
 
                         pVariableSC.Variable(1, i - 1).Value = m_dVariableValues(i)
 
-                        ' The units variable is restored to its saved value.
-                        ' LoadFromShape reads any nonzero units value as metric.
-                        If (i = VARIABLE_UNITS + 1) Then
-                            pVariableSC.Variable(1, i - 1).Value = m_dVariableValues(i)
-                        End If
+                        ' The units variable is restored like the others; LoadFromShape reads any
+                        ' nonzero units value as metric.
 
                         ' An empty saved expression leaves the shape's current expression in
                         ' place, so only the value is restored.
