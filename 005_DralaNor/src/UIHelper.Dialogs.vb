@@ -79,6 +79,14 @@ Partial Friend Module UIHelper
 	End Function
 
 	''' <summary>
+	''' The threads field as threads per inch: in metric units it holds the pitch in mm (as an edit
+	''' fills it), so 1.27 gives 20.
+	''' </summary>
+	Private Function ThreadsPerInchFromField(ByVal dblField As Double) As Double
+		Return If(m_lngUnits = EnumUnitSystems.UNIT_METRIC, MM_PER_INCH / dblField, dblField)
+	End Function
+
+	''' <summary>
 	''' Shows the data of one fastener (Fastener.FastenerParts) in the fields of the hidden form.
 	''' </summary>
 	Public Sub LoadFormData(ByVal intFastener As Integer)
@@ -426,8 +434,7 @@ Partial Friend Module UIHelper
 				objBolt.NominalSize = m_BoltData.m_Dia / MM_PER_INCH
 				objBolt.Length = m_BoltData.m_TotlLen / MM_PER_INCH
 				objBolt.BodyDiameter = m_BoltData.m_Dia / MM_PER_INCH
-				' In metric units the threads field holds the pitch in mm (as an edit fills it): 1.27 is 20 per inch.
-				objBolt.ThreadsPerInch = If(m_lngUnits = EnumUnitSystems.UNIT_METRIC, MM_PER_INCH / CurrentBoltData.dblThreadsPerInch, CurrentBoltData.dblThreadsPerInch)
+				objBolt.ThreadsPerInch = ThreadsPerInchFromField(CurrentBoltData.dblThreadsPerInch)
 				objBolt.HeadType = CurrentBoltData.lngHeadType
 				objBolt.BodyType = If(CurrentBoltData.lngBodyType = 0, Fastener.BoltBodyTypes.Standard, CurrentBoltData.lngBodyType)
 				objBolt.Nut = If(CurrentBoltData.lngNut = 0, Fastener.NutTypes.None, CurrentBoltData.lngNut)
@@ -442,7 +449,7 @@ Partial Friend Module UIHelper
 				objScrew.NominalSize = m_ScrewData.m_Dia / MM_PER_INCH
 				objScrew.Length = m_ScrewData.m_TotlLen / MM_PER_INCH
 				objScrew.BodyDiameter = If(m_ScrewData.m_BodyDia > 0, m_ScrewData.m_BodyDia, m_ScrewData.m_Dia) / MM_PER_INCH
-				objScrew.ThreadsPerInch = If(m_lngUnits = EnumUnitSystems.UNIT_METRIC, MM_PER_INCH / CurrentScrewData.dblThreadsPerInch, CurrentScrewData.dblThreadsPerInch)
+				objScrew.ThreadsPerInch = ThreadsPerInchFromField(CurrentScrewData.dblThreadsPerInch)
 				objScrew.HeadType = CurrentScrewData.lngHeadType
 				objScrew.BodyType = If(CurrentScrewData.lngBodyType = 0, Fastener.ScrewBodyTypes.Standard, CurrentScrewData.lngBodyType)
 				objScrew.Material = strMaterial
@@ -453,7 +460,7 @@ Partial Friend Module UIHelper
 				SetOrigin(objNut, tPos)
 				objNut.Metric = True
 				objNut.NominalSize = m_dblNominalSize / MM_PER_INCH
-				objNut.ThreadsPerInch = If(m_lngUnits = EnumUnitSystems.UNIT_METRIC, MM_PER_INCH / CurrentNutData.dblThreadsPerInch, CurrentNutData.dblThreadsPerInch)
+				objNut.ThreadsPerInch = ThreadsPerInchFromField(CurrentNutData.dblThreadsPerInch)
 				objNut.NutType = If(CurrentNutData.lngNutType = 0, Fastener.NutTypes.Standard, CurrentNutData.lngNutType)
 				objNut.NutSize = Fastener.NutSizes.Standard
 				objNut.Material = strMaterial
