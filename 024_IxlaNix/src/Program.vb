@@ -37,7 +37,7 @@ Module Program
     ''' <summary>
     ''' Reads the install folder from the current user's registry.
     ''' </summary>
-    Private Function GetAppFolder() As String
+    Friend Function GetAppFolder() As String
         Dim tmpReg As RegistryKey = My.Computer.Registry.CurrentUser.OpenSubKey("Software")
         Dim AppPath As String = Nothing
         If Not (tmpReg Is Nothing) Then

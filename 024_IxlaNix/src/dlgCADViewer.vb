@@ -149,26 +149,6 @@ Public Class dlgCADViewer
         infoLic = Nothing
     End Sub
 
-    Private Function GetAppFolder() As String
-        Dim Key As RegistryKey = My.Computer.Registry.CurrentUser.OpenSubKey("Software")
-        Dim str As String = Nothing
-        If Not (Key Is Nothing) Then
-            Dim prevKey As RegistryKey = Key
-            Key = Key.OpenSubKey("Prirevo")
-            prevKey.Close()
-            If Not (Key Is Nothing) Then
-                prevKey = Key
-                Key = Key.OpenSubKey("IronPROXT")
-                prevKey.Close()
-                ' In VB a Nothing string equals "", so a missing key or value falls through to
-                ' the default folder.
-                If Not (Key Is Nothing) Then str = Key.GetValue("ApplDir") : Key.Close()
-            End If
-        End If
-        If str = "" Then str = "C:\IronPROXT\"
-        Return str
-    End Function
-
     Private Sub tsBtrRunAssociatedApp_Click(sender As Object, e As EventArgs) Handles tsBtrRunAssociatedApp.Click
         Try
             Cursor.Current = Cursors.WaitCursor
