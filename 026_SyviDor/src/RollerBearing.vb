@@ -332,7 +332,7 @@ Imports ICAOStandard
             dblDimensions(6) = cBearingStandard.GetDimension(BearingStandards.BearingDimensions.D_BALL_DIAMETER, bOK)
             dblDimensions(7) = cBearingStandard.GetDimension(BearingStandards.BearingDimensions.D_FLANGE_DIAMETER, bOK)
             If bOK = False Then
-                dblDimensions(6) = 0
+                dblDimensions(7) = 0
             End If
 
             dblDimensions(8) = cBearingStandard.GetDimension(BearingStandards.BearingDimensions.D_FLANGE_WIDTH, bOK)
