@@ -278,7 +278,7 @@ Module UIHelper
 					Else
 						tBearing.BoreDiameter = Value
 					End If
-				ElseIf Value < 0 Then 
+				ElseIf Value <= 0 Then 
 					DisplayValidationError(ERR_FLAG_GREATER_THAN_ZERO)
 					ValidateField = False
 				Else
