@@ -192,8 +192,8 @@ Imports ICAOStandard
                 ' Create TS_ROLLER Type Bearing
                 cBearingStandard.Bearing = 6
                 GetBearingDimensions(dblDimensions, cBearingStandard)
-                ' The explicit count matches index 9, the highest index filled for TS_ROLLER; TDO
-                ' passes 6 for the same reason.
+                ' Index 9 is the contact angle, which stays in degrees; TDO passes 6 for the same
+                ' reason.
                 ConverArrayFromMMToScene(dblDimensions, dblNewDimensions, 9)
                 BearingsRoller.CreateTS(m_objAssembly, dblNewDimensions(1), dblNewDimensions(2), dblNewDimensions(3), _
                          dblNewDimensions(4), dblNewDimensions(5), dblNewDimensions(6), dblNewDimensions(7), _

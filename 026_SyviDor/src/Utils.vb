@@ -188,8 +188,6 @@ Module Utils
 
         Dim ParamLow As Integer = LBound(ValuesNotToConvert)
 
-        If ParamLow = 0 Then ParamLow = 1
-
         Dim ParamHigh As Integer = UBound(ValuesNotToConvert)
 
         ' ReDim without Preserve discards what the caller passed in and leaves a zeroed array with
