@@ -145,7 +145,7 @@ Err_Data:
                 InLine = mRead.ReadLine
                 If "#" = Left(InLine, 1) Then
                     Exit Do
-                Else
+                ElseIf Trim(InLine) <> "" Then
                     objHFSForm1.List1.Items.Insert(nCnt, Trim(InLine))
                     nCnt = nCnt + 1
                 End If
@@ -159,6 +159,7 @@ Err_Data:
         Exit Sub
 
 Err_Data:
+        If Not mRead Is Nothing Then mRead.Close()
         Debug.Assert(False)
     End Sub
 
@@ -196,7 +197,7 @@ Err_Data:
                 ' InStr returning 2 means the standard name starts right after the leading "#".
                 ' For a header "#ABC,25", the record count is Val of the text after the first
                 ' comma, 25.
-                If 2 = InStr(InLine, strContentStd) Then
+                If 2 = InStr(InLine, strContentStd) AndAlso Left(Trim(Mid(InLine, 2 + Len(strContentStd))), 1) = "," Then
 
                     CommaPos = InStr(InLine, ",")
 
@@ -274,11 +275,11 @@ Err_Data:
             End If
             If InStr(Trim(InLine), "#") = 1 Then
                 nCnt = -1
-            Else
+            ElseIf Trim(InLine) <> "" Then
                 nCnt = nCnt + 1
                 ' A match needs strCntList to begin with the trimmed line. If nothing matches,
                 ' iIndex is left unchanged.
-                If InStr(strCntList, Trim(InLine)) = 1 Then
+                If InStr(strCntList, Trim(InLine)) = 1 AndAlso (Len(strCntList) = Len(Trim(InLine)) OrElse Char.IsWhiteSpace(strCntList, Len(Trim(InLine)))) Then
                     iIndex = nCnt
                     Exit Do
                 End If
@@ -293,6 +294,7 @@ Err_Data:
         Exit Sub
 
 Err_Data:
+        If Not mRead Is Nothing Then mRead.Close()
         Debug.Assert(False)
 
     End Sub
