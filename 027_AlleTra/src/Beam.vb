@@ -137,6 +137,7 @@ Imports DordaTra
             m_CurIndex = 0
 
             objHFSForm1.ShowDialog()
+            objHFSForm1.Dispose()
 
             objShape = Nothing
             CleanupObjects()
@@ -233,11 +234,13 @@ Imports DordaTra
         ' Only X and Y are specified, so the form moves to 0,0 and keeps its size.
         objHFSForm2.SetBounds(0, 0, 0, 0, Windows.Forms.BoundsSpecified.X Or Windows.Forms.BoundsSpecified.Y)
         objHFSForm2.ShowDialog()
+        objHFSForm2.Dispose()
 ExitDblClick:
         objSceneUtil = Nothing
 
-        ' Form 1 is only closed here; it is never shown modally on the edit path.
+        ' Form 1 is only closed and disposed here; it is never shown modally on the edit path.
         objHFSForm1.Close()
+        objHFSForm1.Dispose()
 
         objShape = Nothing
 
