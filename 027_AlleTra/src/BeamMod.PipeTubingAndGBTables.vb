@@ -337,7 +337,7 @@ Partial Module BeamMod
         ReDim LenDbl(intUpper, 30)
         For i = LBound(LenStr) To UBound(LenStr)
             temp = LenStr(i)
-            Trim(temp)
+            temp = Trim(temp)
             j = 0
             Do While temp <> ""
                 intPos = InStr(temp, ",")
@@ -354,11 +354,11 @@ Partial Module BeamMod
                     LenDbl(i, j) = changeTemp
                 Else
                     changeTemp = Left(temp, intPos - 1)
-                    Trim(changeTemp)
+                    changeTemp = Trim(changeTemp)
 
                     temp = Right(temp, Len(temp) - intPos)
 
-                    Trim(temp)
+                    temp = Trim(temp)
                     LenDbl(i, j) = changeTemp
                 End If
 
