@@ -67,7 +67,7 @@ Partial Module BeamMod
 		
 		m_BOMpartNo = Right(strFileName, iPos)
 		m_BOMpartNo = Trim(m_BOMpartNo)
-		m_BOMpartNo = Left(m_BOMpartNo, iPos - 1)
+		If iPos > 0 Then m_BOMpartNo = Left(m_BOMpartNo, iPos - 1)
 
 	End Function
 	
