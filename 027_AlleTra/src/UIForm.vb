@@ -139,7 +139,7 @@ Friend Class UIForm
         ' A button raised through AcceptButton does not take focus, so txtLength's Validating
         ' handler would not otherwise run. This call makes the typed length expression get
         ' evaluated before FieldValue is read below.
-        Me.Validate()
+        If Not Me.Validate() Then Exit Sub
 
         Dim oDefaultShape As Object
         Dim oTempShape As Object
