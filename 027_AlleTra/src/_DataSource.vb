@@ -26,7 +26,7 @@ Public Class _DataSource
 	
 	Public Sub AddRecord(ByRef varData(,) As Object)
 		Dim NewRow As DataRow
-		Dim iRow, iCol As Short
+		Dim iRow, iCol As Integer
 		
 		' A batch whose second dimension does not match the column count is dropped whole, with no
 		' rows added.
@@ -56,6 +56,7 @@ Public Class _DataSource
 
 	Public Sub Clear()
 		m_DataTable.Dispose()
+		m_DataTable = New DataTable
 	End Sub
 
 	
