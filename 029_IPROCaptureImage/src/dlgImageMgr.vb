@@ -125,7 +125,7 @@ Public Class dlgImageMgr
         m_cImageMgr.CaptureICScreen()
         Me.Visible = True
         ResetItems()
-        If Me.Width <= 140 Then
+        If Me.Width <= 200 Then
             Me.Width = 900
         End If
         If Me.Height <= 110 Then
@@ -157,8 +157,12 @@ Public Class dlgImageMgr
         Me.txtB.Text = CStr(HScrollBarB.Value)
         Me.txtBr.Text = CStr(HScrollBarBr.Value)
         Me.txtGamma.Text = CStr(HScrollBarGamma.Value)
+        ApplyFilter()
+    End Sub
+
+    Private Sub ApplyFilter()
         ' ResetItems sets this flag while it rewrites every value, so no filter call goes out
-        ' during a reset. The text boxes above are still updated while the flag is set.
+        ' during a reset. The scroll handler's text boxes are still updated while the flag is set.
         If m_bDontUpdate = True Then
             Exit Sub
         End If
@@ -188,6 +192,7 @@ Public Class dlgImageMgr
                 Exit Sub
             End If
             HScrollBarR.Value = CInt(i)
+            ApplyFilter()
         Catch ex As Exception
 
         End Try
@@ -202,6 +207,7 @@ Public Class dlgImageMgr
                 Exit Sub
             End If
             HScrollBarG.Value = CInt(i)
+            ApplyFilter()
         Catch ex As Exception
 
         End Try
@@ -216,6 +222,7 @@ Public Class dlgImageMgr
                 Exit Sub
             End If
             HScrollBarB.Value = CInt(i)
+            ApplyFilter()
         Catch ex As Exception
 
         End Try
@@ -230,6 +237,7 @@ Public Class dlgImageMgr
                 Exit Sub
             End If
             HScrollBarBr.Value = CInt(i)
+            ApplyFilter()
         Catch ex As Exception
 
         End Try
@@ -245,6 +253,7 @@ Public Class dlgImageMgr
                 Exit Sub
             End If
             HScrollBarGamma.Value = CInt(i)
+            ApplyFilter()
         Catch ex As Exception
 
         End Try
@@ -332,10 +341,12 @@ Public Class dlgImageMgr
                         cropHeight = Math.Abs(e.Y - cropY)
                         ' The rectangle is drawn straight onto the control, not into the image.
                         ' The Refresh above erases the previous rectangle on each move.
-                        PicBox.CreateGraphics.DrawLine(cropPen, cropX, cropY, cropX, e.Y)
-                        PicBox.CreateGraphics.DrawLine(cropPen, cropX, cropY, e.X, cropY)
-                        PicBox.CreateGraphics.DrawLine(cropPen, cropX, e.Y, e.X, e.Y)
-                        PicBox.CreateGraphics.DrawLine(cropPen, e.X, cropY, e.X, e.Y)
+                        Using g As Graphics = PicBox.CreateGraphics()
+                            g.DrawLine(cropPen, cropX, cropY, cropX, e.Y)
+                            g.DrawLine(cropPen, cropX, cropY, e.X, cropY)
+                            g.DrawLine(cropPen, cropX, e.Y, e.X, e.Y)
+                            g.DrawLine(cropPen, e.X, cropY, e.X, e.Y)
+                        End Using
                     End If
                 End If
             Catch ex As Exception
