@@ -532,6 +532,7 @@ Module DataUtils
             Return True
 
         Catch ex As Exception
+            myFile.Close()
             MessageBox.Show(ex.ToString, "DraraRen - File Reading", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
         End Try
