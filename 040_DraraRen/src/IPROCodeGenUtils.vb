@@ -168,7 +168,7 @@ Module IPROCodeGenUtils
         Catch ex As Exception
         End Try
 
-        ' Only the search text is lowered for the Contains test. Replace below compares as text,
+        ' Only the search text is lowered for the Contains test. Replace below then compares as text,
         ' so the lowered search still matches the value's original casing.
         If bCase = False Then
             strTextToSearch = strTextToSearch.ToLower
@@ -189,7 +189,7 @@ Module IPROCodeGenUtils
                     End If
                     If strTest.ToString.Contains(strTextToSearch) = True Then
                         Dim strNew As String
-                        strNew = Replace(cIZAttributeSet.Item(iCntr).AttributeValue.ToString, strTextToSearch, strTextToReplace, 1, -1, Microsoft.VisualBasic.CompareMethod.Text)
+                        strNew = Replace(cIZAttributeSet.Item(iCntr).AttributeValue.ToString, strTextToSearch, strTextToReplace, 1, -1, If(bCase, Microsoft.VisualBasic.CompareMethod.Binary, Microsoft.VisualBasic.CompareMethod.Text))
                         cIZAttributeSet.Item(iCntr).AttributeValue = strNew
                         ' Counts changed attributes, not occurrences: a value holding the search
                         ' text twice adds 1.
