@@ -23,6 +23,7 @@ Friend Module Utils
             Dim regU As Microsoft.Win32.RegistryKey = My.Computer.Registry.CurrentUser.OpenSubKey("Software\\Prirevo\\IronPROXT\\")
             If regU IsNot Nothing Then
                 strLanguage = regU.GetValue("Language")
+                regU.Close()
             End If
             If strLanguage <> "" Then
                 ' Only the calling thread's UI culture changes, so this must run on that thread
@@ -45,6 +46,7 @@ Friend Module Utils
             ' Only %APPDATA% is expanded; other environment variables stay as written. An empty or
             ' absent value falls back to the default below.
             strPrefs = regU.GetValue("PrefsDir", "")
+            regU.Close()
             If strPrefs.Contains("%APPDATA%") Then
                 Dim strAppFolder As String = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData)
                 strPrefs = strPrefs.Replace("%APPDATA%", strAppFolder)
@@ -61,6 +63,7 @@ Friend Module Utils
         Dim regU As Microsoft.Win32.RegistryKey = My.Computer.Registry.CurrentUser.OpenSubKey("Software\\Prirevo\\IronPROXT\\")
         If regU IsNot Nothing Then
             strNorme = regU.GetValue("NormeDir")
+            regU.Close()
         End If
         ' A missing NormeDir value returns Nothing, which equals "" in VB, so the app folder is
         ' used instead.
@@ -76,6 +79,7 @@ Friend Module Utils
         Dim regU As Microsoft.Win32.RegistryKey = My.Computer.Registry.CurrentUser.OpenSubKey("Software\\Prirevo\\IronPROXT\\")
         If regU IsNot Nothing Then
             strMaterials = regU.GetValue("MaterialDir")
+            regU.Close()
         End If
         If strMaterials = "" Then
             ' Joined directly with no separator, so the norme folder must end with a backslash.
@@ -91,6 +95,7 @@ Friend Module Utils
             Dim regU As Microsoft.Win32.RegistryKey = My.Computer.Registry.CurrentUser.OpenSubKey("Software\\Prirevo\\IronPROXT\\")
             If regU IsNot Nothing Then
                 strTemplateDir = regU.GetValue("TemplateDir")
+                regU.Close()
                 ' If the key exists but TemplateDir is missing, the value is Nothing and Contains
                 ' throws. The Catch then returns "". Unlike the other folders, there is no default
                 ' path.
@@ -114,11 +119,16 @@ Friend Module Utils
         Dim keyUserRoot As Microsoft.Win32.RegistryKey = My.Computer.Registry.CurrentUser.OpenSubKey("Software")
         Dim strAppFolder As String = Nothing
         If keyUserRoot IsNot Nothing Then
-            keyUserRoot = keyUserRoot.OpenSubKey("Prirevo")
+            Dim keySoftware As Microsoft.Win32.RegistryKey = keyUserRoot
+            keyUserRoot = keySoftware.OpenSubKey("Prirevo")
+            keySoftware.Close()
             If keyUserRoot IsNot Nothing Then
-                keyUserRoot = keyUserRoot.OpenSubKey("IronPROXT")
+                Dim keyPrirevo As Microsoft.Win32.RegistryKey = keyUserRoot
+                keyUserRoot = keyPrirevo.OpenSubKey("IronPROXT")
+                keyPrirevo.Close()
                 If keyUserRoot IsNot Nothing Then
                     strAppFolder = keyUserRoot.GetValue("ApplDir")
+                    keyUserRoot.Close()
                 End If
             End If
         End If
@@ -161,6 +171,7 @@ Friend Module Utils
             ' A missing value converts to 0. A non-numeric value throws, since there is no Try
             ' here.
             iLivello = regU.GetValue("AssemblyLevelForRename")
+            regU.Close()
         End If
 
         Return iLivello
@@ -174,6 +185,7 @@ Friend Module Utils
             ' The default of 10 holds only when the key is absent. If the key exists but the value
             ' is missing, the result is 0.
             iIncremental = regU.GetValue("AutoIncrementalValue")
+            regU.Close()
         End If
 
         Return iIncremental
@@ -187,6 +199,7 @@ Friend Module Utils
             ' Same rule as GetIncrementalValue: 10 only when the key is absent, 0 when the value
             ' is missing.
             iIncremental = regU.GetValue("AutoIncrementalAssemblyValue")
+            regU.Close()
         End If
 
         Return iIncremental
@@ -672,6 +685,7 @@ Friend Module Utils
         End If
         Cursor.Current = Cursors.Default
         On Error GoTo 0
+        Return True
 
     End Function
 
@@ -969,11 +983,11 @@ Friend Module Utils
     'Dichiarazione della struttura SHFILEINFO
     Public Structure SHFILEINFO
         Public hIcon As IntPtr
-        Public iIcon As IntPtr
+        Public iIcon As Integer
         Public dwAttributes As Integer
-        <MarshalAs(UnmanagedType.LPTStr)>
+        <MarshalAs(UnmanagedType.ByValTStr, SizeConst:=260)>
         Public szDisplayName As String
-        <MarshalAs(UnmanagedType.LPTStr)>
+        <MarshalAs(UnmanagedType.ByValTStr, SizeConst:=80)>
         Public szTypeName As String
     End Structure
     Private Const SHGFI_ICON As Integer = &H100
