@@ -56,7 +56,7 @@ Public Class dlgCategoryFilter
             Me.Left = My.Computer.Screen.Bounds.X
         End If
         If Me.Top < My.Computer.Screen.Bounds.Y Then
-            Me.Top = My.Computer.Screen.Bounds.Y + Me.Height
+            Me.Top = My.Computer.Screen.Bounds.Y
         End If
         ' Include is the default; a "#n" line in the loaded file overrides it.
         ComboType.SelectedIndex = 0
@@ -187,6 +187,7 @@ Public Class dlgCategoryFilter
             End If
         Next
         GridData.CurrentCell.Value = ComboCategory.SelectedItem.ToString
+        m_bDataChanged = True
     End Sub
 
     Private Sub tsRemoveRow_Click(sender As System.Object, e As System.EventArgs)
@@ -204,6 +205,7 @@ Public Class dlgCategoryFilter
     Private Sub tsOK_Click(sender As System.Object, e As System.EventArgs) Handles tsOK.Click
         If m_strFileFilter <> "" Then
             saveGrid(m_strFileFilter)
+            If m_bDataChanged Then Return
         End If
         Me.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.Close()
@@ -361,8 +363,8 @@ Public Class dlgCategoryFilter
 
     ''' <summary>
     ''' Writes "#" and the ComboType index, e.g. "#1", then each non-blank cell in row order, so
-    ''' gaps close on the next load. Any error, such as a missing BOMConfigs folder, is dropped with
-    ''' no message.
+    ''' gaps close on the next load. Any error, such as a missing BOMConfigs folder, is shown in a
+    ''' message and leaves the data marked as changed.
     ''' </summary>
     Private Sub saveGrid(strTitle As String)
         Dim strConfigFile As String = GetPrefsFolder() & "\BOMConfigs\" & strTitle & ".flt"
@@ -383,8 +385,11 @@ Public Class dlgCategoryFilter
             Next
             Writer.Flush()
             Writer.Close()
+            m_bDataChanged = False
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "File Writing", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            m_bDataChanged = True
         End Try
 
     End Sub
