@@ -56,8 +56,8 @@ Public Class dlgMainNumber
     End Sub
 
     Private Sub dlgMainNumber_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
-        ' Zero or negative is never stored, so the previously saved main number stays.
-        If m_lMainNumber > 0 Then
+        ' Zero or negative is never stored, and the number is only stored when the dialog is confirmed, so otherwise the previously saved main number stays.
+        If m_lMainNumber > 0 AndAlso Me.DialogResult = System.Windows.Forms.DialogResult.OK Then
             SaveSetting("IronPROXT-PROActiveManager", "IronPROXT-PROActiveManager", "MainNumber", m_lMainNumber)
         End If
 
