@@ -293,6 +293,7 @@ Partial Public Class dlgPROActiveMgr
         If dlgCategoryBOMFilter.ShowDialog = System.Windows.Forms.DialogResult.OK Then
 
         End If
+        dlgCategoryBOMFilter.Dispose()
         ' The filter combo is refilled from the *.flt files whether the dialog was confirmed
         ' or cancelled.
         populateComboConfigs(tsComboCategoryConfig, "*.flt")
@@ -398,10 +399,10 @@ Partial Public Class dlgPROActiveMgr
                         ICvVector2.Normalize()
 
                     Case 1
-                        ICvVector1.SetPositionFromPoints(cIPROElementBoundingBox.BoundPoint1.X, cIPROElementBoundingBox.BoundPoint1.X, cIPROElementBoundingBox.BoundPoint1.Y, cIPROElementBoundingBox.BoundPoint1.Y, cIPROElementBoundingBox.BoundPoint1.Z, cIPROElementBoundingBox.BoundPoint2.Z)
+                        ICvVector1.SetPositionFromPoints(cIPROElementBoundingBox.BoundPoint1.X, cIPROElementBoundingBox.BoundPoint2.X, cIPROElementBoundingBox.BoundPoint1.Y, cIPROElementBoundingBox.BoundPoint1.Y, cIPROElementBoundingBox.BoundPoint1.Z, cIPROElementBoundingBox.BoundPoint1.Z)
                         ICvVector1.Normalize()
 
-                        ICvVector2.SetPositionFromPoints(cIPROElementBoundingBox.BoundPoint1.X, cIPROElementBoundingBox.BoundPoint2.X, cIPROElementBoundingBox.BoundPoint1.Y, cIPROElementBoundingBox.BoundPoint1.Y, cIPROElementBoundingBox.BoundPoint1.Z, cIPROElementBoundingBox.BoundPoint1.Z)
+                        ICvVector2.SetPositionFromPoints(cIPROElementBoundingBox.BoundPoint1.X, cIPROElementBoundingBox.BoundPoint1.X, cIPROElementBoundingBox.BoundPoint1.Y, cIPROElementBoundingBox.BoundPoint1.Y, cIPROElementBoundingBox.BoundPoint1.Z, cIPROElementBoundingBox.BoundPoint2.Z)
                         ICvVector2.Normalize()
 
                     Case 2
@@ -422,7 +423,7 @@ Partial Public Class dlgPROActiveMgr
                         ICvVector1.SetPositionFromPoints(cIPROElementBoundingBox.BoundPoint2.X, cIPROElementBoundingBox.BoundPoint1.X, cIPROElementBoundingBox.BoundPoint1.Y, cIPROElementBoundingBox.BoundPoint1.Y, cIPROElementBoundingBox.BoundPoint1.Z, cIPROElementBoundingBox.BoundPoint1.Z)
                         ICvVector1.Normalize()
 
-                        ICvVector2.SetPositionFromPoints(cIPROElementBoundingBox.BoundPoint2.X, cIPROElementBoundingBox.BoundPoint1.X, cIPROElementBoundingBox.BoundPoint1.Y, cIPROElementBoundingBox.BoundPoint1.Y, cIPROElementBoundingBox.BoundPoint1.Z, cIPROElementBoundingBox.BoundPoint1.Z)
+                        ICvVector2.SetPositionFromPoints(cIPROElementBoundingBox.BoundPoint1.X, cIPROElementBoundingBox.BoundPoint1.X, cIPROElementBoundingBox.BoundPoint1.Y, cIPROElementBoundingBox.BoundPoint1.Y, cIPROElementBoundingBox.BoundPoint1.Z, cIPROElementBoundingBox.BoundPoint2.Z)
                         ICvVector2.Normalize()
 
                     Case 5
