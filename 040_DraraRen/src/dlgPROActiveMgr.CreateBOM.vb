@@ -1671,7 +1671,7 @@ Public Class CreateBOM
             Dim strFileCode As String = Me.m_strVirtualCodeFolder & "\" & strPartNumber & ".dat"
             If File.Exists(strFileCode) Then
                 Try
-                    Dim sr As StreamReader = New StreamReader(strFileCode, System.Text.Encoding.Default)
+                    Using sr As StreamReader = New StreamReader(strFileCode, System.Text.Encoding.Default)
                     Dim sLine As String
                     Dim vToken() As Char = {";"c}
                     Do
@@ -1682,6 +1682,13 @@ Public Class CreateBOM
                                 Dim vInfo() As String = sLine.Split(vToken, StringSplitOptions.None)
                                 'read line of file information
                                 If vInfo.Length > 1 Then
+                                    If vInfo.Length < 4 Then
+                                        Dim iOldLen As Integer = vInfo.Length
+                                        ReDim Preserve vInfo(3)
+                                        For i3 As Integer = iOldLen To 3
+                                            vInfo(i3) = ""
+                                        Next
+                                    End If
                                     Dim vCustoms() As String = Nothing
                                     ' Customs start at the fifth field; a line of exactly four
                                     ' fields gives an empty array.
@@ -1704,7 +1711,7 @@ Public Class CreateBOM
                         End If
 
                     Loop While Not sLine Is Nothing
-                    sr.Close()
+                    End Using
                     elaborateVirtualCode = True
 
                 Catch ex As Exception
@@ -1762,12 +1769,12 @@ Public Class CreateBOM
                     End If
                 Else
                     Dim oVal As Object
-                    oVal = cIZDust.Rows.Item(iRowDest).GetCellValue(iColIndexQty)
-                    cIZDust.Rows.Item(iRowDest).SetCellValue(iColIndexQty, Val(oVal) + dQty)
+                    oVal = cIZDust.Rows.Item(iRowDest).GetCellValue(iColIndexQty + 1)
+                    cIZDust.Rows.Item(iRowDest).SetCellValue(iColIndexQty + 1, Val(oVal) + dQty)
                     If iColIndexWeight >= 0 Then
                         Dim oVal2 As Object
-                        oVal2 = cIZDust.Rows.Item(iRowDest).GetCellValue(iColIndexWeight)
-                        cIZDust.Rows.Item(iRowDest).SetCellValue(iColIndexWeight, Val(oVal2) + dWeight)
+                        oVal2 = cIZDust.Rows.Item(iRowDest).GetCellValue(iColIndexWeight + 1)
+                        cIZDust.Rows.Item(iRowDest).SetCellValue(iColIndexWeight + 1, Val(oVal2) + dWeight)
                     End If
                 End If
                 cGrid.Rows(iRowDest).Tag = cGrid.Rows(iRowDest).Tag & ";" & cIZElm.Id
@@ -3100,7 +3107,7 @@ Public Class CreateBOM
         Dim strBOMConfigFilePath As String = strBOMCONFDirPath & strConfigName & ".dat"
         If File.Exists(strBOMConfigFilePath) Then
             Try
-                Dim sr As StreamReader = New StreamReader(strBOMConfigFilePath, System.Text.Encoding.Default)
+                Using sr As StreamReader = New StreamReader(strBOMConfigFilePath, System.Text.Encoding.Default)
                 m_cArrayFields = New System.Collections.ArrayList
                 Dim sLine As String
                 Dim skipLine As Boolean
@@ -3132,12 +3139,12 @@ Public Class CreateBOM
                         ElseIf sLine.StartsWith("[MSExcel_ExportSheet]") Then
                             sLine = sr.ReadLine
                         Else
-                            ' A bare "#", or "#" followed by a non-alphanumeric character, is
-                            ' ignored. A line starting with "#" and a letter or digit is read as a
-                            ' field, with the "#" kept in its name. Any other line, blank ones
-                            ' included, must have at least five fields; a shorter one raises and
-                            ' the whole load returns False.
-                            If sLine = "#" Then
+                            ' A blank line, a bare "#", or "#" followed by a non-alphanumeric
+                            ' character, is ignored. A line starting with "#" and a letter or digit
+                            ' is read as a field, with the "#" kept in its name. Any other line
+                            ' must have at least five fields; a shorter one raises and the whole
+                            ' load returns False.
+                            If sLine = "#" Or sLine = "" Then
                                 skipLine = False
                             ElseIf sLine.StartsWith("#") And sLine.Length > 1 Then
                                 If Char.IsLetterOrDigit(sLine, 1) Then
@@ -3183,7 +3190,7 @@ Public Class CreateBOM
                         End If
                     End If
                 Loop While Not sLine Is Nothing
-                sr.Close()
+                End Using
             Catch ex As Exception
                 GetBOMConfiguration = False
             End Try
