@@ -127,9 +127,9 @@ Public Class dlgPreviewImportExcel
             Try
                 ' FileShare.ReadWrite lets the workbook be read while another program holds it
                 ' open for writing.
-                Dim fs As FileStream = New FileStream(m_strMSExcelFile, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
-                cWorkbook = Workbook.Load(fs)
-                fs.Close()
+                Using fs As FileStream = New FileStream(m_strMSExcelFile, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
+                    cWorkbook = Workbook.Load(fs)
+                End Using
             Catch e As Exception
                 MessageBox.Show("Error opening Input File : " & m_strMSExcelFile & vbCrLf & _
                                 e.Message & vbCrLf, _
@@ -222,7 +222,7 @@ Public Class dlgPreviewImportExcel
         Dim iRet As Integer = -1
         Try
             For iCol As Integer = 0 To 50
-                If cWorkSheet.Rows(iRowTitle).Cells(iCol).Value = strTitleToSearch Then
+                If Convert.ToString(cWorkSheet.Rows(iRowTitle).Cells(iCol).Value) = strTitleToSearch Then
                     iRet = iCol
                     Exit Try
                 End If
@@ -230,7 +230,7 @@ Public Class dlgPreviewImportExcel
             If iRowTitle > 0 Then
                 iRowTitle -= 1
                 For iCol As Integer = 0 To 50
-                    If cWorkSheet.Rows(iRowTitle).Cells(iCol).Value = strTitleToSearch Then
+                    If Convert.ToString(cWorkSheet.Rows(iRowTitle).Cells(iCol).Value) = strTitleToSearch Then
                         iRet = iCol
                         Exit Try
                     End If
@@ -250,7 +250,7 @@ Public Class dlgPreviewImportExcel
         Try
             For iRow As Integer = 0 To 50
                 For iCol As Integer = 0 To 50
-                    If cWorkSheet.Rows(iRow).Cells(iCol).Value = strTitleToSearch Then
+                    If Convert.ToString(cWorkSheet.Rows(iRow).Cells(iCol).Value) = strTitleToSearch Then
                         iRet = iRow + 1
                         Exit Try
                     End If
