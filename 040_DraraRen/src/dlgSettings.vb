@@ -815,11 +815,11 @@ Public Class dlgSettings
         'richiede il salvataggio in un file di testo delle impostazioni
         Dim sFilename As String = SelectFileToSave()
         If sFilename <> "" Then
-            Dim oWriter As StreamWriter
-            ' Encoding.Default is the machine's ANSI code page; btnLoad_Click reads with the same
-            ' encoding.
-            oWriter = New StreamWriter(sFilename, False, System.Text.Encoding.Default) ' permette di scrivere dati su file
+            Dim oWriter As StreamWriter = Nothing
             Try
+                ' Encoding.Default is the machine's ANSI code page; btnLoad_Click reads with the same
+                ' encoding.
+                oWriter = New StreamWriter(sFilename, False, System.Text.Encoding.Default) ' permette di scrivere dati su file
                 oWriter.WriteLine("#")
                 oWriter.WriteLine("# DraraRen Settings - vers. " + My.Application.Info.Version.Major.ToString + "." + My.Application.Info.Version.Minor.ToString)
                 oWriter.WriteLine("# IronPROXT      - by Prirevo Srl - www.vendor.example - ")
@@ -857,6 +857,8 @@ Public Class dlgSettings
                 oWriter.Close()
             Catch ex As Exception
                 System.Windows.Forms.MessageBox.Show("Error Exporting DraraRen Settings" + Chr(13) + Chr(10) + ex.Message, "DraraRen", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Finally
+                If oWriter IsNot Nothing Then oWriter.Close()
             End Try
         End If
     End Sub
@@ -865,9 +867,10 @@ Public Class dlgSettings
         'richiede il caricamento di un file di impostazioni
         Dim sFilename As String = SelectFileToImport()
         If sFilename <> "" Then
+            Dim oReader As StreamReader = Nothing
             Try
                 ' Read with the same encoding that btnExport_Click writes with.
-                Dim oReader As New StreamReader(sFilename, System.Text.Encoding.Default)
+                oReader = New StreamReader(sFilename, System.Text.Encoding.Default)
                 Dim sReadString As String
                 Dim strArray() As String
                 Dim Separators() As Char = {"="c}
@@ -957,6 +960,8 @@ Public Class dlgSettings
                 oReader.Close()
             Catch ex As Exception
                 System.Windows.Forms.MessageBox.Show("Error Importing DraraRen Settings" + Chr(13) + Chr(10) + ex.Message, "DraraRen", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Finally
+                If oReader IsNot Nothing Then oReader.Close()
             End Try
         End If
     End Sub
