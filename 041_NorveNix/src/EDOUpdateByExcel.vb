@@ -138,20 +138,21 @@ Public Class EDOUpdateByExcel
                             Dim oIZExtensibility As IZExtensibility
                             Try
                                 ' The cast throws if the element lacks this interface; the
-                                ' catch below ends the command silently.
+                                ' catch below reports the error and ends the command.
                                 oIZExtensibility = piElement
                                 ' With no spreadsheet referenced, this object detaches itself
                                 ' from the part using its own ProgId, which must match the
                                 ' ProgId attribute above.
                                 oIZExtensibility.RemoveExtensionObject("IPROActivePart.EDOUpdateByExcel", True)
                             Catch ex As Exception
-
+                                Windows.Forms.MessageBox.Show("Error removing extension object:" & vbCrLf & ex.Message, "NorveNix", MessageBoxButtons.OK, MessageBoxIcon.Error)
                             End Try
                         Catch ex2 As Exception
 
                         End Try
                     End If
                 Catch ex3 As Exception
+                    Windows.Forms.MessageBox.Show("Error reading parameters:" & vbCrLf & ex3.Message, "NorveNix", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End Try
             Case Is = 200
                 Dim oZSceneDocUtility As IZSceneDocUtility
