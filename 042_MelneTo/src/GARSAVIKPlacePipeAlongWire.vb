@@ -607,7 +607,7 @@ Public Class GARSAVIKPlacePipeAlongWire
                 Dim cIZNextPoint As interop.ValvaVik.IZMathPoint = cCondElmNext.PointStart.Copy
                 cIZNextPoint.TransformBy(cMxTargetToGlobal)
                 Dim cUnitsConnector As New GARSAVIKUnits(m_cIZWireElm)
-                Dim dblDist As Double = Utils.GetPointDistance(cConnPos.X, cConnPos.Y, cConnPos.Z, cIZNextPoint.X, cIZNextPoint.Y, cIZNextPoint.Z) * 1000
+                Dim dblDist As Double = Utils.GetPointDistance(cConnPos.X, cConnPos.Y, cConnPos.Z, cIZNextPoint.X, cIZNextPoint.Y, cIZNextPoint.Z)
                 Dim dblDistInCorrectUnits = cUnitsConnector.ConvertUnits(Nothing, dblDist, GARSAVIKUnits.ICUnit.UNIT_SYSTEM_LENGTH_UNITS, GARSAVIKUnits.ICUnit.UNIT_MILLIMETERS)
                 Debug.Print(dblDistInCorrectUnits)
                 If dblDistInCorrectUnits > 1 Then
