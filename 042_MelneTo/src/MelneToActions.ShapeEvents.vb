@@ -384,7 +384,8 @@ Partial Public Class MelneToActions
 
         m_cIZElement = Utils.XformShapeToIZElement(m_objShape)
 
-        If m_cIZElement.Type = eZElementType.Z_ELEMENT_ASSEMBLY Then
+        If m_cIZElement Is Nothing Then
+        ElseIf m_cIZElement.Type = eZElementType.Z_ELEMENT_ASSEMBLY Then
 
             Dim iZASM As IZAssembly
 
