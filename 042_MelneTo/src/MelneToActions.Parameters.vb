@@ -325,7 +325,7 @@ ExitFunction:
                                     values = vals.Split(separat, StringSplitOptions.None)
                                     Dim bfound As Boolean = False
                                     For iv As Integer = 0 To values.Length - 1
-                                        If Val(values(iv)) = dValues(j) Then
+                                        If Val(values(iv).Replace(",", ".")) = Math.Round(dValues(j), 10) Then
                                             bfound = True
                                             Exit For
                                         End If
@@ -367,7 +367,7 @@ ExitFunction:
                         End If
                     Next
 
-                    If Not bvalid Then
+                    If Not bRet Then
                         bRet = False
                         strErrors = strErrors & m_objShape.name & "  <Record Not Found>" & vbCrLf
                     End If
