@@ -150,6 +150,7 @@ Partial Public Class MelneToActions
 
         strValues = strValues.Replace("[", "")
         strValues = strValues.Replace("]", "")
+        strValues = strValues.Replace(",", ".")
 
         Dim strStringEval() As String = strValues.Split(";")
 
