@@ -220,6 +220,7 @@ Partial Public Class MelneToActions
             m_objShape.update()
 
         Catch ex As Exception
+            DeleteElement()
         End Try
 
     End Sub
@@ -297,6 +298,7 @@ Partial Public Class MelneToActions
             m_objShape.update()
 
         Catch ex As Exception
+            DeleteElement()
         End Try
 
     End Sub
@@ -429,7 +431,11 @@ Partial Public Class MelneToActions
                 ' The angle is converted the same way, from system to page angle units.
                 Dim dblPageRotation As Double = iPROUnits.ConvertUnits(Nothing, dblAngle, IPROUnits.ICUnit.UNIT_SYSTEM_ANGLE_UNITS, IPROUnits.ICUnit.UNIT_PAGEANGLEUNITS)
 
+                Dim objPrevShape As Object = m_objShape
                 ImportTubeElement()
+                If m_objShape Is objPrevShape Then
+                    Exit Function
+                End If
 
                 SetShapePosition(m_objShape, dblPageUnitTransX, dblPageUnitTransY, dblPageUnitTransZ)
                 SetShapeRotation(m_objShape, runningVMVecRot.X, runningVMVecRot.Y, runningVMVecRot.Z, dblPageRotation)
