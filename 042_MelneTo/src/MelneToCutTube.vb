@@ -962,8 +962,8 @@ Public Class MelneToCutTube
     ''' <summary>
     ''' The pick lies on the pipe surface, so its distance from the start is the hypotenuse over the
     ''' radius. Example: D = 20, so the radius is 10. A pick 26 from the start gives an axial
-    ''' position of sqrt(676 - 100) = 24 along the axis. Returns Nothing when the pick coincides
-    ''' with the start.
+    ''' position of sqrt(676 - 100) = 24 along the axis. A pick within one radius of the start,
+    ''' or at the start itself, gives the start point.
     ''' </summary>
     Private Function CalcIntersection(ByVal cPtSel As ICVector4d) As ICVector4d
         CalcIntersection = Nothing
@@ -971,12 +971,15 @@ Public Class MelneToCutTube
         ' azzero la selezione sulle linee del tubo in plastico
         If dLengthFromStart > 0.0 Then
             ' calcolo distanza fra punto di selezione e punto di inizio
-            Dim dLengthFromSel As Double = Math.Sqrt(dLengthFromStart * dLengthFromStart - m_dblTubeDiam / 2 * m_dblTubeDiam / 2)
+            Dim dLengthFromSel As Double = Math.Sqrt(Math.Max(0.0, dLengthFromStart * dLengthFromStart - m_dblTubeDiam / 2 * m_dblTubeDiam / 2))
             Dim cPtCalc As New ICVector4d
             cPtCalc.Copy(m_cPtStart)
             cPtCalc.MoveAlongVector(m_cPtDir, dLengthFromSel)
             CalcIntersection = cPtCalc
         Else
+            Dim cPtCalc As New ICVector4d
+            cPtCalc.Copy(m_cPtStart)
+            CalcIntersection = cPtCalc
         End If
     End Function
 
