@@ -159,6 +159,7 @@ Partial Public Class dlgCutTube
         Dim oCurNode As UltraTreeNode = Nothing
 
         Dim cUserNodeDir As DirectoryInfo
+        Dim bUpdating As Boolean = False
 
         Dim strUserLibraryFolder = Utils.GetLibraryFolder + "_Models\Library\"
 
@@ -183,6 +184,7 @@ Partial Public Class dlgCutTube
                 ' While updating, BeforeExpand skips loading, so the Expanded = True inside
                 ' PopulateNodesCollection does not fill the node twice.
                 TreeFolders.BeginUpdate()
+                bUpdating = True
 
                 strCurFolder = strUserLibraryFolder & astrDirs(0)
                 cUserNodeDir = New DirectoryInfo(strCurFolder)
@@ -200,6 +202,7 @@ Partial Public Class dlgCutTube
                 Next
 
                 TreeFolders.EndUpdate()
+                bUpdating = False
                 If Not oCurNode Is Nothing Then
                     Call UpdateDialogAfterTreeSelection(oCurNode)
                     oCurNode.Selected = True
@@ -211,7 +214,7 @@ Partial Public Class dlgCutTube
 
             End Try
 
-            TreeFolders.EndUpdate()
+            If bUpdating Then TreeFolders.EndUpdate()
         End If
         Return bFound
     End Function
