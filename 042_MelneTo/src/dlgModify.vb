@@ -562,7 +562,7 @@ Public Class dlgModify
 
                         ' Allungo il tubo di collegamento del valore di dDeltaL
                         Call ModifyTubeLength(cIZElement, _
-                                           dSelLength * 1.5, _
+                                           dLenghtInSystemLenghtUnit * 1.5, _
                                            0, _
                                            dDeltaLInSystemLenghtUnit)
 
