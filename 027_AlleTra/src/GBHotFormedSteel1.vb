@@ -73,6 +73,7 @@ Friend Class GBHotFormedSteel1
 			objHFSForm2.SetBounds(0, 0, 0, 0, BoundsSpecified.X Or BoundsSpecified.Y)
 			' Blocks until the second form closes, and this form stays hidden meanwhile.
 			VB6.ShowForm(objHFSForm2, VB6.FormShowConstants.Modal, Me)
+			objHFSForm2.Dispose()
 		Catch objException As Exception
 			MessageBox.Show(String.Format(My.Resources.IDS_EXCEPT_MESSAGE, objException.Message))
 		End Try
