@@ -111,6 +111,16 @@ Public Class BeamJobTests
     End Sub
 
     <Fact>
+    Public Sub Drop_DisposesBothDialogs()
+        Dim shown As New List(Of Form)
+        Script(("GBHotFormedSteel1", Sub(f) shown.Add(f)), ("GBHotFormedSteel2", Sub(f) shown.Add(f)))
+        Drop(New CadHost.Application(), 0, 3, "1200")
+
+        Assert.Equal(2, shown.Count)
+        Assert.All(shown, Sub(f) Assert.True(f.IsDisposed, f.Name))
+    End Sub
+
+    <Fact>
     Public Sub Drop_UnequalAngle_TakesBothLegsAndTheThicknessFromTheGrid()
         Dim app As New CadHost.Application()
         Dim member As Object = Drop(app, 4, 1, "800")
