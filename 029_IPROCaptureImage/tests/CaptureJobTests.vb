@@ -79,6 +79,16 @@ Public Class CaptureJobTests
     End Sub
 
     <Fact>
+    Public Sub CapturedScreen_OpensTheDialogWideAndATypedValueAdjustsIt()
+        Start()
+        Click("btnCapture")
+        Assert.Equal(900, m_dialog.Width)
+        Dim c = Picture.GetPixel(10, 10)
+        Find(Of TextBox)("txtBr").Text = "150"
+        AssertColor({Math.Min(255, c.R + 128), Math.Min(255, c.G + 128), Math.Min(255, c.B + 128)}, Picture.GetPixel(10, 10))
+    End Sub
+
+    <Fact>
     Public Sub PictureOfTheSelection_EnabledOnlyWithOne()
         Start()
         Assert.False(Find(Of Button)("btnExportSelected").Enabled)
