@@ -225,6 +225,61 @@ Public Class BOMJobTests
     End Sub
 
     <Fact>
+    Public Sub ConfigurationWithABlankLine_GivesItsOwnColumns()
+        IO.File.WriteAllLines(IO.Path.Combine(m_strPrefs, "BOMConfigs", "Gaps.dat"), {"Code|1||%s|1", "", "Qty|0||%i|0"})
+        Open()
+        Item(Of ToolStripComboBox)("tsComboConfig").SelectedItem = "Gaps"
+        Dim cGrid = CreateBOM("tsMenuItemBOM2")
+        Assert.Equal({"Code", "Qty"}, cGrid.DisplayLayout.Bands(0).Columns.Cast(Of UltraGridColumn)().Where(Function(c) Not c.Hidden).Select(Function(c) c.Header.Caption))
+    End Sub
+
+    <Fact>
+    Public Sub CompactStructuredBOM_VirtualLineOfTwoScrews_AddsUpItsQuantity()
+        IO.File.WriteAllLines(IO.Path.Combine(m_strPrefs, "BOMConfigs", "Kits.dat"), {"[VirtualCode_Folder]", m_strPrefs, "Code|1||%s|1", "Name|2||%s|0", "Qty|0||%i|0"})
+        IO.File.WriteAllLines(IO.Path.Combine(m_strPrefs, "S-6.dat"), {"1;SK-1;Screw kit;0"})
+        CadHost.SceneFile.Load(m_app, "data/stand.scene")
+        Open()
+        Item(Of ToolStripComboBox)("tsComboConfig").SelectedItem = "Kits"
+        Item(Of ToolStripMenuItem)("tsMenuCompactLayoutForStructuredBOM").Checked = True
+        Dim cGrid = CreateBOM("tsMenuItemBOM3")
+        Dim cRows = cGrid.Rows.Cast(Of UltraGridRow)().Select(Function(r) String.Join("/", r.Cells.Cast(Of UltraGridCell)().Skip(1).Select(Function(c) c.Text))).ToList()
+        Assert.Contains("SK-1/Screw kit/2", cRows)
+    End Sub
+
+    <Fact>
+    Public Sub CategoryFilterPicked_ThenClosedByItsCloseBox_IsSavedWhenTheUserSaysYes()
+        IO.File.WriteAllLines(IO.Path.Combine(m_strPrefs, "Categories.dat"), {"Fastener", "Plate"})
+        Dim strFilter As String = IO.Path.Combine(m_strPrefs, "BOMConfigs", "Mine.flt")
+        IO.File.WriteAllLines(strFilter, {"#0", "Plate"})
+        Open()
+        Dim cAnswer As New Timer With {.Interval = 200}
+        AddHandler cAnswer.Tick, Sub()
+                                     Dim cAsk = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Modal AndAlso f.Visible AndAlso TypeOf f IsNot DraraRen.dlgCategoryFilter)
+                                     If cAsk Is Nothing Then Exit Sub
+                                     cAnswer.Stop()
+                                     AllControls(cAsk).OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = "Yes").PerformClick()
+                                 End Sub
+        Dim cPick As New Timer With {.Interval = 200}
+        AddHandler cPick.Tick, Sub()
+                                   Dim cFilter = Application.OpenForms.OfType(Of DraraRen.dlgCategoryFilter)().FirstOrDefault()
+                                   If cFilter Is Nothing Then Exit Sub
+                                   cPick.Stop()
+                                   Dim cGridData = AllControls(cFilter).OfType(Of DataGridView)().First()
+                                   cGridData.CurrentCell = cGridData.Rows(1).Cells(0)
+                                   ' Focus leaves the cell for the drop-down placed over it.
+                                   cGridData.EndEdit()
+                                   AllControls(cFilter).OfType(Of ComboBox)().First(Function(c) c.Name = "ComboCategory").SelectedItem = "Fastener"
+                                   cAnswer.Start()
+                                   cFilter.Close()
+                               End Sub
+        cPick.Start()
+        Item(Of ToolStripMenuItem)("tsMenuSetCategoryFilters").PerformClick()
+        cPick.Dispose()
+        cAnswer.Dispose()
+        Assert.Equal({"#0", "Plate", "Fastener"}, IO.File.ReadAllLines(strFilter))
+    End Sub
+
+    <Fact>
     Public Sub CloseButton_ClosesTheBOMTabShown_TheOtherStays()
         Dim cFirst = CreateBOM("tsMenuItemBOM1")
         CreateBOM("tsMenuItemBOM2")

@@ -165,6 +165,25 @@ Public Class ManagerJobTests
         Assert.Equal("510", m_page.FindShape("Stator").BOMPartNo)
     End Sub
 
+    <Fact>
+    Public Sub MainNumberTyped_ThenCancelled_KeepsTheSavedOne()
+        SaveSetting("IronPROXT-PROActiveManager", "IronPROXT-PROActiveManager", "MainNumber", "500")
+        Open()
+        SelectShapes("Motor")
+        Dim t As New Timer With {.Interval = 100}
+        m_timers.Add(t)
+        AddHandler t.Tick, Sub()
+                               Dim form = Application.OpenForms.OfType(Of DraraRen.dlgMainNumber)().FirstOrDefault()
+                               If form Is Nothing Then Return
+                               t.Stop()
+                               Type(form, "700")
+                               form.Controls.Find("btnCancel", True).OfType(Of Button)().First().PerformClick()
+                           End Sub
+        t.Start()
+        Click("ToolStripNaming", "tsBtnNumbering")
+        Assert.Equal("500", GetSetting("IronPROXT-PROActiveManager", "IronPROXT-PROActiveManager", "MainNumber", "0"))
+    End Sub
+
     ''' <summary>Name starts with "Bo" or part number is H-100: the two bolts and the housing.</summary>
     Private Sub EnterTwoConditions()
         Find(Of ComboBox)("ComboSearchField").SelectedIndex = 0
