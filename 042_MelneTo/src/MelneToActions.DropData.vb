@@ -343,10 +343,10 @@ Partial Public Class MelneToActions
         'Setting di Material per Model3D
 
         Dim objCustomPropMgr As GarsaDex.IZCustomPropMgr
-        objCustomPropMgr = m_cIZElement.CustomPropMgr
         ' A failure to add the Material property is ignored, so the BOM information below is still
         ' set.
         Try
+            objCustomPropMgr = m_cIZElement.CustomPropMgr
             objCustomPropMgr.AddCustomProp("Material", m_strMatCode, True)
         Catch ex As Exception
         End Try
