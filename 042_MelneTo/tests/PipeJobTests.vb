@@ -387,15 +387,15 @@ Public Class PipeJobTests
     End Sub
 
     ''' <summary>OnDragDropCutTube after its licence check, on a pipe 1000 mm long along Z at the
-    ''' origin whose surface the drop picks at Z = 500: the cut-tube dialog on it.</summary>
-    Private Function OpenCutTube() As MelneTo.dlgCutTube
+    ''' origin whose surface the drop picks at Z = 500 (or at X, 0, Z given): the cut-tube dialog.</summary>
+    Private Function OpenCutTube(Optional ByVal dPickX As Double = 30.15, Optional ByVal dPickZ As Double = 500) As MelneTo.dlgCutTube
         Dim objTube = Model("Pipe", "P50", "Pipes\Pipes.txt")
         ' OnDragDropCutTube after its licence check
         Dim cCut As New MelneTo.MelneToCutTube()
         SetField(cCut, "m_objICApp", m_app)
         SetField(cCut, "m_objPage", m_page)
         SetField(cCut, "m_cIZBase", m_app)
-        Dim objTShape As Object = New CadHost.DragDropHook(m_app, m_page, objTube, {30.15, 0, 500}).HitElement.Part(True)
+        Dim objTShape As Object = New CadHost.DragDropHook(m_app, m_page, objTube, {dPickX, 0, dPickZ}).HitElement.Part(True)
         SetField(cCut, "m_objTShapeSelTube", objTShape)
         SetField(cCut, "m_cIZSelTubeElm", MelneTo.Utils.XFormTShapeToIZElement(DirectCast(m_app, IZBaseApp).ActiveDoc, objTShape))
         For Each strLib As String In {"m_cLibTee", "m_cLibFlange1", "m_cLibFlange2", "m_cLibUser"}
@@ -411,7 +411,7 @@ Public Class PipeJobTests
         cDir.SetPosition(0, 0, 1)
         SetField(cCut, "m_cPtDir", cDir)
         Dim cPick As New ICAOCommon.ICVector4d
-        cPick.SetPosition(30.15, 0, 500)
+        cPick.SetPosition(dPickX, 0, dPickZ)
         SetField(cCut, "m_cPtSelelected", Run(cCut, "CalcIntersection", cPick))
         Dim dlg As New MelneTo.dlgCutTube With {.IPROActions = cCut}
         dlg.Show(New Win32HWNDWrapper(m_app.hwnd))
@@ -471,6 +471,15 @@ Public Class PipeJobTests
 
         Dim objTube = Assert.Single(m_page.Shape.Shapes().Cast(Of CadHost.Shape)())
         Assert.Equal(1000, objTube.SizeBoxValue(3), 6)
+    End Sub
+
+    <Fact>
+    Public Sub CutTube_PickOnTheStartFace_TeeAtTheStart()
+        ' The pick lies 20 from the start, inside the radius of 30.15 (issue 81).
+        OpenCutTube(20, 0)
+
+        Dim objTee = m_page.Shape.Shapes().Cast(Of CadHost.Shape)().Single(Function(x) x.Name = "TeeR")
+        Assert.Equal({0.0, 0.0, 0.0}, {1, 2, 3}.Select(Function(v) CDbl(objTee.Component(4).Variable(v).Value)).ToArray())
     End Sub
 
     <Fact>
