@@ -177,15 +177,17 @@ Public Class BearingJobTests
     End Sub
 
     <Fact>
-    Public Sub ABearingThatCannotBeBuiltIsRemovedAndReported()
-        ' a bore of 0 passes the field, but the table gives balls of no size
-        Dim messages = RunDialog("SyviDor.Bearing", "Drop", DroppedItem(), Sub(dialog) Type(dialog, "txtBoreDiameter", "0"), "cmdOK",
+    Public Sub AZeroBoreIsRefused()
+        Dim refused As String = Nothing
+        Dim messages = RunDialog("SyviDor.Bearing", "Drop", DroppedItem(),
                                  Sub(dialog)
+                                     Type(dialog, "txtBoreDiameter", "0")
+                                     refused = dialog.ActiveControl.Name   ' the field keeps the focus
                                      Type(dialog, "txtBoreDiameter", "25")
-                                     DirectCast(dialog.Controls("cmdCancel"), Button).PerformClick()
-                                 End Sub)
+                                 End Sub, "cmdCancel")
 
-        Assert.Equal(m_strings.GetString("IDS_MB_INVALID_DIM_TITLE"), messages.First())
+        Assert.Equal({m_strings.GetString("IDS_MB_ERROR_TITLE")}, messages)
+        Assert.Equal("txtBoreDiameter", refused)
         Assert.Empty(m_page.Shape.Shapes().Cast(Of CadHost.Shape)())
     End Sub
 
