@@ -135,6 +135,22 @@ Public Class BearingJobTests
         Assert.Equal(12.0, Math.Atan((CDbl(race.Variable(1, n).Value) - CDbl(race.Variable(1, 0).Value)) / (CDbl(race.Variable(2, 0).Value) - CDbl(race.Variable(2, n).Value))) * 180 / Math.PI, 9)
     End Sub
 
+    ''' <summary>In an inch scene a 25TS's outer raceway still slopes at 12 degrees: the contact angle is no length.</summary>
+    <Fact>
+    Public Sub TheContactAngleIsNotScaledToTheSceneUnits()
+        m_page.SetUnitsScale(DordaTra.EyeUnitTypes.eyeUTLength, 0.0254)
+        Assert.Empty(RunDialog("SyviDor.Bearing", "Drop", DroppedItem(),
+                               Sub(dialog)
+                                   Find(Of TabControl)(dialog, "tabBearingTypes").SelectedIndex = 1
+                                   Find(Of RadioButton)(dialog, "_optRollerBearing_5").Checked = True
+                                   Type(dialog, "txtBoreDiameter", "25")
+                               End Sub, "cmdOK"))
+
+        Dim race = RingPath("25TS Bearing", "Outside Ring")
+        Dim n = race.Curves.Count - 1
+        Assert.Equal(12.0, Math.Atan((CDbl(race.Variable(1, n).Value) - CDbl(race.Variable(1, 0).Value)) / (CDbl(race.Variable(2, 0).Value) - CDbl(race.Variable(2, n).Value))) * 180 / Math.PI, 9)
+    End Sub
+
     <Fact>
     Public Sub EditingABearingRebuildsItAsTheNewType()
         Dim old As New SyviDor.BallBearing With {.BearingType = SyviDor.BallBearing.BallBearings.BL, .BoreDiameter = 30, .PosX = 20}
