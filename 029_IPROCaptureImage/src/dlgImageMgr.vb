@@ -191,6 +191,7 @@ Public Class dlgImageMgr
             If i < HScrollBarR.Minimum Or i > HScrollBarR.Maximum Then
                 Exit Sub
             End If
+            If HScrollBarR.Value = CInt(i) Then Exit Sub
             HScrollBarR.Value = CInt(i)
             ApplyFilter()
         Catch ex As Exception
@@ -206,6 +207,7 @@ Public Class dlgImageMgr
             If i < HScrollBarG.Minimum Or i > HScrollBarG.Maximum Then
                 Exit Sub
             End If
+            If HScrollBarG.Value = CInt(i) Then Exit Sub
             HScrollBarG.Value = CInt(i)
             ApplyFilter()
         Catch ex As Exception
@@ -221,6 +223,7 @@ Public Class dlgImageMgr
             If i < HScrollBarB.Minimum Or i > HScrollBarB.Maximum Then
                 Exit Sub
             End If
+            If HScrollBarB.Value = CInt(i) Then Exit Sub
             HScrollBarB.Value = CInt(i)
             ApplyFilter()
         Catch ex As Exception
@@ -236,6 +239,7 @@ Public Class dlgImageMgr
             If i < HScrollBarBr.Minimum Or i > HScrollBarBr.Maximum Then
                 Exit Sub
             End If
+            If HScrollBarBr.Value = CInt(i) Then Exit Sub
             HScrollBarBr.Value = CInt(i)
             ApplyFilter()
         Catch ex As Exception
@@ -252,6 +256,7 @@ Public Class dlgImageMgr
             If i < HScrollBarGamma.Minimum Or i > HScrollBarGamma.Maximum Then
                 Exit Sub
             End If
+            If HScrollBarGamma.Value = CInt(i) Then Exit Sub
             HScrollBarGamma.Value = CInt(i)
             ApplyFilter()
         Catch ex As Exception
