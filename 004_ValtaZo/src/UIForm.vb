@@ -176,16 +176,16 @@ Partial Friend Class UIForm
 
     Private Sub cboHDiameter_Validating(eventSender As Object, eventArgs As System.ComponentModel.CancelEventArgs) Handles cboHDiameter.Validating
         Dim Cancel As Boolean = eventArgs.Cancel
-        ' Y is late-bound (Option Strict Off), and Item(1) expects the hole to already own this
+        ' pVariableSC is late-bound (Option Strict Off), and Item(1) expects the hole to already own this
         ' component.
-        Dim Y As Object = objAppHole.Components(DordaTra.EyeShapeComponentTypes.eyeVariableShapeComponent).Item(1)
+        Dim pVariableSC As Object = objAppHole.Components(DordaTra.EyeShapeComponentTypes.eyeVariableShapeComponent).Item(1)
 
         DropBoxValue = cboHDiameter.Text
         If (cboHDiameter.Text <> "") Then
             ValidateInput(cboHDiameter, DropBoxValue, Me)
         ElseIf (cboHDiameter.Text = Nothing) Then
             cboHDiameter.BackColor = Drawing.SystemColors.Window
-            Y.Variable(1, 18).Expression = ""
+            pVariableSC.Variable(1, 18).Expression = ""
             ' If the standard for threading has been found then take out standard
             ' holes from threads
             m_pThreadStandards = New ICAOStandard.ThreadingStandards
@@ -201,7 +201,7 @@ Partial Friend Class UIForm
         End If
 
         If (frameMain.Text = My.Resources.IDS_DG_PIC_SIMPLE_HOLE) Then
-            Y.Variable(1, 3).Expression = "(Variable\Number[1])"
+            pVariableSC.Variable(1, 3).Expression = "(Variable\Number[1])"
         End If
         eventArgs.Cancel = Cancel
 
