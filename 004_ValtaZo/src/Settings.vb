@@ -48,13 +48,13 @@ Module Settings
             ' name in the list but loses its later fields. If the reader cannot be created, the
             ' Else branch below sets the defaults.
             On Error Resume Next
-            Dim objWorksheet As StreamReader = New StreamReader(LastSaved)
+            Dim objReader As StreamReader = New StreamReader(LastSaved)
 
-            If IsNothing(objWorksheet) = False Then
+            If IsNothing(objReader) = False Then
 
-                While objWorksheet.Peek <> -1
+                While objReader.Peek <> -1
 
-                    CurrentString = objWorksheet.ReadLine()
+                    CurrentString = objReader.ReadLine()
 
                     BitString = Left$(CurrentString, 14)
 
@@ -73,7 +73,7 @@ Module Settings
 
                 End While
 
-                objWorksheet.Close()
+                objReader.Close()
 
             Else
 
@@ -326,20 +326,20 @@ CantOpen:
 
         ' The file is fully rewritten from memory, so every row from 1 to Count must be filled in
         ' SettingsArray.
-        Dim objWorksheet As StreamWriter = New StreamWriter(FileName, False)
+        Dim objWriter As StreamWriter = New StreamWriter(FileName, False)
 
-        If IsNothing(objWorksheet) = False Then
+        If IsNothing(objWriter) = False Then
 
             NewString = "//SETTINGCOUNT " & CStr(objForm.cboSettingsSaved.Items.Count) & " "
-            objWorksheet.WriteLine(NewString)
+            objWriter.WriteLine(NewString)
 
             Call GetDDSettings(objForm)
             NewString = SetPriorSettings(objForm)
             ' Each preset already ends in a newline, so WriteLine leaves a blank last line. The
             ' reader skips it because it lacks a known prefix.
-            objWorksheet.WriteLine(NewString)
+            objWriter.WriteLine(NewString)
 
-            objWorksheet.Close()
+            objWriter.Close()
 
         End If
 
@@ -589,19 +589,19 @@ CantOpen:
 
         ' The file mirrors cboSettingsSaved. With an empty list it holds only "//SETTINGCOUNT 0 "
         ' and a blank line.
-        Dim objWorksheet As StreamWriter = New StreamWriter(FileName, False)
+        Dim objWriter As StreamWriter = New StreamWriter(FileName, False)
 
-        If IsNothing(objWorksheet) = False Then
+        If IsNothing(objWriter) = False Then
 
             NewString = "//SETTINGCOUNT " & CStr(objForm.cboSettingsSaved.Items.Count) & " "
-            objWorksheet.WriteLine(NewString)
+            objWriter.WriteLine(NewString)
 
             'Set any prior settings
 
             NewString = SetPriorSettings(objForm)
-            objWorksheet.WriteLine(NewString)
+            objWriter.WriteLine(NewString)
 
-            objWorksheet.Close()
+            objWriter.Close()
 
         End If
 
