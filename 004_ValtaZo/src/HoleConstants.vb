@@ -518,11 +518,11 @@ Nextline:
             'csFitName IS EMPTY; USE DEFAULTS AND HOLE TYPE TO DETERMINE NAMES
             bOnlyNameLine = True
             ' Hole types 1, 2 and 3 map to the simple, counterbore and countersink sections.
-            If nHoleType = 1 Then
+            If nHoleType = HoleData.EHoleTypes.HT_Simple Then
                 csSectionName = "SIMPLEHOLE"
-            ElseIf nHoleType = 2 Then
+            ElseIf nHoleType = HoleData.EHoleTypes.HT_Counterbore Then
                 csSectionName = "COUNTERBORE"
-            ElseIf nHoleType = 3 Then
+            ElseIf nHoleType = HoleData.EHoleTypes.HT_Countersunk Then
                 csSectionName = "COUNTERSINK"
             End If
         Else

@@ -114,7 +114,7 @@ Module Initialize
         ' remains, e.g. depth 20, counterbore 5, countersink 0 leaves 15.
         If nHoleType <> 5 Then
             Call DetermineThreadDepth(objForm, ThreadRatio, (overallDepth - CSDepth - CBDepth))
-        ElseIf nHoleType = 5 Then
+        ElseIf nHoleType = HoleData.EHoleTypes.HT_TaperThread Then
             Call DetermineThreadDepth(objForm, ThreadRatio, CSDepth)
         End If
         ' Fit values are stored one-based; a stored 0 gives index -1, which leaves the box with no
@@ -144,7 +144,7 @@ Module Initialize
                 Ctrl = objForm.cboThreadDepth
                 AddToBox(Ctrl, AfxCDbl(String.Format("{0:0.0###}", TDepth)), objForm)
             End If
-        ElseIf nHoleType = 5 Then
+        ElseIf nHoleType = HoleData.EHoleTypes.HT_TaperThread Then
             TDepth = CRatio * HDepth
             Ctrl = objForm.cboThreadDepth
             AddToBox(Ctrl, AfxCDbl(String.Format("{0:0.0###}", TDepth)), objForm)

@@ -41,7 +41,7 @@ Module SetShape
 
         ' When the hole type is 5, the taper-thread pitch table replaces the standard's count, but
         ' only for indexes below nCountOfTaperThread.
-        If nHoleType = 5 And Index < nCountOfTaperThread Then
+        If nHoleType = HoleData.EHoleTypes.HT_TaperThread And Index < nCountOfTaperThread Then
             nThreadPerInches = TaperThreadPitch(Index + 1)
         End If
 
@@ -83,15 +83,15 @@ Module SetShape
 
         Select Case objForm.frameMain.Text
             Case My.Resources.IDS_DG_PIC_SIMPLE_HOLE
-                nHoleType = 1
+                nHoleType = HoleData.EHoleTypes.HT_Simple
             Case My.Resources.IDS_DG_PIC_COUNTERBORED_HOLE
-                nHoleType = 2
+                nHoleType = HoleData.EHoleTypes.HT_Counterbore
             Case My.Resources.IDS_DG_PIC_COUNTERSUNK_HOLE
-                nHoleType = 3
+                nHoleType = HoleData.EHoleTypes.HT_Countersunk
             Case My.Resources.IDS_DG_PIC_COUNTERDRILLED_HOLE
-                nHoleType = 4
+                nHoleType = HoleData.EHoleTypes.HT_Counterdrilled
             Case My.Resources.IDS_DG_PIC_TAPERTHREAD_HOLE
-                nHoleType = 5
+                nHoleType = HoleData.EHoleTypes.HT_TaperThread
         End Select
 
         ' No selection stores 0; any selection is stored one-based, so the first entry becomes 1.
@@ -107,7 +107,7 @@ Module SetShape
         bFitOK = False
         ' A fit applies only to plain, counterbored or countersunk holes with neither thread nor
         ' taper, and only when a fit name past the first entry is chosen.
-        If (objForm.chkThread.CheckState = CheckState.Unchecked And objForm.chkTaper.CheckState = CheckState.Unchecked And (nHoleType = 1 Or nHoleType = 2 Or nHoleType = 3) And objForm.cboFitObjectName.SelectedIndex > 0 And objForm.cboFitObjectSize.SelectedIndex >= 0 And objForm.cboFitTypes.SelectedIndex >= 0) Then bFitOK = True
+        If (objForm.chkThread.CheckState = CheckState.Unchecked And objForm.chkTaper.CheckState = CheckState.Unchecked And (nHoleType = HoleData.EHoleTypes.HT_Simple Or nHoleType = HoleData.EHoleTypes.HT_Counterbore Or nHoleType = HoleData.EHoleTypes.HT_Countersunk) And objForm.cboFitObjectName.SelectedIndex > 0 And objForm.cboFitObjectSize.SelectedIndex >= 0 And objForm.cboFitTypes.SelectedIndex >= 0) Then bFitOK = True
 
         If bFitOK Then
             Dim sFitName As String = objForm.cboFitObjectName.Text
@@ -139,7 +139,7 @@ Module SetShape
             nTaperType = objForm.cboTaperTaper.SelectedIndex
         End If
 
-        If nHoleType = 5 Then
+        If nHoleType = HoleData.EHoleTypes.HT_TaperThread Then
             sHoleShapeName = objForm.cboThreadType.Text + My.Resources.IDS_DG_CHK_TAPER & My.Resources.IDS_DG_CHK_THREAD + "_" + My.Resources.IDS_SN_HOLE
         End If
 
@@ -152,7 +152,7 @@ Module SetShape
 
         ' Types 1 to 3 with the first fit name still store the fit indexes, so the name slot gets
         ' 1; every other case clears all three to 0.
-        If bFitOK Or (nHoleType = 1 And (objForm.cboFitObjectName.SelectedIndex = 0)) Or (nHoleType = 2 And (objForm.cboFitObjectName.SelectedIndex = 0)) Or (nHoleType = 3 And (objForm.cboFitObjectName.SelectedIndex = 0)) Then
+        If bFitOK Or (nHoleType = HoleData.EHoleTypes.HT_Simple And (objForm.cboFitObjectName.SelectedIndex = 0)) Or (nHoleType = HoleData.EHoleTypes.HT_Counterbore And (objForm.cboFitObjectName.SelectedIndex = 0)) Or (nHoleType = HoleData.EHoleTypes.HT_Countersunk And (objForm.cboFitObjectName.SelectedIndex = 0)) Then
             HoleVariables.Variable(1, 22).Value = objForm.cboFitObjectName.SelectedIndex + 1        'fit name
             HoleVariables.Variable(1, 23).Value = objForm.cboFitObjectSize.SelectedIndex + 1        'fit size
             HoleVariables.Variable(1, 24).Value = objForm.cboFitTypes.SelectedIndex + 1             'fit type

@@ -21,7 +21,7 @@ Partial Module Threads
         For nCurveID = 3 To 4
             pFinish = pHole.AddSurFinishToShapeByCurveID(nCurveID)
             pFinish.TextureFile = szTextureFile
-            If nHoleType = 5 Then
+            If nHoleType = HoleData.EHoleTypes.HT_TaperThread Then
                 pFinish.ProjectionType = DordaTra.EyeTextureProjectionTypes.eyeTptMatch
             Else
                 pFinish.ProjectionType = DordaTra.EyeTextureProjectionTypes.eyeTextureProjectionTypeCylindrical

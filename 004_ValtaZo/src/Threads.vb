@@ -185,7 +185,7 @@ Module Threads
                     nThreadsPerInch = 28
                 End If
             End If
-        ElseIf (nHoleType = 5) Then
+        ElseIf (nHoleType = HoleData.EHoleTypes.HT_TaperThread) Then
             Dim nUnderTaperTapLoc As Integer
             Dim nThreadIndex As Integer
             Dim strTempThreadDesignations As String

@@ -157,7 +157,7 @@ Partial Friend Class UIForm
     Private Sub cboHDepth_Leave(eventSender As Object, eventArgs As EventArgs) Handles cboHDepth.Leave
         DropBoxValue = cboHDepth.Text
 
-        If nHoleType = 5 Then
+        If nHoleType = HoleData.EHoleTypes.HT_TaperThread Then
             ' For taper-threaded holes the hole depth must stay greater than the thread depth.
             ' cboThreadDepth_Leave checks the same pair from the other side.
             If IsNumeric(DropBoxValue) AndAlso IsNumeric(cboThreadDepth.Text) AndAlso CDbl(DropBoxValue) <= CDbl(cboThreadDepth.Text) Then
@@ -277,7 +277,7 @@ Partial Friend Class UIForm
 
         ' Only thread indexes below nCountOfTaperThread are taper threads. The taper tables are
         ' 1-based, hence the + 1.
-        If (nHoleType = 5) And (cboThreadType.SelectedIndex < nCountOfTaperThread) Then
+        If (nHoleType = HoleData.EHoleTypes.HT_TaperThread) And (cboThreadType.SelectedIndex < nCountOfTaperThread) Then
             ' set depth value
             Dim dDepth As Double = AfxCDbl(DropBoxValue)
             ' Both branches end in centimetres. For example, 0.5 in × 2.54 = 1.27 and 12 mm / 10 =
@@ -304,7 +304,7 @@ Partial Friend Class UIForm
     End Sub
 
     Private Sub cboThreadDepth_Leave(eventSender As Object, eventArgs As EventArgs) Handles cboThreadDepth.Leave
-        If nHoleType = 5 Then
+        If nHoleType = HoleData.EHoleTypes.HT_TaperThread Then
             If IsNumeric(DropBoxValue) AndAlso CDbl(DropBoxValue) >= CDbl(cboHDepth.Text) Then
                 MessageBox.Show(My.Resources.IDS_TP_INVALID_INPUT, My.Resources.IDS_MB_INVALID_INPUT_TITLE, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 cboThreadDepth.Focus()
@@ -334,7 +334,7 @@ Partial Friend Class UIForm
         End If
 
         ' if we are making a taper threading hole
-        If (nHoleType = 5) And (cboThreadType.SelectedIndex < nCountOfTaperThread) Then
+        If (nHoleType = HoleData.EHoleTypes.HT_TaperThread) And (cboThreadType.SelectedIndex < nCountOfTaperThread) Then
 
             cboThreadDepth.Items.Clear()
             cboThreadDepth.Items.Add(TaperThreadMinDepth(cboThreadType.SelectedIndex + 1))

@@ -26,7 +26,7 @@ Module UIHelper
 
         ' Taper-thread holes take their list from TaperThreadTypes in SetPictures, and a
         ' standard's designations must not replace it.
-        If HoleConstants.nHoleType = 5 Then Exit Sub
+        If HoleConstants.nHoleType = HoleData.EHoleTypes.HT_TaperThread Then Exit Sub
 
         ' The text is read before Clear, because clearing the items also drops the current
         ' selection.
@@ -674,7 +674,7 @@ Module UIHelper
             Next X
             ' The saved thread index is restored only when the shape was originally type 5. It
             ' must be below nCountOfTaperThread, or setting SelectedIndex fails.
-            If intOrigShapeType = 5 Then
+            If intOrigShapeType = HoleData.EHoleTypes.HT_TaperThread Then
                 pDlg.cboThreadType.SelectedIndex = intOrigThreadType
             Else
                 pDlg.cboThreadType.SelectedIndex = 0
@@ -805,7 +805,7 @@ Module UIHelper
         ' V8.5
         ' If a thread depth is not identified or is invalid, set it to the min of the distance or the length
         ' otherwise the macro will be invalid
-        If (objForm.cboThreadDepth.SelectedIndex = 0) And Not (nHoleType = 5) Then     'in custom coming from Fit
+        If (objForm.cboThreadDepth.SelectedIndex = 0) And Not (nHoleType = HoleData.EHoleTypes.HT_TaperThread) Then     'in custom coming from Fit
             ThreadRatio = 1
         Else
 
@@ -823,7 +823,7 @@ Module UIHelper
                 dblThreadDepth = AfxCDbl(strTemp) / 10
             End If
 
-            If nHoleType = 5 Then
+            If nHoleType = HoleData.EHoleTypes.HT_TaperThread Then
                 ' The value is rounded to four decimals before the sign test, so differences under
                 ' 0.00005 count as zero. Format and parse use the same culture, so the round trip
                 ' holds.
