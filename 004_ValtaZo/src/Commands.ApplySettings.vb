@@ -23,15 +23,15 @@ Partial Module Commands
 
         Select Case SettingsArray(iRow, 15)
             Case My.Resources.IDS_DG_PIC_SIMPLE_HOLE
-                SetPictures(1, objForm)
+                SetPictures(HoleData.EHoleTypes.HT_Simple, objForm)
             Case My.Resources.IDS_DG_PIC_COUNTERBORED_HOLE
-                SetPictures(2, objForm)
+                SetPictures(HoleData.EHoleTypes.HT_Counterbore, objForm)
             Case My.Resources.IDS_DG_PIC_COUNTERSUNK_HOLE
-                SetPictures(3, objForm)
+                SetPictures(HoleData.EHoleTypes.HT_Countersunk, objForm)
             Case My.Resources.IDS_DG_PIC_COUNTERDRILLED_HOLE
-                SetPictures(4, objForm)
+                SetPictures(HoleData.EHoleTypes.HT_Counterdrilled, objForm)
             Case My.Resources.IDS_DG_PIC_TAPERTHREAD_HOLE
-                SetPictures(5, objForm)
+                SetPictures(HoleData.EHoleTypes.HT_TaperThread, objForm)
         End Select
 
         If CShort(SettingsArray(iRow, 11)) <> 0 Then

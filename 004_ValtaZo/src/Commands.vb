@@ -109,15 +109,15 @@ Module Commands
       Select Case objForm.frameMain.Text
 
          Case My.Resources.IDS_DG_PIC_SIMPLE_HOLE
-            SetPictures(1, objForm)
+            SetPictures(HoleData.EHoleTypes.HT_Simple, objForm)
          Case My.Resources.IDS_DG_PIC_COUNTERBORED_HOLE
-            SetPictures(2, objForm)
+            SetPictures(HoleData.EHoleTypes.HT_Counterbore, objForm)
          Case My.Resources.IDS_DG_PIC_COUNTERSUNK_HOLE
-            SetPictures(3, objForm)
+            SetPictures(HoleData.EHoleTypes.HT_Countersunk, objForm)
          Case My.Resources.IDS_DG_PIC_COUNTERDRILLED_HOLE
-            SetPictures(4, objForm)
+            SetPictures(HoleData.EHoleTypes.HT_Counterdrilled, objForm)
          Case My.Resources.IDS_DG_PIC_TAPERTHREAD_HOLE
-            SetPictures(5, objForm)
+            SetPictures(HoleData.EHoleTypes.HT_TaperThread, objForm)
       End Select
       SetPictures(intHoleType, objForm)
 

@@ -233,11 +233,11 @@ Module SetShape
                 i = i + 1
                 ' For an intHoleType outside 2 to 4 the sub-message stays empty.
                 Select Case intHoleType
-                    Case 2
+                    Case HoleData.EHoleTypes.HT_Counterbore
                         sSubMsg = My.Resources.IDS_MB_ERROR_COUNTERBORED
-                    Case 3
+                    Case HoleData.EHoleTypes.HT_Countersunk
                         sSubMsg = My.Resources.IDS_MB_ERROR_COUNTERSUNK
-                    Case 4
+                    Case HoleData.EHoleTypes.HT_Counterdrilled
                         sSubMsg = My.Resources.IDS_MB_ERROR_COUNTERDRILLED
                 End Select
 

@@ -79,7 +79,7 @@ Module Settings
 
                 objForm.cboUnits.SelectedIndex = 0
                 objForm.cboTaperMethod.SelectedIndex = 0
-                Call SetPictures(1, objForm)
+                Call SetPictures(HoleData.EHoleTypes.HT_Simple, objForm)
 
             End If
 

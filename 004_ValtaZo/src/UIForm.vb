@@ -506,37 +506,37 @@ Partial Friend Class UIForm
         ClearFitContents()
         ' Hole types are 1 simple, 2 counterbored, 3 countersunk, 4 counterdrilled and 5
         ' taper-threaded. Fit choices are cleared because their lists depend on the type.
-        SetPictures(2, Me)
+        SetPictures(HoleData.EHoleTypes.HT_Counterbore, Me)
     End Sub
 
     Private Sub pctCDrilled_Click(eventSender As Object, eventArgs As EventArgs) Handles pctCDrilled.Click
         ClearFitContents()
-        SetPictures(4, Me)
+        SetPictures(HoleData.EHoleTypes.HT_Counterdrilled, Me)
     End Sub
 
     Private Sub pctCSunk_Click(eventSender As Object, eventArgs As EventArgs) Handles pctCSunk.Click
         ' Save the current picture type for later use
         ClearFitContents()
-        SetPictures(3, Me)
+        SetPictures(HoleData.EHoleTypes.HT_Countersunk, Me)
 
     End Sub
 
     Private Sub pctSimple_Click(eventSender As Object, eventArgs As EventArgs) Handles pctSimple.Click
         ' Save the current picture type for later use
         ClearFitContents()
-        SetPictures(1, Me)
+        SetPictures(HoleData.EHoleTypes.HT_Simple, Me)
     End Sub
 
     Private Sub pctTaperThread_Click(sender As Object, e As EventArgs) Handles pctTaperThread.Click
 
         ' A repeated click on the active taper type does nothing, so the fit data is kept.
-        If UIHelper.intHoleType <> 5 Then
+        If UIHelper.intHoleType <> HoleData.EHoleTypes.HT_TaperThread Then
             ClearFitContents()
             ' Taper-threaded holes always start in metric.
             If cboUnits.SelectedIndex <> 1 Then
                 cboUnits.SelectedIndex = 1
             End If
-            SetPictures(5, Me)
+            SetPictures(HoleData.EHoleTypes.HT_TaperThread, Me)
         End If
     End Sub
 

@@ -187,8 +187,8 @@ Module UIHelper
         intOldHoleType = intHoleType
 
         Select Case HoleType
-            Case 1  'Simple Hole
-                intHoleType = 1
+            Case HoleData.EHoleTypes.HT_Simple  'Simple Hole
+                intHoleType = HoleData.EHoleTypes.HT_Simple
                 ' Shift pictures.
                 pDlg.pctSimple.Image = My.Resources.bmp102
                 pDlg.pctCBored.Image = My.Resources.bmp103
@@ -289,8 +289,8 @@ Module UIHelper
                     ' Refresh the values of the macro & values/validity
                     RefreshValues(pDlg)
                 End If
-            Case 2  'Counterbored hole
-                intHoleType = 2
+            Case HoleData.EHoleTypes.HT_Counterbore  'Counterbored hole
+                intHoleType = HoleData.EHoleTypes.HT_Counterbore
                 'Shift the pictures
                 pDlg.pctSimple.Image = My.Resources.bmp101
                 pDlg.pctCBored.Image = My.Resources.bmp104
@@ -387,8 +387,8 @@ Module UIHelper
                 pDlg.lblCSAngle.Enabled = False
                 pDlg.cboCSAngle.Enabled = False
 
-            Case 3  'Countersunk hole
-                intHoleType = 3
+            Case HoleData.EHoleTypes.HT_Countersunk  'Countersunk hole
+                intHoleType = HoleData.EHoleTypes.HT_Countersunk
                 'Shift the pictures
                 pDlg.pctSimple.Image = My.Resources.bmp101
                 pDlg.pctCBored.Image = My.Resources.bmp103
@@ -485,8 +485,8 @@ Module UIHelper
                     RefreshValues(pDlg)
                 End If
 
-            Case 4  'Countersunk/drilled hole
-                intHoleType = 4
+            Case HoleData.EHoleTypes.HT_Counterdrilled  'Countersunk/drilled hole
+                intHoleType = HoleData.EHoleTypes.HT_Counterdrilled
                 ' Shift the pictures.
                 pDlg.pctSimple.Image = My.Resources.bmp101
                 pDlg.pctCBored.Image = My.Resources.bmp103
@@ -577,8 +577,8 @@ Module UIHelper
                     RefreshValues(pDlg)
                 End If
 
-            Case 5  'TapThreadSimple
-                intHoleType = 5
+            Case HoleData.EHoleTypes.HT_TaperThread  'TapThreadSimple
+                intHoleType = HoleData.EHoleTypes.HT_TaperThread
                 'Shift the pictures
                 pDlg.pctSimple.Image = My.Resources.bmp101
                 pDlg.pctCBored.Image = My.Resources.bmp103
