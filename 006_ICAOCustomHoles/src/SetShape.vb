@@ -76,10 +76,10 @@ Module SetShape
     Public Sub SetValues(ByRef objForm As UIForm)
 
         Dim strProfileName As String
-        Dim intTempVar1 As Short
-        Dim intTempVar2 As Short
-        Dim intTempVar3 As Short
-        Dim intTempVar4 As Short
+        Dim nHoleType As Short
+        Dim nTaperMethod As Short
+        Dim nHowExtent As Short
+        Dim nUnits As Short
         Dim nThreadType As Short
         Dim selText As String
         Dim profVars As Object
@@ -94,27 +94,27 @@ Module SetShape
 
         selText = objForm.frameMain.Text
 
-        ' If the frame caption matches none of these strings, intTempVar1 stays 0 and 0 is written
+        ' If the frame caption matches none of these strings, nHoleType stays 0 and 0 is written
         ' as the hole type.
         If selText = My.Resources.IDS_DG_PIC_SIMPLE_HOLE Then        ' one
-            intTempVar1 = 1
+            nHoleType = 1
         ElseIf selText = My.Resources.IDS_DG_PIC_COUNTERBORED_HOLE Then       ' two
-            intTempVar1 = 2
+            nHoleType = 2
         ElseIf selText = My.Resources.IDS_DG_PIC_COUNTERSUNK_HOLE Then ' three
-            intTempVar1 = 3
+            nHoleType = 3
         ElseIf selText = My.Resources.IDS_DG_PIC_COUNTERDRILLED_HOLE Then ' Four
-            intTempVar1 = 4
+            nHoleType = 4
         End If
 
         If objForm.chkTaper.CheckState = CheckState.Unchecked Then
-            intTempVar2 = 0
+            nTaperMethod = 0
         Else
             ' The + 1 keeps 0 for "no taper". An empty selection (-1) also becomes 0.
-            intTempVar2 = objForm.cboTaperMethod.SelectedIndex + 1 '1-Angle 2- Diameter 3. Taper Per Foot
+            nTaperMethod = objForm.cboTaperMethod.SelectedIndex + 1 '1-Angle 2- Diameter 3. Taper Per Foot
         End If
 
-        intTempVar3 = objForm.cboHExtent.SelectedIndex
-        intTempVar4 = objForm.cboUnits.SelectedIndex
+        nHowExtent = objForm.cboHExtent.SelectedIndex
+        nUnits = objForm.cboUnits.SelectedIndex
 
         If objForm.chkThread.CheckState = CheckState.Unchecked Then
             strProfileName = My.Resources.IDS_SN_HOLE   ' Used for naming links so that single holes will be threaded.
@@ -127,10 +127,10 @@ Module SetShape
         End If
 
         ' Set Variables
-        HoleVariables.Variable(1, 12).Value = intTempVar2
-        HoleVariables.Variable(1, 11).Value = intTempVar1
-        HoleVariables.Variable(1, 13).Value = intTempVar3
-        HoleVariables.Variable(1, 14).Value = intTempVar4
+        HoleVariables.Variable(1, 12).Value = nTaperMethod
+        HoleVariables.Variable(1, 11).Value = nHoleType
+        HoleVariables.Variable(1, 13).Value = nHowExtent
+        HoleVariables.Variable(1, 14).Value = nUnits
         HoleVariables.Variable(1, 15).Value = nThreadType
 
         ' Get the current path expression
@@ -251,10 +251,10 @@ Module SetShape
     Public Sub GetRedoData(ByRef objForm As UIForm, ByRef pRedoData As HoleData)
 
         Dim strProfileName As String
-        Dim intTempVar1 As Short
-        Dim intTempVar2 As Short
-        Dim intTempVar3 As Short
-        Dim intTempVar4 As Short
+        Dim nHoleType As Short
+        Dim nTaperMethod As Short
+        Dim nHowExtent As Short
+        Dim nUnits As Short
         Dim nThreadType As Short
         Dim selText As String
         Dim holePathVar1_5Exp As String
@@ -268,23 +268,23 @@ Module SetShape
         selText = objForm.frameMain.Text
 
         If selText = My.Resources.IDS_DG_PIC_SIMPLE_HOLE Then        ' one
-            intTempVar1 = 1
+            nHoleType = 1
         ElseIf selText = My.Resources.IDS_DG_PIC_COUNTERBORED_HOLE Then       ' two
-            intTempVar1 = 2
+            nHoleType = 2
         ElseIf selText = My.Resources.IDS_DG_PIC_COUNTERSUNK_HOLE Then ' three
-            intTempVar1 = 3
+            nHoleType = 3
         ElseIf selText = My.Resources.IDS_DG_PIC_COUNTERDRILLED_HOLE Then ' Four
-            intTempVar1 = 4
+            nHoleType = 4
         End If
 
         If objForm.chkTaper.CheckState = CheckState.Unchecked Then
-            intTempVar2 = 0
+            nTaperMethod = 0
         Else
-            intTempVar2 = objForm.cboTaperMethod.SelectedIndex + 1 '1-Angle 2- Diameter 3. Taper Per Foot
+            nTaperMethod = objForm.cboTaperMethod.SelectedIndex + 1 '1-Angle 2- Diameter 3. Taper Per Foot
         End If
 
-        intTempVar3 = objForm.cboHExtent.SelectedIndex
-        intTempVar4 = objForm.cboUnits.SelectedIndex
+        nHowExtent = objForm.cboHExtent.SelectedIndex
+        nUnits = objForm.cboUnits.SelectedIndex
 
         If objForm.chkThread.CheckState = CheckState.Unchecked Then
             strProfileName = My.Resources.IDS_SN_HOLE   ' Used for naming links so that single holes will be threaded.
@@ -301,10 +301,10 @@ Module SetShape
         pRedoData.HoleName = strProfileName
 
         ' Set Variables
-        HoleVariables.Variable(1, 12).Value = intTempVar2
-        HoleVariables.Variable(1, 11).Value = intTempVar1
-        HoleVariables.Variable(1, 13).Value = intTempVar3
-        HoleVariables.Variable(1, 14).Value = intTempVar4
+        HoleVariables.Variable(1, 12).Value = nTaperMethod
+        HoleVariables.Variable(1, 11).Value = nHoleType
+        HoleVariables.Variable(1, 13).Value = nHowExtent
+        HoleVariables.Variable(1, 14).Value = nUnits
         HoleVariables.Variable(1, 15).Value = nThreadType
 
         ' Get the current path expression
