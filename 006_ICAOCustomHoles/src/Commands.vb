@@ -45,8 +45,7 @@ Module Commands
     Function GetThreadDepthOffsetferPreferences(ByRef bThreadDepthOffset As Boolean) As Boolean
 
         bThreadDepthOffset = True
-        Dim bRetval As Boolean = True
-        Return bRetval
+        Return True
 
     End Function
 
