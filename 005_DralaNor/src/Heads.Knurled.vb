@@ -43,7 +43,7 @@ Partial Module Heads
 
         'Add the profile.
         objBranch = objProfile.Components(CType(3, EyeShapeComponentTypes)).Add
-        Dim tempScrew As typHeadData
+        Dim tHeadData As typHeadData
         drT = (dblHeadDia ^ 2 / 4)
         ' drP is the squared height of an arc center on the axis that is equidistant from (D/2, 0)
         ' and (d/2, H), so drRad is the arc radius. Example D=10, d=8, H=2 gives drP=1.5625 and
@@ -72,9 +72,9 @@ Partial Module Heads
         objSpin.Update()
         objSpin.ResetSizeBox()
         ' The returned top copies tPosition and raises only Z by the head height.
-        SetPositionsEqual(tempScrew.tPositionAtTop, tPosition)
-        tempScrew.tPositionAtTop.dblZpos = tempScrew.tPositionAtTop.dblZpos + dblHeadHeight
-        Return tempScrew
+        SetPositionsEqual(tHeadData.tPositionAtTop, tPosition)
+        tHeadData.tPositionAtTop.dblZpos = tHeadData.tPositionAtTop.dblZpos + dblHeadHeight
+        Return tHeadData
     End Function
 
 
@@ -114,7 +114,7 @@ Partial Module Heads
 
         'Add the profile.
         objBranch = objProfile.Components(CType(3, EyeShapeComponentTypes)).Add
-        Dim tempScrew As typHeadData
+        Dim tHeadData As typHeadData
         dblEndOfCurve = dblH + dblB / 2
 
         drC = dblHeadDia / 2 + ((dblR ^ 2 - (dblB ^ 2) / 4) ^ 0.5)
@@ -144,9 +144,9 @@ Partial Module Heads
         objBranch.AddLineTo(0, 0)
         objSpin.Update()
         objSpin.ResetSizeBox()
-        SetPositionsEqual(tempScrew.tPositionAtTop, tPosition)
-        tempScrew.tPositionAtTop.dblZpos = tempScrew.tPositionAtTop.dblZpos + dblHeadHeight
-        Return tempScrew
+        SetPositionsEqual(tHeadData.tPositionAtTop, tPosition)
+        tHeadData.tPositionAtTop.dblZpos = tHeadData.tPositionAtTop.dblZpos + dblHeadHeight
+        Return tHeadData
     End Function
 
 
@@ -180,7 +180,7 @@ Partial Module Heads
         ' A chamfer of dblC is cut at both the bottom and top edges, so 2*dblC must not exceed
         ' dblHeadHeight.
         objBranch.AddLineTo(dblHeadDia / 2 - dblC, 0)
-        Dim tempScrew As typHeadData
+        Dim tHeadData As typHeadData
         objBranch.AddLineTo(dblHeadDia / 2, dblC)
         objBranch.AddLineTo(dblHeadDia / 2, dblHeadHeight - dblC)
         objBranch.AddLineTo(dblHeadDia / 2 - dblC, dblHeadHeight)
@@ -189,9 +189,9 @@ Partial Module Heads
         objBranch.AddLineTo(0, 0)
         objSpin.Update()
         objSpin.ResetSizeBox()
-        SetPositionsEqual(tempScrew.tPositionAtTop, tPosition)
-        tempScrew.tPositionAtTop.dblZpos = tempScrew.tPositionAtTop.dblZpos + dblHeadHeight
-        Return tempScrew
+        SetPositionsEqual(tHeadData.tPositionAtTop, tPosition)
+        tHeadData.tPositionAtTop.dblZpos = tHeadData.tPositionAtTop.dblZpos + dblHeadHeight
+        Return tHeadData
     End Function
 
 
