@@ -1408,11 +1408,8 @@ Imports DralaNor.Shapes
     ''' </summary>
     Private Sub SetBoltData(ByVal objShape As Object, _
                             ByVal blnParent As Boolean)
-        Dim blnTrue As Boolean
         Dim objBoltVar As Object
 
-
-        blnTrue = True
 
         If objShape.Components(EyeShapeComponentTypes.eyeScmVariables).Count = 0 Then
             objBoltVar = objShape.Components(EyeShapeComponentTypes.eyeScmVariables).Add
@@ -1441,7 +1438,7 @@ Imports DralaNor.Shapes
         Select Case blnHeavy
             Case False
                 objBoltVar.Variable(1, 9S).value = 0
-            Case blnTrue
+            Case True
                 objBoltVar.Variable(1, 9S).value = 1
         End Select
 
@@ -1449,7 +1446,7 @@ Imports DralaNor.Shapes
             Case False
                 ' 1 stores English and 2 stores Metric. GetBoltData maps them back the same way.
                 objBoltVar.Variable(1, 10S).value = 1S
-            Case blnTrue
+            Case True
                 objBoltVar.Variable(1, 10S).value = 2S
         End Select
 
