@@ -1463,11 +1463,11 @@ Imports DralaNor.Shapes
     Public Function GetBoltData(ByVal objShape As Object) As Boolean
         Dim objVariableGroup As Object
         Dim objPosition As Object
-        Dim blnTrue As Boolean
+        Dim blnDataRead As Boolean
         Dim intVersion As Integer
         Dim objString As Object
         Dim nCount As Short
-        blnTrue = True
+        blnDataRead = True
 
         intVersion = 0
 
@@ -1532,12 +1532,12 @@ Imports DralaNor.Shapes
             SetPositionInfo()
         Else
             ' version is pre 1.1 we dont support it anymore - mark it so we invalidate it
-            blnTrue = False
+            blnDataRead = False
         End If
 
         ' Data with a marker below 113 that says Standard is rebuilt as Shoulder. 1115 is above
         ' every threshold here, so parent data is never converted this way.
-        If blnTrue And intVersion < 113 Then
+        If blnDataRead And intVersion < 113 Then
             If BodyType = Fastener.BoltBodyTypes.Standard Then
                 BodyType = Fastener.BoltBodyTypes.Shoulder
             End If
@@ -1545,12 +1545,12 @@ Imports DralaNor.Shapes
         End If
         ' Transfer flags are stored only from marker 114 upward. For older data
         ' m_lDwgTransferFlags is left as it was.
-        If blnTrue And intVersion >= 114 Then
+        If blnDataRead And intVersion >= 114 Then
             m_lDwgTransferFlags = objVariableGroup.Variable(1, 13S).value
         End If
 
         ' read string body if available
-        If (blnTrue And intVersion >= 115) Then
+        If (blnDataRead And intVersion >= 115) Then
             objString = objVariableGroup.Variable(2, 14S).value
             ' The first "M" splits the spec name from the designation, so the designation is
             ' expected to start with it and the spec name must contain none. With "ABCM10x1.5|..."
@@ -1591,7 +1591,7 @@ Imports DralaNor.Shapes
             m_CurFasterThreadSizeInfo = m_szThreadDesignation
             m_CurFasterThreadSizeInfo = Replace(m_CurFasterThreadSizeInfo, "¡Á", "x")
         End If
-        Return blnTrue
+        Return blnDataRead
     End Function
 
     ''' <summary>

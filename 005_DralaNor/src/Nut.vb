@@ -1014,13 +1014,13 @@ Partial Public Class Nut
   'Get the nut data from the shape
   Public Function GetNutData(ByVal objShape As Object) As Boolean
 
-    Dim lError As Boolean
+    Dim blnDataRead As Boolean
     Dim objList, objData As Object
     Dim NutVersion As Integer = 0
 
     ' True means the data was read. It turns False only when the list is missing or the version is
     ' below 312, and later blocks test it before reading more slots.
-    lError = True
+    blnDataRead = True
     'Determine that the connector list exists
     If objShape.Components(EyeShapeComponentTypes.eyeListComponent).Count <> 0 Then
       objList = objShape.Components(EyeShapeComponentTypes.eyeListComponent).Item(1)
@@ -1067,17 +1067,17 @@ Partial Public Class Nut
         ' bUsePosition True reuses it.
         Call SetPositionInfo()
       Else
-        lError = False
+        blnDataRead = False
       End If
 
 
-      If (lError = True And NutVersion >= 314) Then
+      If (blnDataRead = True And NutVersion >= 314) Then
         'Retreive the dialog box status flag
         m_lDwgTransferFlags = objList.Variable(1, 6S).Value
       End If
 
       'Set the nut callout for future retreival
-      If (lError = True And NutVersion >= 315) Then
+      If (blnDataRead = True And NutVersion >= 315) Then
 
         ' The stored text is spec name, thread designation, "|" and height, as written by
         ' SetNutData. The split point is the first "M", so the spec name must not contain an "M".
@@ -1131,10 +1131,10 @@ Partial Public Class Nut
 
 
     Else
-      lError = False
+      blnDataRead = False
     End If
 
-    GetNutData = lError
+    GetNutData = blnDataRead
 
   End Function
 

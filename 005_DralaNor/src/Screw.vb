@@ -1359,10 +1359,10 @@ Public Class Screw
     ''' </summary>
     Public Function GetScrewData(ByVal objShape As Object) As Boolean
 
-        Dim objVariables As Object, X As Boolean, nVersion As Integer
+        Dim objVariables As Object, blnDataRead As Boolean, nVersion As Integer
         Dim sScrewCalloutForDrawing As Object, s As Object, i As Int16, sData As String
         Dim objPositionComponent As Object
-        X = True
+        blnDataRead = True
         nVersion = 0
 
         If objShape.Components(EyeShapeComponentTypes.eyeGenericComponent).Count <> 0 Then
@@ -1412,11 +1412,11 @@ Public Class Screw
                 SetPositionInfo()
 
             Else
-                X = False
+                blnDataRead = False
             End If
             ' Shapes saved before version 213 with a Standard body are reloaded as Shoulder, so a
             ' later save writes Shoulder back.
-            If X And nVersion < 213 Then
+            If blnDataRead And nVersion < 213 Then
                 If BodyType = Fastener.ScrewBodyTypes.Standard Then
                     BodyType = Fastener.ScrewBodyTypes.Shoulder
                 End If
@@ -1424,13 +1424,13 @@ Public Class Screw
 
             ' The drawing-transfer flags are read only from version 214 on; older shapes keep the
             ' current value, which is 0 on a new instance.
-            If X And nVersion >= 214 Then
+            If blnDataRead And nVersion >= 214 Then
                 m_lDwgTransferFlags = objVariables.Variable(1, 10S).Value
             End If
 
             ' The callout and the flag and length fields below are read only from version 215 on,
             ' and they overwrite the shared UIHelper.m_ScrewData.
-            If X And nVersion >= 215 Then
+            If blnDataRead And nVersion >= 215 Then
                 sScrewCalloutForDrawing = objVariables.Variable(2, 13S).Value
                 ' The callout slot holds the spec name and the designation run together, followed
                 ' by "|"-separated fields. Everything before the first "M" is taken as the spec
@@ -1478,9 +1478,9 @@ Public Class Screw
                 UIHelper.m_CurFasterThreadSizeInfo = Replace(UIHelper.m_CurFasterThreadSizeInfo, "¡Á", "x")
             End If
         Else
-            X = False
+            blnDataRead = False
         End If
-        GetScrewData = X
+        GetScrewData = blnDataRead
     End Function
 
     ''' <summary>
