@@ -593,7 +593,7 @@ Module Dimensions
                     ' so a size of 5 yields 8.5.
                     If dblNominalSize >= dblDimensionsTable(1, intRow) And dblNominalSize <= dblDimensionsTable(1, intRow + 1) Then
                         ' Desired value lies between this row and the next.
-                        dblM = CDbl((dblDimensionsTable(intTable, intRow + 1) - dblDimensionsTable(intTable, intRow)) / (dblDimensionsTable(1, intRow + 1) - dblDimensionsTable(1, intRow)))
+                        dblM = (dblDimensionsTable(intTable, intRow + 1) - dblDimensionsTable(intTable, intRow)) / (dblDimensionsTable(1, intRow + 1) - dblDimensionsTable(1, intRow))
                         dblB = dblDimensionsTable(intTable, intRow) - dblM * dblDimensionsTable(1, intRow)
                         blnSearch = False
 
@@ -607,7 +607,7 @@ Module Dimensions
                     ' We are looking for something bigger than anything in the
                     ' table. Just return the largest value. Don't interpolate.
 
-                    dblM = CDbl(dblDimensionsTable(intTable, intNumRows) / dblDimensionsTable(1, intNumRows))
+                    dblM = dblDimensionsTable(intTable, intNumRows) / dblDimensionsTable(1, intNumRows)
                     dblB = 0
                     blnSearch = False
                 End If
@@ -615,7 +615,7 @@ Module Dimensions
                 intRow = intRow + 1
             Loop
 
-            GetTableValue = CDbl(dblM * dblNominalSize + dblB)
+            GetTableValue = dblM * dblNominalSize + dblB
 
         End If
 
@@ -1642,11 +1642,11 @@ Module Dimensions
         Dim dblMyOtherDimension As Double
         Dim intRow As Short
 
-        dblOneDimension = CDbl(Val(strDesignation))
-        dblAnotherDimension = CDbl(Val(Mid(strDesignation, 8)))
+        dblOneDimension = Val(strDesignation)
+        dblAnotherDimension = Val(Mid(strDesignation, 8))
         ' The third number is divided by 1000 before matching, so "1500" at position 15 is
         ' compared with 1.5 in column 3.
-        dblMyOtherDimension = CDbl(Val(Mid(strDesignation, 15)) / 1000)
+        dblMyOtherDimension = Val(Mid(strDesignation, 15)) / 1000
 
         For intRow = 1 To UBound(dblDimensionsTable, 2)
             If dblOneDimension = dblDimensionsTable(1, intRow) And
@@ -1709,8 +1709,8 @@ Module Dimensions
                 ' Val reads only the leading numeric part of each slice. If no further space
                 ' follows intEnd1, InStr returns 0 and Mid receives a negative length, which
                 ' raises an error.
-                dblOneDimension = CDbl(Val(Mid(strDesignation, intEnd1, intEnd2 - intEnd1)))
-                dblAnotherDimension = CDbl(Val(Mid(strDesignation, intEnd3)))
+                dblOneDimension = Val(Mid(strDesignation, intEnd1, intEnd2 - intEnd1))
+                dblAnotherDimension = Val(Mid(strDesignation, intEnd3))
 
                 '********************************
                 ' Search the table to find the record of interest.
@@ -1725,7 +1725,7 @@ Module Dimensions
                 Next intRow
 
 
-                GetBeamTableValue = CDbl(dblDimensionsTable(intTable, intRow))
+                GetBeamTableValue = dblDimensionsTable(intTable, intRow)
 
             Case 2
                 intEnd1 = CShort(InStr(1, strDesignation, " ") + 2)
@@ -1734,9 +1734,9 @@ Module Dimensions
                 intEnd4 = CShort(InStr(intEnd3, strDesignation, " "))
                 intEnd5 = CShort(intEnd4 + 3)
 
-                dblOneDimension = CDbl(Val(Mid(strDesignation, intEnd1, intEnd2 - intEnd1)))
-                dblAnotherDimension = CDbl(Val(Mid(strDesignation, intEnd3, intEnd4 - intEnd3)))
-                dblMyOtherDimension = CDbl(Val(Mid(strDesignation, intEnd5)))
+                dblOneDimension = Val(Mid(strDesignation, intEnd1, intEnd2 - intEnd1))
+                dblAnotherDimension = Val(Mid(strDesignation, intEnd3, intEnd4 - intEnd3))
+                dblMyOtherDimension = Val(Mid(strDesignation, intEnd5))
 
                 '********************************
                 ' Search the table to find the record of interest.
@@ -1753,13 +1753,13 @@ Module Dimensions
                 ' columns of dblDimensionsTable.
                 Select Case intTable
                     Case 8
-                        GetBeamTableValue = CDbl(tBeamDesignationArray(intRow).First)
+                        GetBeamTableValue = tBeamDesignationArray(intRow).First
                     Case 9
-                        GetBeamTableValue = CDbl(tBeamDesignationArray(intRow).Second_Renamed)
+                        GetBeamTableValue = tBeamDesignationArray(intRow).Second_Renamed
                     Case 10
-                        GetBeamTableValue = CDbl(tBeamDesignationArray(intRow).Third)
+                        GetBeamTableValue = tBeamDesignationArray(intRow).Third
                     Case Else
-                        GetBeamTableValue = CDbl(dblDimensionsTable(intTable, intRow))
+                        GetBeamTableValue = dblDimensionsTable(intTable, intRow)
                 End Select
 
             Case 3
@@ -1773,10 +1773,10 @@ Module Dimensions
                 intExShape = CShort(InStr(intExSizeWno, strDesignation, " "))
                 intEnd5 = CShort(intExShape + 3)
 
-                dblOneDimension = CDbl(Val(Mid(strDesignation, intEnd1, intEnd2 - intEnd1)))
-                dblAnotherDimension = CDbl(Val(Mid(strDesignation, intEnd3, intEnd4 - intEnd3)))
-                dblMyOtherDimension = CDbl(Val(Mid(strDesignation, intExSizeWno, intExShape - intExSizeWno)))
-                dblMyLastDimension = CDbl(Val(Mid(strDesignation, intEnd5)))
+                dblOneDimension = Val(Mid(strDesignation, intEnd1, intEnd2 - intEnd1))
+                dblAnotherDimension = Val(Mid(strDesignation, intEnd3, intEnd4 - intEnd3))
+                dblMyOtherDimension = Val(Mid(strDesignation, intExSizeWno, intExShape - intExSizeWno))
+                dblMyLastDimension = Val(Mid(strDesignation, intEnd5))
 
 
                 '********************************
@@ -1795,7 +1795,7 @@ Module Dimensions
                     End If
                 Next intRow
 
-                GetBeamTableValue = CDbl(dblDimensionsTable(intTable, intRow))
+                GetBeamTableValue = dblDimensionsTable(intTable, intRow)
 
             Case 4 'Plate, Angle Type Beam
                 intEnd1 = CShort(InStr(1, strDesignation, " ") + 2)
@@ -1808,11 +1808,11 @@ Module Dimensions
                 intNextHit = CShort(InStr(intEnd5, strDesignation, " "))
                 intEnd6 = CShort(intNextHit + 3)
 
-                dblOneDimension = CDbl(Val(Mid(strDesignation, intEnd1, intEnd2 - intEnd1)))
-                dblAnotherDimension = CDbl(Val(Mid(strDesignation, intEnd3, intEnd4 - intEnd3)))
-                dblMyOtherDimension = CDbl(Val(Mid(strDesignation, intExSizeWno, intExShape - intExSizeWno)))
-                dblMyLastDimension = CDbl(Val(Mid(strDesignation, intEnd5, intNextHit - intEnd5)))
-                dblMyNextLastDimension = CDbl(Val(Mid(strDesignation, intEnd6)))
+                dblOneDimension = Val(Mid(strDesignation, intEnd1, intEnd2 - intEnd1))
+                dblAnotherDimension = Val(Mid(strDesignation, intEnd3, intEnd4 - intEnd3))
+                dblMyOtherDimension = Val(Mid(strDesignation, intExSizeWno, intExShape - intExSizeWno))
+                dblMyLastDimension = Val(Mid(strDesignation, intEnd5, intNextHit - intEnd5))
+                dblMyNextLastDimension = Val(Mid(strDesignation, intEnd6))
 
                 '********************************
                 ' Search the table to find the record of interest.
@@ -1833,13 +1833,13 @@ Module Dimensions
                 Select Case intTable
                     Case 8
                         ' Tables 8 to 10 come from the paired entry, not from the record itself.
-                        GetBeamTableValue = CDbl(tBeamDesignationArray(CShort(intRow + (UBound(tBeamDesignationArray) / 2))).First)
+                        GetBeamTableValue = tBeamDesignationArray(CShort(intRow + (UBound(tBeamDesignationArray) / 2))).First
                     Case 9
-                        GetBeamTableValue = CDbl(tBeamDesignationArray(CShort(intRow + (UBound(tBeamDesignationArray) / 2))).Second_Renamed)
+                        GetBeamTableValue = tBeamDesignationArray(CShort(intRow + (UBound(tBeamDesignationArray) / 2))).Second_Renamed
                     Case 10
-                        GetBeamTableValue = CDbl(tBeamDesignationArray(CShort(intRow + (UBound(tBeamDesignationArray) / 2))).Third)
+                        GetBeamTableValue = tBeamDesignationArray(CShort(intRow + (UBound(tBeamDesignationArray) / 2))).Third
                     Case Else
-                        GetBeamTableValue = CDbl(dblDimensionsTable(intTable, intRow))
+                        GetBeamTableValue = dblDimensionsTable(intTable, intRow)
                 End Select
 
 
@@ -1851,9 +1851,9 @@ Module Dimensions
                 intEnd4 = CShort(InStr(intEnd3, strDesignation, " "))
                 intEnd5 = CShort(intEnd4 + 3)
 
-                dblOneDimension = CDbl(Val(Mid(strDesignation, intEnd1, intEnd2 - intEnd1)))
-                dblAnotherDimension = CDbl(Val(Mid(strDesignation, intEnd3, intEnd4 - intEnd3)))
-                dblMyOtherDimension = CDbl(Val(Mid(strDesignation, intEnd5)))
+                dblOneDimension = Val(Mid(strDesignation, intEnd1, intEnd2 - intEnd1))
+                dblAnotherDimension = Val(Mid(strDesignation, intEnd3, intEnd4 - intEnd3))
+                dblMyOtherDimension = Val(Mid(strDesignation, intEnd5))
 
                 '********************************
                 ' Search the table to find the record of interest.
@@ -1870,17 +1870,17 @@ Module Dimensions
                 ' returns 0.
                 Select Case intTable
                     Case 8
-                        GetBeamTableValue = CDbl(tBeamDesignationArray(intRow).First)
+                        GetBeamTableValue = tBeamDesignationArray(intRow).First
                     Case 9
-                        GetBeamTableValue = CDbl(tBeamDesignationArray(intRow).Second_Renamed)
+                        GetBeamTableValue = tBeamDesignationArray(intRow).Second_Renamed
                     Case 10
-                        GetBeamTableValue = CDbl(tBeamDesignationArray(intRow).Third)
+                        GetBeamTableValue = tBeamDesignationArray(intRow).Third
                 End Select
 
             Case 6
 
                 ' Val of the whole designation matches only its leading number, against First.
-                dblOneDimension = CDbl(Val(strDesignation))
+                dblOneDimension = Val(strDesignation)
 
                 '********************************
                 ' Search the table to find the record of interest.
@@ -1890,7 +1890,7 @@ Module Dimensions
                     End If
                 Next intRow
 
-                GetBeamTableValue = CDbl(dblDimensionsTable(intTable, intRow))
+                GetBeamTableValue = dblDimensionsTable(intTable, intRow)
 
         End Select
 
@@ -2379,7 +2379,7 @@ Module Dimensions
 
             For lngColumn = 1 To lngMaxColumns
 
-                dblValue = CDbl(dblDimensionsTable(lngRow, lngColumn))
+                dblValue = dblDimensionsTable(lngRow, lngColumn)
                 dblValue = dblValue / 25.4
                 dblDimensionsTable(lngRow, lngColumn) = dblValue
 
@@ -2414,7 +2414,7 @@ Module Dimensions
 
             For lngColumn = 1 To lngMaxColumns
 
-                dblValue = CDbl(dblDimensionsTable(lngRow, lngColumn))
+                dblValue = dblDimensionsTable(lngRow, lngColumn)
                 ' Example: 0.25 becomes 6.35.
                 dblValue = dblValue * 25.4
                 dblDimensionsTable(lngRow, lngColumn) = dblValue

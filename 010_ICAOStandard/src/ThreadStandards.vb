@@ -2246,7 +2246,7 @@ Private Sub ReadHoleTypeFile(ByRef fileName   As String,
                     strSection = szLine.Substring(6)
                     strSection = Trim(strSection)
 
-                    If (strTmp.Equals("BEGIN") And strSection.Equals(CType(strStandard, String))) Then
+                    If (strTmp.Equals("BEGIN") And strSection.Equals(strStandard)) Then
                         bMatchBegin = True
                         ' Continuing here means the header line is neither stored nor tested as an
                         ' END line.
@@ -2332,7 +2332,7 @@ Private Sub ReadHoleTypeFile(ByRef fileName   As String,
                 Continue For
             End If
 
-            g_szDesignations(indexDesignation.Increment) = CType(s1, String)
+            g_szDesignations(indexDesignation.Increment) = s1
             ' The conversion follows the current culture's number format. A non-numeric diameter
             ' or thread count throws InvalidCastException out of this routine and out of
             ' SetMetricThreads.
