@@ -78,20 +78,18 @@ Module Dimensions
 
         Dim intColCount As Integer
         Dim intRowCount As Integer
-        ' Despite the names, intRowCount holds the bound of the first (column) index and
-        ' intColCount the bound of the second (row) index.
-        intRowCount = UBound(dblDimensionsTable, 1)
-        intColCount = UBound(dblDimensionsTable, 2)
+        intColCount = UBound(dblDimensionsTable, 1)
+        intRowCount = UBound(dblDimensionsTable, 2)
 
-        For intRow = Row To intColCount - 1
-            For intColumn = 1 To intRowCount
+        For intRow = Row To intRowCount - 1
+            For intColumn = 1 To intColCount
                 dblDimensionsTable(intColumn, intRow) = dblDimensionsTable(intColumn, intRow + 1)
             Next
         Next
 
         ' ReDim Preserve can resize only the last dimension of an array, which is why rows are
         ' kept in the second index.
-        ReDim Preserve dblDimensionsTable(intRowCount, intColCount - 1)
+        ReDim Preserve dblDimensionsTable(intColCount, intRowCount - 1)
 
     End Sub
     ''' <summary>
