@@ -21,7 +21,7 @@ Public Class FileData
     ''' Parses a '|'-separated row. Field 0 becomes Name and every later field becomes one Data
     ''' entry, in order, so "A|x|y" gives Name "A" and two Data entries.
     ''' </summary>
-    Public Function FromLile(ByVal line As String) As Boolean
+    Public Function FromLine(ByVal line As String) As Boolean
         Dim strs() As String
         Dim i As Integer
         strs = line.Split("|"c)

@@ -86,7 +86,7 @@ Module NewFileIO
                                     listList.Add(dataList)
                                 Else
                                     dataItem = New FileData
-                                    dataItem.FromLile(line)
+                                    dataItem.FromLine(line)
                                     dataList.Add(dataItem)
                                 End If
                             End If
@@ -132,7 +132,7 @@ Module NewFileIO
                         If inSection Then
                             If line.IndexOf("|") > -1 Then
                                 dataItem = New FileData
-                                dataItem.FromLile(line)
+                                dataItem.FromLine(line)
                                 dataList.Add(dataItem)
                             ElseIf StringUtils.StringBeginWith(line, "END") Then
                                 Exit Do
@@ -261,7 +261,7 @@ Module NewFileIO
     ''' Joins the parts that are above zero with " X ", e.g. 10, 4.5, 0 gives "10 X 4.5". First is
     ''' always included.
     ''' </summary>
-    Private Function GetDestinationString(tDesig As Dimensions.tBeamDesignation) As String
+    Private Function GetDesignationString(tDesig As Dimensions.tBeamDesignation) As String
         Dim str As String
         str = tDesig.First.ToString()
         If tDesig.Second_Renamed > 0 Then
