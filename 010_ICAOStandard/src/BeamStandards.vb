@@ -460,62 +460,61 @@ Public Class BeamStandards
 
         Else
 
-            ' The literal cases follow the BeamTypes values 1 to 18. Any other type with no file
-            ' data leaves the current table as it was.
+            ' Any other type with no file data leaves the current table as it was.
             Select Case m_intBeamType
 
-                Case 1
+                Case BeamTypes.WMShape
                     SetWMShapeDimensions(m_intShapeType)
 
-                Case 2
+                Case BeamTypes.SShape
                     SetSShapeDimensions(m_intShapeType)
 
-                Case 3
+                Case BeamTypes.HPShape
                     SetHPShapeDimensions(m_intShapeType)
 
-                Case 4
+                Case BeamTypes.Channel
                     SetChannelDimensions(m_intShapeType)
 
-                Case 5
+                Case BeamTypes.ComboWShapes
                     SetComboWShapesDimensions(m_intShapeType)
 
-                Case 6
+                Case BeamTypes.ComboSShapes
                     SetComboSShapesDimensions(m_intShapeType)
 
-                Case 7
+                Case BeamTypes.ComboTwoChannels
                     SetComboTwoChannelDimensions(m_intShapeType)
 
-                Case 8
+                Case BeamTypes.ComboAngleChannelLong
                     SetComboAngleChannelLongDimensions(m_intShapeType)
 
-                Case 9
+                Case BeamTypes.ComboAngleChannelShort
                     SetComboAngleChannelShortDimensions(m_intShapeType)
 
-                Case 10
+                Case BeamTypes.WMTees
                     SetWMTeeShapeDimensions(m_intShapeType)
 
-                Case 11
+                Case BeamTypes.STees
                     SetSTeeShapeDimensions(m_intShapeType)
 
-                Case 12
+                Case BeamTypes.Angles
                     SetAngleDimensions(m_intShapeType)
 
-                Case 13
+                Case BeamTypes.DoubleAnglesEqual
                     SetDoubleAngleEqualDimensions(m_intShapeType)
 
-                Case 14
+                Case BeamTypes.DoubleAnglesLong
                     SetDoubleAngleLongDimensions(m_intShapeType)
 
-                Case 15
+                Case BeamTypes.DoubleAnglesShort
                     SetDoubleAngleShortDimensions(m_intShapeType)
 
-                Case 16
+                Case BeamTypes.Pipe
                     SetPipeDimensions(m_intShapeType)
 
-                Case 17
+                Case BeamTypes.SquareTubing
                     SetSquareTubingDimensions(m_intShapeType)
 
-                Case 18
+                Case BeamTypes.RectangularTubing
                     SetRectangularTubingDimensions(m_intShapeType)
 
             End Select

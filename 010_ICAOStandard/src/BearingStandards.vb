@@ -255,7 +255,7 @@ Public Class BearingStandards
                         BallBearings.SetBSDimensions()
 
                     ' BA and BN both load the BA table.
-                    Case 3, 4
+                    Case BallBearingTypes.BA, BallBearingTypes.BN
 
                         BallBearings.SetBADimensions()
 
@@ -265,33 +265,31 @@ Public Class BearingStandards
 
                 Select Case m_intBearing
 
-                    ' The literal cases follow the RollerBearingTypes values. The thrust cases
-                    ' below follow ThrustBearingTypes the same way.
-                    Case 1
+                    Case RollerBearingTypes.RU
 
                         RollerBearings.SetRUDimensions()
 
-                    Case 2
+                    Case RollerBearingTypes.RN
 
                         RollerBearings.SetRNDimensions()
 
-                    Case 3
+                    Case RollerBearingTypes.RJ
 
                         RollerBearings.SetRJDimensions()
 
-                    Case 4
+                    Case RollerBearingTypes.RT
 
                         RollerBearings.SetRTDimensions()
 
-                    Case 5
+                    Case RollerBearingTypes.SL
 
                         RollerBearings.SetSLDimensions()
 
-                    Case 6
+                    Case RollerBearingTypes.TS_ROLLER
 
                         RollerBearings.SetTSDimensions()
 
-                    Case 7
+                    Case RollerBearingTypes.TDO
 
                         RollerBearings.SetTDODimensions()
 
@@ -301,19 +299,19 @@ Public Class BearingStandards
 
                 Select Case m_intBearing
 
-                    Case 1
+                    Case ThrustBearingTypes.TA
 
                         ThrustBearings.SetTADimensions()
 
-                    Case 2
+                    Case ThrustBearingTypes.TDA
 
                         ThrustBearings.SetTDADimensions()
 
-                    Case 3
+                    Case ThrustBearingTypes.TP
 
                         ThrustBearings.SetTPDimensions()
 
-                    Case 4
+                    Case ThrustBearingTypes.TS_THRUST
 
                         ' TS_THRUST loads the thrust TS table, which is distinct from
                         ' RollerBearings.SetTSDimensions used for TS_ROLLER. It is the only call

@@ -262,28 +262,28 @@ Public Class CFSStandards
 
             Select Case m_intCFSType
 
-                Case 1
+                Case CFSTypes.CSectionsWithLips
                     SetCSectionsWithLipsDimensions()
 
-                Case 2
+                Case CFSTypes.CSectionsWithoutLips
                     SetCSectionsWithoutLipsDimensions()
 
-                Case 3
+                Case CFSTypes.ZSectionsWithLips
                     SetZSectionsWithLipsDimensions()
 
-                Case 4
+                Case CFSTypes.ZSectionsWithoutLips
                     SetZSectionsWithoutLipsDimensions()
 
-                Case 5
+                Case CFSTypes.EqualLegAnglesWithLips
                     SetEqualLegAnglesWithLipsDimensions()
 
-                Case 6
+                Case CFSTypes.EqualLegAnglesWithoutLips
                     SetEqualLegAnglesWithoutLipsDimensions()
 
-                Case 7
+                Case CFSTypes.HatSectionsWithoutLips
                     SetHatSectionsWithoutLipsDimensions()
 
-                Case 8
+                Case CFSTypes.BoxTypeSections
                     SetBoxTypeSectionsDimensions()
 
             End Select
