@@ -154,160 +154,160 @@ L0:
         End If
         
         Select Case intObject
-            Case 1 'Bolt
+            Case FastenerStandards.FastenerObjects.BoltHead
                 strPath = strPath & "Bolts\"
                 Select Case intObjectType
-                    Case 1
+                    Case FastenerStandards.BoltHeadObjects.Hex
                         strFile = "Hex"
-                    Case 2
+                    Case FastenerStandards.BoltHeadObjects.HexStruct
                         strFile = "HexStruct"
-                    Case 3
+                    Case FastenerStandards.BoltHeadObjects.Square
                         strFile = "Square"
-                    Case 4
+                    Case FastenerStandards.BoltHeadObjects.THead
                         strFile = "THead"
-                    Case 5
+                    Case FastenerStandards.BoltHeadObjects.Round
                         strFile = "Round"
-                    Case 6
+                    Case FastenerStandards.BoltHeadObjects.RoundSquare
                         strFile = "RoundSquare"
-                    Case 7
+                    Case FastenerStandards.BoltHeadObjects.Countersunk
                         strFile = "Countersunk"
-                    Case 8
+                    Case FastenerStandards.BoltHeadObjects.RoundFin
                         strFile = "RoundFin"
                 End Select
                 
                 ' Only 1 gives Standard; any other value, including the default 0, gives Heavy.
-                If intSizeType = 1 Then
+                If intSizeType = FastenerStandards.StandardHeadSizes.Standard Then
                     strFile = strFile & "_Standard.txt"
                 Else
                     strFile = strFile & "_Heavy.txt"
                 End If
 
-            Case 2 'Nut
+            Case FastenerStandards.FastenerObjects.Nut
                 strPath = strPath & "Nuts\"
                 Select Case intObjectType
-                    Case 1
+                    Case FastenerStandards.NutObjects.Standard
                         strFile = "Standard"
-                    Case 2
+                    Case FastenerStandards.NutObjects.WasherFace
                         strFile = "WasherFace"
-                    Case 3
+                    Case FastenerStandards.NutObjects.InsertLocking
                         strFile = "InsertLocking"
-                    Case 4
+                    Case FastenerStandards.NutObjects.SelfLocking
                         strFile = "SelfLocking"
-                    Case 5
+                    Case FastenerStandards.NutObjects.Square
                         strFile = "Square"
-                    Case 6
+                    Case FastenerStandards.NutObjects.SlottedCastle
                         strFile = "SlottedCastle"
-                    Case 7
+                    Case FastenerStandards.NutObjects.Dome
                         strFile = "Dome"
-                    Case 8
+                    Case FastenerStandards.NutObjects.Wing
                         strFile = "Wing"
                 End Select
                 
                 ' 1 gives Jam, 2 gives Standard, and any other value gives Heavy.
-                If (intSizeType = 1) Then
+                If (intSizeType = FastenerStandards.StandardNutSizes.Jam) Then
                         strFile = strFile & "_Jam.txt"
-                ElseIf (intSizeType = 2) Then
+                ElseIf (intSizeType = FastenerStandards.StandardNutSizes.Standard) Then
                         strFile = strFile & "_Standard.txt"
                 Else
                         strFile = strFile & "_Heavy.txt"
                 End If
 
-            Case 3 'Washer
+            Case FastenerStandards.FastenerObjects.Washer
                 strPath = strPath & "Washers\"
                 Select Case intObjectType
-                    Case 1
+                    Case FastenerStandards.WasherObjects.Plain
                         strFile = "Plain"
-                    Case 2
+                    Case FastenerStandards.WasherObjects.Chamfered
                         strFile = "Chamfered"
-                    Case 3
+                    Case FastenerStandards.WasherObjects.SingleCoil
                         strFile = "SingleCoil"
-                    Case 4
+                    Case FastenerStandards.WasherObjects.DoubleCoil
                         strFile = "DoubleCoil"
-                    Case 5
+                    Case FastenerStandards.WasherObjects.RoundTaper
                         strFile = "RoundTaper"
-                    Case 6
+                    Case FastenerStandards.WasherObjects.ExternalTeeth
                         strFile = "ExternalTeeth"
-                    Case 7
+                    Case FastenerStandards.WasherObjects.InternalTeeth
                         strFile = "InternalTeeth"
-                    Case 8
+                    Case FastenerStandards.WasherObjects.Crinkle
                         strFile = "Crinkle"
-                    Case 9
+                    Case FastenerStandards.WasherObjects.Square
                         strFile = "Square"
                 End Select
                 
                 ' 1 gives Narrow, 2 gives Regular, and any other value gives Wide.
-                If (intSizeType = 1) Then
+                If (intSizeType = FastenerStandards.StandardWasherSizes.Narrow) Then
                         strFile = strFile & "_Narrow.txt"
-                ElseIf (intSizeType = 2) Then
+                ElseIf (intSizeType = FastenerStandards.StandardWasherSizes.Regular) Then
                         strFile = strFile & "_Regular.txt"
                 Else
                         strFile = strFile & "_Wide.txt"
                 End If
                 
-            Case 4 'Pin
+            Case FastenerStandards.FastenerObjects.Pin
                 strPath = strPath & "Pins\"
                 Select Case intObjectType
-                    Case 1
+                    Case FastenerStandards.PinObjects.Parallel
                         strFile = "Parallel"
-                    Case 2
+                    Case FastenerStandards.PinObjects.Cotter
                         strFile = "Cotter"
-                    Case 3
+                    Case FastenerStandards.PinObjects.Taper
                         strFile = "Taper"
-                    Case 4
+                    Case FastenerStandards.PinObjects.SpringTension
                         strFile = "SpringTension"
-                    Case 5
+                    Case FastenerStandards.PinObjects.Grooved
                         strFile = "Grooved"
                 End Select
                 ' Pins have no size variant.
                 strFile = strFile & ".txt"
 
-            Case 5 'Ring
+            Case FastenerStandards.FastenerObjects.Ring
                 strPath = strPath & "Rings\"
                 Select Case intObjectType
-                    Case 1
+                    Case FastenerStandards.RingObjects.External
                         strFile = "External"
-                    Case 2
+                    Case FastenerStandards.RingObjects.LugExternal
                         strFile = "LugExternal"
-                    Case 3
+                    Case FastenerStandards.RingObjects.Internal
                         strFile = "Internal"
-                    Case 4
+                    Case FastenerStandards.RingObjects.ERing
                         strFile = "ERing"
-                    Case 5
+                    Case FastenerStandards.RingObjects.Spiral
                         strFile = "Spiral"
-                    Case 6
+                    Case FastenerStandards.RingObjects.InternalSelfLocking
                         strFile = "InternalSelfLocking"
-                    Case 7
+                    Case FastenerStandards.RingObjects.ExternalSelfLocking
                         strFile = "ExternalSelfLocking"
                 End Select
                 strFile = strFile & ".txt"
                 
-            Case 6 'Screw
+            Case FastenerStandards.FastenerObjects.ScrewHead
                 strPath = strPath & "Screws\"
                 Select Case intObjectType
-                    Case 1
+                    Case FastenerStandards.ScrewHeadObjects.Hex
                         strFile = "Hex"
-                    Case 2
+                    Case FastenerStandards.ScrewHeadObjects.HexWasher
                         strFile = "HexWasher"
-                    Case 3
+                    Case FastenerStandards.ScrewHeadObjects.HexFlange
                         strFile = "HexFlange"
-                    Case 4
+                    Case FastenerStandards.ScrewHeadObjects.Cheese
                         strFile = "Cheese"
-                    Case 5
+                    Case FastenerStandards.ScrewHeadObjects.Fillister
                         strFile = "Fillister"
-                    Case 6
+                    Case FastenerStandards.ScrewHeadObjects.Pan
                         strFile = "Pan"
-                    Case 7
+                    Case FastenerStandards.ScrewHeadObjects.Round
                         strFile = "Round"
-                    Case 8
+                    Case FastenerStandards.ScrewHeadObjects.Socket
                         strFile = "Socket"
-                    Case 9
+                    Case FastenerStandards.ScrewHeadObjects.Countersunk
                         strFile = "Countersunk"
-                    Case 10
+                    Case FastenerStandards.ScrewHeadObjects.Oval
                         strFile = "Oval"
                     ' Select Case matches by value, so listing 12 before 11 changes nothing.
-                    Case 12
+                    Case FastenerStandards.ScrewHeadObjects.Thumb
                         strFile = "Thumb"
-                    Case 11
+                    Case FastenerStandards.ScrewHeadObjects.Wing
                         strFile = "Wing"
                 End Select
                 strFile = strFile & ".txt"
