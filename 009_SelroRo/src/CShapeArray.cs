@@ -1,4 +1,3 @@
-using System;
 using DordaTra;
 using Microsoft.VisualBasic.CompilerServices;
 using System.Runtime.CompilerServices;
@@ -56,7 +55,7 @@ namespace SelroRo
         public int Add(ref object Shape)
         {
             checked { ++m_lShapes; }
-            m_objShapes = (object[])Utils.CopyArray((Array)m_objShapes, new object[checked(m_lShapes + 1)]);
+            m_objShapes = (object[])Utils.CopyArray(m_objShapes, new object[checked(m_lShapes + 1)]);
             m_objShapes[m_lShapes] = RuntimeHelpers.GetObjectValue(Shape);
             return m_lShapes;
         }
