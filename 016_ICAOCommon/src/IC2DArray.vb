@@ -45,7 +45,7 @@ Public Class IC2DArray
         ' raising errors.
         If ((Row <= m_lRows) And (Row >= 1) And _
             (Column <= m_lCols) And (Column >= 1)) Then
-            GetValue = CDbl(m_dValues(Row, Column))
+            GetValue = m_dValues(Row, Column)
         Else
             GetValue = 0.0#
         End If

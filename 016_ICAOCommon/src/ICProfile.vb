@@ -345,11 +345,11 @@ Public Class ICProfile
                             objCurve.SetFitPoint(lngControlPointIndex, fltX, fltY)
                         Next lngControlPointIndex
 
-                        For lngControlPointIndex = 1 To CInt(objCurve.BSplineKnots)
+                        For lngControlPointIndex = 1 To objCurve.BSplineKnots
                             objCurve.SetKnot(lngControlPointIndex, objPathCurve.GetKnot(lngControlPointIndex))
                         Next lngControlPointIndex
 
-                        For lngControlPointIndex = 1 To CInt(objCurve.BSplineWeights)
+                        For lngControlPointIndex = 1 To objCurve.BSplineWeights
                             objCurve.SetWeight(lngControlPointIndex, objPathCurve.GetWeight(lngControlPointIndex))
                         Next lngControlPointIndex
                     Case triFillet
@@ -498,12 +498,12 @@ Public Class ICProfile
                 objCurve.Y = objCurve.Y + dblShiftY
 
                 If (objCurve.CurveType = EyeCurveTypes.koBSplineCurve) Then
-                    For lngControlPointIndex = 1 To CInt(objCurve.BSplineControlPoints)
+                    For lngControlPointIndex = 1 To objCurve.BSplineControlPoints
                         objCurve.GetControlPoint(lngControlPointIndex, dblX, dblY)
                         objCurve.SetControlPoint(lngControlPointIndex, dblX + dblShiftX, dblY + dblShiftY)
                     Next lngControlPointIndex
 
-                    For lngControlPointIndex = 1 To CInt(objCurve.BSplineFitPoints)
+                    For lngControlPointIndex = 1 To objCurve.BSplineFitPoints
                         objCurve.GetFitPoint(lngControlPointIndex, dblX, dblY)
                         objCurve.SetFitPoint(lngControlPointIndex, dblX + dblShiftX, dblY + dblShiftY)
                     Next lngControlPointIndex
@@ -555,7 +555,7 @@ Public Class ICProfile
                 End Select
 
                 If (objCurve.CurveType = EyeCurveTypes.koBSplineCurve) Then
-                    For lngControlPointIndex = 1 To CInt(objCurve.BSplineControlPoints)
+                    For lngControlPointIndex = 1 To objCurve.BSplineControlPoints
                         objCurve.GetControlPoint(lngControlPointIndex, dblX, dblY)
                         Select Case lngAxis
                             Case EyeAxisTypes.kxAxis
@@ -565,7 +565,7 @@ Public Class ICProfile
                         End Select
                     Next lngControlPointIndex
 
-                    For lngControlPointIndex = 1 To CInt(objCurve.BSplineFitPoints)
+                    For lngControlPointIndex = 1 To objCurve.BSplineFitPoints
                         objCurve.GetFitPoint(lngControlPointIndex, dblX, dblY)
                         Select Case lngAxis
                             Case EyeAxisTypes.kxAxis
@@ -624,24 +624,24 @@ Public Class ICProfile
                     ' Each B-spline count is assigned before its Set loop, and that loop runs up
                     ' to the count just assigned.
                     objNewCurve.BSplineControlPoints = objCurve.BSplineControlPoints
-                    For lngControlPointIndex = 1 To CInt(objNewCurve.BSplineControlPoints)
+                    For lngControlPointIndex = 1 To objNewCurve.BSplineControlPoints
                         objCurve.GetControlPoint(lngControlPointIndex, dblX, dblY)
                         objNewCurve.SetControlPoint(lngControlPointIndex, dblX, dblY)
                     Next lngControlPointIndex
 
                     objNewCurve.BSplineFitPoints = objCurve.BSplineFitPoints
-                    For lngControlPointIndex = 1 To CInt(objNewCurve.BSplineFitPoints)
+                    For lngControlPointIndex = 1 To objNewCurve.BSplineFitPoints
                         objCurve.GetFitPoint(lngControlPointIndex, dblX, dblY)
                         objNewCurve.SetFitPoint(lngControlPointIndex, dblX, dblY)
                     Next lngControlPointIndex
 
                     objNewCurve.BSplineKnots = objCurve.BSplineKnots
-                    For lngControlPointIndex = 1 To CInt(objNewCurve.BSplineKnots)
+                    For lngControlPointIndex = 1 To objNewCurve.BSplineKnots
                         objNewCurve.SetKnot(lngControlPointIndex, objCurve.GetKnot(lngControlPointIndex))
                     Next lngControlPointIndex
 
                     objNewCurve.BSplineWeights = objCurve.BSplineWeights
-                    For lngControlPointIndex = 1 To CInt(objNewCurve.BSplineWeights)
+                    For lngControlPointIndex = 1 To objNewCurve.BSplineWeights
                         objNewCurve.SetWeight(lngControlPointIndex, objCurve.GetWeight(lngControlPointIndex))
                     Next lngControlPointIndex
                 End If
