@@ -159,7 +159,7 @@ Public Class CCustomEmboss
                 End If
             Case FIELD_ANGLE
                 ' The angle is converted to degrees and must lie strictly between 0 and 90.
-                If (CType(Value, Double) * m_cForm.AngleToDegreeRatio > 0 And CType(Value, Double) * m_cForm.AngleToDegreeRatio < 90) Then
+                If (Value * m_cForm.AngleToDegreeRatio > 0 And Value * m_cForm.AngleToDegreeRatio < 90) Then
                 Else
                     Message = My.Resources.Resources.RESOURCE_ERROR_ANGLE_GT_0_LT_90_DEG
                     ValueOK = False

@@ -90,7 +90,7 @@ Public Class CDoubleD
          m_cPunch.Update()
       Else
          DisplayInitializationError()
-         ISMExtrude_OnUpdate = CLng(1)
+         ISMExtrude_OnUpdate = 1
       End If
       m_cPunch.CleanupObjects()
    End Function
@@ -116,7 +116,7 @@ Public Class CDoubleD
          ISMExtrude_OnEdit = m_cPunch.Edit
       Else
          DisplayInitializationError()
-         ISMExtrude_OnEdit = CLng(1)
+         ISMExtrude_OnEdit = 1
       End If
       m_cPunch.CleanupObjects()
    End Function

@@ -492,7 +492,7 @@ Public Class CPunch
     Default Public Property FieldUsesPageAngleUnits(ByVal Index As Integer) As Boolean
 
         Get
-            FieldUsesPageAngleUnits = CBool(m_bColumnIsAngleUnit(Index))
+            FieldUsesPageAngleUnits = m_bColumnIsAngleUnit(Index)
         End Get
         Set(ByVal Value As Boolean)
             m_bColumnIsAngleUnit(Index) = Value
@@ -503,7 +503,7 @@ Public Class CPunch
     Public Property FieldUsesPageLengthUnits(ByVal Index As Integer) As Boolean
 
         Get
-            Return CBool(m_bColumnUsesPageLengthUnits(Index))
+            Return m_bColumnUsesPageLengthUnits(Index)
         End Get
         Set(ByVal Value As Boolean)
 

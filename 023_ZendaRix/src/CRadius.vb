@@ -32,7 +32,7 @@ Inherits SelroRo.ISMExtrude
       ' changes from field to field.
       Radius = CDbl(Dimensions.GetValue(FIELD_RADIUS, FIELD_RADIUS))
       Width = CDbl(Dimensions.GetValue(FIELD_RADIUS, FIELD_WIDTH))
-      FilletRadius = CDbl(0.2071067811865475)
+      FilletRadius = 0.2071067811865475
 
       ' The two arcs share the same fixed magnitude but have opposite signs, so the outer and
       ' inner edges are drawn in opposite directions around the ring.
