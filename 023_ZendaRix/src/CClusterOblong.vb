@@ -84,9 +84,8 @@ Imports FendaLor
         'Set object based vars so they can be used in _ClusterPositionCalculated
         m_objPathComponents = PathComponents
 
-        ' These literal field numbers match the FIELD_ constants.
-        m_dWidth = Dimensions.GetValue(1, 1)     'Width
-        m_dHeight = Dimensions.GetValue(1, 2)     'Height
+        m_dWidth = Dimensions.GetValue(1, FIELD_WIDTH)     'Width
+        m_dHeight = Dimensions.GetValue(1, FIELD_HEIGHT)     'Height
 
         'Clusters the geometry using the Cluster class
         'Create a new cluster engine
@@ -95,13 +94,13 @@ Imports FendaLor
         'Set the cluster engine properites
         m_cClusterEngine.Centered = True
         ' CInt rounds to the nearest integer, with halves going to even.
-        m_cClusterEngine.Rows = CInt(Dimensions.GetValue(1, 3))      'Rows
-        m_cClusterEngine.Columns = CInt(Dimensions.GetValue(1, 4))   'Columns
+        m_cClusterEngine.Rows = CInt(Dimensions.GetValue(1, FIELD_ROWS))      'Rows
+        m_cClusterEngine.Columns = CInt(Dimensions.GetValue(1, FIELD_COLS))   'Columns
         ' Row spacing comes from field 6 (Spacing Y) and column spacing from field 5 (Spacing X),
         ' the reverse of field order.
-        m_cClusterEngine.RowSpacing = Dimensions.GetValue(1, 6)      'Spacing Y
-        m_cClusterEngine.ColSpacing = Dimensions.GetValue(1, 5)      'Spacing X
-        m_cClusterEngine.Indent = Dimensions.GetValue(1, 7)     'Indent
+        m_cClusterEngine.RowSpacing = Dimensions.GetValue(1, FIELD_SPACING_Y)      'Spacing Y
+        m_cClusterEngine.ColSpacing = Dimensions.GetValue(1, FIELD_SPACING_X)      'Spacing X
+        m_cClusterEngine.Indent = Dimensions.GetValue(1, FIELD_INDENT)     'Indent
 
         'Call the function that simultaneously calulcated and draws the oblong
         '(_CLusterCaalculated, above)

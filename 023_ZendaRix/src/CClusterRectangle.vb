@@ -76,9 +76,8 @@ Imports ICAOCommon
         m_objPathComponents = PathComponents
 
         ' need to store all of the values
-        m_dWidth = Dimensions.GetValue(1, 1)
-        ' The literal 2 here and the 1 above match FIELD_HEIGHT and FIELD_WIDTH.
-        m_dHeight = Dimensions.GetValue(1, 2)
+        m_dWidth = Dimensions.GetValue(1, FIELD_WIDTH)
+        m_dHeight = Dimensions.GetValue(1, FIELD_HEIGHT)
         ' Assigning the WithEvents field is what connects ClusterPositionCalculated. A local
         ' variable would raise events that nothing handles.
         m_cClusterEngine = New CClusterEngine

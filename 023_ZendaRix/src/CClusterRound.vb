@@ -64,7 +64,7 @@ Imports SelroRo
         m_objPathComponents = PathComponents
 
         ' store the data
-        m_dDiameter = Dimensions.GetValue(1, 1)
+        m_dDiameter = Dimensions.GetValue(1, FIELD_DIAMETER)
         ' Assigning the WithEvents field connects the position handler. Each update builds a new
         ' engine.
         m_cClusterEngine = New CClusterEngine

@@ -34,9 +34,9 @@ Imports SelroRo
 		Dim ODim, IDim, DDim As Double
 		Dim FormingShapeComponent As Object
 		
-		ODim = Dimensions.GetValue(1, 2)
-		IDim = Dimensions.GetValue(1, 1)
-        DDim = Dimensions.GetValue(1, 3)
+		ODim = Dimensions.GetValue(1, FIELD_OUTSIDE_DIAMETER)
+		IDim = Dimensions.GetValue(1, FIELD_INSIDE_DIAMETER)
+        DDim = Dimensions.GetValue(1, FIELD_DEPTH)
 		
 		' Existing path components are cleared before drawing, so each update redraws the profile
 		' rather than adding to it.

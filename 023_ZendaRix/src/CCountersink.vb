@@ -26,10 +26,9 @@ Imports SelroRo
         Dim CornerDepth As Double
         Dim FormingShapeComponent As Object
 
-        ' Columns 1 to 3 match the field numbers: inside diameter, outside diameter, angle.
-        ODim = Dimensions.GetValue(1, 2)
-        IDim = Dimensions.GetValue(1, 1)
-        ADim = Dimensions.GetValue(1, 3)
+        ODim = Dimensions.GetValue(1, FIELD_OUTSIDE_DIAMETER)
+        IDim = Dimensions.GetValue(1, FIELD_INSIDE_DIAMETER)
+        ADim = Dimensions.GetValue(1, FIELD_ANGLE)
 
         ' 0.017453292519943278 is pi/180, so ADim is read as degrees. Example: OD 10, ID 6 and
         ' angle 90 give (10 - 6) / 2 * tan 45 = 2.

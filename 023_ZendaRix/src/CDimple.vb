@@ -41,9 +41,9 @@ Public Class CDimple
         Dim Angle As Double
 
         'Get raw dimple profile data
-        BottomRadius = Dimensions.GetValue(1, 1)
-        Depth = Dimensions.GetValue(1, 2)
-        Angle = Dimensions.GetValue(1, 3)
+        BottomRadius = Dimensions.GetValue(1, FIELD_DIAMETER)
+        Depth = Dimensions.GetValue(1, FIELD_DEPTH)
+        Angle = Dimensions.GetValue(1, FIELD_ANGLE)
         ' BottomRadius is halved below, so it holds the full bottom diameter. EndAngle holds the
         ' top diameter: each side widens by Depth * tan(Angle / 2), with Angle taken in degrees
         ' and converted to radians. Example: diameter 10, depth 2, angle 90 gives 2 * 1 * 2 + 10 =

@@ -30,8 +30,8 @@ Public Class CDoubleD
        ' use General Path component
        ShapePath = PathComponents.Add()
 
-       Diameter = Dimensions.GetValue(1, 1)
-       Width = Dimensions.GetValue(1, 2)
+       Diameter = Dimensions.GetValue(1, FIELD_DIAMETER)
+       Width = Dimensions.GetValue(1, FIELD_WIDTH)
 
        X = Width / 2
        ' Half-height of the flats, where the circle of radius D/2 meets x = ±W/2. Example: D 10, W

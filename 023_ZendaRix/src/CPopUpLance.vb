@@ -28,9 +28,9 @@ Public Class CPopUpLance
         Dim A1 As Double
         Dim ProtrusionLen As Double
 
-        L = Dimensions.GetValue(1, 1)
-        W = Dimensions.GetValue(1, 2)
-        A1 = Dimensions.GetValue(1, 3)
+        L = Dimensions.GetValue(1, FIELD_LENGTH)
+        W = Dimensions.GetValue(1, FIELD_WIDTH)
+        A1 = Dimensions.GetValue(1, FIELD_TOP_ANGLE)
         ' Converts A1 from degrees to radians. The inset shrinks each end of the far edge. For
         ' example, L=10 and A1=30 give ProtrusionLen=5.77.
         ProtrusionLen = L * Tan(A1 * 0.017453292519943278)
@@ -85,7 +85,7 @@ Public Class CPopUpLance
         UpdateProfileGeometry(FormingShapeArray, FORMING_SHAPE_REMOVE, Dimensions, SheetThickness)
         UpdateProfileGeometry(FormingShapeArray, FORMING_SHAPE_ADD, Dimensions, SheetThickness)
 
-        L = Dimensions.GetValue(1, 1)
+        L = Dimensions.GetValue(1, FIELD_LENGTH)
         Anchor = Utils.GetPositionComponent(FormingShapeArray.GetShape(FORMING_SHAPE_ADD))
 
         If (Anchor IsNot Nothing) Then
@@ -100,7 +100,7 @@ Public Class CPopUpLance
             Anchor.Variable(DordaTra.EyePositionAndAnchorComponentVariables.EyePositionAndAnchorComponentVariablesE).Value = 1
 
             ' The side angle is passed on as stored, with no unit conversion.
-            Anchor.Variable(DordaTra.EyePositionAndAnchorComponentVariables.EyePositionAndAnchorComponentVariablesAngle).Value = Dimensions.GetValue(1, 4)
+            Anchor.Variable(DordaTra.EyePositionAndAnchorComponentVariables.EyePositionAndAnchorComponentVariablesAngle).Value = Dimensions.GetValue(1, FIELD_SIDE_ANGLE)
 
         End If
 

@@ -26,8 +26,7 @@ Inherits SelroRo.ISMExtrude
 
        Length = Dimensions.GetValue(FIELD_LENGTH, FIELD_LENGTH) / 2
        Width = Dimensions.GetValue(FIELD_LENGTH, FIELD_WIDTH) / 2
-       ' The literal 3 matches FIELD_RADIUS.
-       Radius = Dimensions.GetValue(FIELD_LENGTH, 3)
+       Radius = Dimensions.GetValue(FIELD_LENGTH, FIELD_RADIUS)
        Path = PathComponents.Add()
 
        ' The outline is the same centred, closed rectangle as in CRectangle, rounded afterwards.

@@ -185,10 +185,10 @@ Imports System.Runtime.InteropServices
         ' Field 2 is width and field 3 is depth, so this is true only when width is strictly
         ' greater than depth. The flags read all three values from the expression server rather
         ' than from Value, so each field's check also covers the other fields.
-        WidthLessThanDepth = (ExpressionServer.FieldValue(2) > ExpressionServer.FieldValue(3))
+        WidthLessThanDepth = (ExpressionServer.FieldValue(FIELD_WIDTH) > ExpressionServer.FieldValue(FIELD_DEPTH))
         ' Field 1 is length and field 2 is width, so this is true when length is at least twice
         ' the width. Length 40 with width 20 passes.
-        WidthLargerThanTwiceLength = (ExpressionServer.FieldValue(1) >= (ExpressionServer.FieldValue(2) * 2))
+        WidthLargerThanTwiceLength = (ExpressionServer.FieldValue(FIELD_LENGTH) >= (ExpressionServer.FieldValue(FIELD_WIDTH) * 2))
 
         Select Case Field
             Case FIELD_LENGTH

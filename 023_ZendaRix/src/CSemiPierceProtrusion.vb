@@ -123,7 +123,7 @@ Imports FendaLor
             Position.Variable(EyePositionAndAnchorComponentVariables.PositionY).Value = ShapeY
             ' Column 4 is FIELD_PUNCH_DEPTH. The adding shape sits lower by thickness minus depth;
             ' for Z 10, thickness 2 and depth 0.5 it goes to 8.5.
-            Position.Variable(EyePositionAndAnchorComponentVariables.PositionZ).Value = ShapeZ - (SheetThickness - Dimensions.GetValue(1, 4))
+            Position.Variable(EyePositionAndAnchorComponentVariables.PositionZ).Value = ShapeZ - (SheetThickness - Dimensions.GetValue(1, FIELD_PUNCH_DEPTH))
         End If
     End Sub
 
@@ -152,7 +152,7 @@ Imports FendaLor
         Position = GetPositionComponent(Shape)
         If Position IsNot Nothing Then
             'update the difference in height from the punch to the pierce
-            Position.Variable(EyePositionAndAnchorComponentVariables.PositionZ).Value = ShapeZ - (SheetThickness - Dimensions.GetValue(1, 4))
+            Position.Variable(EyePositionAndAnchorComponentVariables.PositionZ).Value = ShapeZ - (SheetThickness - Dimensions.GetValue(1, FIELD_PUNCH_DEPTH))
             ' Drops the reference to the position component.
             Position = Nothing
         End If
@@ -166,17 +166,17 @@ Imports FendaLor
         ValueOK = True
         ' Every check below uses this one flag, hole diameter (field 3) below pierce diameter
         ' (field 2), read from the expression server rather than from Value.
-        PierceGtHole = (ExpressionServer.FieldValue(3) < ExpressionServer.FieldValue(2))
+        PierceGtHole = (ExpressionServer.FieldValue(FIELD_HOLE_DIAMETER) < ExpressionServer.FieldValue(FIELD_PIERCE_DIAMETER))
 
         ' Cases 1, 4 and 5 are punch diameter, punch depth and pierce height, which must be above
         ' zero. Pierce diameter must also be above zero, but hole diameter may be zero.
         Select Case Field
-            Case 1, 4, 5
+            Case FIELD_PUNCH_DIAMETER, FIELD_PUNCH_DEPTH, FIELD_PIERCE_HEIGHT
                 If Not (Value > 0.0#) Then
                     ErrorMessage = My.Resources.RESOURCE_ERROR_GREATER_THAN_ZERO
                     ValueOK = False
                 End If
-            Case 2
+            Case FIELD_PIERCE_DIAMETER
                 If (Value > 0.0#) Then
                     If (Not (PierceGtHole)) Then
                         ErrorMessage = My.Resources.RESOURCE_ERROR_PIERCE_HOLE_DIAMETER
@@ -186,7 +186,7 @@ Imports FendaLor
                     ErrorMessage = My.Resources.RESOURCE_ERROR_GREATER_THAN_ZERO
                     ValueOK = False
                 End If
-            Case 3
+            Case FIELD_HOLE_DIAMETER
                 If (Value >= 0.0#) Then
                     If (Not (PierceGtHole)) Then
                         ErrorMessage = My.Resources.RESOURCE_ERROR_PIERCE_HOLE_DIAMETER

@@ -103,14 +103,14 @@ Public Class CSquareRounded
         ' The two current field values are read from the expression server, not from Value, so
         ' either field can fail this check. For example, length 10 with radius 5 fails because
         ' 10 is not greater than 10. Radius 4.9 passes.
-        bowOK = ExpressionServer.FieldValue(1) > (ExpressionServer.FieldValue(2) * 2.0)
+        bowOK = ExpressionServer.FieldValue(FIELD_LENGTH) > (ExpressionServer.FieldValue(FIELD_RADIUS) * 2.0)
 
         '-------------------------------------------------------------------------------------
         ' Run each field through its test cases to ensure its value is valid
         '-------------------------------------------------------------------------------------
 
         Select Case Field
-            Case 1
+            Case FIELD_LENGTH
                 ' A value of zero or less reports the greater-than-zero message in place of
                 ' the length/radius message.
                 If Value > 0.0 Then
@@ -123,7 +123,7 @@ Public Class CSquareRounded
                     ValueOK = False
                 End If
 
-            Case 2
+            Case FIELD_RADIUS
                 If Value > 0.0 Then
                     If Not bowOK Then
                         strErrorMessage = My.Resources.RESOURCE_ERROR_RADIUS_HALF_LENGTH

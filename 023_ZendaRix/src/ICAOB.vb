@@ -42,11 +42,11 @@ Imports ICAOCommon
 		Dim dOffsetD As Double
 		Dim dProfileOLRadius As Double
 		Dim dProfileOLLength As Double
-		dOL = Dimensions.GetValue(1, 1)
-		dIL = Dimensions.GetValue(1, 2)
-		dR = Dimensions.GetValue(1, 3)
-		dD = Dimensions.GetValue(1, 4)
-		dW = Dimensions.GetValue(1, 5)
+		dOL = Dimensions.GetValue(1, FIELD_OUTER_LENGTH)
+		dIL = Dimensions.GetValue(1, FIELD_INNER_LENGTH)
+		dR = Dimensions.GetValue(1, FIELD_RADIUS)
+		dD = Dimensions.GetValue(1, FIELD_DEPTH)
+		dW = Dimensions.GetValue(1, FIELD_WIDTH)
 		
 		'Function solves for the angle of center of radius to centerline of lance
 		'Takes Tangent of OL and IL and solves for angle

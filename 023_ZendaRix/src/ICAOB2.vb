@@ -34,11 +34,11 @@ Imports FendaLor
 		'7 \    / 
 		'   \__/ 8
 		
-		dOuterRadius = Dimensions.GetValue(1, 1) / 2
+		dOuterRadius = Dimensions.GetValue(1, FIELD_LENGTH) / 2
 		' The outer radius is half the length and the inner radius is half the width. For example,
 		' L = 30 and W = 10 give 15 and 5, so the straight edges run from x = -10 to 10 at y = ±5
 		' and the ends reach x = ±15.
-		dInnerRadius = Dimensions.GetValue(1, 2) / 2
+		dInnerRadius = Dimensions.GetValue(1, FIELD_WIDTH) / 2
 		
 		'lines
 		oArc = PathComponents.Add

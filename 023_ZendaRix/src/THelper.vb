@@ -47,9 +47,8 @@ Public Class CHexagon
         dAngle = Math.Sin(3.14159265358979 / 180 * 60)
         ' Dividing 1 by (sin 60 / (H/2)) equals (H/2) / sin 60, the distance from centre to
         ' corner when H/2 is the distance to each flat. For H = 10 this gives 5.7735, so H is
-        ' the size across flats. The second GetValue argument is the field number,
-        ' FIELD_HEIGHT.
-        dApothem = dFlatToFlat / (dAngle / (Dimensions.GetValue(1, 1) / 2))
+        ' the size across flats.
+        dApothem = dFlatToFlat / (dAngle / (Dimensions.GetValue(1, FIELD_HEIGHT) / 2))
 
         ' Set start point
         CompPath.SetStartPoint(dApothem, 0)

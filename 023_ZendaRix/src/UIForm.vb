@@ -233,7 +233,7 @@ Friend Class UIForm
 
         Select Case Flag
 
-            Case 1
+            Case ExpressionServer.EFieldFlags.CExpServerFieldFlag_NoExpressionsTo
                 ' Flag 1 from the server means the field is disabled.
                 Call DisplayEvaluationError(My.Resources.RESOURCE_EVAL_DISABLED_FIELD)
         End Select

@@ -90,7 +90,7 @@ Friend Class frmForming
 	''' </summary>
 	Private Sub m_ExpressionServer_FieldFlagImplemented(ByRef Field As Object, ByRef UserID As Integer, ByRef Flag As Integer) Handles m_ExpressionServer.FieldFlagImplemented
 		Select Case Flag
-			Case 1
+			Case ExpressionServer.EFieldFlags.CExpServerFieldFlag_NoExpressionsTo
 				Call DisplayEvaluationError((My.Resources.RESOURCE_EVAL_DISABLED_FIELD))
 		End Select
 		
