@@ -175,8 +175,8 @@ Imports System.Runtime.InteropServices
 
     Private Sub m_cForm_ValidateField(ByRef Field As Integer, ByRef Value As Double, ByRef ExpressionServer As FendaLor.ExpressionServer, ByRef ValueOK As Boolean) Handles m_cForm.ValidateField
         Dim ErrorText As String
-        Dim WidthLessThanDepth As Boolean
-        Dim WidthLargerThanTwiceLength As Boolean
+        Dim WidthGreaterThanDepth As Boolean
+        Dim LengthAtLeastTwiceWidth As Boolean
 
         ErrorText = String.Empty
 
@@ -185,15 +185,15 @@ Imports System.Runtime.InteropServices
         ' Field 2 is width and field 3 is depth, so this is true only when width is strictly
         ' greater than depth. The flags read all three values from the expression server rather
         ' than from Value, so each field's check also covers the other fields.
-        WidthLessThanDepth = (ExpressionServer.FieldValue(FIELD_WIDTH) > ExpressionServer.FieldValue(FIELD_DEPTH))
+        WidthGreaterThanDepth = (ExpressionServer.FieldValue(FIELD_WIDTH) > ExpressionServer.FieldValue(FIELD_DEPTH))
         ' Field 1 is length and field 2 is width, so this is true when length is at least twice
         ' the width. Length 40 with width 20 passes.
-        WidthLargerThanTwiceLength = (ExpressionServer.FieldValue(FIELD_LENGTH) >= (ExpressionServer.FieldValue(FIELD_WIDTH) * 2))
+        LengthAtLeastTwiceWidth = (ExpressionServer.FieldValue(FIELD_LENGTH) >= (ExpressionServer.FieldValue(FIELD_WIDTH) * 2))
 
         Select Case Field
             Case FIELD_LENGTH
                 If Value > 0 Then
-                    If Not (WidthLargerThanTwiceLength) Then
+                    If Not (LengthAtLeastTwiceWidth) Then
                         ErrorText = My.Resources.RESOURCE_ERROR_LOUVER_WIDTH_LENGTH
                         ValueOK = False
                     End If
@@ -203,8 +203,8 @@ Imports System.Runtime.InteropServices
                 End If
             Case FIELD_WIDTH
                 If Value > 0 Then
-                    If WidthLargerThanTwiceLength Then
-                        If Not (WidthLessThanDepth) Then
+                    If LengthAtLeastTwiceWidth Then
+                        If Not (WidthGreaterThanDepth) Then
                             ErrorText = My.Resources.RESOURCE_ERROR_LOUVER_WIDTH_DEPTH
                             ValueOK = False
                         End If
@@ -218,7 +218,7 @@ Imports System.Runtime.InteropServices
                 End If
             Case FIELD_DEPTH
                 If Value > 0 Then
-                    If Not (WidthLessThanDepth) Then
+                    If Not (WidthGreaterThanDepth) Then
                         ErrorText = My.Resources.RESOURCE_ERROR_LOUVER_WIDTH_DEPTH
                         ValueOK = False
                     End If
