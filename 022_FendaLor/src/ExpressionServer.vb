@@ -184,15 +184,12 @@ Public Class ExpressionServer
     Default Public Property FieldValue(ByVal UserID As Integer) As Double
         Get
             Dim lFieldIndex As Integer
-            Dim dValue As Double
 
             ' Get the field index.
             lFieldIndex = GetFieldIndexFromUserID(UserID)
 
             ' Get the value.
-            dValue = m_dFieldValues(lFieldIndex)
-
-            Return dValue
+            Return m_dFieldValues(lFieldIndex)
 
         End Get
         Set(ByVal Value As Double)
@@ -1099,7 +1096,6 @@ Public Class ExpressionServer
     Function AddConstant(ByVal Name As String, ByVal Value As Double) As Boolean
         Dim lIndex As Integer
         Dim bDuplicate As Boolean
-        Dim lResult As Boolean
 
         ' Check duplicate names in the field list.
         bDuplicate = False
@@ -1125,8 +1121,7 @@ Public Class ExpressionServer
             m_szConstants(m_lConstants - 1) = Name
         End If
 
-        lResult = Not bDuplicate
-        Return lResult
+        Return Not bDuplicate
     End Function
 
     ''' <summary>
