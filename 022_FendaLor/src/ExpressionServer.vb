@@ -1168,20 +1168,20 @@ Public Class ExpressionServer
         ' Change the incoming user ID to a global handle which works with
         ' the window procedure hook
         ' This is the id used by the window proc handler
-        Dim hWnd As System.IntPtr
+        Dim lUserID As System.IntPtr
 
         ' Save this user ID as the 'db' side.
-        hWnd = UserID
+        lUserID = UserID
 
         ' The user ID, converted to IntPtr, is the key the hook uses. The same key comes back as
         ' UserID in OnWindowMessage and is passed to SwapWindows.
-        m_cWinProcHandler.AddWindow(m_objFields(m_lFields - 1).Handle, hWnd)
+        m_cWinProcHandler.AddWindow(m_objFields(m_lFields - 1).Handle, lUserID)
 
         ' End: window hook updates...
 
         ' Indicate which messages we will handle: WM_COPY (769) and WM_CUT (768)
-        m_cWinProcHandler.SetMessageHandled(hWnd, 769, True)
-        m_cWinProcHandler.SetMessageHandled(hWnd, 768, True)
+        m_cWinProcHandler.SetMessageHandled(lUserID, 769, True)
+        m_cWinProcHandler.SetMessageHandled(lUserID, 768, True)
 
         ' Return the fact that the object was registered.
         Return m_lFields
