@@ -344,18 +344,18 @@ Option Explicit On
         typSpurGearData.bInternal = bInternal
 
 		m_objForm.ctlTab.SelectedIndex = 0
-		m_objForm.SetFieldValue(1, typSpurGearData.dblGearThickness)
-		m_objForm.SetFieldValue(2, typSpurGearData.dblHoleRadius)
+		m_objForm.SetFieldValue(FIELD_SPURGEAR_THICKNESS, typSpurGearData.dblGearThickness)
+		m_objForm.SetFieldValue(FIELD_SPURGEAR_BORERADIUS, typSpurGearData.dblHoleRadius)
 		' Index 1 is the only entry that the block below does not relabel.
 		m_objForm.cboSpurRadiusType.SelectedIndex = 1
-		m_objForm.SetFieldValue(3, typSpurGearData.dblOutsideRadius)
-		m_objForm.SetFieldValue(5, typSpurGearData.dblRootRadius)
-		m_objForm.SetFieldValue(4, typSpurGearData.dblPitchRadius)
-		m_objForm.SetFieldValue(6, typSpurGearData.intNumberTeeth)
+		m_objForm.SetFieldValue(FIELD_SPURGEAR_OUTSIDERADIUS, typSpurGearData.dblOutsideRadius)
+		m_objForm.SetFieldValue(FIELD_SPURGEAR_ROOTRADIUS, typSpurGearData.dblRootRadius)
+		m_objForm.SetFieldValue(FIELD_SPURGEAR_PITCHRADIUS, typSpurGearData.dblPitchRadius)
+		m_objForm.SetFieldValue(FIELD_SPURGEAR_NUMBERTEETH, typSpurGearData.intNumberTeeth)
 		' The tooth profile value is used directly as a list index, so the profile order must
 		' match the order of the combo items.
 		m_objForm.cboSpurToothProfile.SelectedIndex = typSpurGearData.lngToothProfile
-		m_objForm.SetFieldValue(7, typSpurGearData.dblPressureAngle)
+		m_objForm.SetFieldValue(FIELD_SPURGEAR_PRESSUREANGLE, typSpurGearData.dblPressureAngle)
 		m_objForm.chkSpurFilletTeeth.CheckState = Math.Abs(CInt(typSpurGearData.bFilletTeeth))
 
         m_objForm.chkSpurInternal.CheckState = Math.Abs(CInt(typSpurGearData.bInternal))

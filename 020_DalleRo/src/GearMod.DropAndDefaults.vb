@@ -53,15 +53,15 @@ Partial Module GearMod
             typSpurGearData.dblRootRadius = typSpurGearData.dblPitchRadius - 1.25 / (typSpurGearData.intNumberTeeth / (2 * typSpurGearData.dblPitchRadius))
 
 
-            m_objForm.SetFieldValue(1, typSpurGearData.dblGearThickness)
-            m_objForm.SetFieldValue(2, typSpurGearData.dblHoleRadius)
+            m_objForm.SetFieldValue(FIELD_SPURGEAR_THICKNESS, typSpurGearData.dblGearThickness)
+            m_objForm.SetFieldValue(FIELD_SPURGEAR_BORERADIUS, typSpurGearData.dblHoleRadius)
             m_objForm.cboSpurRadiusType.SelectedIndex = 1
-            m_objForm.SetFieldValue(3, typSpurGearData.dblOutsideRadius)
-            m_objForm.SetFieldValue(5, typSpurGearData.dblRootRadius)
-            m_objForm.SetFieldValue(4, typSpurGearData.dblPitchRadius)
-            m_objForm.SetFieldValue(6, CDbl(typSpurGearData.intNumberTeeth))
+            m_objForm.SetFieldValue(FIELD_SPURGEAR_OUTSIDERADIUS, typSpurGearData.dblOutsideRadius)
+            m_objForm.SetFieldValue(FIELD_SPURGEAR_ROOTRADIUS, typSpurGearData.dblRootRadius)
+            m_objForm.SetFieldValue(FIELD_SPURGEAR_PITCHRADIUS, typSpurGearData.dblPitchRadius)
+            m_objForm.SetFieldValue(FIELD_SPURGEAR_NUMBERTEETH, CDbl(typSpurGearData.intNumberTeeth))
             m_objForm.cboSpurToothProfile.SelectedIndex = typSpurGearData.lngToothProfile
-            m_objForm.SetFieldValue(7, typSpurGearData.dblPressureAngle)
+            m_objForm.SetFieldValue(FIELD_SPURGEAR_PRESSUREANGLE, typSpurGearData.dblPressureAngle)
             ' A VB Boolean converts to -1 for True and 0 for False. Math.Abs turns that into 1
             ' (Checked) or 0 (Unchecked).
             m_objForm.chkSpurFilletTeeth.CheckState = Math.Abs(CShort(typSpurGearData.bFilletTeeth))
@@ -86,19 +86,19 @@ Partial Module GearMod
             typHelicalGearData.dblOutsideRadius = typHelicalGearData.dblPitchRadius + 1 / (typHelicalGearData.intNumberTeeth / (2 * typHelicalGearData.dblPitchRadius))
             typHelicalGearData.dblRootRadius = typHelicalGearData.dblPitchRadius - 1.25 / (typHelicalGearData.intNumberTeeth / (2 * typHelicalGearData.dblPitchRadius))
 
-            m_objForm.SetFieldValue(8, typHelicalGearData.dblGearThickness)
-            m_objForm.SetFieldValue(9, typHelicalGearData.dblHoleRadius)
+            m_objForm.SetFieldValue(FIELD_HELICALGEAR_THICKNESS, typHelicalGearData.dblGearThickness)
+            m_objForm.SetFieldValue(FIELD_HELICALGEAR_BORERADIUS, typHelicalGearData.dblHoleRadius)
             m_objForm.cboHelicalRadiusType.SelectedIndex = 1
-            m_objForm.SetFieldValue(10, typHelicalGearData.dblOutsideRadius)
-            m_objForm.SetFieldValue(12, typHelicalGearData.dblRootRadius)
-            m_objForm.SetFieldValue(11, typHelicalGearData.dblPitchRadius)
-            m_objForm.SetFieldValue(13, CDbl(typHelicalGearData.intNumberTeeth))
+            m_objForm.SetFieldValue(FIELD_HELICALGEAR_OUTSIDERADIUS, typHelicalGearData.dblOutsideRadius)
+            m_objForm.SetFieldValue(FIELD_HELICALGEAR_ROOTRADIUS, typHelicalGearData.dblRootRadius)
+            m_objForm.SetFieldValue(FIELD_HELICALGEAR_PITCHRADIUS, typHelicalGearData.dblPitchRadius)
+            m_objForm.SetFieldValue(FIELD_HELICALGEAR_NUMBERTEETH, CDbl(typHelicalGearData.intNumberTeeth))
             m_objForm.cboHelicalToothProfile.SelectedIndex = typHelicalGearData.lngToothProfile
-            m_objForm.SetFieldValue(14, typHelicalGearData.dblPressureAngle)
-            m_objForm.SetFieldValue(15, typHelicalGearData.dblHelixAngle)
+            m_objForm.SetFieldValue(FIELD_HELICALGEAR_PRESSUREANGLE, typHelicalGearData.dblPressureAngle)
+            m_objForm.SetFieldValue(FIELD_HELICALGEAR_HELIXANGLE, typHelicalGearData.dblHelixAngle)
             m_objForm.cboHelicalType.SelectedIndex = typHelicalGearData.lngHelicalGearType
-            m_objForm.SetFieldValue(16, typHelicalGearData.dblGrooveWidth)
-            m_objForm.SetFieldValue(17, typHelicalGearData.dblStaggerRatio)
+            m_objForm.SetFieldValue(FIELD_HELICALGEAR_GROOVEWIDTH, typHelicalGearData.dblGrooveWidth)
+            m_objForm.SetFieldValue(FIELD_HELICALGEAR_STAGGERRATIO, typHelicalGearData.dblStaggerRatio)
             ' The groove width and stagger ratio fields are filled in above even though their
             ' labels and text boxes start disabled.
             m_objForm.lblHelicalGrooveWidth.Enabled = False
@@ -129,18 +129,18 @@ Partial Module GearMod
             typBevelGearData.dblRootRadius = CalculateBevelSizes(4)
 
 
-            m_objForm.SetFieldValue(19, typBevelGearData.dblHoleRadius)
+            m_objForm.SetFieldValue(FIELD_BEVELGEAR_BORERADIUS, typBevelGearData.dblHoleRadius)
             m_objForm.cboBevelRadiusType.SelectedIndex = 1
-            m_objForm.SetFieldValue(20, typBevelGearData.dblOutsideRadius)
-            m_objForm.SetFieldValue(22, typBevelGearData.dblRootRadius)
-            m_objForm.SetFieldValue(21, typBevelGearData.dblPitchRadius)
-            m_objForm.SetFieldValue(23, CDbl(typBevelGearData.intNumberTeeth))
+            m_objForm.SetFieldValue(FIELD_BEVELGEAR_OUTSIDERADIUS, typBevelGearData.dblOutsideRadius)
+            m_objForm.SetFieldValue(FIELD_BEVELGEAR_ROOTRADIUS, typBevelGearData.dblRootRadius)
+            m_objForm.SetFieldValue(FIELD_BEVELGEAR_PITCHRADIUS, typBevelGearData.dblPitchRadius)
+            m_objForm.SetFieldValue(FIELD_BEVELGEAR_NUMBERTEETH, CDbl(typBevelGearData.intNumberTeeth))
             m_objForm.cboBevelToothProfile.SelectedIndex = typBevelGearData.lngToothProfile
-            m_objForm.SetFieldValue(24, typBevelGearData.dblPressureAngle)
-            m_objForm.SetFieldValue(25, typBevelGearData.dblPitchAngle)
+            m_objForm.SetFieldValue(FIELD_BEVELGEAR_PRESSUREANGLE, typBevelGearData.dblPressureAngle)
+            m_objForm.SetFieldValue(FIELD_BEVELGEAR_PITCHANGLE, typBevelGearData.dblPitchAngle)
             m_objForm.cboBevelType.SelectedIndex = typBevelGearData.lngBevelGearType
-            m_objForm.SetFieldValue(26, typBevelGearData.dblSkewAngle)
-            m_objForm.SetFieldValue(27, typBevelGearData.dblZerolAngle)
+            m_objForm.SetFieldValue(FIELD_BEVELGEAR_SKEWANGLE, typBevelGearData.dblSkewAngle)
+            m_objForm.SetFieldValue(FIELD_BEVELGEAR_ZEROLANGLE, typBevelGearData.dblZerolAngle)
             m_objForm.lblBevelSkewAngle.Enabled = False
             m_objForm.txtBevelSkewAngle.Enabled = False
             m_objForm.lblBevelZerolAngle.Enabled = False
@@ -148,7 +148,7 @@ Partial Module GearMod
             m_objForm.chkBevelFilletTeeth.CheckState = Math.Abs(CShort(typBevelGearData.bFilletTeeth))
 
 
-            m_objForm.SetFieldValue(18, typBevelGearData.dblGearThickness)
+            m_objForm.SetFieldValue(FIELD_BEVELGEAR_THICKNESS, typBevelGearData.dblGearThickness)
 
 
             typWormData.dblWormLength = objUnit.ConvertUnits(objPage, 5, ICUnit.ICDefault, ICUnit.ICModelWorkingUnits)
@@ -166,14 +166,14 @@ Partial Module GearMod
             typWormData.dblRootRadius = typWormData.dblPitchRadius - 1.25 / ((typWormData.intNumberCoils + 1.4) / (2 * typWormData.dblPitchRadius))
 
 
-            m_objForm.SetFieldValue(28, typWormData.dblWormLength)
-            m_objForm.SetFieldValue(29, typWormData.dblShaftLength)
+            m_objForm.SetFieldValue(FIELD_WORM_THREADEDLENGTH, typWormData.dblWormLength)
+            m_objForm.SetFieldValue(FIELD_WORM_SHAFTLENGTH, typWormData.dblShaftLength)
             m_objForm.cboWormRadiusType.SelectedIndex = 1
-            m_objForm.SetFieldValue(30, typWormData.dblOutsideRadius)
-            m_objForm.SetFieldValue(32, typWormData.dblRootRadius)
-            m_objForm.SetFieldValue(31, typWormData.dblPitchRadius)
-            m_objForm.SetFieldValue(33, CDbl(typWormData.intNumberCoils))
-            m_objForm.SetFieldValue(34, typWormData.dblPressureAngle)
+            m_objForm.SetFieldValue(FIELD_WORM_OUTSIDERADIUS, typWormData.dblOutsideRadius)
+            m_objForm.SetFieldValue(FIELD_WORM_ROOTRADIUS, typWormData.dblRootRadius)
+            m_objForm.SetFieldValue(FIELD_WORM_PITCHRADIUS, typWormData.dblPitchRadius)
+            m_objForm.SetFieldValue(FIELD_WORM_NUMBERCOILS, CDbl(typWormData.intNumberCoils))
+            m_objForm.SetFieldValue(FIELD_WORM_PRESSUREANGLE, typWormData.dblPressureAngle)
 
 
             typRackGearData.dblRackThickness = objUnit.ConvertUnits(objPage, 0.8, ICUnit.ICDefault, ICUnit.ICModelWorkingUnits)
@@ -185,12 +185,12 @@ Partial Module GearMod
             typRackGearData.bFilletTeeth = False
 
 
-            m_objForm.SetFieldValue(35, typRackGearData.dblRackThickness)
-            m_objForm.SetFieldValue(36, typRackGearData.dblRackLength)
-            m_objForm.SetFieldValue(37, typRackGearData.dblBaseHeight)
-            m_objForm.SetFieldValue(38, CDbl(typRackGearData.intNumberTeeth))
+            m_objForm.SetFieldValue(FIELD_RACKGEAR_THICKNESS, typRackGearData.dblRackThickness)
+            m_objForm.SetFieldValue(FIELD_RACKGEAR_LENGTH, typRackGearData.dblRackLength)
+            m_objForm.SetFieldValue(FIELD_RACKGEAR_BASEHEIGHT, typRackGearData.dblBaseHeight)
+            m_objForm.SetFieldValue(FIELD_RACKGEAR_NUMBERTEETH, CDbl(typRackGearData.intNumberTeeth))
             m_objForm.cboRackToothProfile.SelectedIndex = typRackGearData.lngToothProfile
-            m_objForm.SetFieldValue(39, typRackGearData.dblPressureAngle)
+            m_objForm.SetFieldValue(FIELD_RACKGEAR_PRESSUREANGLE, typRackGearData.dblPressureAngle)
             m_objForm.chkRackFilletTeeth.CheckState = Math.Abs(CShort(typRackGearData.bFilletTeeth))
 
 

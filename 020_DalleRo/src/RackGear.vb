@@ -261,14 +261,14 @@ Public Class RackGear
         ' Since all displays are enabled, we can just change the tab page to the current gear type.
         m_objForm.ctlTab.SelectedIndex = 4
 
-        Call m_objForm.SetFieldValue(35, typRackGearData.dblRackThickness)
-        Call m_objForm.SetFieldValue(36, typRackGearData.dblRackLength)
-        Call m_objForm.SetFieldValue(37, typRackGearData.dblBaseHeight)
-        Call m_objForm.SetFieldValue(38, typRackGearData.intNumberTeeth)
+        Call m_objForm.SetFieldValue(FIELD_RACKGEAR_THICKNESS, typRackGearData.dblRackThickness)
+        Call m_objForm.SetFieldValue(FIELD_RACKGEAR_LENGTH, typRackGearData.dblRackLength)
+        Call m_objForm.SetFieldValue(FIELD_RACKGEAR_BASEHEIGHT, typRackGearData.dblBaseHeight)
+        Call m_objForm.SetFieldValue(FIELD_RACKGEAR_NUMBERTEETH, typRackGearData.intNumberTeeth)
         ' The combo index is the profile value itself, so the list order must match
         ' Gear.ToothProfiles.
         m_objForm.cboRackToothProfile.SelectedIndex = typRackGearData.lngToothProfile
-        Call m_objForm.SetFieldValue(39, typRackGearData.dblPressureAngle)
+        Call m_objForm.SetFieldValue(FIELD_RACKGEAR_PRESSUREANGLE, typRackGearData.dblPressureAngle)
         ' Abs(CShort(True)) is 1, which is CheckState.Checked; False gives 0, which is Unchecked.
         m_objForm.chkRackFilletTeeth.CheckState = Abs(CShort(typRackGearData.bFilletTeeth))
 

@@ -101,7 +101,7 @@ Partial Friend Class UIForm
 		' The incoming Cancel value is thrown away; only ValidateSpurGearField decides. True keeps
 		' focus in the field.
 		Dim Cancel As Boolean = eventArgs.Cancel
-		Cancel = ValidateSpurGearField(1)
+		Cancel = ValidateSpurGearField(FIELD_SPURGEAR_THICKNESS)
 		eventArgs.Cancel = Cancel
 	End Sub
 

@@ -18,13 +18,13 @@ Partial Friend Class UIForm
         sMsg = My.Resources.IDS_MB_INVALID_INPUT_TITLE
 
         Select Case UserID
-            Case 1
+            Case FIELD_SPURGEAR_THICKNESS
                 If Value <= 0 Then
                     MessageBox.Show(My.Resources.IDS_MB_INVALID_INPUT_THICKNESS_GT_ZERO, sMsg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     bResult = False
                 End If
 
-            Case 2
+            Case FIELD_SPURGEAR_BORERADIUS
                 ' For an internal gear, this field must exceed the stored outside radius. For an
                 ' external gear, it is a bore that may be zero but must stay below the root
                 ' radius.
@@ -51,7 +51,7 @@ Partial Friend Class UIForm
             ' All three IDs share this branch. cboSpurRadiusType, not which field was edited,
             ' decides which radius is taken as the driver. The rest are derived from the diametral
             ' pitch P = N / (2 * pitch radius), with addendum 1/P and dedendum 1.25/P.
-            Case 3, 4, 5
+            Case FIELD_SPURGEAR_OUTSIDERADIUS, FIELD_SPURGEAR_PITCHRADIUS, FIELD_SPURGEAR_ROOTRADIUS
                 If Value <= 0 Then
                     MessageBox.Show(My.Resources.IDS_MB_INVALID_INPUT_RADII_ALWAYS_GT_ZERO, sMsg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     bResult = False
@@ -67,9 +67,9 @@ Partial Friend Class UIForm
                             ' pitch 10 and root 10 - 1.25/1 = 8.75.
                             typSpurGearData.dblPitchRadius = Value / (1 + (2 / typSpurGearData.intNumberTeeth))
                             typSpurGearData.dblRootRadius = typSpurGearData.dblPitchRadius - (1.25 / (typSpurGearData.intNumberTeeth / (2 * typSpurGearData.dblPitchRadius)))
-                            SetFieldValue(4, typSpurGearData.dblPitchRadius)
-                            SetFieldValue(5, typSpurGearData.dblRootRadius)
-                            SetFieldValue(3, Value)
+                            SetFieldValue(FIELD_SPURGEAR_PITCHRADIUS, typSpurGearData.dblPitchRadius)
+                            SetFieldValue(FIELD_SPURGEAR_ROOTRADIUS, typSpurGearData.dblRootRadius)
+                            SetFieldValue(FIELD_SPURGEAR_OUTSIDERADIUS, Value)
 
                         Case 1
                             typSpurGearData.dblPitchRadius = (Value)
@@ -77,9 +77,9 @@ Partial Friend Class UIForm
                             ' root = 8.75.
                             typSpurGearData.dblOutsideRadius = typSpurGearData.dblPitchRadius + (1 / (typSpurGearData.intNumberTeeth / (2 * typSpurGearData.dblPitchRadius)))
                             typSpurGearData.dblRootRadius = typSpurGearData.dblPitchRadius - (1.25 / (typSpurGearData.intNumberTeeth / (2 * typSpurGearData.dblPitchRadius)))
-                            SetFieldValue(3, typSpurGearData.dblOutsideRadius)
-                            SetFieldValue(5, typSpurGearData.dblRootRadius)
-                            SetFieldValue(4, Value)
+                            SetFieldValue(FIELD_SPURGEAR_OUTSIDERADIUS, typSpurGearData.dblOutsideRadius)
+                            SetFieldValue(FIELD_SPURGEAR_ROOTRADIUS, typSpurGearData.dblRootRadius)
+                            SetFieldValue(FIELD_SPURGEAR_PITCHRADIUS, Value)
 
                         Case 2
                             typSpurGearData.dblRootRadius = (Value)
@@ -88,9 +88,9 @@ Partial Friend Class UIForm
                             ' held at 12 or more.
                             typSpurGearData.dblPitchRadius = Value / (1 - (2.5 / (typSpurGearData.intNumberTeeth)))
                             typSpurGearData.dblOutsideRadius = typSpurGearData.dblPitchRadius + (1 / (typSpurGearData.intNumberTeeth / (2 * typSpurGearData.dblPitchRadius)))
-                            SetFieldValue(4, typSpurGearData.dblPitchRadius)
-                            SetFieldValue(3, typSpurGearData.dblOutsideRadius)
-                            SetFieldValue(5, Value)
+                            SetFieldValue(FIELD_SPURGEAR_PITCHRADIUS, typSpurGearData.dblPitchRadius)
+                            SetFieldValue(FIELD_SPURGEAR_OUTSIDERADIUS, typSpurGearData.dblOutsideRadius)
+                            SetFieldValue(FIELD_SPURGEAR_ROOTRADIUS, Value)
                     End Select
                     ' For an internal gear, the hole radius field is the outer limit, so the
                     ' outside radius must stay below it. For an external gear, the root radius
@@ -108,7 +108,7 @@ Partial Friend Class UIForm
                     End If
                 End If
 
-            Case 6
+            Case FIELD_SPURGEAR_NUMBERTEETH
                 If typSpurGearData.lngToothProfile = 5 Then
                     ' The entry must be whole, so 12.5 is refused. The minimum is 14 teeth when
                     ' lngToothProfile is 5 and 12 otherwise.
@@ -123,19 +123,19 @@ Partial Friend Class UIForm
                     End If
                 End If
 
-            Case 7
+            Case FIELD_SPURGEAR_PRESSUREANGLE
                 If Value < 10 Or Value > 28 Then
                     MessageBox.Show(My.Resources.IDS_MB_INVALID_INPUT_PRESSURE_ANGLE, sMsg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     bResult = False
                 End If
 
-            Case 8
+            Case FIELD_HELICALGEAR_THICKNESS
                 If Value <= 0 Then
                     MessageBox.Show(My.Resources.IDS_MB_INVALID_INPUT_THICKNESS_GT_ZERO, sMsg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     bResult = False
                 End If
 
-            Case 9
+            Case FIELD_HELICALGEAR_BORERADIUS
                 If typHelicalGearData.bInternal Then
                     If Value <= 0 Then
                         MessageBox.Show(My.Resources.IDS_MB_INVALID_INPUT_OUTSIDE_RADIUS_GT_ZERO, sMsg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
@@ -156,7 +156,7 @@ Partial Friend Class UIForm
                     End If
                 End If
 
-            Case 10, 11, 12
+            Case FIELD_HELICALGEAR_OUTSIDERADIUS, FIELD_HELICALGEAR_PITCHRADIUS, FIELD_HELICALGEAR_ROOTRADIUS
                 If Value <= 0 Then
                     MessageBox.Show(My.Resources.IDS_MB_INVALID_INPUT_RADII_ALWAYS_GT_ZERO, sMsg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     bResult = False
@@ -169,17 +169,17 @@ Partial Friend Class UIForm
                             ' / (N + 2). For example, N = 20 and outside 11 give pitch 10.
                             typHelicalGearData.dblPitchRadius = Value * typHelicalGearData.intNumberTeeth / (typHelicalGearData.intNumberTeeth / 2 + 1) / 2
                             typHelicalGearData.dblRootRadius = typHelicalGearData.dblPitchRadius - (1.25 / (typHelicalGearData.intNumberTeeth / (2 * typHelicalGearData.dblPitchRadius)))
-                            SetFieldValue(11, typHelicalGearData.dblPitchRadius)
-                            SetFieldValue(12, typHelicalGearData.dblRootRadius)
-                            SetFieldValue(10, Value)
+                            SetFieldValue(FIELD_HELICALGEAR_PITCHRADIUS, typHelicalGearData.dblPitchRadius)
+                            SetFieldValue(FIELD_HELICALGEAR_ROOTRADIUS, typHelicalGearData.dblRootRadius)
+                            SetFieldValue(FIELD_HELICALGEAR_OUTSIDERADIUS, Value)
 
                         Case 1
                             typHelicalGearData.dblPitchRadius = (Value)
                             typHelicalGearData.dblOutsideRadius = typHelicalGearData.dblPitchRadius + (1 / (typHelicalGearData.intNumberTeeth / (2 * typHelicalGearData.dblPitchRadius)))
                             typHelicalGearData.dblRootRadius = typHelicalGearData.dblPitchRadius - (1.25 / (typHelicalGearData.intNumberTeeth / (2 * typHelicalGearData.dblPitchRadius)))
-                            SetFieldValue(10, typHelicalGearData.dblOutsideRadius)
-                            SetFieldValue(12, typHelicalGearData.dblRootRadius)
-                            SetFieldValue(11, Value)
+                            SetFieldValue(FIELD_HELICALGEAR_OUTSIDERADIUS, typHelicalGearData.dblOutsideRadius)
+                            SetFieldValue(FIELD_HELICALGEAR_ROOTRADIUS, typHelicalGearData.dblRootRadius)
+                            SetFieldValue(FIELD_HELICALGEAR_PITCHRADIUS, Value)
 
                         Case 2
                             typHelicalGearData.dblRootRadius = (Value)
@@ -187,9 +187,9 @@ Partial Friend Class UIForm
                             ' give pitch 10.
                             typHelicalGearData.dblPitchRadius = Value * typHelicalGearData.intNumberTeeth / 2 / (typHelicalGearData.intNumberTeeth / 2 - 1.25)
                             typHelicalGearData.dblOutsideRadius = typHelicalGearData.dblPitchRadius + (1 / (typHelicalGearData.intNumberTeeth / (2 * typHelicalGearData.dblPitchRadius)))
-                            SetFieldValue(11, typHelicalGearData.dblPitchRadius)
-                            SetFieldValue(10, typHelicalGearData.dblOutsideRadius)
-                            SetFieldValue(12, Value)
+                            SetFieldValue(FIELD_HELICALGEAR_PITCHRADIUS, typHelicalGearData.dblPitchRadius)
+                            SetFieldValue(FIELD_HELICALGEAR_OUTSIDERADIUS, typHelicalGearData.dblOutsideRadius)
+                            SetFieldValue(FIELD_HELICALGEAR_ROOTRADIUS, Value)
                     End Select
                     If typHelicalGearData.bInternal Then
                         If typHelicalGearData.dblOutsideRadius >= typHelicalGearData.dblHoleRadius Then
@@ -204,7 +204,7 @@ Partial Friend Class UIForm
                     End If
                 End If
 
-            Case 13
+            Case FIELD_HELICALGEAR_NUMBERTEETH
                 If typHelicalGearData.lngToothProfile = 5 Then
                     If Value < 14 Or Value <> Int(Value) Then
                         MessageBox.Show(My.Resources.IDS_MB_INVALID_INPUT_NUMBER_TEETH_GTE_14, sMsg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
@@ -217,20 +217,20 @@ Partial Friend Class UIForm
                     End If
                 End If
 
-            Case 14
+            Case FIELD_HELICALGEAR_PRESSUREANGLE
                 If Value < 10 Or Value > 28 Then
                     MessageBox.Show(My.Resources.IDS_MB_INVALID_INPUT_PRESSURE_ANGLE, sMsg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     bResult = False
                 End If
 
-            Case 15
+            Case FIELD_HELICALGEAR_HELIXANGLE
                 ' Both limits are exclusive, so 90 and -90 are refused.
                 If Value <= -90 Or Value >= 90 Then
                     MessageBox.Show(My.Resources.IDS_MB_INVALID_INPUT_HELIX_ANGLE, sMsg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     bResult = False
                 End If
 
-            Case 16
+            Case FIELD_HELICALGEAR_GROOVEWIDTH
                 ' This is measured against the stored helical thickness, which the final copy
                 ' keeps equal to field 8. Both zero and widths below the thickness are accepted.
                 If Value < 0 Or Value >= typHelicalGearData.dblGearThickness Then
@@ -238,14 +238,14 @@ Partial Friend Class UIForm
                     bResult = False
                 End If
 
-            Case 17
+            Case FIELD_HELICALGEAR_STAGGERRATIO
                 ' Both 0 and 1 are accepted.
                 If Value < 0 Or Value > 1 Then
                     MessageBox.Show(My.Resources.IDS_MB_INVALID_INPUT_STAGGER_RATIO, sMsg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     bResult = False
                 End If
 
-            Case 19
+            Case FIELD_BEVELGEAR_BORERADIUS
                 ' The bore is compared with the value CalculateBevelSizes(2) returns rather than
                 ' with a stored radius.
                 If Value >= CalculateBevelSizes(2) Then
@@ -253,7 +253,7 @@ Partial Friend Class UIForm
                     bResult = False
                 End If
 
-            Case 20, 21, 22
+            Case FIELD_BEVELGEAR_OUTSIDERADIUS, FIELD_BEVELGEAR_PITCHRADIUS, FIELD_BEVELGEAR_ROOTRADIUS
                 Select Case cboBevelRadiusType.SelectedIndex
                     Case 0
                         typBevelGearData.dblOutsideRadius = (Value)
@@ -263,15 +263,15 @@ Partial Friend Class UIForm
                         ' spur formula.
                         typBevelGearData.dblPitchRadius = Value / (1 + (2 / typBevelGearData.intNumberTeeth * System.Math.Cos(typBevelGearData.dblPitchAngle * 3.14159265358979 / 180)))
                         typBevelGearData.dblRootRadius = CalculateBevelSizes(4)
-                        SetFieldValue(21, typBevelGearData.dblPitchRadius)
-                        SetFieldValue(22, typBevelGearData.dblRootRadius)
+                        SetFieldValue(FIELD_BEVELGEAR_PITCHRADIUS, typBevelGearData.dblPitchRadius)
+                        SetFieldValue(FIELD_BEVELGEAR_ROOTRADIUS, typBevelGearData.dblRootRadius)
 
                     Case 1
                         typBevelGearData.dblPitchRadius = (Value)
                         typBevelGearData.dblOutsideRadius = CalculateBevelSizes(3)
                         typBevelGearData.dblRootRadius = CalculateBevelSizes(4)
-                        SetFieldValue(20, typBevelGearData.dblOutsideRadius)
-                        SetFieldValue(22, typBevelGearData.dblRootRadius)
+                        SetFieldValue(FIELD_BEVELGEAR_OUTSIDERADIUS, typBevelGearData.dblOutsideRadius)
+                        SetFieldValue(FIELD_BEVELGEAR_ROOTRADIUS, typBevelGearData.dblRootRadius)
 
                     Case 2
                         typBevelGearData.dblRootRadius = (Value)
@@ -279,8 +279,8 @@ Partial Friend Class UIForm
                         ' gives a factor of 0.9375.
                         typBevelGearData.dblPitchRadius = Value / (1 - (2 / typBevelGearData.intNumberTeeth * 1.25 * System.Math.Cos(typBevelGearData.dblPitchAngle * 3.14159265358979 / 180)))
                         typBevelGearData.dblOutsideRadius = CalculateBevelSizes(3)
-                        SetFieldValue(21, typBevelGearData.dblPitchRadius)
-                        SetFieldValue(20, typBevelGearData.dblOutsideRadius)
+                        SetFieldValue(FIELD_BEVELGEAR_PITCHRADIUS, typBevelGearData.dblPitchRadius)
+                        SetFieldValue(FIELD_BEVELGEAR_OUTSIDERADIUS, typBevelGearData.dblOutsideRadius)
                 End Select
 
                 ' The gear thickness is recomputed only when the bore still fits. A rejected entry
@@ -291,10 +291,10 @@ Partial Friend Class UIForm
 
                 Else
                     typBevelGearData.dblGearThickness = CalculateBevelSizes(1)
-                    SetFieldValue(18, typBevelGearData.dblGearThickness)
+                    SetFieldValue(FIELD_BEVELGEAR_THICKNESS, typBevelGearData.dblGearThickness)
                 End If
 
-            Case 23
+            Case FIELD_BEVELGEAR_NUMBERTEETH
                 If Value < 12 Or Value <> Int(Value) Then
                     MessageBox.Show(My.Resources.IDS_MB_INVALID_INPUT_NUMBER_TEETH_GTE_12, sMsg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     bResult = False
@@ -304,20 +304,20 @@ Partial Friend Class UIForm
                     ' storing it in the integer field loses nothing.
                     typBevelGearData.intNumberTeeth = Value
                     typBevelGearData.dblGearThickness = CalculateBevelSizes(1)
-                    SetFieldValue(18, typBevelGearData.dblGearThickness)
+                    SetFieldValue(FIELD_BEVELGEAR_THICKNESS, typBevelGearData.dblGearThickness)
                 End If
 
-            Case 24
+            Case FIELD_BEVELGEAR_PRESSUREANGLE
                 If Value < 10 Or Value > 28 Then
                     MessageBox.Show(My.Resources.IDS_MB_INVALID_INPUT_PRESSURE_ANGLE, sMsg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     bResult = False
                 Else
                     typBevelGearData.dblPressureAngle = Value
                     typBevelGearData.dblGearThickness = CalculateBevelSizes(1)
-                    SetFieldValue(18, typBevelGearData.dblGearThickness)
+                    SetFieldValue(FIELD_BEVELGEAR_THICKNESS, typBevelGearData.dblGearThickness)
                 End If
 
-            Case 25
+            Case FIELD_BEVELGEAR_PITCHANGLE
                 ' Zero is accepted, but 90 is not. The accepted angle is stored before the
                 ' thickness is recomputed.
                 If Value < 0 Or Value >= 90 Then
@@ -326,22 +326,22 @@ Partial Friend Class UIForm
                 Else
                     typBevelGearData.dblPitchAngle = Value
                     typBevelGearData.dblGearThickness = CalculateBevelSizes(1)
-                    SetFieldValue(18, typBevelGearData.dblGearThickness)
+                    SetFieldValue(FIELD_BEVELGEAR_THICKNESS, typBevelGearData.dblGearThickness)
                 End If
 
-            Case 26
+            Case FIELD_BEVELGEAR_SKEWANGLE
                 If Value <= -90 Or Value >= 90 Then
                     MessageBox.Show(My.Resources.IDS_MB_INVALID_INPUT_SKEW_ANGLE, sMsg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     bResult = False
                 End If
 
-            Case 27
+            Case FIELD_BEVELGEAR_ZEROLANGLE
                 If Value <= -90 Or Value >= 90 Then
                     MessageBox.Show(My.Resources.IDS_MB_INVALID_INPUT_ZEROL_ANGLE, sMsg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     bResult = False
                 End If
 
-            Case 28
+            Case FIELD_WORM_THREADEDLENGTH
                 ' The threaded length must lie strictly inside the shaft length. Field 29 applies
                 ' the reverse check, so each of the two fields is limited by the other's stored
                 ' value.
@@ -350,13 +350,13 @@ Partial Friend Class UIForm
                     bResult = False
                 End If
 
-            Case 29
+            Case FIELD_WORM_SHAFTLENGTH
                 If Value <= typWormData.dblWormLength Then
                     MessageBox.Show(My.Resources.IDS_MB_INVALID_INPUT_SHAFT_LENGTH, sMsg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     bResult = False
                 End If
 
-            Case 30, 31, 32
+            Case FIELD_WORM_OUTSIDERADIUS, FIELD_WORM_PITCHRADIUS, FIELD_WORM_ROOTRADIUS
                 ' The worm uses (coils + 1.4) in place of a tooth count. For example, 2 coils give
                 ' 3.4, so pitch 1.7 gives P = 1, outside 2.7 and root 0.45.
                 Select Case cboWormRadiusType.SelectedIndex
@@ -364,22 +364,22 @@ Partial Friend Class UIForm
                         typWormData.dblOutsideRadius = (Value)
                         typWormData.dblPitchRadius = Value * (typWormData.intNumberCoils + 1.4) / 2 / ((typWormData.intNumberCoils + 1.4) / 2 + 1)
                         typWormData.dblRootRadius = typWormData.dblPitchRadius - (1.25 / ((typWormData.intNumberCoils + 1.4) / (2 * typWormData.dblPitchRadius)))
-                        SetFieldValue(31, typWormData.dblPitchRadius)
-                        SetFieldValue(32, typWormData.dblRootRadius)
+                        SetFieldValue(FIELD_WORM_PITCHRADIUS, typWormData.dblPitchRadius)
+                        SetFieldValue(FIELD_WORM_ROOTRADIUS, typWormData.dblRootRadius)
 
                     Case 1
                         typWormData.dblPitchRadius = (Value)
                         typWormData.dblOutsideRadius = typWormData.dblPitchRadius + (1 / ((typWormData.intNumberCoils + 1.4) / (2 * typWormData.dblPitchRadius)))
                         typWormData.dblRootRadius = typWormData.dblPitchRadius - (1.25 / ((typWormData.intNumberCoils + 1.4) / (2 * typWormData.dblPitchRadius)))
-                        SetFieldValue(30, typWormData.dblOutsideRadius)
-                        SetFieldValue(32, typWormData.dblRootRadius)
+                        SetFieldValue(FIELD_WORM_OUTSIDERADIUS, typWormData.dblOutsideRadius)
+                        SetFieldValue(FIELD_WORM_ROOTRADIUS, typWormData.dblRootRadius)
 
                     Case 2
                         typWormData.dblRootRadius = (Value)
                         typWormData.dblPitchRadius = Value * (typWormData.intNumberCoils + 1.4) / 2 / ((typWormData.intNumberCoils + 1.4) / 2 - 1.25)
                         typWormData.dblOutsideRadius = typWormData.dblPitchRadius + (1 / ((typWormData.intNumberCoils + 1.4) / (2 * typWormData.dblPitchRadius)))
-                        SetFieldValue(31, typWormData.dblPitchRadius)
-                        SetFieldValue(30, typWormData.dblOutsideRadius)
+                        SetFieldValue(FIELD_WORM_PITCHRADIUS, typWormData.dblPitchRadius)
+                        SetFieldValue(FIELD_WORM_OUTSIDERADIUS, typWormData.dblOutsideRadius)
                 End Select
 
                 ' This is the only range check on the worm radii. With 2 or more coils, every
@@ -390,44 +390,44 @@ Partial Friend Class UIForm
                     bResult = False
                 End If
 
-            Case 33
+            Case FIELD_WORM_NUMBERCOILS
                 ' The entry must be whole, with at least 2 coils.
                 If Value < 2 Or Value <> Int(Value) Then
                     MessageBox.Show(My.Resources.IDS_MB_INVALID_INPUT_NUMBER_COILS_GTE_2, sMsg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     bResult = False
                 End If
 
-            Case 34
+            Case FIELD_WORM_PRESSUREANGLE
                 If Value < 10 Or Value > 28 Then
                     MessageBox.Show(My.Resources.IDS_MB_INVALID_INPUT_PRESSURE_ANGLE, sMsg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     bResult = False
                 End If
 
-            Case 35
+            Case FIELD_RACKGEAR_THICKNESS
                 If Value <= 0 Then
                     MessageBox.Show(My.Resources.IDS_MB_INVALID_INPUT_THICKNESS_GT_ZERO, sMsg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     bResult = False
                 End If
 
-            Case 36
+            Case FIELD_RACKGEAR_LENGTH
                 If Value <= 0 Then
                     MessageBox.Show(My.Resources.IDS_MB_INVALID_INPUT_LENGTH_GT_ZERO, sMsg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     bResult = False
                 End If
 
-            Case 37
+            Case FIELD_RACKGEAR_BASEHEIGHT
                 If Value <= 0 Then
                     MessageBox.Show(My.Resources.IDS_MB_INVALID_INPUT_BASE_HEIGHT_GT_ZERO, sMsg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     bResult = False
                 End If
 
-            Case 38
+            Case FIELD_RACKGEAR_NUMBERTEETH
                 If Value < 12 Or Value <> Int(Value) Then
                     MessageBox.Show(My.Resources.IDS_MB_INVALID_INPUT_NUMBER_TEETH_GTE_12, sMsg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     bResult = False
                 End If
 
-            Case 39
+            Case FIELD_RACKGEAR_PRESSUREANGLE
                 If Value < 10 Or Value > 28 Then
                     MessageBox.Show(My.Resources.IDS_MB_INVALID_INPUT_PRESSURE_ANGLE, sMsg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     bResult = False
@@ -440,51 +440,51 @@ Partial Friend Class UIForm
         ' assigned, so a derived radius survives only because SetFieldValue wrote it into its
         ' field first. Removing those SetFieldValue calls would let the old field values win here.
         If bResult And Not bSwitchingFields And Not bInitializing Then
-            typSpurGearData.dblGearThickness = GetFieldValue(1)
-            typSpurGearData.dblHoleRadius = GetFieldValue(2)
-            typSpurGearData.dblOutsideRadius = GetFieldValue(3)
-            typSpurGearData.dblPitchRadius = GetFieldValue(4)
-            typSpurGearData.dblRootRadius = GetFieldValue(5)
+            typSpurGearData.dblGearThickness = GetFieldValue(FIELD_SPURGEAR_THICKNESS)
+            typSpurGearData.dblHoleRadius = GetFieldValue(FIELD_SPURGEAR_BORERADIUS)
+            typSpurGearData.dblOutsideRadius = GetFieldValue(FIELD_SPURGEAR_OUTSIDERADIUS)
+            typSpurGearData.dblPitchRadius = GetFieldValue(FIELD_SPURGEAR_PITCHRADIUS)
+            typSpurGearData.dblRootRadius = GetFieldValue(FIELD_SPURGEAR_ROOTRADIUS)
             ' Option Strict Off converts the field value to Integer here. Entries accepted by the
             ' teeth checks are already whole.
-            typSpurGearData.intNumberTeeth = GetFieldValue(6)
-            typSpurGearData.dblPressureAngle = GetFieldValue(7)
+            typSpurGearData.intNumberTeeth = GetFieldValue(FIELD_SPURGEAR_NUMBERTEETH)
+            typSpurGearData.dblPressureAngle = GetFieldValue(FIELD_SPURGEAR_PRESSUREANGLE)
 
-            typHelicalGearData.dblGearThickness = GetFieldValue(8)
-            typHelicalGearData.dblHoleRadius = GetFieldValue(9)
-            typHelicalGearData.dblOutsideRadius = GetFieldValue(10)
-            typHelicalGearData.dblPitchRadius = GetFieldValue(11)
-            typHelicalGearData.dblRootRadius = GetFieldValue(12)
-            typHelicalGearData.intNumberTeeth = GetFieldValue(13)
-            typHelicalGearData.dblPressureAngle = GetFieldValue(14)
-            typHelicalGearData.dblHelixAngle = GetFieldValue(15)
-            typHelicalGearData.dblGrooveWidth = GetFieldValue(16)
-            typHelicalGearData.dblStaggerRatio = GetFieldValue(17)
+            typHelicalGearData.dblGearThickness = GetFieldValue(FIELD_HELICALGEAR_THICKNESS)
+            typHelicalGearData.dblHoleRadius = GetFieldValue(FIELD_HELICALGEAR_BORERADIUS)
+            typHelicalGearData.dblOutsideRadius = GetFieldValue(FIELD_HELICALGEAR_OUTSIDERADIUS)
+            typHelicalGearData.dblPitchRadius = GetFieldValue(FIELD_HELICALGEAR_PITCHRADIUS)
+            typHelicalGearData.dblRootRadius = GetFieldValue(FIELD_HELICALGEAR_ROOTRADIUS)
+            typHelicalGearData.intNumberTeeth = GetFieldValue(FIELD_HELICALGEAR_NUMBERTEETH)
+            typHelicalGearData.dblPressureAngle = GetFieldValue(FIELD_HELICALGEAR_PRESSUREANGLE)
+            typHelicalGearData.dblHelixAngle = GetFieldValue(FIELD_HELICALGEAR_HELIXANGLE)
+            typHelicalGearData.dblGrooveWidth = GetFieldValue(FIELD_HELICALGEAR_GROOVEWIDTH)
+            typHelicalGearData.dblStaggerRatio = GetFieldValue(FIELD_HELICALGEAR_STAGGERRATIO)
 
-            typBevelGearData.dblGearThickness = GetFieldValue(18)
-            typBevelGearData.dblHoleRadius = GetFieldValue(19)
-            typBevelGearData.dblOutsideRadius = GetFieldValue(20)
-            typBevelGearData.dblPitchRadius = GetFieldValue(21)
-            typBevelGearData.dblRootRadius = GetFieldValue(22)
-            typBevelGearData.intNumberTeeth = GetFieldValue(23)
-            typBevelGearData.dblPressureAngle = GetFieldValue(24)
-            typBevelGearData.dblPitchAngle = GetFieldValue(25)
-            typBevelGearData.dblSkewAngle = GetFieldValue(26)
-            typBevelGearData.dblZerolAngle = GetFieldValue(27)
+            typBevelGearData.dblGearThickness = GetFieldValue(FIELD_BEVELGEAR_THICKNESS)
+            typBevelGearData.dblHoleRadius = GetFieldValue(FIELD_BEVELGEAR_BORERADIUS)
+            typBevelGearData.dblOutsideRadius = GetFieldValue(FIELD_BEVELGEAR_OUTSIDERADIUS)
+            typBevelGearData.dblPitchRadius = GetFieldValue(FIELD_BEVELGEAR_PITCHRADIUS)
+            typBevelGearData.dblRootRadius = GetFieldValue(FIELD_BEVELGEAR_ROOTRADIUS)
+            typBevelGearData.intNumberTeeth = GetFieldValue(FIELD_BEVELGEAR_NUMBERTEETH)
+            typBevelGearData.dblPressureAngle = GetFieldValue(FIELD_BEVELGEAR_PRESSUREANGLE)
+            typBevelGearData.dblPitchAngle = GetFieldValue(FIELD_BEVELGEAR_PITCHANGLE)
+            typBevelGearData.dblSkewAngle = GetFieldValue(FIELD_BEVELGEAR_SKEWANGLE)
+            typBevelGearData.dblZerolAngle = GetFieldValue(FIELD_BEVELGEAR_ZEROLANGLE)
 
-            typWormData.dblWormLength = GetFieldValue(28)
-            typWormData.dblShaftLength = GetFieldValue(29)
-            typWormData.dblOutsideRadius = GetFieldValue(30)
-            typWormData.dblPitchRadius = GetFieldValue(31)
-            typWormData.dblRootRadius = GetFieldValue(32)
-            typWormData.intNumberCoils = GetFieldValue(33)
-            typWormData.dblPressureAngle = GetFieldValue(34)
+            typWormData.dblWormLength = GetFieldValue(FIELD_WORM_THREADEDLENGTH)
+            typWormData.dblShaftLength = GetFieldValue(FIELD_WORM_SHAFTLENGTH)
+            typWormData.dblOutsideRadius = GetFieldValue(FIELD_WORM_OUTSIDERADIUS)
+            typWormData.dblPitchRadius = GetFieldValue(FIELD_WORM_PITCHRADIUS)
+            typWormData.dblRootRadius = GetFieldValue(FIELD_WORM_ROOTRADIUS)
+            typWormData.intNumberCoils = GetFieldValue(FIELD_WORM_NUMBERCOILS)
+            typWormData.dblPressureAngle = GetFieldValue(FIELD_WORM_PRESSUREANGLE)
 
-            typRackGearData.dblRackThickness = GetFieldValue(35)
-            typRackGearData.dblRackLength = GetFieldValue(36)
-            typRackGearData.dblBaseHeight = GetFieldValue(37)
-            typRackGearData.intNumberTeeth = GetFieldValue(38)
-            typRackGearData.dblPressureAngle = GetFieldValue(39)
+            typRackGearData.dblRackThickness = GetFieldValue(FIELD_RACKGEAR_THICKNESS)
+            typRackGearData.dblRackLength = GetFieldValue(FIELD_RACKGEAR_LENGTH)
+            typRackGearData.dblBaseHeight = GetFieldValue(FIELD_RACKGEAR_BASEHEIGHT)
+            typRackGearData.intNumberTeeth = GetFieldValue(FIELD_RACKGEAR_NUMBERTEETH)
+            typRackGearData.dblPressureAngle = GetFieldValue(FIELD_RACKGEAR_PRESSUREANGLE)
         End If
 
         IsValueOK = bResult

@@ -34,66 +34,66 @@ Partial Friend Class UIForm
 		' spur 1-7, helical 8-17, bevel 18-27, worm 28-34, rack 35-39. GetFieldValue and
 		' SetFieldValue route by these blocks, so a new or renumbered field must also be added to
 		' both Select Case ranges.
-		m_cSpurGearServer.AddField(txtSpurThickness, 1, "T")
-		m_cSpurGearServer.AddField(txtSpurBoreRadius, 2, "BR")
+		m_cSpurGearServer.AddField(txtSpurThickness, FIELD_SPURGEAR_THICKNESS, "T")
+		m_cSpurGearServer.AddField(txtSpurBoreRadius, FIELD_SPURGEAR_BORERADIUS, "BR")
 		' The three radius IDs share one text box. The radius type selection decides which ID is
 		' evaluated, as in txtWormRadiusType_Validating, where index 0, 1 and 2 map to 30, 31 and
 		' 32.
-		m_cSpurGearServer.AddField(txtSpurRadiusType, 3, "OR")
-		m_cSpurGearServer.AddField(txtSpurRadiusType, 4, "PR")
-		m_cSpurGearServer.AddField(txtSpurRadiusType, 5, "RR")
-		m_cSpurGearServer.AddField(txtSpurNumberTeeth, 6, "N")
-		m_cSpurGearServer.AddField(cboSpurPressureAngle, 7, "PA")
+		m_cSpurGearServer.AddField(txtSpurRadiusType, FIELD_SPURGEAR_OUTSIDERADIUS, "OR")
+		m_cSpurGearServer.AddField(txtSpurRadiusType, FIELD_SPURGEAR_PITCHRADIUS, "PR")
+		m_cSpurGearServer.AddField(txtSpurRadiusType, FIELD_SPURGEAR_ROOTRADIUS, "RR")
+		m_cSpurGearServer.AddField(txtSpurNumberTeeth, FIELD_SPURGEAR_NUMBERTEETH, "N")
+		m_cSpurGearServer.AddField(cboSpurPressureAngle, FIELD_SPURGEAR_PRESSUREANGLE, "PA")
 		' Enabled is set only after every field has been added, on each of the five servers.
 		m_cSpurGearServer.Enabled = True
 		
 		'Set precision to max options value
 		m_cHelicalGearServer.Precision = objApp.DialogPrecision
 		'Add fields
-		m_cHelicalGearServer.AddField(txtHelicalThickness, 8, "T")
-		m_cHelicalGearServer.AddField(txtHelicalBoreRadius, 9, "BR")
-		m_cHelicalGearServer.AddField(txtHelicalRadiusType, 10, "OR")
-		m_cHelicalGearServer.AddField(txtHelicalRadiusType, 11, "PR")
-		m_cHelicalGearServer.AddField(txtHelicalRadiusType, 12, "RR")
-		m_cHelicalGearServer.AddField(txtHelicalNumberTeeth, 13, "N")
-		m_cHelicalGearServer.AddField(cboHelicalPressureAngle, 14, "PA")
-		m_cHelicalGearServer.AddField(txtHelicalHelixAngle, 15, "HA")
-		m_cHelicalGearServer.AddField(txtHelicalGrooveWidth, 16, "GW")
-		m_cHelicalGearServer.AddField(txtHelicalStaggerRatio, 17, "SR")
+		m_cHelicalGearServer.AddField(txtHelicalThickness, FIELD_HELICALGEAR_THICKNESS, "T")
+		m_cHelicalGearServer.AddField(txtHelicalBoreRadius, FIELD_HELICALGEAR_BORERADIUS, "BR")
+		m_cHelicalGearServer.AddField(txtHelicalRadiusType, FIELD_HELICALGEAR_OUTSIDERADIUS, "OR")
+		m_cHelicalGearServer.AddField(txtHelicalRadiusType, FIELD_HELICALGEAR_PITCHRADIUS, "PR")
+		m_cHelicalGearServer.AddField(txtHelicalRadiusType, FIELD_HELICALGEAR_ROOTRADIUS, "RR")
+		m_cHelicalGearServer.AddField(txtHelicalNumberTeeth, FIELD_HELICALGEAR_NUMBERTEETH, "N")
+		m_cHelicalGearServer.AddField(cboHelicalPressureAngle, FIELD_HELICALGEAR_PRESSUREANGLE, "PA")
+		m_cHelicalGearServer.AddField(txtHelicalHelixAngle, FIELD_HELICALGEAR_HELIXANGLE, "HA")
+		m_cHelicalGearServer.AddField(txtHelicalGrooveWidth, FIELD_HELICALGEAR_GROOVEWIDTH, "GW")
+		m_cHelicalGearServer.AddField(txtHelicalStaggerRatio, FIELD_HELICALGEAR_STAGGERRATIO, "SR")
 		m_cHelicalGearServer.Enabled = True
 		
 		'Set precision to max options value
 		m_cBevelGearServer.Precision = objApp.DialogPrecision
-		m_cBevelGearServer.AddField(txtBevelThickness, 18, "T")
-		m_cBevelGearServer.AddField(txtBevelBoreRadius, 19, "BR")
-		m_cBevelGearServer.AddField(txtBevelRadiusType, 20, "OR")
-		m_cBevelGearServer.AddField(txtBevelRadiusType, 21, "PR")
-		m_cBevelGearServer.AddField(txtBevelRadiusType, 22, "RR")
-		m_cBevelGearServer.AddField(txtBevelNumberTeeth, 23, "N")
-		m_cBevelGearServer.AddField(cboBevelPressureAngle, 24, "PA")
-		m_cBevelGearServer.AddField(txtBevelPitchAngle, 25, "A")
-		m_cBevelGearServer.AddField(txtBevelSkewAngle, 26, "SA")
-		m_cBevelGearServer.AddField(txtBevelZerolAngle, 27, "ZA")
+		m_cBevelGearServer.AddField(txtBevelThickness, FIELD_BEVELGEAR_THICKNESS, "T")
+		m_cBevelGearServer.AddField(txtBevelBoreRadius, FIELD_BEVELGEAR_BORERADIUS, "BR")
+		m_cBevelGearServer.AddField(txtBevelRadiusType, FIELD_BEVELGEAR_OUTSIDERADIUS, "OR")
+		m_cBevelGearServer.AddField(txtBevelRadiusType, FIELD_BEVELGEAR_PITCHRADIUS, "PR")
+		m_cBevelGearServer.AddField(txtBevelRadiusType, FIELD_BEVELGEAR_ROOTRADIUS, "RR")
+		m_cBevelGearServer.AddField(txtBevelNumberTeeth, FIELD_BEVELGEAR_NUMBERTEETH, "N")
+		m_cBevelGearServer.AddField(cboBevelPressureAngle, FIELD_BEVELGEAR_PRESSUREANGLE, "PA")
+		m_cBevelGearServer.AddField(txtBevelPitchAngle, FIELD_BEVELGEAR_PITCHANGLE, "A")
+		m_cBevelGearServer.AddField(txtBevelSkewAngle, FIELD_BEVELGEAR_SKEWANGLE, "SA")
+		m_cBevelGearServer.AddField(txtBevelZerolAngle, FIELD_BEVELGEAR_ZEROLANGLE, "ZA")
 		m_cBevelGearServer.Enabled = True
 		
 		'Set precision to max options value
 		m_cWormServer.Precision = objApp.DialogPrecision
-		m_cWormServer.AddField(txtWormThreadLength, 28, "TL")
-		m_cWormServer.AddField(txtWormShaftLength, 29, "SL")
-		m_cWormServer.AddField(txtWormRadiusType, 30, "OR")
-		m_cWormServer.AddField(txtWormRadiusType, 31, "PR")
-		m_cWormServer.AddField(txtWormRadiusType, 32, "RR")
-		m_cWormServer.AddField(txtWormNumberCoils, 33, "N")
-		m_cWormServer.AddField(cboWormPressureAngle, 34, "PA")
+		m_cWormServer.AddField(txtWormThreadLength, FIELD_WORM_THREADEDLENGTH, "TL")
+		m_cWormServer.AddField(txtWormShaftLength, FIELD_WORM_SHAFTLENGTH, "SL")
+		m_cWormServer.AddField(txtWormRadiusType, FIELD_WORM_OUTSIDERADIUS, "OR")
+		m_cWormServer.AddField(txtWormRadiusType, FIELD_WORM_PITCHRADIUS, "PR")
+		m_cWormServer.AddField(txtWormRadiusType, FIELD_WORM_ROOTRADIUS, "RR")
+		m_cWormServer.AddField(txtWormNumberCoils, FIELD_WORM_NUMBERCOILS, "N")
+		m_cWormServer.AddField(cboWormPressureAngle, FIELD_WORM_PRESSUREANGLE, "PA")
 		m_cWormServer.Enabled = True
 		
 		'Set precision to max options value
 		m_cRackGearServer.Precision = objApp.DialogPrecision
-		m_cRackGearServer.AddField(txtRackThickness, 35, "T")
-		m_cRackGearServer.AddField(txtRackLength, 36, "L")
-		m_cRackGearServer.AddField(txtRackBaseHeight, 37, "H")
-		m_cRackGearServer.AddField(txtRackNumberTeeth, 38, "N")
-		m_cRackGearServer.AddField(cboRackPressureAngle, 39, "PA")
+		m_cRackGearServer.AddField(txtRackThickness, FIELD_RACKGEAR_THICKNESS, "T")
+		m_cRackGearServer.AddField(txtRackLength, FIELD_RACKGEAR_LENGTH, "L")
+		m_cRackGearServer.AddField(txtRackBaseHeight, FIELD_RACKGEAR_BASEHEIGHT, "H")
+		m_cRackGearServer.AddField(txtRackNumberTeeth, FIELD_RACKGEAR_NUMBERTEETH, "N")
+		m_cRackGearServer.AddField(cboRackPressureAngle, FIELD_RACKGEAR_PRESSUREANGLE, "PA")
 		m_cRackGearServer.Enabled = True
 		
 		InitializeForm()
@@ -380,7 +380,7 @@ Partial Friend Class UIForm
 	'********************************************************************************************************
 	Private Sub txtRackBaseHeight_Validating(ByVal eventSender As System.Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs) Handles txtRackBaseHeight.Validating
 		Dim Cancel As Boolean = eventArgs.Cancel
-		Cancel = ValidateRackGearField(37)
+		Cancel = ValidateRackGearField(FIELD_RACKGEAR_BASEHEIGHT)
 		eventArgs.Cancel = Cancel
 	End Sub
 	
@@ -393,7 +393,7 @@ Partial Friend Class UIForm
 	'********************************************************************************************************
 	Private Sub txtRackLength_Validating(ByVal eventSender As System.Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs) Handles txtRackLength.Validating
 		Dim Cancel As Boolean = eventArgs.Cancel
-		Cancel = ValidateRackGearField(36)
+		Cancel = ValidateRackGearField(FIELD_RACKGEAR_LENGTH)
 		eventArgs.Cancel = Cancel
 	End Sub
 	
@@ -405,7 +405,7 @@ Partial Friend Class UIForm
 	'********************************************************************************************************
 	Private Sub txtRackNumberTeeth_Validating(ByVal eventSender As System.Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs) Handles txtRackNumberTeeth.Validating
 		Dim Cancel As Boolean = eventArgs.Cancel
-		Cancel = ValidateRackGearField(38)
+		Cancel = ValidateRackGearField(FIELD_RACKGEAR_NUMBERTEETH)
 		eventArgs.Cancel = Cancel
 	End Sub
 	
@@ -417,7 +417,7 @@ Partial Friend Class UIForm
 	'********************************************************************************************************
 	Private Sub cboRackPressureAngle_Validating(ByVal eventSender As System.Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs) Handles cboRackPressureAngle.Validating
 		Dim Cancel As Boolean = eventArgs.Cancel
-		Cancel = ValidateRackGearField(39)
+		Cancel = ValidateRackGearField(FIELD_RACKGEAR_PRESSUREANGLE)
 		eventArgs.Cancel = Cancel
 	End Sub
 	
@@ -429,7 +429,7 @@ Partial Friend Class UIForm
 	'********************************************************************************************************
 	Private Sub txtRackThickness_Validating(ByVal eventSender As System.Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs) Handles txtRackThickness.Validating
 		Dim Cancel As Boolean = eventArgs.Cancel
-		Cancel = ValidateRackGearField(35)
+		Cancel = ValidateRackGearField(FIELD_RACKGEAR_THICKNESS)
 		eventArgs.Cancel = Cancel
 	End Sub
 	
@@ -441,7 +441,7 @@ Partial Friend Class UIForm
 	'********************************************************************************************************
 	Private Sub txtWormThreadLength_Validating(ByVal eventSender As System.Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs) Handles txtWormThreadLength.Validating
 		Dim Cancel As Boolean = eventArgs.Cancel
-		Cancel = ValidateWormField(28)
+		Cancel = ValidateWormField(FIELD_WORM_THREADEDLENGTH)
 		eventArgs.Cancel = Cancel
 	End Sub
 	
@@ -453,7 +453,7 @@ Partial Friend Class UIForm
 	'********************************************************************************************************
 	Private Sub txtWormShaftLength_Validating(ByVal eventSender As System.Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs) Handles txtWormShaftLength.Validating
 		Dim Cancel As Boolean = eventArgs.Cancel
-		Cancel = ValidateWormField(29)
+		Cancel = ValidateWormField(FIELD_WORM_SHAFTLENGTH)
 		eventArgs.Cancel = Cancel
 	End Sub
 	
@@ -469,11 +469,11 @@ Partial Friend Class UIForm
 		' value.
 		Select Case cboWormRadiusType.SelectedIndex
 			Case 0
-				Cancel = ValidateWormField(30)
+				Cancel = ValidateWormField(FIELD_WORM_OUTSIDERADIUS)
 			Case 1
-				Cancel = ValidateWormField(31)
+				Cancel = ValidateWormField(FIELD_WORM_PITCHRADIUS)
 			Case 2
-				Cancel = ValidateWormField(32)
+				Cancel = ValidateWormField(FIELD_WORM_ROOTRADIUS)
 		End Select
 		eventArgs.Cancel = Cancel
 	End Sub
@@ -488,14 +488,14 @@ Partial Friend Class UIForm
 		Dim Cancel As Boolean = eventArgs.Cancel
 		' The coil count is evaluated first, then the radius field for the current radius type is
 		' evaluated again. That second result is discarded, so only the coil count sets Cancel.
-		Cancel = ValidateWormField(33)
+		Cancel = ValidateWormField(FIELD_WORM_NUMBERCOILS)
 		Select Case cboWormRadiusType.SelectedIndex
 			Case 0
-				ValidateWormField(30)
+				ValidateWormField(FIELD_WORM_OUTSIDERADIUS)
 			Case 1
-				ValidateWormField(31)
+				ValidateWormField(FIELD_WORM_PITCHRADIUS)
 			Case 2
-				ValidateWormField(32)
+				ValidateWormField(FIELD_WORM_ROOTRADIUS)
 		End Select
 		eventArgs.Cancel = Cancel
 	End Sub
@@ -508,7 +508,7 @@ Partial Friend Class UIForm
 	'********************************************************************************************************
 	Private Sub cboWormPressureAngle_Validating(ByVal eventSender As System.Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs) Handles cboWormPressureAngle.Validating
 		Dim Cancel As Boolean = eventArgs.Cancel
-		Cancel = ValidateWormField(34)
+		Cancel = ValidateWormField(FIELD_WORM_PRESSUREANGLE)
 		eventArgs.Cancel = Cancel
 	End Sub
 	
@@ -520,7 +520,7 @@ Partial Friend Class UIForm
 	'********************************************************************************************************
 	Private Sub txtBevelBoreRadius_Validating(ByVal eventSender As System.Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs) Handles txtBevelBoreRadius.Validating
 		Dim Cancel As Boolean = eventArgs.Cancel
-		Cancel = ValidateBevelGearField(19)
+		Cancel = ValidateBevelGearField(FIELD_BEVELGEAR_BORERADIUS)
 		eventArgs.Cancel = Cancel
 	End Sub
 End Class

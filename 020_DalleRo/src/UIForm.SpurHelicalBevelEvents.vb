@@ -313,21 +313,21 @@ Partial Class UIForm
 				' bSwitchingFields is True only while the radius fields are written from
 				' typSpurGearData.
 				bSwitchingFields = True
-				m_cSpurGearServer.FieldValue(2) = typSpurGearData.dblHoleRadius
-				m_cSpurGearServer.FieldValue(3) = typSpurGearData.dblOutsideRadius
-				m_cSpurGearServer.FieldValue(4) = typSpurGearData.dblPitchRadius
-				m_cSpurGearServer.FieldValue(5) = typSpurGearData.dblRootRadius
+				m_cSpurGearServer.FieldValue(FIELD_SPURGEAR_BORERADIUS) = typSpurGearData.dblHoleRadius
+				m_cSpurGearServer.FieldValue(FIELD_SPURGEAR_OUTSIDERADIUS) = typSpurGearData.dblOutsideRadius
+				m_cSpurGearServer.FieldValue(FIELD_SPURGEAR_PITCHRADIUS) = typSpurGearData.dblPitchRadius
+				m_cSpurGearServer.FieldValue(FIELD_SPURGEAR_ROOTRADIUS) = typSpurGearData.dblRootRadius
 
 				' Once bore, outside, pitch and root are all in place, the field behind the
 				' current radius-type choice is written again, so it is the last one set. With no
 				' selection (-1) nothing extra is written.
 				Select Case cboSpurRadiusType.SelectedIndex
 					Case 0
-						m_cSpurGearServer.FieldValue(3) = typSpurGearData.dblOutsideRadius
+						m_cSpurGearServer.FieldValue(FIELD_SPURGEAR_OUTSIDERADIUS) = typSpurGearData.dblOutsideRadius
 					Case 1
-						m_cSpurGearServer.FieldValue(4) = typSpurGearData.dblPitchRadius
+						m_cSpurGearServer.FieldValue(FIELD_SPURGEAR_PITCHRADIUS) = typSpurGearData.dblPitchRadius
 					Case 2
-						m_cSpurGearServer.FieldValue(5) = typSpurGearData.dblRootRadius
+						m_cSpurGearServer.FieldValue(FIELD_SPURGEAR_ROOTRADIUS) = typSpurGearData.dblRootRadius
 				End Select
 
 				bSwitchingFields = False
