@@ -419,7 +419,7 @@ Public Class BevelGear
         typBevelGearData.dblZerolAngle = dblZerolAngle
         typBevelGearData.bFilletTeeth = bFilletTeeth
 
-        m_objForm.ctlTab.SelectedIndex = 2
+        m_objForm.ctlTab.SelectedIndex = TabIndices.Bevel
 
         fldValue = GearMod.CalculateBevelSizes(GearMod.GearDimensions.Height)
         m_objForm.SetFieldValue(GearMod.BevelFieldCodes.BevelGearThickness, fldValue)

@@ -343,7 +343,7 @@ Option Explicit On
 		typSpurGearData.bFilletTeeth = bFilletTeeth
         typSpurGearData.bInternal = bInternal
 
-		m_objForm.ctlTab.SelectedIndex = 0
+		m_objForm.ctlTab.SelectedIndex = TabIndices.Spur
 		m_objForm.SetFieldValue(FIELD_SPURGEAR_THICKNESS, typSpurGearData.dblGearThickness)
 		m_objForm.SetFieldValue(FIELD_SPURGEAR_BORERADIUS, typSpurGearData.dblHoleRadius)
 		' Index 1 is the only entry that the block below does not relabel.

@@ -259,7 +259,7 @@ Option Explicit On
         typWormData.dblPressureAngle = dblPressureAngle
 
         'Show the Tab
-        m_objForm.ctlTab.SelectedIndex = 3
+        m_objForm.ctlTab.SelectedIndex = TabIndices.Worm
 
         'Put the data in the boxes
         m_objForm.SetFieldValue(AttachPoints.Worm_Length, typWormData.dblWormLength)

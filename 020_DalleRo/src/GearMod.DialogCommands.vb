@@ -16,7 +16,7 @@ Partial Module GearMod
         ' Tab order fixes the gear type: 0 spur, 1 helical, 2 bevel, 3 worm, 4 rack. Any other
         ' index creates nothing.
         Select Case m_objForm.ctlTab.SelectedIndex
-            Case 0 ' This is a spur gear.
+            Case TabIndices.Spur ' This is a spur gear.
                 Dim SpurGearObj As New SpurGear
                 With SpurGearObj
                     .Internal = typSpurGearData.bInternal
@@ -46,7 +46,7 @@ Partial Module GearMod
                     End If
                 End With
                 SpurGearObj = Nothing
-            Case 1 ' This is a helical gear.
+            Case TabIndices.Helical ' This is a helical gear.
                 Dim HelicalGearObj As New HelicalGear
                 With HelicalGearObj
                     .GearThickness = typHelicalGearData.dblGearThickness
@@ -72,7 +72,7 @@ Partial Module GearMod
                     End If
                 End With
                 HelicalGearObj = Nothing
-            Case 2 ' This is a bevel gear.
+            Case TabIndices.Bevel ' This is a bevel gear.
                 Dim BevelGearObj As New BevelGear
                 With BevelGearObj
                     .GearThickness = typBevelGearData.dblGearThickness
@@ -97,7 +97,7 @@ Partial Module GearMod
                     End If
                 End With
                 BevelGearObj = Nothing
-            Case 3 ' This is a worm.
+            Case TabIndices.Worm ' This is a worm.
                 Dim WormObj As New Worm
                 With WormObj
                     .WormLength = typWormData.dblWormLength
@@ -116,7 +116,7 @@ Partial Module GearMod
                     End If
                 End With
                 WormObj = Nothing
-            Case 4 ' This is a rack gear.
+            Case TabIndices.Rack ' This is a rack gear.
                 Dim RackGearObj As New RackGear
                 With RackGearObj
                     .RackThickness = typRackGearData.dblRackThickness
@@ -191,7 +191,7 @@ Partial Module GearMod
 
         Select Case m_objForm.ctlTab.SelectedIndex
             ' See which tab is selected.
-            Case 0 ' This is a spur gear.
+            Case TabIndices.Spur ' This is a spur gear.
                 ' Thickness alone can be applied in place, so it is flagged separately from the
                 ' fields that need a rebuild.
                 If typSpurGearData.dblGearThickness <> typOldSpurGearData.dblGearThickness Then
@@ -213,7 +213,7 @@ Partial Module GearMod
                     AnyValuesChanged = True
                     bJustThicknessChanged = False
                 End If
-            Case 1 ' This is a helical gear.
+            Case TabIndices.Helical ' This is a helical gear.
                 ' Helical gears have no thickness-only path. Thickness is one of the rebuild
                 ' fields here, so any change means delete and recreate.
                 If typHelicalGearData.dblGearThickness <> typOldHelicalGearData.dblGearThickness Or _
@@ -232,7 +232,7 @@ Partial Module GearMod
                     typHelicalGearData.bInternal <> typOldHelicalGearData.bInternal Then
                     AnyValuesChanged = True
                 End If
-            Case 2 ' This is a bevel gear.
+            Case TabIndices.Bevel ' This is a bevel gear.
                 If typBevelGearData.dblGearThickness <> typOldBevelGearData.dblGearThickness Or _
                     typBevelGearData.dblHoleRadius <> typOldBevelGearData.dblHoleRadius Or _
                     typBevelGearData.dblOutsideRadius <> typOldBevelGearData.dblOutsideRadius Or _
@@ -248,7 +248,7 @@ Partial Module GearMod
                     typBevelGearData.bFilletTeeth <> typOldBevelGearData.bFilletTeeth Then
                     AnyValuesChanged = True
                 End If
-            Case 3 ' This is a worm.
+            Case TabIndices.Worm ' This is a worm.
                 If typWormData.dblWormLength <> typOldWormData.dblWormLength Or _
                     typWormData.dblShaftLength <> typOldWormData.dblShaftLength Or _
                     typWormData.dblOutsideRadius <> typOldWormData.dblOutsideRadius Or _
@@ -258,7 +258,7 @@ Partial Module GearMod
                     typWormData.dblPressureAngle <> typOldWormData.dblPressureAngle Then
                     AnyValuesChanged = True
                 End If
-            Case 4 ' This is a rack gear.
+            Case TabIndices.Rack ' This is a rack gear.
                 If typRackGearData.dblRackThickness <> typOldRackGearData.dblRackThickness Then
                     AnyValuesChanged = True
                     bJustThicknessChanged = True
@@ -325,7 +325,7 @@ Partial Module GearMod
                 ' Only spur and rack are handled, matching the two types for which
                 ' AnyValuesChanged can report a thickness-only change. Another tab still reaches
                 ' the updates below with no values set.
-                Case 0 ' This is a spur gear.
+                Case TabIndices.Spur ' This is a spur gear.
 
                         ' The solid component variable and the sizebox height (Z, which the stored
                         ' data reads as the thickness) both receive the thickness so that the two
@@ -335,7 +335,7 @@ Partial Module GearMod
                                 typSpurGearData.dblGearThickness
                         SetDisplayText(My.Resources.IDS_SB_UPDATING_SPUR_GEAR)
 
-                Case 4 ' This is a rack gear.
+                Case TabIndices.Rack ' This is a rack gear.
 
                         objGearZSizebox.Variable(CType(55, DordaTra.EyeSolidComponentVariables)).Value = typRackGearData.dblRackThickness
                         objGearShape.Components(DordaTra.EyeShapeComponentTypes.eyeSizebox).Item(1).Variable(DordaTra.EyeSizeboxComponentVariables.eyeSizeboxZLength).Value = _

@@ -28,7 +28,7 @@ Partial Module GearMod
             bInitializing = True
 
             'initialize form
-            m_objForm.ctlTab.SelectedIndex = 0
+            m_objForm.ctlTab.SelectedIndex = TabIndices.Spur
 
 
             ' Only lengths go through ConvertUnits, from default units into model working units.

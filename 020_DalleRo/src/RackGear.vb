@@ -259,7 +259,7 @@ Public Class RackGear
         typRackGearData.bFilletTeeth = bFilletTeeth
 
         ' Since all displays are enabled, we can just change the tab page to the current gear type.
-        m_objForm.ctlTab.SelectedIndex = 4
+        m_objForm.ctlTab.SelectedIndex = TabIndices.Rack
 
         Call m_objForm.SetFieldValue(FIELD_RACKGEAR_THICKNESS, typRackGearData.dblRackThickness)
         Call m_objForm.SetFieldValue(FIELD_RACKGEAR_LENGTH, typRackGearData.dblRackLength)
