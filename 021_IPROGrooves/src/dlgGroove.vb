@@ -165,7 +165,7 @@ Public Class dlgGroove
         ' StandardID is stored even when the lookup below fails.
         m_cGroove.StandardID = FormType.ID
 
-        Dim d As Double, b As Double, c As Double, t As Double, t1 As Double, a As Double, P As Double
+        Dim r As Double, b As Double, c As Double, t As Double, t1 As Double, a As Double, P As Double
         Dim NormativeData As NormativeData = CType(Me.ComboNormative.SelectedItem, NormativeData)
 
         'Ricavo i parametri della scanalatura in gioco
@@ -200,8 +200,8 @@ Public Class dlgGroove
 
                 Case Type.FormE
 
-                    If DataUtils.GetParametersOfFormE(FormType.FileData, m_cGroove.d, d, t, b) Then
-                        m_cGroove.r = d
+                    If DataUtils.GetParametersOfFormE(FormType.FileData, m_cGroove.d, r, t, b) Then
+                        m_cGroove.r = r
                         m_cGroove.t = t
                         m_cGroove.b = b
                         ' Form E has no c or t1; they are zeroed so values left by an earlier form
@@ -224,8 +224,8 @@ Public Class dlgGroove
 
                 Case Type.FormF
 
-                    If DataUtils.GetParametersOfFormF(FormType.FileData, m_cGroove.d, d, t, b, c, t1) Then
-                        m_cGroove.r = d
+                    If DataUtils.GetParametersOfFormF(FormType.FileData, m_cGroove.d, r, t, b, c, t1) Then
+                        m_cGroove.r = r
                         m_cGroove.t = t
                         m_cGroove.b = b
                         m_cGroove.c = c
@@ -246,8 +246,8 @@ Public Class dlgGroove
 
                 Case Type.FormG
 
-                    If DataUtils.GetParametersOfFormF(FormType.FileData, m_cGroove.d, d, t, b, c, t1) Then
-                        m_cGroove.r = d
+                    If DataUtils.GetParametersOfFormF(FormType.FileData, m_cGroove.d, r, t, b, c, t1) Then
+                        m_cGroove.r = r
                         m_cGroove.t = t
                         m_cGroove.b = b
                         m_cGroove.c = c
@@ -268,8 +268,8 @@ Public Class dlgGroove
 
                 Case Type.FormH
 
-                    If DataUtils.GetParametersOfFormF(FormType.FileData, m_cGroove.d, d, t, b, c, t1) Then
-                        m_cGroove.r = d
+                    If DataUtils.GetParametersOfFormF(FormType.FileData, m_cGroove.d, r, t, b, c, t1) Then
+                        m_cGroove.r = r
                         m_cGroove.t = t
                         m_cGroove.b = b
                         m_cGroove.c = c
@@ -290,8 +290,8 @@ Public Class dlgGroove
 
                 Case Type.FormAB
 
-                    If DataUtils.GetParametersOfFormAB(FormType.FileData, m_cGroove.InnerGroove, m_cGroove.d, d, t, b, c, P) Then
-                        m_cGroove.r = d
+                    If DataUtils.GetParametersOfFormAB(FormType.FileData, m_cGroove.InnerGroove, m_cGroove.d, r, t, b, c, P) Then
+                        m_cGroove.r = r
                         ' The table's t is stored halved; for example a table value of 2.4 is kept
                         ' as 1.2.
                         m_cGroove.t = t / 2
