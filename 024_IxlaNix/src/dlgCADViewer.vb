@@ -64,15 +64,15 @@ Public Class dlgCADViewer
         Dim strValue As String = GetSetting("IxlaNix", "Settings", "BackgroundColor", "")
         If strValue <> "" Then
             Dim strA() As String = Split(strValue, ";")
-            Dim r As Integer = Val(strA(0))
-            Dim g As Integer = Val(strA(1))
-            Dim b As Integer = Val(strA(2))
-            Dim a As Integer = Val(strA(3))
+            Dim a As Integer = Val(strA(0))
+            Dim r As Integer = Val(strA(1))
+            Dim g As Integer = Val(strA(2))
+            Dim b As Integer = Val(strA(3))
 
             ' FromArgb with four integers takes alpha first, so strA(0) is used as alpha and
             ' strA(3) as blue. Each value must lie in 0..255 or FromArgb throws, and a string
             ' with fewer than four fields fails on the index.
-            Dim color1 As Color = Color.FromArgb(r, g, b, a)
+            Dim color1 As Color = Color.FromArgb(a, r, g, b)
             IproCtrlCADViewer.BackColor = color1
         End If
 
@@ -195,12 +195,12 @@ Public Class dlgCADViewer
         Dim strValue As String = GetSetting("IxlaNix", "Settings", "BackgroundColor", "")
         If strValue <> "" Then
             Dim strA() As String = Split(strValue, ";")
-            Dim r As Integer = Val(strA(0))
-            Dim g As Integer = Val(strA(1))
-            Dim b As Integer = Val(strA(2))
-            Dim a As Integer = Val(strA(3))
+            Dim a As Integer = Val(strA(0))
+            Dim r As Integer = Val(strA(1))
+            Dim g As Integer = Val(strA(2))
+            Dim b As Integer = Val(strA(3))
 
-            Dim color1 As Color = Color.FromArgb(r, g, b, a)
+            Dim color1 As Color = Color.FromArgb(a, r, g, b)
             IproCtrlCADViewer.BackColor = color1
         End If
 
@@ -222,12 +222,12 @@ Public Class dlgCADViewer
         If bConvertElementsToColor Then
             If strValue <> "" Then
                 Dim strA() As String = Split(strValue, ";")
-                Dim r As Integer = Val(strA(0))
-                Dim g As Integer = Val(strA(1))
-                Dim b As Integer = Val(strA(2))
-                Dim a As Integer = Val(strA(3))
+                Dim a As Integer = Val(strA(0))
+                Dim r As Integer = Val(strA(1))
+                Dim g As Integer = Val(strA(2))
+                Dim b As Integer = Val(strA(3))
 
-                Dim color1 As Color = Color.FromArgb(r, g, b, a)
+                Dim color1 As Color = Color.FromArgb(a, r, g, b)
                 IproCtrlCADViewer.ConvertAllElementsToColor(color1)
                 IproCtrlCADViewer.UpdateDrawing()
             End If
