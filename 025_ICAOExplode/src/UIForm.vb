@@ -27,15 +27,15 @@ Public Class UIForm
     End Property
     Sub InitializeExpressionServer()
         m_cExpressionServer = New ExpressionServer
-        ' The user IDs 1, 2 and 3 must match the Select Case in IsFieldOK and the literals used in
-        ' the focus, validating and distance handlers.
-        m_cExpressionServer.AddField(txtMinDist, 1, "min")
-        m_cExpressionServer.AddField(txtMaxDist, 2, "max")
-        m_cExpressionServer.AddField(txtTime, 3, "time")
+        ' The user IDs FIELD_MIN, FIELD_MAX and FIELD_TIME are also the cases of IsFieldOK and the
+        ' ids the focus, validating and distance handlers use.
+        m_cExpressionServer.AddField(txtMinDist, FIELD_MIN, "min")
+        m_cExpressionServer.AddField(txtMaxDist, FIELD_MAX, "max")
+        m_cExpressionServer.AddField(txtTime, FIELD_TIME, "time")
         ' Min and max may not refer to other fields; FieldFlagImplemented reports it when this
         ' flag is hit.
-        m_cExpressionServer.AddFieldFlag(1, EFieldFlags.fvMustBeIndependent)
-        m_cExpressionServer.AddFieldFlag(2, EFieldFlags.fvMustBeIndependent)
+        m_cExpressionServer.AddFieldFlag(FIELD_MIN, EFieldFlags.fvMustBeIndependent)
+        m_cExpressionServer.AddFieldFlag(FIELD_MAX, EFieldFlags.fvMustBeIndependent)
     End Sub
     Function GetFieldValue(ByRef Field As Integer) As Double
 
@@ -116,7 +116,7 @@ Public Class UIForm
         Dim bOK As Boolean = True
 
         Select Case Field
-            Case 1 'minimum distance
+            Case FIELD_MIN 'minimum distance
                 'min must not be greater than max
                 If (tAdvacedOpt.bRestrictMaxDist = True) Then
                     If Value > tAdvacedOpt.dblMaxDistance Then
@@ -130,7 +130,7 @@ Public Class UIForm
                     tAdvacedOpt.bRestrictMinDist = True
                     tAdvacedOpt.dblMinDistance = Value
                 End If
-            Case 2 'maximum distance
+            Case FIELD_MAX 'maximum distance
                 'max must not be less than min
                 If (tAdvacedOpt.bRestrictMinDist = True) Then
                     If Value < tAdvacedOpt.dblMinDistance Then
@@ -144,7 +144,7 @@ Public Class UIForm
                     tAdvacedOpt.bRestrictMaxDist = True
                     tAdvacedOpt.dblMaxDistance = Value
                 End If
-            Case 3 'time
+            Case FIELD_TIME 'time
                 'time must be greater than zero
                 If Value <= 0 Then
                     bOK = False
@@ -198,13 +198,13 @@ Public Class UIForm
                 ' an unrestricted limit shows the unlimited word. The min box uses the same word
                 ' as max.
                 If tAdvacedOpt.bRestrictMaxDist = True Then
-                    iField = 2
+                    iField = FIELD_MAX
                     SetFieldValue(iField, tAdvacedOpt.dblMaxDistance)
                 Else
                     txtMaxDist.Text = Resources.IDS_MAX_DIST_UNLIMITED
                 End If
                 If tAdvacedOpt.bRestrictMinDist = True Then
-                    iField = 1
+                    iField = FIELD_MIN
                     SetFieldValue(iField, tAdvacedOpt.dblMinDistance)
                 Else
                     txtMinDist.Text = Resources.IDS_MAX_DIST_UNLIMITED
@@ -377,7 +377,7 @@ Public Class UIForm
 #Region " Field Event Handlers "
     Private Sub txtMaxDist_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtMaxDist.GotFocus
 
-        m_cExpressionServer.OnFieldGotFocus(2)
+        m_cExpressionServer.OnFieldGotFocus(FIELD_MAX)
     End Sub
     Private Sub txtMaxDist_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtMaxDist.LostFocus
         ' Clears the selection so the text is not left highlighted after focus leaves.
@@ -395,10 +395,10 @@ Public Class UIForm
         Dim bOK As Boolean
         ' A failed evaluation cancels validation, which keeps focus in the box until the value is
         ' corrected.
-        m_cExpressionServer.EvaluateField(2, bOK, False) : e.Cancel = Not (bOK)
+        m_cExpressionServer.EvaluateField(FIELD_MAX, bOK, False) : e.Cancel = Not (bOK)
     End Sub
     Private Sub txtMinDist_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtMinDist.GotFocus
-        m_cExpressionServer.OnFieldGotFocus(1)
+        m_cExpressionServer.OnFieldGotFocus(FIELD_MIN)
     End Sub
     Private Sub txtMinDist_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtMinDist.LostFocus
         txtMinDist.SelectionLength = 0
@@ -411,10 +411,10 @@ Public Class UIForm
         End If
 
         Dim bOK As Boolean
-        m_cExpressionServer.EvaluateField(1, bOK, False) : e.Cancel = Not (bOK)
+        m_cExpressionServer.EvaluateField(FIELD_MIN, bOK, False) : e.Cancel = Not (bOK)
     End Sub
     Private Sub txtTime_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtTime.GotFocus
-        m_cExpressionServer.OnFieldGotFocus(3)
+        m_cExpressionServer.OnFieldGotFocus(FIELD_TIME)
     End Sub
     ''' <summary>
     ''' Time has no unlimited form and is always evaluated; zero or negative values are rejected in
@@ -422,7 +422,7 @@ Public Class UIForm
     ''' </summary>
     Private Sub txtTime_Validating(ByVal sender As Object, ByVal e As CancelEventArgs) Handles txtTime.Validating
         Dim bOK As Boolean
-        m_cExpressionServer.EvaluateField(3, bOK, False) : e.Cancel = Not (bOK)
+        m_cExpressionServer.EvaluateField(FIELD_TIME, bOK, False) : e.Cancel = Not (bOK)
     End Sub
 #End Region
 End Class
