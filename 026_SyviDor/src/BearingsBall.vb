@@ -906,7 +906,7 @@ GetBallBearingIntersection(dblBallDiameter, (dblInsideRingOuterDiameter + dblOut
             For i = 1 To Number
                 ' Each second-row ball starts as a copy of the first-row ball in the same slot.
                 ' ShapePosition is repointed at that copy before its fields are set.
-                ShapePosition.Shape = objCirclesForDoubleRow(i).Copy(CType(True, Object))
+                ShapePosition.Shape = objCirclesForDoubleRow(i).Copy(True)
                 'shift the roller
                 ShapePosition.PosZ = Thickness - (2 * dblOffset + BallDiameter)
                 'Do we slide the ring over or not, for double ring bearings?
