@@ -476,8 +476,7 @@ ExitDblClick:
         objShapePart.ResetSizeBox()
         Call SetBeamData(objShapePart)
 		
-        Dim Unused As String = ClassID
-        SetBehavior(objShapePart, Unused)
+        SetBehavior(objShapePart, ClassID)
 
         Return objBeam
     End Function
