@@ -30,9 +30,9 @@ namespace PELVILIN.Client.Common.Objects
                 // User types 3 and below can edit whatever their rights list holds.
                 if (InnerUser.UserType <= (int)UserType.Admin)
                     return true;
-                if (ListUtil.ListContains(InnerUser.Rights, 1))
+                if (ListUtil.ListContains(InnerUser.Rights, (int)RightItem.Admin))
                     return true;
-                if (ListUtil.ListContains(InnerUser.Rights, 14))
+                if (ListUtil.ListContains(InnerUser.Rights, (int)RightItem.DMUser))
                     return true;
             }
             return false;
@@ -44,9 +44,9 @@ namespace PELVILIN.Client.Common.Objects
             {
                 if (CanEdit)
                     return true;
-                if (ListUtil.ListContains(InnerUser.Rights, 2))
+                if (ListUtil.ListContains(InnerUser.Rights, (int)RightItem.Auditor))
                     return true;
-                if (ListUtil.ListContains(InnerUser.Rights, 15))
+                if (ListUtil.ListContains(InnerUser.Rights, (int)RightItem.DMViewer))
                     return true;
             }
             return false;
