@@ -475,7 +475,7 @@ Public Class PipeJobTests
 
     <Fact>
     Public Sub CutTube_PickOnTheStartFace_TeeAtTheStart()
-        ' The pick lies 20 from the start, inside the radius of 30.15 (issue 81).
+        ' The pick lies 20 from the start, inside the radius of 30.15.
         OpenCutTube(20, 0)
 
         Dim objTee = m_page.Shape.Shapes().Cast(Of CadHost.Shape)().Single(Function(x) x.Name = "TeeR")
