@@ -520,8 +520,8 @@ Public Class dlgModify
 
                     'Convert dDeltaL and dSearchRadius in IronCAD Units
                     Dim cUnits As New IPROUnits(cIZElement)
-                    Dim dLenghtInSystemLenghtUnit As Double = cUnits.ConvertUnits(Nothing, CType(dSearchRadius, Double), IPROUnits.ICUnit.UNIT_PAGEUNITS, IPROUnits.ICUnit.UNIT_SYSTEM_LENGTH_UNITS)
-                    Dim dDeltaLInSystemLenghtUnit As Double = cUnits.ConvertUnits(Nothing, CType(dDeltaL, Double), IPROUnits.ICUnit.UNIT_PAGEUNITS, IPROUnits.ICUnit.UNIT_SYSTEM_LENGTH_UNITS)
+                    Dim dLenghtInSystemLenghtUnit As Double = cUnits.ConvertUnits(Nothing, dSearchRadius, IPROUnits.ICUnit.UNIT_PAGEUNITS, IPROUnits.ICUnit.UNIT_SYSTEM_LENGTH_UNITS)
+                    Dim dDeltaLInSystemLenghtUnit As Double = cUnits.ConvertUnits(Nothing, dDeltaL, IPROUnits.ICUnit.UNIT_PAGEUNITS, IPROUnits.ICUnit.UNIT_SYSTEM_LENGTH_UNITS)
 
                     ' Allungo il tubo di collegamento del valore di dDeltaL
                     Call ModifyTubeLength(cIZElement, _
@@ -557,8 +557,8 @@ Public Class dlgModify
 
                         'Convert dDeltaL and dSearchRadius in IronCAD Units
                         Dim cUnits As New IPROUnits(cIZElement)
-                        Dim dLenghtInSystemLenghtUnit As Double = cUnits.ConvertUnits(Nothing, CType(dSearchRadiusNewSize, Double), IPROUnits.ICUnit.UNIT_PAGEUNITS, IPROUnits.ICUnit.UNIT_SYSTEM_LENGTH_UNITS)
-                        Dim dDeltaLInSystemLenghtUnit As Double = cUnits.ConvertUnits(Nothing, CType(dDeltaL, Double), IPROUnits.ICUnit.UNIT_PAGEUNITS, IPROUnits.ICUnit.UNIT_SYSTEM_LENGTH_UNITS)
+                        Dim dLenghtInSystemLenghtUnit As Double = cUnits.ConvertUnits(Nothing, dSearchRadiusNewSize, IPROUnits.ICUnit.UNIT_PAGEUNITS, IPROUnits.ICUnit.UNIT_SYSTEM_LENGTH_UNITS)
+                        Dim dDeltaLInSystemLenghtUnit As Double = cUnits.ConvertUnits(Nothing, dDeltaL, IPROUnits.ICUnit.UNIT_PAGEUNITS, IPROUnits.ICUnit.UNIT_SYSTEM_LENGTH_UNITS)
 
                         ' Allungo il tubo di collegamento del valore di dDeltaL
                         Call ModifyTubeLength(cIZElement, _
@@ -595,8 +595,8 @@ Public Class dlgModify
 
                             'Convert dDeltaL and dSearchRadius in IronCAD Units
                             Dim cUnits As New IPROUnits(cIZElement)
-                            Dim dLenghtInSystemLenghtUnit As Double = cUnits.ConvertUnits(Nothing, CType(dSearchRadiusNewSize, Double), IPROUnits.ICUnit.UNIT_PAGEUNITS, IPROUnits.ICUnit.UNIT_SYSTEM_LENGTH_UNITS)
-                            Dim dDeltaLInSystemLenghtUnit As Double = cUnits.ConvertUnits(Nothing, CType(dDeltaL, Double), IPROUnits.ICUnit.UNIT_PAGEUNITS, IPROUnits.ICUnit.UNIT_SYSTEM_LENGTH_UNITS)
+                            Dim dLenghtInSystemLenghtUnit As Double = cUnits.ConvertUnits(Nothing, dSearchRadiusNewSize, IPROUnits.ICUnit.UNIT_PAGEUNITS, IPROUnits.ICUnit.UNIT_SYSTEM_LENGTH_UNITS)
+                            Dim dDeltaLInSystemLenghtUnit As Double = cUnits.ConvertUnits(Nothing, dDeltaL, IPROUnits.ICUnit.UNIT_PAGEUNITS, IPROUnits.ICUnit.UNIT_SYSTEM_LENGTH_UNITS)
 
                             ' Allungo il tubo di collegamento del valore di dDeltaL
                             Dim cIZElmFound As IZElement = Nothing
