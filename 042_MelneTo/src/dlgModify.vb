@@ -1647,20 +1647,20 @@ Public Class dlgModify
                             Dim cIronPROUnits As New IPROUnits(cIZElmMain)
                             ' Both values are converted to millimetres so they compare against the
                             ' fixed 0.1 mm tolerance below.
-                            Dim dddD As Double = cIronPROUnits.ConvertUnits(Nothing, dDistance, IPROUnits.ICUnit.UNIT_PAGEUNITS, IPROUnits.ICUnit.UNIT_MILLIMETERS)
-                            Dim dddD2 As Double = cIronPROUnits.ConvertUnits(Nothing, dOffset, IPROUnits.ICUnit.UNIT_PAGEUNITS, IPROUnits.ICUnit.UNIT_MILLIMETERS)
+                            Dim dDistanceInMm As Double = cIronPROUnits.ConvertUnits(Nothing, dDistance, IPROUnits.ICUnit.UNIT_PAGEUNITS, IPROUnits.ICUnit.UNIT_MILLIMETERS)
+                            Dim dOffsetInMm As Double = cIronPROUnits.ConvertUnits(Nothing, dOffset, IPROUnits.ICUnit.UNIT_PAGEUNITS, IPROUnits.ICUnit.UNIT_MILLIMETERS)
                             ' The hit is accepted when its nearest connector lies within 0.1 mm of
                             ' the ray start, or within |offset + 1| mm of it. A 5 mm offset allows
                             ' up to 6 mm; a -5 mm offset allows only 4 mm.
-                            If dddD <= 0.1 Or dddD <= System.Math.Abs(dddD2 + 1) Then
+                            If dDistanceInMm <= 0.1 Or dDistanceInMm <= System.Math.Abs(dOffsetInMm + 1) Then
                                 Debug.Print("ElementFound = : " & cIZElm2.Name)
 
                                 Dim cIZSizeBox As IZSizeBox = cIZElm2
                                 ' spezza la catena degli undo (vedi top 12268)
-                                Dim bbbTmp As Double = cIZSizeBox.Height
+                                Dim dHeight As Double = cIZSizeBox.Height
                                 ' Adds the offset to the found tube's height. A positive offset
                                 ' lengthens the tube and a negative one shortens it.
-                                cIZSizeBox.Height = bbbTmp + dOffset
+                                cIZSizeBox.Height = dHeight + dOffset
                                 Try
 
                                     Dim cIZPartEl As IZPart = cIZElm2
