@@ -180,12 +180,12 @@ Public Class CreateBOM
         ' the value compared with the cell Tag.
         Dim strOldValue As String = cGrid.Rows(iRow).Cells(iCol).Text
 
-        Dim vox() As Char = {";"c}
+        Dim sSplitChar() As Char = {";"c}
         ' Sources are 1 part number, 2 description, 3 custom, 4 material and 5 element name.
         If cFieldInfo.GetValueFrom > 0 And cFieldInfo.GetValueFrom <= 5 Then
             ' Rows that merged several elements hold ids like ";12;;15". Empty entries are dropped
             ' and every element gets the same value.
-            Dim vElID() As String = strElementIDs.Split(vox, StringSplitOptions.RemoveEmptyEntries)
+            Dim vElID() As String = strElementIDs.Split(sSplitChar, StringSplitOptions.RemoveEmptyEntries)
             For i As Integer = 0 To vElID.Length - 1
                 ' Val gives 0 for a non-numeric id, which the next check skips.
                 Dim lElmID As Long = Val(vElID(i))
@@ -267,7 +267,7 @@ Public Class CreateBOM
                                         ReDim Preserve vCustomTitles(0)
                                         vCustomTitles(0) = cFieldInfo.Name
                                     Else
-                                        vCustomTitles = sOptions.Split(vox, StringSplitOptions.RemoveEmptyEntries)
+                                        vCustomTitles = sOptions.Split(sSplitChar, StringSplitOptions.RemoveEmptyEntries)
                                     End If
 
                                     For Each sCustTitleToModify As String In vCustomTitles
@@ -1803,12 +1803,12 @@ Public Class CreateBOM
                 ElseIf cCfField.GetValueFrom = 3 Then 'Custom
                     If Not strCustoms Is Nothing Then
                         If strCustoms.Length > 0 Then
-                            Dim ssC() As Char = {"="c}
+                            Dim sSplitChar() As Char = {"="c}
                             Dim i3 As Integer
                             For i3 = 0 To strCustoms.Length - 1
                                 ' Custom entries are NAME=VALUE, and the name must equal the field
                                 ' Name exactly after trimming.
-                                Dim vCustoms() As String = strCustoms(i3).Split(ssC, StringSplitOptions.None) 'dividing the value of the custom in the value and the name of the custom
+                                Dim vCustoms() As String = strCustoms(i3).Split(sSplitChar, StringSplitOptions.None) 'dividing the value of the custom in the value and the name of the custom
                                 If vCustoms(0).Trim = cCfField.Name Then
                                     oNewValue = vCustoms(1).Trim
                                     Exit For
