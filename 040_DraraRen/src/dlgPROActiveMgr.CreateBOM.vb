@@ -3377,15 +3377,13 @@ Public Class CreateBOM
                 Dim pn1, pn2 As String
                 pn1 = Utils.GetPartNumber(cIZElmX)
                 pn2 = Utils.GetPartNumber(cIZElmY)
-                Dim ret As Integer = New System.Collections.CaseInsensitiveComparer().Compare(pn1, pn2)
-                Return ret
+                Return New System.Collections.CaseInsensitiveComparer().Compare(pn1, pn2)
             ElseIf m_iSortType = 3 Then 'sort by value of a specified custom
                 If m_strSortField <> "" Then
                     Dim val1, val2 As String
                     val1 = Utils.GetCustomValue(cIZElmX, m_strSortField)
                     val2 = Utils.GetCustomValue(cIZElmY, m_strSortField)
-                    Dim ret As Integer = New System.Collections.CaseInsensitiveComparer().Compare(val1, val2)
-                    Return ret
+                    Return New System.Collections.CaseInsensitiveComparer().Compare(val1, val2)
                 Else
                     'not defined sort criterion,  so order is not modified
                 End If
