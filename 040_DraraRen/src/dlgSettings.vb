@@ -478,7 +478,7 @@ Public Class dlgSettings
         Me.ToggleOpenAutoExportedBOM.Checked = CBool(GetSetting("IronPROXT-PROActiveManager", "PROActiveManager", "OpenAutoExportedBOM", CStr(True)))
         Me.ToggleAutoResizeGridColumn.Checked = CBool(GetSetting("IronPROXT-PROActiveManager", "PROActiveManager", "AutoResizeGridColumn", CStr(True)))
         ' The three items come from the form resources, so the stored index must stay below 3.
-        Me.ComboIPROCodeGenStartup.SelectedIndex = Val(GetSetting("IronPROXT-PROActiveManager", "PROActiveManager", "StartupIPROCodeGen", CStr(0)))
+        Me.ComboIPROCodeGenStartup.SelectedIndex = Val(GetSetting("IronPROXT-PROActiveManager", "PROActiveManager", "StartupIPROCodeGen", CStr(evStartupCodeGen.No)))
 
         ' The colour is stored as "A;R;G;B;Name". The default is the designer's LightCyan, written
         ' as 255;224;255;255.
