@@ -83,13 +83,13 @@ Public Class IPROActivePart
         Dim dCm As Double = objPage.UnitsScale(DordaTra.EyeUnitTypes.eyeUTLength) * 100
         Dim dRad As Double = objPage.UnitsScale(DordaTra.EyeUnitTypes.eyeUTAngle)
         Dim objPos As Object = PositionComponent(objDrill)
-        Dim x As Double = CDbl(objPos.Variable(1).Value) * dCm
-        Dim y As Double = CDbl(objPos.Variable(2).Value) * dCm
-        Dim z As Double = CDbl(objPos.Variable(3).Value) * dCm
-        Dim rx As Double = CDbl(objPos.Variable(4).Value)
-        Dim ry As Double = CDbl(objPos.Variable(5).Value)
-        Dim rz As Double = CDbl(objPos.Variable(6).Value)
-        Dim a As Double = CDbl(objPos.Variable(7).Value) * dRad
+        Dim x As Double = CDbl(objPos.Variable(DordaTra.EyePositionAndAnchorComponentVariables.triX).Value) * dCm
+        Dim y As Double = CDbl(objPos.Variable(DordaTra.EyePositionAndAnchorComponentVariables.triY).Value) * dCm
+        Dim z As Double = CDbl(objPos.Variable(DordaTra.EyePositionAndAnchorComponentVariables.triZ).Value) * dCm
+        Dim rx As Double = CDbl(objPos.Variable(DordaTra.EyePositionAndAnchorComponentVariables.triRotX).Value)
+        Dim ry As Double = CDbl(objPos.Variable(DordaTra.EyePositionAndAnchorComponentVariables.triRotY).Value)
+        Dim rz As Double = CDbl(objPos.Variable(DordaTra.EyePositionAndAnchorComponentVariables.triRotZ).Value)
+        Dim a As Double = CDbl(objPos.Variable(DordaTra.EyePositionAndAnchorComponentVariables.triRotAngle).Value) * dRad
 
         Dim objShape As Object = objOwner
         Do While objShape.Parent IsNot Nothing
@@ -99,13 +99,13 @@ Public Class IPROActivePart
         objShape.GetPointTransformDown(objTarget, x, y, z, rx, ry, rz, a)
 
         objPos = PositionComponent(objHole)
-        objPos.Variable(1).Value = x / dCm
-        objPos.Variable(2).Value = y / dCm
-        objPos.Variable(3).Value = z / dCm
-        objPos.Variable(4).Value = rx
-        objPos.Variable(5).Value = ry
-        objPos.Variable(6).Value = rz
-        objPos.Variable(7).Value = a / dRad
+        objPos.Variable(DordaTra.EyePositionAndAnchorComponentVariables.triX).Value = x / dCm
+        objPos.Variable(DordaTra.EyePositionAndAnchorComponentVariables.triY).Value = y / dCm
+        objPos.Variable(DordaTra.EyePositionAndAnchorComponentVariables.triZ).Value = z / dCm
+        objPos.Variable(DordaTra.EyePositionAndAnchorComponentVariables.triRotX).Value = rx
+        objPos.Variable(DordaTra.EyePositionAndAnchorComponentVariables.triRotY).Value = ry
+        objPos.Variable(DordaTra.EyePositionAndAnchorComponentVariables.triRotZ).Value = rz
+        objPos.Variable(DordaTra.EyePositionAndAnchorComponentVariables.triRotAngle).Value = a / dRad
     End Sub
 
     Private Function PositionComponent(ByVal objShape As Object) As Object
