@@ -1656,7 +1656,7 @@ Public Class dlgModify
                                 Debug.Print("ElementFound = : " & cIZElm2.Name)
 
                                 Dim cIZSizeBox As IZSizeBox = cIZElm2
-                                ' spezza la catena degli undo (vedi top 12268)
+                                ' spezza la catena degli undo
                                 Dim dHeight As Double = cIZSizeBox.Height
                                 ' Adds the offset to the found tube's height. A positive offset
                                 ' lengthens the tube and a negative one shortens it.
