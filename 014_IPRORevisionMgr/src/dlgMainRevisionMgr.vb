@@ -881,7 +881,7 @@ Public Class dlgMainRevisionMgr
                 If m_cIPRORevision.GetTabOrder() Then
                     For i As Integer = cListRevisions.Count - 1 To 0 Step -1
                         Dim iRevision As IPRORevisionMgr.Revision = cListRevisions.Item(i)
-                        If m_cIPRORevision.GetCountIndexMode = 0 Then
+                        If m_cIPRORevision.GetCountIndexMode = RevisionIndex.ZeroBased Then
                             TabRevision.Tabs.Add(iRevision.KeyIndex, iRevision.Name)
                         Else
                             ' In index mode the tab shows the number after "Revision_", so
@@ -895,7 +895,7 @@ Public Class dlgMainRevisionMgr
                 Else
                     For i As Integer = 0 To cListRevisions.Count - 1
                         Dim iRevision As IPRORevisionMgr.Revision = cListRevisions.Item(i)
-                        If m_cIPRORevision.GetCountIndexMode = 0 Then
+                        If m_cIPRORevision.GetCountIndexMode = RevisionIndex.ZeroBased Then
                             TabRevision.Tabs.Add(iRevision.KeyIndex, iRevision.Name)
                         Else
                             Dim iIndex As Integer = Val(iRevision.KeyIndex.Replace("Revision_", ""))
@@ -922,7 +922,7 @@ Public Class dlgMainRevisionMgr
                 Dim cRevision As IPRORevisionMgr.Revision = m_cIPRORevision.GetRevision(strKey)
 
                 If Not cRevision Is Nothing Then
-                    If m_cIPRORevision.GetCountIndexMode = 0 Then
+                    If m_cIPRORevision.GetCountIndexMode = RevisionIndex.ZeroBased Then
                         txtRevision.Text = cRevision.Name
                     Else
                         txtRevision.Text = Val(cRevision.KeyIndex.Replace("Revision_", ""))
@@ -1292,7 +1292,7 @@ Public Class dlgMainRevisionMgr
                     If Not m_cIPRORevision.GetTabOrder Then
                         For i = 0 To cListRevisions.Count - 1
                             cRevision = cListRevisions.Item(i)
-                            If m_cIPRORevision.GetCountIndexMode = 0 Then
+                            If m_cIPRORevision.GetCountIndexMode = RevisionIndex.ZeroBased Then
                                 cWorksheet.Rows.Item(iRow).Cells(0).Value = cRevision.Name
                             Else
                                 cWorksheet.Rows.Item(iRow).Cells(0).Value = Val(cRevision.KeyIndex.Replace("Revision_", "")).ToString
@@ -1355,7 +1355,7 @@ Public Class dlgMainRevisionMgr
                         ' Reverse order matches the tabs when tab order is set.
                         For i = cListRevisions.Count - 1 To 0 Step -1
                             cRevision = cListRevisions.Item(i)
-                            If m_cIPRORevision.GetCountIndexMode = 0 Then
+                            If m_cIPRORevision.GetCountIndexMode = RevisionIndex.ZeroBased Then
                                 cWorksheet.Rows.Item(iRow).Cells(0).Value = cRevision.Name
                             Else
                                 cWorksheet.Rows.Item(iRow).Cells(0).Value = Val(cRevision.KeyIndex.Replace("Revision_", "")).ToString
