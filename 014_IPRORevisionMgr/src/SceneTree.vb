@@ -50,7 +50,7 @@ Public Module SceneTree
 
             'Browse all the children of the scene and populate the treeview
             Do While cIZelem IsNot Nothing
-                PopulateSceneTreeView(cIZBaseApp, cImageListIcons, CType(cIZelem, IZElement), cParentNode)
+                PopulateSceneTreeView(cIZBaseApp, cImageListIcons, cIZelem, cParentNode)
                 cIZelem = cIZsceneDoc.GetNextChild
             Loop
 

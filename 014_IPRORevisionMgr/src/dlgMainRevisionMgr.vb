@@ -1329,7 +1329,7 @@ Public Class dlgMainRevisionMgr
                                     ' used.
                                     Dim cFST As MemoryStream = New MemoryStream(File.ReadAllBytes(strfoto))
                                     File.Delete(strfoto)
-                                    Dim cImage As Image = Drawing.Image.FromStream(CType(cFST, System.IO.Stream))
+                                    Dim cImage As Image = Drawing.Image.FromStream(cFST)
 
 
                                     Dim cExcelImage As WorksheetImage = New WorksheetImage(cImage)
@@ -1384,7 +1384,7 @@ Public Class dlgMainRevisionMgr
 
                                     Dim cFST As MemoryStream = New MemoryStream(File.ReadAllBytes(strfoto))
                                     File.Delete(strfoto)
-                                    Dim cImage As Image = Drawing.Image.FromStream(CType(cFST, System.IO.Stream))
+                                    Dim cImage As Image = Drawing.Image.FromStream(cFST)
 
 
                                     Dim cExcelImage As WorksheetImage = New WorksheetImage(cImage)
