@@ -1506,10 +1506,10 @@ Public Class dlgMainRevisionMgr
                     ' Entry 0 of the linked array stays in the list; all other entries are removed
                     ' by Id.
                     For j As Integer = 1 To iaLinkedElm.length - 1
-                        Dim id As IZElement = iaLinkedElm(j)
+                        Dim cLinkedElm As IZElement = iaLinkedElm(j)
 
                         Try
-                            Dim idLink As Integer = id.Id
+                            Dim idLink As Integer = cLinkedElm.Id
                             RemoveElementFormList(cList, idLink)
                         Catch ex As Exception
                         End Try
