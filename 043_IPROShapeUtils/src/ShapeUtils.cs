@@ -190,7 +190,7 @@ namespace IPROShapeUtils
 
 				IZElement cZElem = null;
 				object oElementCount = 0;
-				object oSelected = System.Runtime.CompilerServices.RuntimeHelpers.GetObjectValue(cSceneDoc.SelectionMgr.GetSelectedElements());
+				object oSelected = cSceneDoc.SelectionMgr.GetSelectedElements();
 				int iCount;
 				// A non-empty selection updates only the selected elements. An empty selection
 				// scans the whole scene tree.
@@ -219,13 +219,13 @@ namespace IPROShapeUtils
 						if (bShftPressed == true)
 						{
 							iCount = Conversions.ToInteger(oElementCount);
-							UpdateOnlyIPROCodeGenElements(System.Runtime.CompilerServices.RuntimeHelpers.GetObjectValue(oApp), cZElem, ref iCount, cForm);
+							UpdateOnlyIPROCodeGenElements(oApp, cZElem, ref iCount, cForm);
 							oElementCount = iCount;
 						}
 						else
 						{
 							iCount = Conversions.ToInteger(oElementCount);
-							UpdateAllIPROParts(System.Runtime.CompilerServices.RuntimeHelpers.GetObjectValue(oApp), cZElem, ref iCount, cForm, bRBDown);
+							UpdateAllIPROParts(oApp, cZElem, ref iCount, cForm, bRBDown);
 							oElementCount = iCount;
 						}
 					}
@@ -292,13 +292,13 @@ namespace IPROShapeUtils
 						if (bShftPressed == true)
 						{
 							iCount = Conversions.ToInteger(oElementCount);
-							UpdateOnlyIPROCodeGenElements(System.Runtime.CompilerServices.RuntimeHelpers.GetObjectValue(oApp), cListElem, ref iCount, cForm);
+							UpdateOnlyIPROCodeGenElements(oApp, cListElem, ref iCount, cForm);
 							oElementCount = iCount;
 						}
 						else
 						{
 							iCount = Conversions.ToInteger(oElementCount);
-							UpdateAllIPROParts(System.Runtime.CompilerServices.RuntimeHelpers.GetObjectValue(oApp), cListElem, ref iCount, cForm, bRBDown);
+							UpdateAllIPROParts(oApp, cListElem, ref iCount, cForm, bRBDown);
 							oElementCount = iCount;
 						}
 					}
@@ -399,7 +399,7 @@ namespace IPROShapeUtils
 					// Elements that are not scene elements throw here. That element is skipped,
 					// and the scan continues.
 					IZSceneElement cZSceneElem = (IZSceneElement) cIZElem;
-					object objLinkedElements = System.Runtime.CompilerServices.RuntimeHelpers.GetObjectValue(cZSceneElem.GetInternallyLinkedElements());
+					object objLinkedElements = cZSceneElem.GetInternallyLinkedElements();
 					if (Conversions.ToBoolean(Operators.ConditionalCompareObjectGreater(NewLateBinding.LateGet(objLinkedElements, null, "length", new object[] { }, null, null, null), 1, false)))
 					{
 						int iLastLinked =Conversions.ToInteger(Operators.SubtractObject(NewLateBinding.LateGet(objLinkedElements, null, "length", new object[] { }, null, null, null), 1));
