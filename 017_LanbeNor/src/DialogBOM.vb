@@ -526,7 +526,7 @@ Partial Friend Class DialogBOM
                     End If
                 Case 4
                     ToolbarButton.Checked = True
-                    Me.TypeOfBOMList = CType(0, Short)
+                    Me.TypeOfBOMList = BOMTYPE_TOPLEVEL
 
                     'Uncheck other two
                     CType(ToolbarButton.Owner.Items(5), System.Windows.Forms.ToolStripButton).Checked = False
@@ -534,7 +534,7 @@ Partial Friend Class DialogBOM
 
                 Case 5
                     ToolbarButton.Checked = True
-                    Me.TypeOfBOMList = CType(1, Short)
+                    Me.TypeOfBOMList = BOMTYPE_ONLYPARTS
 
                     'Uncheck other two
                     CType(ToolbarButton.Owner.Items(4), System.Windows.Forms.ToolStripButton).Checked = False
@@ -542,7 +542,7 @@ Partial Friend Class DialogBOM
 
                 Case 6
                     ToolbarButton.Checked = True
-                    Me.TypeOfBOMList = CType(2, Short)
+                    Me.TypeOfBOMList = BOMTYPE_INDENTLIST
                     'Uncheck other two
                     CType(ToolbarButton.Owner.Items(5), System.Windows.Forms.ToolStripButton).Checked = False
                     CType(ToolbarButton.Owner.Items(4), System.Windows.Forms.ToolStripButton).Checked = False

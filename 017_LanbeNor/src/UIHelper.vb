@@ -411,7 +411,7 @@ Module UIHelper
 
             ' In the flat list (type 1), an assembly whose stored state is 1 is expanded: it is
             ' not listed itself, and only its children are, merged into the same columns.
-            If (GlobalUtils.objDialogBOM.TypeOfBOMList = 1 And objShape.InstanceShape.Type = EyeShapeTypes.eyeShapeAssembly) Then
+            If (GlobalUtils.objDialogBOM.TypeOfBOMList = BOMTYPE_ONLYPARTS And objShape.InstanceShape.Type = EyeShapeTypes.eyeShapeAssembly) Then
               If (GetAssemblyState(objShape) = 1) Then
                 bSuppressed = False
               End If
@@ -483,9 +483,9 @@ Module UIHelper
             ' Type 2 is indented: children go one code column deeper and search for duplicates
             ' only from the parent's row. In type 1, children stay at the same level and are
             ' reached only through expanded assemblies.
-            If (GlobalUtils.objDialogBOM.TypeOfBOMList = 2) Then
+            If (GlobalUtils.objDialogBOM.TypeOfBOMList = BOMTYPE_INDENTLIST) Then
               Call elaborateBOM(Node, iIndexLevel + 1, iRow)
-            ElseIf (GlobalUtils.objDialogBOM.TypeOfBOMList = 1) Then
+            ElseIf (GlobalUtils.objDialogBOM.TypeOfBOMList = BOMTYPE_ONLYPARTS) Then
               If (GetAssemblyState(objShape) = 1) Then
                 Call elaborateBOM(Node, iIndexLevel, 0)
               End If
@@ -549,9 +549,9 @@ Module UIHelper
         End If
 
         If (Node.GetNodeCount(False) > 0) Then
-          If (GlobalUtils.objDialogBOM.TypeOfBOMList = 2) Then
+          If (GlobalUtils.objDialogBOM.TypeOfBOMList = BOMTYPE_INDENTLIST) Then
             Call elaborateBOMFeatures(Node, iIndexLevel + 1, iRow)
-          ElseIf (GlobalUtils.objDialogBOM.TypeOfBOMList = 1) Then
+          ElseIf (GlobalUtils.objDialogBOM.TypeOfBOMList = BOMTYPE_ONLYPARTS) Then
             Call elaborateBOMFeatures(Node, iIndexLevel, 0)
           End If
         End If
