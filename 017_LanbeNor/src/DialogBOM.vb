@@ -698,7 +698,7 @@ Partial Friend Class DialogBOM
         If (m_bInitialzing) Then Exit Sub
         If (bInScroll) Then Exit Sub
 
-        Me.GridCustomData.CurrentCell.Value = CType(Me.TxtCustom.Text, String)
+        Me.GridCustomData.CurrentCell.Value = Me.TxtCustom.Text
         bCustomDataChanged = True
     End Sub
     ''' <summary>
@@ -805,7 +805,7 @@ Partial Friend Class DialogBOM
         If (m_bInitialzing) Then Exit Sub
         If (bInScroll) Then Exit Sub ' running through code
 
-        Me.GridDocProperty.CurrentCell.Value = CType(Me.TxtDocProperty.Text, String)
+        Me.GridDocProperty.CurrentCell.Value = Me.TxtDocProperty.Text
         bDocPropertyChanged = True
     End Sub
     ''' <summary>
