@@ -101,7 +101,7 @@ Friend Class UIForm
         Dim lLeft As Integer
         Dim lTop As Integer
 
-        cSysUtile.SetDefaultSystemFont(CType(Me, System.Windows.Forms.Form), True)
+        cSysUtile.SetDefaultSystemFont(Me, True)
 
         Initialize.OnFormLoad()
         ' The same dialog key must be passed to SetStartPosition in FormClosed, or the saved
