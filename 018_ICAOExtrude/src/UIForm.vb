@@ -459,7 +459,7 @@ ErrorHandler:
         Dim lngLeft As Integer
         Dim lngTop As Integer
 
-        oUtilSystem.SetDefaultSystemFont(CType(Me, System.Windows.Forms.Form), True)
+        oUtilSystem.SetDefaultSystemFont(Me, True)
 
         OnFormLoad()
 
