@@ -228,7 +228,7 @@ Module Assembly
 
                         End If
 
-                        ParseAssembly(CObj(objAssemblyItem), strSubShapePath, lngAssemShapeLevel)
+                        ParseAssembly(objAssemblyItem, strSubShapePath, lngAssemShapeLevel)
 
                     End If
 
