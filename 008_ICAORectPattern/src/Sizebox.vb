@@ -183,12 +183,12 @@ Module Sizebox
 
         ' Variable 6 picks the mode: 0 changes the row and column counts, 1 changes the spacing.
         ' Any other value shows an error and leaves the grid as it is.
-        Select Case CShort(GetVariable(6))
+        Select Case CShort(GetVariable(PV_BEHAVIOR))
 
-            Case 0
+            Case SB_AUTOFILL
                 Call SizeboxAutoFill()
 
-            Case 1
+            Case SB_AUTOSPACE
                 Call SizeboxAutoSpace()
 
             Case Else
@@ -399,14 +399,14 @@ Module Sizebox
         ' Get dimensions of sizebox before the change
         '-------------------------------
 
-        dblOldLen = GetVariable(7)
-        dblOldWidth = GetVariable(8)
+        dblOldLen = GetVariable(PV_SB_LENGTH)
+        dblOldWidth = GetVariable(PV_SB_WIDTH)
 
         dblNewPosX = Convert_PageToCm(objOldPlacementVariables.Variable(EyePositionAndAnchorComponentVariables.eyePositionAndAnchorComponentXVariable).Value)
         dblNewPosY = Convert_PageToCm(objOldPlacementVariables.Variable(EyePositionAndAnchorComponentVariables.eyePositionAndAnchorComponentYVariable).Value)
 
-        dblOldPosX = GetVariable(9)
-        dblOldPosY = GetVariable(10)
+        dblOldPosX = GetVariable(PV_ANCHOR_LENGTH)
+        dblOldPosY = GetVariable(PV_ANCHOR_WIDTH)
 
         '------------------------------------------------------------------------
         ' Calculating length change if there is a change in the boundaries of
@@ -493,8 +493,8 @@ Module Sizebox
 
         ' Variables 7 and 8 hold the box size from before the drag. The current sizebox has
         ' already been resized, so it cannot give the child size.
-        dblBoxLen = GetVariable(7)
-        dblBoxHeight = GetVariable(8)
+        dblBoxLen = GetVariable(PV_SB_LENGTH)
+        dblBoxHeight = GetVariable(PV_SB_WIDTH)
 
         ' The child size is recovered from the old box and the old grid, e.g. box length 10, 3
         ' columns at spacing 4 gives 10 - 2*4 = 2. The 0.00000001 taken off stops an unchanged box

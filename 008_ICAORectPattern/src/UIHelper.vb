@@ -45,7 +45,7 @@ Module UIHelper
         ' Variable 6 is written while the add-on component is attached. The component is unlinked
         ' next and relinked only after the inserted child is deleted.
         Call GlobalUtils.SetAddonComponent(objPattern.objParent)
-        Call GlobalUtils.SetVariable(6, objForm.cboBehavior.SelectedIndex)
+        Call GlobalUtils.SetVariable(PV_BEHAVIOR, objForm.cboBehavior.SelectedIndex)
         Call GlobalUtils.UnlinkAddonComponent(objPattern.objParent)
 
         '''if there's a change that triggers an update call it.
@@ -108,7 +108,7 @@ Module UIHelper
             End If
 
             ' The behavior selection is kept even when the dialog is cancelled.
-            Call GlobalUtils.SetVariable(6, objForm.cboBehavior.SelectedIndex)
+            Call GlobalUtils.SetVariable(PV_BEHAVIOR, objForm.cboBehavior.SelectedIndex)
 
             '''if there's a change that triggers an update call it.
             If bChangeMade Then
@@ -190,7 +190,7 @@ Module UIHelper
 
         ' Value 2 for variable 11 is the same value Update.vb sets so the deferred update does not
         ' occur.
-        If (blnInitialized = True) Then Call GlobalUtils.SetVariable(11, 2)
+        If (blnInitialized = True) Then Call GlobalUtils.SetVariable(PV_DIALOG, DLG_NOT_VISIBLE)
 
     End Sub
 
