@@ -161,9 +161,9 @@ Module Initialize
         End With
 
         ' Update controls on the form
-        objUIform.SetFieldValue(1, tExtrudeFormData.dblHeight)
-        objUIform.SetFieldValue(3, tExtrudeFormData.dblTaperAngle)
-        objUIform.SetFieldValue(2, tExtrudeFormData.dblWallThickness)
+        objUIform.SetFieldValue(FIELD_HEIGHT, tExtrudeFormData.dblHeight)
+        objUIform.SetFieldValue(FIELD_ANGLE, tExtrudeFormData.dblTaperAngle)
+        objUIform.SetFieldValue(FIELD_THICKNESS, tExtrudeFormData.dblWallThickness)
 
         ' Radio button default for taper (Single extrude)
         Call CheckTaper(False, False)

@@ -21,11 +21,11 @@ Friend Class frmEdit
   ''' </summary>
   Public Sub InitializeExpressionServer()
     m_cExpressionServer = New FendaLor.ExpressionServer
-    ' The IDs given here (1 distance, 3 taper, 2 thickness) are repeated as literals in the Enter
+    ' The IDs given here (FieldType) are repeated in the Enter
     ' and Validating handlers and in UpdatePreviewOnValidate. Change them all together.
-    m_cExpressionServer.AddField(txtDistance, 1, "d")
-    m_cExpressionServer.AddField(txtTaper, 3, "a")
-    m_cExpressionServer.AddField(txtWallThickness, 2, "t")
+    m_cExpressionServer.AddField(txtDistance, FieldType.BLIND_HEIGHT, "d")
+    m_cExpressionServer.AddField(txtTaper, FieldType.TAPER_ANGLE, "a")
+    m_cExpressionServer.AddField(txtWallThickness, FieldType.THICKNESS, "t")
     m_cExpressionServer.Precision = CInt(Initialize.tInitializeData.objAppInstance.DialogPrecision)
   End Sub
 
@@ -167,7 +167,7 @@ Friend Class frmEdit
   End Sub
 
   Private Sub txtDistance_Enter(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles txtDistance.Enter
-    m_cExpressionServer.OnFieldGotFocus(1)
+    m_cExpressionServer.OnFieldGotFocus(FieldType.BLIND_HEIGHT)
   End Sub
 
   ''' <summary>
@@ -177,33 +177,33 @@ Friend Class frmEdit
   Private Sub txtDistance_Validating(ByVal eventSender As Object, ByVal eventArgs As CancelEventArgs) Handles txtDistance.Validating
     Dim Cancel As Boolean = eventArgs.Cancel
     Dim OK As Boolean
-    m_cExpressionServer.EvaluateField(1, OK, False)
+    m_cExpressionServer.EvaluateField(FieldType.BLIND_HEIGHT, OK, False)
     If OK = True Then Call UpdatePreviewOnValidate()
     Cancel = Not OK
     eventArgs.Cancel = Cancel
   End Sub
 
   Private Sub txtTaper_Enter(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles txtTaper.Enter
-    m_cExpressionServer.OnFieldGotFocus(3)
+    m_cExpressionServer.OnFieldGotFocus(FieldType.TAPER_ANGLE)
   End Sub
 
   Private Sub txtTaper_Validating(ByVal eventSender As Object, ByVal eventArgs As CancelEventArgs) Handles txtTaper.Validating
     Dim Cancel As Boolean = eventArgs.Cancel
     Dim OK As Boolean
-    m_cExpressionServer.EvaluateField(3, OK, False)
+    m_cExpressionServer.EvaluateField(FieldType.TAPER_ANGLE, OK, False)
     If OK = True Then Call UpdatePreviewOnValidate()
     Cancel = Not OK
     eventArgs.Cancel = Cancel
   End Sub
 
   Private Sub txtWallThickness_Enter(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles txtWallThickness.Enter
-    m_cExpressionServer.OnFieldGotFocus(2)
+    m_cExpressionServer.OnFieldGotFocus(FieldType.THICKNESS)
   End Sub
 
   Private Sub txtWallThickness_Validating(ByVal eventSender As Object, ByVal eventArgs As CancelEventArgs) Handles txtWallThickness.Validating
     Dim Cancel As Boolean = eventArgs.Cancel
     Dim OK As Boolean
-    m_cExpressionServer.EvaluateField(2, OK, False)
+    m_cExpressionServer.EvaluateField(FieldType.THICKNESS, OK, False)
     If OK = True Then Call UpdatePreviewOnValidate()
     Cancel = Not OK
     eventArgs.Cancel = Cancel
@@ -214,9 +214,9 @@ Friend Class frmEdit
   ''' the full current set.
   ''' </summary>
   Private Sub UpdatePreviewOnValidate()
-    Interface_Renamed.tEditFormData.dblHeight = m_cExpressionServer.FieldValue(1)
-    Interface_Renamed.tEditFormData.dblWallThickness = m_cExpressionServer.FieldValue(2)
-    Interface_Renamed.tEditFormData.dblTaper = m_cExpressionServer.FieldValue(3)
+    Interface_Renamed.tEditFormData.dblHeight = m_cExpressionServer.FieldValue(FieldType.BLIND_HEIGHT)
+    Interface_Renamed.tEditFormData.dblWallThickness = m_cExpressionServer.FieldValue(FieldType.THICKNESS)
+    Interface_Renamed.tEditFormData.dblTaper = m_cExpressionServer.FieldValue(FieldType.TAPER_ANGLE)
     Call Edit.UpdateShape(8)
   End Sub
 End Class
