@@ -470,7 +470,7 @@ dblCurData(4) = dblDesignation4
 objColdFormedSteel.BeamType = objStandard.CFSType
 ' Field 1, the same value as FIELD_LENGTH, is divided by 25.4, the number of millimetres in an
 ' inch. An entry of 1000 becomes about 39.37.
-objColdFormedSteel.Length = objCFSForm2.GetFieldValue(1) / 25.4
+objColdFormedSteel.Length = objCFSForm2.GetFieldValue(FIELD_LENGTH) / 25.4
 
 objColdFormedSteel.Create(objDropParent)
 End Sub

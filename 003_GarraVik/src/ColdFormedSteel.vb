@@ -171,7 +171,7 @@ Imports ICAOStandard
         dblOldData(4) = dblDesignation(4)
         objCFSForm2 = New GbColdSteelbarForm2
         UpdateGbColdSteelbarForm2(objCFSForm2)
-        objCFSForm2.SetFieldValue(1, dblLength)
+        objCFSForm2.SetFieldValue(FIELD_LENGTH, dblLength)
         ' beamDesigType is used as the grid row index, so that row must exist in DataGrid1.
         objCFSForm2.DataGrid1.CurrentCell = objCFSForm2.DataGrid1(1, beamDesigType)
         objUtils = Nothing

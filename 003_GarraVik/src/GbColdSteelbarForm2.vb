@@ -131,7 +131,7 @@ Friend Class GbColdSteelbarForm2
                             If Math.Abs(dblOldData(4) - dblCurData(4)) < 0.000001 Then
                                 ' A length change alone counts as a change only beyond 0.000001.
                                 ' dblOldLength must be in the same units as the length field.
-                                If Math.Abs(dblOldLength - m_cExpressionServer1.FieldValue(1)) < 0.000001 Then
+                                If Math.Abs(dblOldLength - m_cExpressionServer1.FieldValue(FIELD_LENGTH)) < 0.000001 Then
                                     GoTo exit_sub 'If nothing changed, just close
                                 Else
                                     SetDisplayText(My.Resources.IDS_SB_CHANGING_LENGTH) 'Changing length
@@ -145,7 +145,7 @@ Friend Class GbColdSteelbarForm2
                                     ' The field value is divided by 25.4 before converting from
                                     ' the base length unit to millimetres. For the default 500 the
                                     ' value passed in is about 19.685.
-                                    tmpLengthDouble = tmpUnit.ConvertUnits(objPage, m_cExpressionServer1.FieldValue(1) / 25.4, ICAOCommon.UnitUtils.ICUnit.ICBaseUnitlength, ICAOCommon.UnitUtils.ICUnit.ICmillimeters)
+                                    tmpLengthDouble = tmpUnit.ConvertUnits(objPage, m_cExpressionServer1.FieldValue(FIELD_LENGTH) / 25.4, ICAOCommon.UnitUtils.ICUnit.ICBaseUnitlength, ICAOCommon.UnitUtils.ICUnit.ICmillimeters)
 
 
                                     tmpVariable.Variable(DordaTra.EyeSolidComponentVariables.IERectangularLength).Value = tmpLengthDouble
@@ -344,9 +344,9 @@ exit_sub:
     Public Sub InitializeServer()
         m_cExpressionServer1 = New FendaLor.ExpressionServer
         m_cExpressionServer1.Precision = objPage.Application.DialogPrecision
-        m_cExpressionServer1.AddField(Me.txtLength, 1, "L")
+        m_cExpressionServer1.AddField(Me.txtLength, FIELD_LENGTH, "L")
 
-        m_cExpressionServer1.FieldValue(1) = 500
+        m_cExpressionServer1.FieldValue(FIELD_LENGTH) = 500
 
         m_cExpressionServer1.Enabled = True
 
@@ -375,7 +375,7 @@ exit_sub:
     Private Function IsValueOK(ByRef UserID As Integer, ByRef Value As Double) As Boolean
         IsValueOK = True
         Select Case UserID
-            Case 1
+            Case FIELD_LENGTH
                 If Value <= 0 Then
                     MsgBox(My.Resources.IDS_MB_EXPRESSION_ERROR_LENGTH, MsgBoxStyle.Information, My.Resources.IDS_MB_EXPRESSION_ERROR_TITLE)
                     IsValueOK = False
@@ -413,7 +413,7 @@ exit_sub:
         Dim Cancel As Boolean = eventArgs.Cancel
         Dim ValueOK As Boolean
 
-        m_cExpressionServer1.EvaluateField(1, ValueOK, False)
+        m_cExpressionServer1.EvaluateField(FIELD_LENGTH, ValueOK, False)
         Cancel = Not ValueOK
         eventArgs.Cancel = Cancel
 

@@ -55,8 +55,8 @@ Friend Class UIForm
 
     ' Field 1 is txtLength. IsValueOK, EvaluateField and OnFieldGotFocus all refer to it by this
     ' ID. It starts at 5.
-    m_cExpressionServer.AddField(Me.txtLength, 1, "L")
-    m_cExpressionServer.FieldValue(1) = 5
+    m_cExpressionServer.AddField(Me.txtLength, FIELD_LENGTH, "L")
+    m_cExpressionServer.FieldValue(FIELD_LENGTH) = 5
 
 
   End Sub
@@ -159,7 +159,7 @@ Friend Class UIForm
         If intOldBeamType = objStandard.CFSType Then
           If StrComp(strOldDesignation, objStandard.DesignationString) = 0 Then
             ' Exact Double comparison against the stored length.
-            If dblOldLength = m_cExpressionServer.FieldValue(1) Then
+            If dblOldLength = m_cExpressionServer.FieldValue(FIELD_LENGTH) Then
               GoTo ContinueBeamCreation
             Else
               SetDisplayText(My.Resources.IDS_SB_CHANGING_LENGTH)
@@ -172,7 +172,7 @@ Friend Class UIForm
               SolidComponent = SizeBoxComponent.Components(DordaTra.EyeShapeComponentTypes.eyeComponentSolid).Item(1)
               ' The field value goes through ConvertUnits before it is written to the solid
               ' component's length variable.
-              VariableValue = UnitUtilObj.ConvertUnits((objPage), m_cExpressionServer.FieldValue(1), UnitUtils.ICUnit.eyeUnitMillimeters, UnitUtils.ICUnit.eyeUnitDefaultAccuracy)
+              VariableValue = UnitUtilObj.ConvertUnits((objPage), m_cExpressionServer.FieldValue(FIELD_LENGTH), UnitUtils.ICUnit.eyeUnitMillimeters, UnitUtils.ICUnit.eyeUnitDefaultAccuracy)
               SolidComponent.Variable(DordaTra.EyeSolidComponentVariables.eyeVariableLength).Value = VariableValue
               ' The inner block is updated and its size box reset before the outer solid, then the
               ' page. Each size box then fits the new length.
@@ -260,7 +260,7 @@ ErrorHandler:
     ValueOK = True
 
     Select Case UserID
-      Case 1
+      Case FIELD_LENGTH
         ' Zero and negative lengths are rejected. Both evaluation-passed events route here, so
         ' typed and dependent values get the same check.
         If Value <= 0.0# Then
@@ -445,7 +445,7 @@ ErrorHandler:
   Private Sub txtLength_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtLength.Enter
 
     ' Tells the server field 1 gained focus before the status text changes.
-    m_cExpressionServer.OnFieldGotFocus(1)
+    m_cExpressionServer.OnFieldGotFocus(FIELD_LENGTH)
     SetDisplayText(My.Resources.IDS_SB_LENGTH)
 
   End Sub
@@ -514,7 +514,7 @@ ErrorHandler:
     ' ValueOK is False when evaluation fails or IsValueOK rejects the value. Cancelling then keeps
     ' focus in txtLength. cmdCancel has CausesValidation off, so Cancel still works with a bad
     ' length.
-    m_cExpressionServer.EvaluateField(1, ValueOK, False)
+    m_cExpressionServer.EvaluateField(FIELD_LENGTH, ValueOK, False)
 
     Cancel = Not ValueOK
 
