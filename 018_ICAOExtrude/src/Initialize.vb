@@ -172,12 +172,12 @@ Module Initialize
         Call CheckThinWall(False, False)
 
         ' Extrude type default (Single extrude)
-        Call SetExtrudeType(1, False)
-        Call SetExtrudeCreation(1)
+        Call SetExtrudeType(EXTRUDE_TYPE_BLIND, False)
+        Call SetExtrudeCreation(EXTRUDE_CREATION_NEWPART)
 
         bInitializing = False
 
-        UpdatePreview(1, True)
+        UpdatePreview(ITEM_DEFINITION, True)
 
         objUIform.SetServerStatus(True)
 

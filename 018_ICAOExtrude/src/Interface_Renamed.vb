@@ -120,7 +120,7 @@ Module Interface_Renamed
 		' equals ITEM_ALL.
 		tEditFormData = tCancelData
 
-		Call Edit.UpdateShape(7)
+		Call Edit.UpdateShape(ITEM_ALL)
 
         Call objEditForm.Close()
 

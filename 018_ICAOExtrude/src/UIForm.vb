@@ -316,7 +316,7 @@ Friend Class UIForm
             End Select
 
             ' Update the extrude type
-            SetExtrudeType(1, True)
+            SetExtrudeType(EXTRUDE_TYPE_BLIND, True)
 
         End If
 
@@ -509,7 +509,7 @@ ErrorHandler:
 
 	Private Sub optHeightBlind_Click()
 		
-		SetExtrudeType(1, True)
+		SetExtrudeType(EXTRUDE_TYPE_BLIND, True)
 		
 	End Sub
 

@@ -217,6 +217,6 @@ Friend Class frmEdit
     Interface_Renamed.tEditFormData.dblHeight = m_cExpressionServer.FieldValue(FieldType.BLIND_HEIGHT)
     Interface_Renamed.tEditFormData.dblWallThickness = m_cExpressionServer.FieldValue(FieldType.THICKNESS)
     Interface_Renamed.tEditFormData.dblTaper = m_cExpressionServer.FieldValue(FieldType.TAPER_ANGLE)
-    Call Edit.UpdateShape(8)
+    Call Edit.UpdateShape(ITEM_BASE)
   End Sub
 End Class
