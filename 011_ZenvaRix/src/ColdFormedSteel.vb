@@ -174,7 +174,7 @@ Public Class ColdFormedSteel
             End If
         Next intI
         ' dblLength is in inches here, because GetBeamData converts it back from the stored units.
-        Call objUIForm.SetFieldValue(1, dblLength)
+        Call objUIForm.SetFieldValue(FIELD_LENGTH, dblLength)
 
         ' These hold the type, designation and length as they were when the dialog opened.
         intOldBeamType = intBeamType
