@@ -799,9 +799,9 @@ Module UIHelper
         cData.ResetAnchor = objForm.chkResetAnchor.CheckState
 
         If objForm.optHeightByValue.Checked Then
-            cData.HeightCalculation = 0
+            cData.HeightCalculation = CALC_H_BYVALUE
         ElseIf objForm.optHeightByCoils.Checked Then
-            cData.HeightCalculation = 1
+            cData.HeightCalculation = CALC_H_BYCOILS
         End If
 
         cData.Height = objForm.GetFieldValue(FIELD_HEIGHT_VALUE)
@@ -809,9 +809,9 @@ Module UIHelper
 
         Select Case objForm.cboPitchType.SelectedIndex
             Case 0
-                cData.PitchCalculation = 0
+                cData.PitchCalculation = CALC_P_UNIFORM
             Case 1
-                cData.PitchCalculation = 1
+                cData.PitchCalculation = CALC_P_VARIABLE
         End Select
 
         cData.Pitch(1) = objForm.GetFieldValue(FIELD_PITCH_INITIAL)
