@@ -118,7 +118,7 @@ Module Initialize
         ' Carriage return is used as the separator because nodes for linked pages show full file
         ' paths, which contain backslashes.
         GlobalUtils.objDialogBOM.AssemblyTree.PathSeparator = vbCr
-        rootNode = GlobalUtils.objDialogBOM.AssemblyTree.Nodes.Add("", GlobalUtils.objPage.name, 0)
+        rootNode = GlobalUtils.objDialogBOM.AssemblyTree.Nodes.Add("", GlobalUtils.objPage.name, ICON_IC)
         'Insert node into tree shape array
         UpdateTreeShapeArray()
         rootNode.Name = m_totalTreeNodes.ToString()
@@ -497,9 +497,9 @@ Module Initialize
             If pChildShapes.Item(iCount).InstanceShape.Type = DordaTra.EyeShapeTypes.eyeAssembly Then
 
                 If bSuppressed = True Then
-                    iNodeImage = 4
+                    iNodeImage = ICON_ASSEMBLY_SUPPRESSED
                 Else
-                    iNodeImage = 1
+                    iNodeImage = ICON_ASSEMBLY
                 End If
                 ' UpdateTreeShapeArray must run right after Add and before Name is set, because
                 ' the new node's number is the tree's node count at that moment.
@@ -515,7 +515,7 @@ Module Initialize
                     ' The linked page gets its own child node. Its Tag and Name hold its number,
                     ' and its slot holds the same shape as its parent node, so both nodes lead to
                     ' one shape.
-                    nodTreePageItem = nodTreeItem.Nodes.Add("", strPageName, 7)
+                    nodTreePageItem = nodTreeItem.Nodes.Add("", strPageName, ICON_EXTERNAL_LINKED)
                     nodTreePageItem.Tag = CStr(m_totalTreeNodes)
                     'Insert node into tree shape array
                     UpdateTreeShapeArray()
@@ -528,15 +528,15 @@ Module Initialize
             ElseIf pChildShapes.Item(iCount).InstanceShape.Type = DordaTra.EyeShapeTypes.eyePart Then
                 If pChildShapes.Item(iCount).InstanceShape.IsEngPart Then
                     If bSuppressed = True Then
-                        iNodeImage = 9
+                        iNodeImage = ICON_ENG_PART_SUPPRESSED
                     Else
-                        iNodeImage = 8
+                        iNodeImage = ICON_ENG_PART
                     End If
                 Else
                     If bSuppressed = True Then
-                        iNodeImage = 5
+                        iNodeImage = ICON_PART_SUPPRESSED
                     Else
-                        iNodeImage = 2
+                        iNodeImage = ICON_PART
                     End If
                 End If
                 nodTreeItem = objParentNode.Nodes.Add("", strNodeText, iNodeImage)
@@ -548,7 +548,7 @@ Module Initialize
                     'This shape is externally linked to a page
 
                     strPageName = pChildShapes.Item(iCount).InstanceShape.ExternallyLinkedPage.FullName
-                    nodTreePageItem = nodTreeItem.Nodes.Add("", strPageName, 7)
+                    nodTreePageItem = nodTreeItem.Nodes.Add("", strPageName, ICON_EXTERNAL_LINKED)
                     nodTreePageItem.Tag = CStr(m_totalTreeNodes)
                     'Insert node into tree shape array
                     UpdateTreeShapeArray()
@@ -564,9 +564,9 @@ Module Initialize
                 'Feature
                 If bFeatures And (pChildShapes.Item(iCount).InstanceShape.Type > 0) Then
                     If bSuppressed = True Then
-                        iNodeImage = 6
+                        iNodeImage = ICON_FEATURE_SUPPRESSED
                     Else
-                        iNodeImage = 3
+                        iNodeImage = ICON_FEATURE
                     End If
                     nodTreeItem = objParentNode.Nodes.Add("", strNodeText, iNodeImage)
                     'Insert node into tree shape array

@@ -175,9 +175,9 @@ Module UIHelper
           If (Val(Node.Tag) = 0) Then
             If (objShape.InstanceShape.Type = EyeShapeTypes.eyeShapeAssembly) Then
               If (iSuppressed) Then
-                iIndexBmp = 4
+                iIndexBmp = ICON_ASSEMBLY_SUPPRESSED
               Else
-                iIndexBmp = 1
+                iIndexBmp = ICON_ASSEMBLY
               End If
               Node.ImageIndex = iIndexBmp
               Node.SelectedImageIndex = iIndexBmp
@@ -185,15 +185,15 @@ Module UIHelper
             ElseIf (objShape.InstanceShape.Type = EyeShapeTypes.eyeShapePart) Then
               If (objShape.InstanceShape.IsEngPart) Then
                 If (iSuppressed) Then
-                  iIndexBmp = 9
+                  iIndexBmp = ICON_ENG_PART_SUPPRESSED
                 Else
-                  iIndexBmp = 8
+                  iIndexBmp = ICON_ENG_PART
                 End If
               Else
                 If (iSuppressed) Then
-                  iIndexBmp = 5
+                  iIndexBmp = ICON_PART_SUPPRESSED
                 Else
-                  iIndexBmp = 2
+                  iIndexBmp = ICON_PART
                 End If
               End If
 
@@ -203,9 +203,9 @@ Module UIHelper
 
             ElseIf (objShape.instanceShape.Type > 0) Then
               If (iSuppressed) Then
-                iIndexBmp = 6
+                iIndexBmp = ICON_FEATURE_SUPPRESSED
               Else
-                iIndexBmp = 3
+                iIndexBmp = ICON_FEATURE
               End If
 
               Node.ImageIndex = iIndexBmp
