@@ -648,7 +648,7 @@ Module Modeling
 
         ' set the forward extrude condition to a collected face, if possible
         If GetFacesFromTransform(tExtrudeInfo.cForwardTransform, tRibPosition.Parent, objForwardFaces, dblForwardDistances, True) Then
-            objRibFace = objForwardFaces(1)
+            objRibFace = objForwardFaces(FACE_FIRST_HIT)
 
             ' the extrude we created before has its closest face information stored on it
             With cRibShape.Shape
@@ -666,7 +666,7 @@ Module Modeling
         tExtrudeInfo.cBackwardTransform.ShiftLocal(0, 0, dblRibSketchTolerance / 2 + 0.00001)
 
         If GetFacesFromTransform(tExtrudeInfo.cBackwardTransform, tRibPosition.Parent, objBackwardFaces, dblBackwardDistances, True) Then
-            objRibFace = objBackwardFaces(1)
+            objRibFace = objBackwardFaces(FACE_FIRST_HIT)
 
             ' the extrude we created before has its closest face information stored on it
             With cRibShape.Shape
