@@ -30,7 +30,7 @@ Public Class Hole
             Initialize.objAppPage = pShape.Page
         End If
         If Not pShape Is Nothing Then
-            Initialize.HoleVariables = pShape.Components(EyeShapeComponentTypes.eyeVariableShapeComponent).Item(1)
+            Initialize.HoleVariables = pShape.Components(CType(34, EyeShapeComponentTypes)).Item(1)
         End If
     End Sub
 
@@ -72,7 +72,7 @@ Public Class Hole
         newForm.Dispose()
         ' After the first dialog closes, the regeneration component of the shape is set to
         ' complete.
-        CShape.Components(EyeShapeComponentTypes.eyeBehaviorShapeComponent).Item(1).Variable(EyeBehaviorComponentVariables.CompRegen).Value = EyeEventActions.eventActionComplete
+        CShape.Components(CType(25, EyeShapeComponentTypes)).Item(1).Variable(EyeBehaviorComponentVariables.CompRegen).Value = EyeEventActions.eventActionComplete
         m_CancelHoleData = Nothing
         DecrementUpdateLocks()
         Call CleanupObjects()

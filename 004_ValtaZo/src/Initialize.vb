@@ -26,7 +26,7 @@ Module Initialize
 		
 		' The first component of this type on the hole becomes HoleVariables; the collection index
 		' starts at 1.
-		HoleVariables = objAppHole.Components(DordaTra.EyeShapeComponentTypes.eyeVariableShapeComponent).Item(1)
+		HoleVariables = objAppHole.Components(CType(34, DordaTra.EyeShapeComponentTypes)).Item(1)
         InitializingUnits = False
 		Call GetAll()
         ' Initializing stays True only while the form is filled from the shape and the cancel

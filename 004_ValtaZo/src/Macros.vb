@@ -343,7 +343,7 @@ Module Macros
 	Public Sub SetValue(ByRef CBox As System.Windows.Forms.ComboBox, ByVal CValue As Double, ByRef pDlg As UIForm)
 
 		'Get us the varaiables for the active object 
-        HoleVariables = objAppHole.Components(DordaTra.EyeShapeComponentTypes.eyeVariableShapeComponent).Item(1)
+        HoleVariables = objAppHole.Components(CType(34, DordaTra.EyeShapeComponentTypes)).Item(1)
 
         Select Case CBox.Name
             Case "cboHDiameter"

@@ -178,7 +178,7 @@ Partial Friend Class UIForm
         Dim Cancel As Boolean = eventArgs.Cancel
         ' pVariableSC is late-bound (Option Strict Off), and Item(1) expects the hole to already own this
         ' component.
-        Dim pVariableSC As Object = objAppHole.Components(DordaTra.EyeShapeComponentTypes.eyeVariableShapeComponent).Item(1)
+        Dim pVariableSC As Object = objAppHole.Components(CType(34, DordaTra.EyeShapeComponentTypes)).Item(1)
 
         DropBoxValue = cboHDiameter.Text
         If (cboHDiameter.Text <> "") Then

@@ -55,7 +55,7 @@ Module Profiles
         Dim oldProfileCount, newProfileCount As Integer
         Dim oldComponents As Object
 
-        oldComponents = cData.Helix.Components(EyeShapeComponentTypes.eiShapeComponentTypeProfiling).Item(1)
+        oldComponents = cData.Helix.Components(CType(29, EyeShapeComponentTypes)).Item(1)
         oldProfileCount = oldComponents.Shapes(CType(9, EyeShapeTypes)).Count
         newProfileCount = oldProfileCount
         ' The array is sized to the count, so 1 up to the count is usable. With no profiles the
@@ -71,14 +71,14 @@ Module Profiles
 
             objProfile = oldComponents.Shapes.Item(i)
             oldProfileArray(i) = objProfile
-            lngTotalComponents = objProfile.Components(EyeShapeComponentTypes.ComponentPath).Count
+            lngTotalComponents = objProfile.Components(CType(3, EyeShapeComponentTypes)).Count
             SetProfilePaths(objProfile, cData, bMirrorProfile)
             ' The count was taken before SetProfilePaths added the new outline, and indices run
             ' from that count down to 1, so only the first lngTotalComponents items are removed
             ' and each removal leaves the lower indices in place.
             For j = 1 To lngTotalComponents
-                tmpComponent = objProfile.Components(EyeShapeComponentTypes.ComponentPath).Item(lngTotalComponents + 1 - j)
-                objProfile.Components(EyeShapeComponentTypes.ComponentPath).Remove(tmpComponent)
+                tmpComponent = objProfile.Components(CType(3, EyeShapeComponentTypes)).Item(lngTotalComponents + 1 - j)
+                objProfile.Components(CType(3, EyeShapeComponentTypes)).Remove(tmpComponent)
             Next
         Next
 
@@ -123,7 +123,7 @@ Module Profiles
         lngTotalCurrent = GetProfileCount(objHelix)
         ' When the target is at or above the current count, nothing is removed.
         lngRemoveNumber = lngTotalCurrent - lngTotalNumber
-        oldComponents = objHelix.Components(EyeShapeComponentTypes.eiShapeComponentTypeProfiling).Item(1)
+        oldComponents = objHelix.Components(CType(29, EyeShapeComponentTypes)).Item(1)
 
         For i = 1 To lngRemoveNumber
             aPercent = GetPercent(i, lngRemoveNumber)
@@ -149,7 +149,7 @@ Module Profiles
         dblXSize = cData.CrossSectionDimension(1)
         dblYSize = cData.CrossSectionDimension(2)
 
-        objComponent = objProfile.Components(EyeShapeComponentTypes.ComponentPath)
+        objComponent = objProfile.Components(CType(3, EyeShapeComponentTypes))
         blnComponentFitIncluded = True
         ' CrossSectionType must be one of these four cases, otherwise objCustomProfile is still
         ' Nothing when SetProfileData is called below.
@@ -256,7 +256,7 @@ Module Profiles
         Dim CPOSNEW As New ICPosition, CPOSMoveCS As New ICPosition
         Dim dblZRot As Double
 
-        oldProfiles = cData.Helix.Components(EyeShapeComponentTypes.eiShapeComponentTypeProfiling).Item(1)
+        oldProfiles = cData.Helix.Components(CType(29, EyeShapeComponentTypes)).Item(1)
         lngProfileCount = GetProfileCount(cData.Helix)
 
         SetStartPosition(Edit.cEditHelix)
@@ -297,10 +297,10 @@ Module Profiles
                 dblYSize = cData.Height + dblYSize
 
         End Select
-        objSizebox = cData.Helix.Components(EyeShapeComponentTypes.eiShapeComponentTypeSizebox).Item(1)
-        objSizebox.Variable(EyeSizeboxComponentVariables.SizeboxDimension_X).Value = dblXSize
-        objSizebox.Variable(EyeSizeboxComponentVariables.SizeboxDimension_Y).Value = dblYSize
-        objSizebox.Variable(EyeSizeboxComponentVariables.SizeboxDimension_Z).Value = dblXSize
+        objSizebox = cData.Helix.Components(CType(1, EyeShapeComponentTypes)).Item(1)
+        objSizebox.Variable(CType(1, EyeSizeboxComponentVariables)).Value = dblXSize
+        objSizebox.Variable(CType(2, EyeSizeboxComponentVariables)).Value = dblYSize
+        objSizebox.Variable(CType(3, EyeSizeboxComponentVariables)).Value = dblXSize
         ' The anchor sits at half the width in X and Z, which is the middle of the square
         ' footprint.
         SetAnchorPosition(cData.Helix, 5, dblXSize / 2, 0, dblXSize / 2)
@@ -318,7 +318,7 @@ Module Profiles
             SetDisplayText(aPercent)
 
             objProfileArray(i) = oldProfiles.Shapes.Item(i)
-            tmpComponent = objProfileArray(i).Components(EyeShapeComponentTypes.eiShapeComponentTypePositionAndAnchor).Item(1)
+            tmpComponent = objProfileArray(i).Components(CType(4, EyeShapeComponentTypes)).Item(1)
             dblHeight = GetHeight(cData.Pitch(ICHelix_Pitches.ICPitch_Initial), cData.Pitch(ICHelix_Pitches.ICPitch_Final), i, lngProfileCount, cData.Height)
             ' The radius is interpolated at this profile's own height, so a changing pitch also
             ' changes how fast the radius moves.
@@ -373,7 +373,7 @@ Module Profiles
 
         ' Index 0 is never read. Callers fill the array from 1 up to its upper bound.
         For intLoop = 1 To UBound(objProfileArray)
-            objComponents = objProfileArray(intLoop).Components(EyeShapeComponentTypes.ComponentPath)
+            objComponents = objProfileArray(intLoop).Components(CType(3, EyeShapeComponentTypes))
             lngTotalComponents = objComponents.Count
             lngPointCount = 0
             For i = 1 To lngTotalComponents
@@ -400,12 +400,12 @@ Module Profiles
     Public Sub SetStartPosition(ByRef cData As CHelixData)
         Dim oldSizebox As Object, oldLink As Object
 
-        oldSizebox = cData.Helix.Components(EyeShapeComponentTypes.eiShapeComponentTypeProfiling).Item(1).Shapes.Item(1)
+        oldSizebox = cData.Helix.Components(CType(29, EyeShapeComponentTypes)).Item(1).Shapes.Item(1)
         ' A link component is added when none exists, so the read below always has an item to use.
-        If oldSizebox.Components(EyeShapeComponentTypes.eiShapeComponentTypePositionAndAnchor).Count = 0 Then
-            oldLink = oldSizebox.Components(EyeShapeComponentTypes.eiShapeComponentTypePositionAndAnchor).Add
+        If oldSizebox.Components(CType(4, EyeShapeComponentTypes)).Count = 0 Then
+            oldLink = oldSizebox.Components(CType(4, EyeShapeComponentTypes)).Add
         Else
-            oldLink = oldSizebox.Components(EyeShapeComponentTypes.eiShapeComponentTypePositionAndAnchor).Item(1)
+            oldLink = oldSizebox.Components(CType(4, EyeShapeComponentTypes)).Item(1)
         End If
 
         dblStartPosX = oldLink.Variable(CType(1, EyePositionAndAnchorComponentVariables)).Value
@@ -468,7 +468,7 @@ Module Profiles
     ''' </summary>
     Public Function GetProfileCount(ByRef objHelix As Object) As Integer
         Dim objComp As Object
-        objComp = objHelix.Components(EyeShapeComponentTypes.eiShapeComponentTypeProfiling).Item(1)
+        objComp = objHelix.Components(CType(29, EyeShapeComponentTypes)).Item(1)
         GetProfileCount = objComp.Shapes.Count
     End Function
 
@@ -591,10 +591,10 @@ Module Profiles
                 dblYSize = cData.Height + dblYSize
 
         End Select
-        objSizebox = cData.Helix.Components(EyeShapeComponentTypes.eiShapeComponentTypeSizebox).Item(1)
-        objSizebox.Variable(EyeSizeboxComponentVariables.SizeboxDimension_X).Value = dblXSize
-        objSizebox.Variable(EyeSizeboxComponentVariables.SizeboxDimension_Y).Value = dblYSize
-        objSizebox.Variable(EyeSizeboxComponentVariables.SizeboxDimension_Z).Value = dblXSize
+        objSizebox = cData.Helix.Components(CType(1, EyeShapeComponentTypes)).Item(1)
+        objSizebox.Variable(CType(1, EyeSizeboxComponentVariables)).Value = dblXSize
+        objSizebox.Variable(CType(2, EyeSizeboxComponentVariables)).Value = dblYSize
+        objSizebox.Variable(CType(3, EyeSizeboxComponentVariables)).Value = dblXSize
         SetAnchorPosition(cData.Helix, 5, dblXSize / 2, 0, dblXSize / 2)
 
         CPOSMoveCS.Shape = cData.Helix
@@ -611,7 +611,7 @@ Module Profiles
         i = 1
         lngProfileCount = 2
         objProfileArray = cData.Helix.Components(CType(15, EyeShapeComponentTypes)).Item(1).Profile
-        tmpComponent = objProfileArray.Components(EyeShapeComponentTypes.eiShapeComponentTypePositionAndAnchor).Item(1)
+        tmpComponent = objProfileArray.Components(CType(4, EyeShapeComponentTypes)).Item(1)
         dblHeight = GetHeight(cData.Pitch(ICHelix_Pitches.ICPitch_Initial), cData.Pitch(ICHelix_Pitches.ICPitch_Final), i, lngProfileCount, cData.Height)
         dblRadius = GetFinalRadius(GetRadius(cData.Radius(ICHelix_Radii.ICRadius_Base), cData.Radius(ICHelix_Radii.ICRadius_Final), cData.Height, dblHeight), cData, MirrorProfiles)
         dblTotalDegrees = GetDegrees(cData)
@@ -653,10 +653,10 @@ Module Profiles
 
         oldSizebox = cData.Helix.Components(CType(15, EyeShapeComponentTypes)).Item(1).Profile
         ' A link component is added when none exists, so the read below always has an item to use.
-        If oldSizebox.Components(EyeShapeComponentTypes.eiShapeComponentTypePositionAndAnchor).Count = 0 Then
-            oldLink = oldSizebox.Components(EyeShapeComponentTypes.eiShapeComponentTypePositionAndAnchor).Add
+        If oldSizebox.Components(CType(4, EyeShapeComponentTypes)).Count = 0 Then
+            oldLink = oldSizebox.Components(CType(4, EyeShapeComponentTypes)).Add
         Else
-            oldLink = oldSizebox.Components(EyeShapeComponentTypes.eiShapeComponentTypePositionAndAnchor).Item(1)
+            oldLink = oldSizebox.Components(CType(4, EyeShapeComponentTypes)).Item(1)
         End If
 
         dblStartPosX = oldLink.Variable(CType(1, EyePositionAndAnchorComponentVariables)).Value
@@ -677,7 +677,7 @@ Module Profiles
         Dim Shape As ZALRIDORCommon.ICShape
 
         oldComponents = cData.Helix.Components(CType(15, EyeShapeComponentTypes)).Item(1).Profile
-        oldProfileCount = oldComponents.Components(EyeShapeComponentTypes.ComponentPath).Count
+        oldProfileCount = oldComponents.Components(CType(3, EyeShapeComponentTypes)).Count
         lngTotalArray = oldProfileCount
         DirReversed = cData.DirectionReversed
         ' The sweep profile is always built with DirectionReversed off, and the caller's value is
@@ -688,8 +688,8 @@ Module Profiles
         SetProfilePaths(oldComponents, cData, bMirrorProfile)
         cData.DirectionReversed = DirReversed
         For i = 1 To lngTotalArray
-            tmpComponent = oldComponents.Components(EyeShapeComponentTypes.ComponentPath).Item(lngTotalArray + 1 - i)
-            oldComponents.Components(EyeShapeComponentTypes.ComponentPath).Remove(tmpComponent)
+            tmpComponent = oldComponents.Components(CType(3, EyeShapeComponentTypes)).Item(lngTotalArray + 1 - i)
+            oldComponents.Components(CType(3, EyeShapeComponentTypes)).Remove(tmpComponent)
         Next
 
         'Move the Profile to the original axis system so the values will be correct.

@@ -92,7 +92,7 @@ Partial Module GearMod
         objBody.Components(EyeShapeComponentTypes.eyeAnySizeboxType).Item(1).Variable(EyeSizeboxComponentVariables.eyeSizeboxYLength).Value = dblAcross
         objBody.Components(EyeShapeComponentTypes.eyeAnySizeboxType).Item(1).Variable(EyeSizeboxComponentVariables.eyeSizeboxZLength).Value = dblThickness
         objBody.Components(EyeShapeComponentTypes.eyeCylinder).Add()
-        objBody.Components(EyeShapeComponentTypes.eyeCylinder).Item(1).Variable(EyeSolidComponentVariables.eyeSolidZthickness).Value = dblThickness
+        objBody.Components(EyeShapeComponentTypes.eyeCylinder).Item(1).Variable(CType(55, EyeSolidComponentVariables)).Value = dblThickness
         objBody.Components(EyeShapeComponentTypes.eyeAnyProfileType).Add()
         Return objBody
     End Function

@@ -330,14 +330,14 @@ Partial Module GearMod
                         ' The solid component variable and the sizebox height (Z, which the stored
                         ' data reads as the thickness) both receive the thickness so that the two
                         ' stay equal.
-                        objGearZSizebox.Variable(DordaTra.EyeSolidComponentVariables.eyeSolidZthickness).Value = typSpurGearData.dblGearThickness
+                        objGearZSizebox.Variable(CType(55, DordaTra.EyeSolidComponentVariables)).Value = typSpurGearData.dblGearThickness
                         objGearShape.Components(DordaTra.EyeShapeComponentTypes.eyeSizebox).Item(1).Variable(DordaTra.EyeSizeboxComponentVariables.eyeSizeboxZLength).Value = _
                                 typSpurGearData.dblGearThickness
                         SetDisplayText(My.Resources.IDS_SB_UPDATING_SPUR_GEAR)
 
                 Case TabIndices.Rack ' This is a rack gear.
 
-                        objGearZSizebox.Variable(DordaTra.EyeSolidComponentVariables.eyeSolidZthickness).Value = typRackGearData.dblRackThickness
+                        objGearZSizebox.Variable(CType(55, DordaTra.EyeSolidComponentVariables)).Value = typRackGearData.dblRackThickness
                         objGearShape.Components(DordaTra.EyeShapeComponentTypes.eyeSizebox).Item(1).Variable(DordaTra.EyeSizeboxComponentVariables.eyeSizeboxZLength).Value = _
                             typRackGearData.dblRackThickness
                         SetDisplayText(My.Resources.IDS_SB_UPDATING_RACK_GEAR)

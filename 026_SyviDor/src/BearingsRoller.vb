@@ -753,11 +753,11 @@ Friend Module BearingsRoller
         oRollerPosition.SetShapePosition()
         oShape = New ICAOCommon.ICShape
         oHistory = oRollerShape.History
-        oShape.Shape = oHistory.Shapes(DordaTra.EyeShapeTypes.eyeShapeSpinShape).Add()
+        oShape.Shape = oHistory.Shapes(CType(6, DordaTra.EyeShapeTypes)).Add()
         oRollerPosition = oShape.Position
         oRollerPosition.Zero(ICAOCommon.ICPosition.ICZeroParameters.eX Or ICAOCommon.ICPosition.ICZeroParameters.eY Or ICAOCommon.ICPosition.ICZeroParameters.eZ)
         oRollerPosition.SetShapePosition()
-        oSpinShape = oShape.Component(15, True).Profile.Components(DordaTra.EyeShapeComponentTypes.eyeShapeLine).Add()
+        oSpinShape = oShape.Component(15, True).Profile.Components(CType(3, DordaTra.EyeShapeComponentTypes)).Add()
         If (bIsSphericalRoller = True) Then
             oSpinShape.SetStartPoint(0, 0)
             oSpinShape.AddLineTo(tRollerData.dblBaseWidth / 2.0#, 0)

@@ -131,7 +131,7 @@ Imports ICAOStandard
 
         ' The assembly is placed before any geometry is added, so the parts are built in its local
         ' frame.
-        m_objAssembly = objShapeCollection.Shapes(EyeShapeTypes.eyeAssemblyShape).Add
+        m_objAssembly = objShapeCollection.Shapes(CType(1, EyeShapeTypes)).Add
 
         SetShapePosition(Me, m_objAssembly)
 
@@ -266,10 +266,10 @@ Imports ICAOStandard
     Private Sub SetBearingData(ByRef objShape As Object)
         Dim objBearingNumVar As Object
         ' add a variable
-        If objShape.Components(EyeShapeComponentTypes.eyeShapeComponentTypeVariable).Count = 0 Then
-            objBearingNumVar = objShape.Components(EyeShapeComponentTypes.eyeShapeComponentTypeVariable).Add
+        If objShape.Components(CType(34, EyeShapeComponentTypes)).Count = 0 Then
+            objBearingNumVar = objShape.Components(CType(34, EyeShapeComponentTypes)).Add
         Else
-            objBearingNumVar = objShape.Components(EyeShapeComponentTypes.eyeShapeComponentTypeVariable).Item(1)
+            objBearingNumVar = objShape.Components(CType(34, EyeShapeComponentTypes)).Item(1)
         End If
 
         'Save information about the bearing
@@ -287,8 +287,8 @@ Imports ICAOStandard
     ''' </summary>
     Public Sub GetBearingData(ByRef Shape As Object)
         Dim objBearingNumVar As Object
-        If Shape.Components(EyeShapeComponentTypes.eyeShapeComponentTypeVariable).Count > 0 Then
-            objBearingNumVar = Shape.Components(EyeShapeComponentTypes.eyeShapeComponentTypeVariable).Item(1)
+        If Shape.Components(CType(34, EyeShapeComponentTypes)).Count > 0 Then
+            objBearingNumVar = Shape.Components(CType(34, EyeShapeComponentTypes)).Item(1)
             m_lngType = objBearingNumVar.Variable(1, VAR_THRUST_TYPE).Value
             m_dblBoreDiameter = objBearingNumVar.Variable(1, VAR_THRUST_BORE_DIAMETER).Value
             m_dblOutsideDiameter = objBearingNumVar.Variable(1, VAR_THRUST_OUTSIDE_DIAMETER).Value

@@ -61,7 +61,7 @@ Partial Module BeamMod
 		dblCorrectionOffset = (dblFlangeWidth - dblWebThickness) / 2 * (1 / 6)
 
 
-		objLine = objIC_ShapeSolidMainCompProfileComponent.Components(DordaTra.EyeShapeComponentTypes.eyeShapeCurveLine).Add
+		objLine = objIC_ShapeSolidMainCompProfileComponent.Components(CType(3, DordaTra.EyeShapeComponentTypes)).Add
 		objLine.SetStartPoint((-dblWebThickness / 2), (-dblDepth / 2))
 		objLine.AddLineTo((dblFlangeWidth - dblWebThickness / 2), (-dblDepth / 2))
 		objLine.AddLineTo((dblFlangeWidth - dblWebThickness / 2), -dblDepth / 2 + (dblFlangeThickness - (dblCorrectionOffset)))

@@ -31,8 +31,8 @@ Friend Module CallerNames
     ''' </summary>
     Public Const eyeBeamClass As String = "AlleTra.Beam"
 
-    ' The host names UIForm and GBHotFormedSteel2's resize use for the beam part (3), its extruded
-    ' solid (5), the solid component (14) and its extrusion length (55).
+    ' UIForm's host names for what GBHotFormedSteel2's resize reads by number: the beam part (3),
+    ' its extruded solid (5), the solid component (14) and its extrusion length (55).
     Public Const SEshapeBEAM As DordaTra.EyeShapeTypes = DordaTra.EyeShapeTypes.eyeShapeTypePart
     Public Const SEshapeSOLID As DordaTra.EyeShapeTypes = DordaTra.EyeShapeTypes.eyeShapeExtrusion
     Public Const SEcompEXTRUSION As DordaTra.EyeShapeComponentTypes = DordaTra.EyeShapeComponentTypes.eyeComponentSolid

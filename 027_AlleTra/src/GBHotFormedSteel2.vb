@@ -215,11 +215,11 @@ Friend Class GBHotFormedSteel2
 
                                                 SelView = Utils.GetShapeHistory(objDropParent)
                                                 'get change shape of fastener
-                                                newCrossArea = SelView.Shapes(SEshapeBEAM).Item(1)
+                                                newCrossArea = SelView.Shapes(CType(3, DordaTra.EyeShapeTypes)).Item(1)
 
                                                 SelView = Utils.GetShapeHistory(OldBeam)
-                                                oldCrossArea = SelView.Shapes(SEshapeSOLID).Item(1)
-                                                SolidComponent = oldCrossArea.Components(SEcompEXTRUSION).Item(1)
+                                                oldCrossArea = SelView.Shapes(CType(5, DordaTra.EyeShapeTypes)).Item(1)
+                                                SolidComponent = oldCrossArea.Components(CType(14, DordaTra.EyeShapeComponentTypes)).Item(1)
 
                                                 ' The field value is divided by 25.4 and passed as
                                                 ' inches. For example, 500 becomes about 19.685
@@ -227,7 +227,7 @@ Friend Class GBHotFormedSteel2
                                                 ' millimetres.
                                                 i = Unitutil.ConvertUnits(objPage, (m_cExpressionServer1.FieldValue(UnitInput.L) / 25.4), UnitUtils.ICUnit.IC_INCH, UnitUtils.ICUnit.IC_MILLIMETER)
 
-                                                SolidComponent.Variable(SEsolidEXTRUSIONLENGTH).Value = i
+                                                SolidComponent.Variable(CType(55, DordaTra.EyeSolidComponentVariables)).Value = i
                                                 oldCrossArea.Update()
                                                 oldCrossArea.ResetSizeBox()
 
@@ -236,10 +236,10 @@ Friend Class GBHotFormedSteel2
                                                 ' oldCrossArea points at Item(2) if it exists,
                                                 ' otherwise still at Item(1), so the next Update
                                                 ' runs on that one.
-                                                If SelView.Shapes(SEshapeSOLID).Count = 2 Then
-                                                    oldCrossArea = SelView.Shapes(SEshapeSOLID).Item(2)
-                                                    SolidComponent = oldCrossArea.Components(SEcompEXTRUSION).Item(1)
-                                                    SolidComponent.Variable(SEsolidEXTRUSIONLENGTH).Value = i
+                                                If SelView.Shapes(CType(5, DordaTra.EyeShapeTypes)).Count = 2 Then
+                                                    oldCrossArea = SelView.Shapes(CType(5, DordaTra.EyeShapeTypes)).Item(2)
+                                                    SolidComponent = oldCrossArea.Components(CType(14, DordaTra.EyeShapeComponentTypes)).Item(1)
+                                                    SolidComponent.Variable(CType(55, DordaTra.EyeSolidComponentVariables)).Value = i
                                                 End If       '2007.12.20 to update the smaller shape of fastener
                                                 oldCrossArea.Update()
                                                 oldCrossArea.ResetSizeBox()

@@ -435,7 +435,7 @@ TimerError:
     ''' </summary>
     Private Sub SetSelectionContext()
 
-        Dim eContext As EyePageSelectionContexts = EyePageSelectionContexts.EyePageSelectionContext_None
+        Dim eContext As EyePageSelectionContexts = 0
         If Not m_cSelectionInfo Is Nothing Then
 
             Select Case m_cSelectionInfo.SelectedObjectType
