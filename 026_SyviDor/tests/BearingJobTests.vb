@@ -103,6 +103,12 @@ Public Class BearingJobTests
     End Function
 
     ''' <summary>The radius of the first arc of a path: its chord from the point before, its depth S1 x chord.</summary>
+    ' The slope in degrees of a raceway path, from its first point to its last.
+    Private Shared Function RaceAngle(race As CadHost.Component) As Double
+        Dim n = race.Curves.Count - 1
+        Return Math.Atan((CDbl(race.Variable(1, n).Value) - CDbl(race.Variable(1, 0).Value)) / (CDbl(race.Variable(2, 0).Value) - CDbl(race.Variable(2, n).Value))) * 180 / Math.PI
+    End Function
+
     Private Shared Function GrooveRadius(path As CadHost.Component) As Double
         Dim i = Enumerable.Range(1, path.Curves.Count).First(Function(n) path.Curves(n).Type = 2)
         Dim a = Math.Abs(CDbl(path.Variable(1, i).Value) - CDbl(path.Variable(1, i - 1).Value)) / 2
@@ -130,9 +136,7 @@ Public Class BearingJobTests
         Assert.Equal(gap, CDbl(ball.Component(4).Variable(3).Value), 9)
         Assert.Equal(gap + 7.7, m_page.AllShapes().Where(Function(s) s.Parent Is ball).Max(Function(s) CDbl(s.Component(4).Variable(3).Value)), 9)
         Assert.Equal(GrooveRadius(RingPath("60TDA Bearing", "Top Ring")), GrooveRadius(RingPath("60TDA Bearing", "Middle Ring")), 9)
-        Dim race = RingPath("25TS Bearing", "Outside Ring")
-        Dim n = race.Curves.Count - 1
-        Assert.Equal(12.0, Math.Atan((CDbl(race.Variable(1, n).Value) - CDbl(race.Variable(1, 0).Value)) / (CDbl(race.Variable(2, 0).Value) - CDbl(race.Variable(2, n).Value))) * 180 / Math.PI, 9)
+        Assert.Equal(12.0, RaceAngle(RingPath("25TS Bearing", "Outside Ring")), 9)
     End Sub
 
     ''' <summary>In an inch scene a 25TS's outer raceway still slopes at 12 degrees: the contact angle is no length.</summary>
@@ -146,9 +150,7 @@ Public Class BearingJobTests
                                    Type(dialog, "txtBoreDiameter", "25")
                                End Sub, "cmdOK"))
 
-        Dim race = RingPath("25TS Bearing", "Outside Ring")
-        Dim n = race.Curves.Count - 1
-        Assert.Equal(12.0, Math.Atan((CDbl(race.Variable(1, n).Value) - CDbl(race.Variable(1, 0).Value)) / (CDbl(race.Variable(2, 0).Value) - CDbl(race.Variable(2, n).Value))) * 180 / Math.PI, 9)
+        Assert.Equal(12.0, RaceAngle(RingPath("25TS Bearing", "Outside Ring")), 9)
     End Sub
 
     <Fact>
