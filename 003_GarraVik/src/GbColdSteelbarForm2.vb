@@ -103,10 +103,10 @@ Friend Class GbColdSteelbarForm2
     End Sub
 
     Private Sub OKButton_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles OKButton.Click
-        ' Me.Validate runs txtLength_Validating. Any error raised by then ends the handler and
-        ' leaves the dialog open.
+        ' Me.Validate runs txtLength_Validating. An invalid length, which cancels it, or any error
+        ' raised by then ends the handler and leaves the dialog open.
         On Error Resume Next
-        Me.Validate()
+        If Not Me.Validate() Then Exit Sub
 
         Dim tmpShape As Object
         Dim tmpHistory As Object

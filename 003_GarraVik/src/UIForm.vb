@@ -144,8 +144,8 @@ Friend Class UIForm
     On Error GoTo ErrorHandler
 
     ' Raises txtLength_Validating, so a typed expression is evaluated into field 1 before it is
-    ' read below.
-    Me.Validate()
+    ' read below; an invalid length cancels it and leaves the dialog open.
+    If Not Me.Validate() Then Exit Sub
 
     mySceneUtilObj = New SceneUtils
     UnitUtilObj = New UnitUtils
