@@ -28,27 +28,27 @@ Module Assembly
         objDialog.ShowDialog()
 
         m_Assembly.strAssemblyFile = objDialog.FileName
-        objForm.m_txtOutputFile.Text = m_strAssemblyFile
+        objForm.m_txtOutputFile.Text = m_Assembly.strAssemblyFile
 
-        If Len(m_strAssemblyFile) = 0 Then
-            m_strAssemblyFile = m_strAppPath & "\Assembly.txt"
-            objForm.m_txtOutputFile.Text = m_strAssemblyFile
+        If Len(m_Assembly.strAssemblyFile) = 0 Then
+            m_Assembly.strAssemblyFile = m_strAppPath & "\Assembly.txt"
+            objForm.m_txtOutputFile.Text = m_Assembly.strAssemblyFile
             Exit Sub
         End If
 
         ' A bare default name with no folder is placed under the application path.
-        If LCase(m_strAssemblyFile) = "assembly.txt" Then
-            m_strAssemblyFile = m_strAppPath & "\Assembly.txt"
-            objForm.m_txtOutputFile.Text = m_strAssemblyFile
+        If LCase(m_Assembly.strAssemblyFile) = "assembly.txt" Then
+            m_Assembly.strAssemblyFile = m_strAppPath & "\Assembly.txt"
+            objForm.m_txtOutputFile.Text = m_Assembly.strAssemblyFile
             Exit Sub
         End If
 
         ' Opening the writer creates or empties the chosen file before any tree is written.
-        Dim objWriter As System.IO.StreamWriter = New System.IO.StreamWriter(m_strAssemblyFile)
+        Dim objWriter As System.IO.StreamWriter = New System.IO.StreamWriter(m_Assembly.strAssemblyFile)
         If Not objWriter Is Nothing Then
             objWriter.Close()
         Else
-            System.Windows.Forms.MessageBox.Show(My.Resources.IDS_MB_INVALID_OUTPUT_FILE_1 + m_strAssemblyFile + My.Resources.IDS_MB_INVALID_OUTPUT_FILE_2, My.Resources.IDS_MB_INVALID_OUTPUT_FILE_TITLE, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            System.Windows.Forms.MessageBox.Show(My.Resources.IDS_MB_INVALID_OUTPUT_FILE_1 + m_Assembly.strAssemblyFile + My.Resources.IDS_MB_INVALID_OUTPUT_FILE_2, My.Resources.IDS_MB_INVALID_OUTPUT_FILE_TITLE, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             SetFilePath(objForm)
         End If
 
