@@ -143,7 +143,7 @@ Module SetShape
             sHoleShapeName = objForm.cboThreadType.Text + My.Resources.IDS_DG_CHK_TAPER & My.Resources.IDS_DG_CHK_THREAD + "_" + My.Resources.IDS_SN_HOLE
         End If
 
-        ' Row 1, slots 11 to 15 hold taper method, hole type, extent, units and thread type.
+        ' Row 1, slots 11 to 15 hold hole type, taper method, extent, units and thread type.
         HoleVariables.Variable(1, 12).Value = nTaperMethod                  'Save the variables
         HoleVariables.Variable(1, 11).Value = nHoleType
         HoleVariables.Variable(1, 13).Value = nHowExtent
