@@ -186,8 +186,8 @@ Module Heads
 
         objSpin = Shapes.Spin(objParent)
         objSpin.Name = My.Resources.IDS_SN_HEAD_RESHAPING
-        ' The spun ring is added to the head solid rather than cut from it.
-        objSpin.Components(EyeShapeComponentTypes.eyeCompSolid).Item(1).Variable(EyeSolidComponentVariables.eyeOperationType).Value = EyeShapeOperationTypes.eyeShpAdd
+        ' The spun ring is cut from the head solid, which chamfers its corners.
+        objSpin.Components(EyeShapeComponentTypes.eyeCompSolid).Item(1).Variable(EyeSolidComponentVariables.eyeOperationType).Value = EyeShapeOperationTypes.eyeShapeCut
 
         If objSpin.Components(EyeShapeComponentTypes.eyeCompProfile).Count = 0 Then
             objComponent = objSpin.Components(EyeShapeComponentTypes.eyeCompProfile).Add()

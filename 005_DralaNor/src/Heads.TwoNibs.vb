@@ -180,7 +180,7 @@ Partial Module Heads
         ShapePart.Name = My.Resources.IDS_SN_TWONIBS_RESHAPE
         ' Item(1) is read without a count check, so the spun shape must already hold a solid
         ' component.
-        ShapePart.Components(EyeShapeComponentTypes.eyeShapeSolidComponentType).Item(1).Variable(EyeSolidComponentVariables.eyeSolidOperation).Value = EyeShapeOperationTypes.eyeOpAdd
+        ShapePart.Components(EyeShapeComponentTypes.eyeShapeSolidComponentType).Item(1).Variable(EyeSolidComponentVariables.eyeSolidOperation).Value = EyeShapeOperationTypes.eyeShapeCut
 
         If (ShapePart.Components(EyeShapeComponentTypes.eyeShapeProfileComponentType).Count = 0) Then
             face = ShapePart.Components(EyeShapeComponentTypes.eyeShapeProfileComponentType).Add
@@ -197,8 +197,9 @@ Partial Module Heads
         Dim polyLine As Object
         polyLine = lineProfile.Components(CType(3, EyeShapeComponentTypes)).Add
 
-        ' Closed rectangle from x = flat/2 to flat/2 + 2 and y = 0 to nibHeight. Spun, it forms a
-        ' ring just outside the flat width. Flat 16 with height 3 gives x 8..10, y 0..3.
+        ' Closed rectangle from x = flat/2 to flat/2 + 2 and y = 0 to nibHeight. Spun, it cuts a
+        ' ring just outside the flat width, which trims the nibs' ends. Flat 16 with height 3
+        ' gives x 8..10, y 0..3.
         polyLine.SetStartPoint(dblFlatWidth / 2, 0)
         polyLine.AddLineTo(dblFlatWidth / 2 + 2, 0)
         polyLine.AddLineTo(dblFlatWidth / 2 + 2, dblNibHeight)

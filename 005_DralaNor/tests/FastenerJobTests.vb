@@ -294,4 +294,12 @@ Public Class FastenerJobTests
         Assert.Equal("Nickel", pin.Components(DordaTra.EyeShapeComponentTypes.eyeDataComp)(1).Variable(2, 12).Value)
     End Sub
 
+    <Fact>
+    Public Sub AHexHeadsCornersAreCutByItsReshaping()
+        InsertBolt(1, 2)
+
+        Dim reshaping = m_page.AllShapes().Single(Function(s) s.Name = "Head Reshaping")
+        Assert.Equal(CInt(DordaTra.EyeShapeOperationTypes.eyeShapeCut), CInt(reshaping.Components(14)(1).Variable(1).Value))
+    End Sub
+
 End Class
