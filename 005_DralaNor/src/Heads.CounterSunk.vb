@@ -126,18 +126,18 @@ Partial Module Heads
                         ByVal dblHeadHeight As Double, ByRef tPosition As typShapeOrientation) As Object
 
         Dim cHead As Heads.typHeadData
-        Dim dInDia As Double, dNibLen As Double, dOutDia As Double
-        ' Get the counter sunk diameter
-        dOutDia = m_BoltData.m_DiaMid
+        Dim dInDia As Double, dNibLen As Double, dAngle As Double
+        ' The countersink's included angle in degrees, 90 as for the head with two nibs
+        dAngle = 90
         ' Inner diameter is 85% of the bolt diameter, so m_Dia 10 gives 8.5. The dimensions come
         ' from the module-level m_BoltData, which must be filled before this call.
         dInDia = m_BoltData.m_Dia * 0.85
         dNibLen = m_BoltData.m_HoleLen
 
         ' Preparing the head for the bolt
-        cHead = Heads.CreateCounterSunk2(objParent, dblFlatWidth, dblHeadHeight, dOutDia, dInDia, tPosition)
+        cHead = Heads.CreateCounterSunk2(objParent, dblFlatWidth, dblHeadHeight, dAngle, dInDia, tPosition)
         ' Preparing the nib.  We also get the nib diameter and length in the function.
-        Heads.CreateOneNib(objParent, dblFlatWidth, dblHeadHeight, dOutDia, dInDia, dNibLen, tPosition)
+        Heads.CreateOneNib(objParent, dblFlatWidth, dblHeadHeight, dAngle, dInDia, dNibLen, tPosition)
 
     End Function
     Function CreateCounterSunk2(ByVal objParent As Object,

@@ -173,7 +173,8 @@ Partial Module Heads
         objUnitsTransform = New ICAOCommon.UnitUtils
 
         objUnitsTransform.Page = objParent.Page
-        dblConvFactor = objUnitsTransform.ConvertUnits(Nothing, dblConvFactor, ICAOCommon.UnitUtils.ICUnit.eICLength, ICAOCommon.UnitUtils.ICUnit.eICInch)
+        ' One inch in page units: 25.4 on a millimetre page.
+        dblConvFactor = objUnitsTransform.ConvertUnits(Nothing, dblConvFactor, ICAOCommon.UnitUtils.ICUnit.eICInch, ICAOCommon.UnitUtils.ICUnit.eICLength)
         objUnitsTransform = Nothing
 
         ShapePart = Spin(objParent)
@@ -197,12 +198,12 @@ Partial Module Heads
         Dim polyLine As Object
         polyLine = lineProfile.Components(CType(3, EyeShapeComponentTypes)).Add
 
-        ' Closed rectangle from x = flat/2 to flat/2 + 2 and y = 0 to nibHeight. Spun, it cuts a
-        ' ring just outside the flat width, which trims the nibs' ends. Flat 16 with height 3
-        ' gives x 8..10, y 0..3.
+        ' Closed rectangle from x = flat/2 to flat/2 + 2 in and y = 0 to nibHeight. Spun, it cuts a
+        ' ring just outside the flat width, which trims the nibs' ends. Flat 16 mm with height 3
+        ' gives x 8..58.8, y 0..3.
         polyLine.SetStartPoint(dblFlatWidth / 2, 0)
-        polyLine.AddLineTo(dblFlatWidth / 2 + 2, 0)
-        polyLine.AddLineTo(dblFlatWidth / 2 + 2, dblNibHeight)
+        polyLine.AddLineTo(dblFlatWidth / 2 + 2 * dblConvFactor, 0)
+        polyLine.AddLineTo(dblFlatWidth / 2 + 2 * dblConvFactor, dblNibHeight)
         polyLine.AddLineTo(dblFlatWidth / 2, dblNibHeight)
         polyLine.AddLineTo(dblFlatWidth / 2, 0)
 

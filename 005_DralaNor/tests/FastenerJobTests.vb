@@ -302,4 +302,39 @@ Public Class FastenerJobTests
         Assert.Equal(CInt(DordaTra.EyeShapeOperationTypes.eyeShapeCut), CInt(reshaping.Components(14)(1).Variable(1).Value))
     End Sub
 
+    <Fact>
+    Public Sub CountersunkHeadsWithNibsTakeTheirConeAngleAndTrimTheNibsToTheHead()
+        ' A size table of two bolts: heads 27 (countersunk with a nib) and 37 (countersunk with two nibs).
+        Dim data = IO.Path.Combine(IO.Path.GetTempPath(), "DralaNorTestsBolts")
+        Dim folder = IO.Path.Combine(data, "CadHost", "Fasteners", "Bolts")
+        Dim images = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData), "CadHost", "Fasteners", "Bolts", "Hexagon Head", "Second")
+        IO.Directory.CreateDirectory(IO.Path.Combine(folder, "Hexagon Head", "Second"))
+        IO.File.Copy(IO.Path.Combine(images, "Images0.jpg"), IO.Path.Combine(folder, "Hexagon Head", "Second", "Images0.jpg"))
+        IO.File.WriteAllText(IO.Path.Combine(folder, "SubType.txt"), "Hexagon Head" & vbLf)
+        IO.File.WriteAllText(IO.Path.Combine(folder, "SubTypeList.txt"), "#Hexagon Head" & vbLf & "NAS 6602" & vbLf)
+        IO.File.WriteAllText(IO.Path.Combine(folder, "Data0.txt"), "Size|HeadDia|HeadHeight|L|Dia|LenFst|Flag1|Flag2|Flag3|HeadType|DiaMid|HoleLen|HoleDia" & vbLf & "#NAS 6602,3" & vbLf &
+                             "M10|20|6|10|26|1|0|-1|27|16|3|4 / 40" & vbLf & "M10|20|6|10|26|1|0|-1|37|4|3|4 / 40" & vbLf)
+        Dim saved = Environment.GetEnvironmentVariable("XDG_DATA_HOME")   ' the local application data folder
+        Environment.SetEnvironmentVariable("XDG_DATA_HOME", data)
+        Try
+            For row = 0 To 1
+                RunEvent("DralaNor.Fastener", "OnDragDrop", Nothing, PickKind(0), PickSize(row, 0))
+            Next
+        Finally
+            Environment.SetEnvironmentVariable("XDG_DATA_HOME", saved)
+            IO.Directory.Delete(data, True)
+        End Try
+
+        ' Head 20 wide and 6 high on a bottom of 8.5 (0.85 of M10): a 90 degree cone reaches full width at 5.75.
+        For Each cone In m_page.AllShapes().Where(Function(s) s.Name = "Counter Sunk2 Shape")
+            Assert.Equal(5.75, CDbl(cone.Components(15)(1).Profile.Components(3)(1).Variable(2, 2).Value), 6)
+        Next
+        Dim nib = m_page.AllShapes().Single(Function(s) s.Name = "One Nib Shape").Components(15)(1).Profile.Components(3)(1)
+        Assert.Equal(5.75, CDbl(nib.Variable(2, 3).Value), 6)
+        ' The two nibs' ends outside the head are cut by a ring 2 in wide outside its flat width.
+        Dim ring = m_page.AllShapes().Single(Function(s) s.Name = "Twonibs Reshape")
+        Assert.Equal(CInt(DordaTra.EyeShapeOperationTypes.eyeShapeCut), CInt(ring.Components(14)(1).Variable(1).Value))
+        Assert.Equal(10 + 2 * 25.4, CDbl(ring.Components(15)(1).Profile.Components(3)(1).Variable(1, 1).Value), 6)
+    End Sub
+
 End Class
