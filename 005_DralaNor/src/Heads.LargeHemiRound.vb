@@ -74,6 +74,10 @@ Partial Module Heads
         spin.Update()
         spin.ResetSizeBox()
 
+        ' The head's top is its apex, dInDistance + dblHeadHeight above the given position.
+        typreturnData.dblHeadDiameter = dblFlatWidth
+        Shapes.SetPositionsEqual(typreturnData.tPositionAtTop, tworientation)
+        typreturnData.tPositionAtTop.dblZpos = typreturnData.tPositionAtTop.dblZpos + dInDistance + dblHeadHeight
         Return typreturnData
 
     End Function

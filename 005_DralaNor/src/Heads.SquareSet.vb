@@ -228,10 +228,12 @@ Partial Module Heads
         tTmpPosition.dblZpos = tTmpPosition.dblZpos
 
         ' Round body head
-        Call CreateLargeHemiRound(objParent, dblFlatWidth, dblHeadHeight, dblCarriageDia, dblCarriageLen, tTmpPosition, False)
+        newHeadData = CreateLargeHemiRound(objParent, dblFlatWidth, dblHeadHeight, dblCarriageDia, dblCarriageLen, tTmpPosition, False)
 
         ' Neck is centered in the head
         Call CreateSquareNeck(objParent, dblHoleDia, dblCarriageLen, tTmpPosition)
+
+        Return newHeadData
 
     End Function
 
