@@ -194,28 +194,36 @@ Public Class FastenerJobTests
         Assert.Equal(0.048 * 25.4, CDbl(section.Variable(1, 1).Value) - CDbl(section.Variable(1, 4).Value), 6)
     End Sub
 
-    <Fact>
-    Public Sub AScrewsSlotIsCutFromTheTopOfItsHead()
-        ' A size table of three screws, heads 15 (oval), 12 (fillister) and 26 (plain with shoulder).
+    ''' <summary>Inserts a fastener of each row of a size table of its own: the table (the column
+    ''' names, then a row a line) of one standard of the kind's first subtype, put in the host's data
+    ''' folder with that subtype's preview for the inserts.</summary>
+    Private Sub InsertFromSizeTable(kind As Integer, kindFolder As String, pictures As String, subType As String, standard As String, lengthColumn As Integer, columns As String, ParamArray rows() As String)
         Dim data = IO.Path.Combine(IO.Path.GetTempPath(), "DralaNorTestsData")
-        Dim folder = IO.Path.Combine(data, "CadHost", "Fasteners", "Screws")
-        Dim images = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData), "CadHost", "Fasteners", "Screws", "Cruciform Slot", "Second")
-        IO.Directory.CreateDirectory(IO.Path.Combine(folder, "Cruciform Slot", "Second"))
-        IO.File.Copy(IO.Path.Combine(images, "Images0.jpg"), IO.Path.Combine(folder, "Cruciform Slot", "Second", "Images0.jpg"))
-        IO.File.WriteAllText(IO.Path.Combine(folder, "SubType.txt"), "Slotted" & vbLf)
-        IO.File.WriteAllText(IO.Path.Combine(folder, "SubTypeList.txt"), "#Slotted" & vbLf & "ISO 2010" & vbLf)
-        IO.File.WriteAllText(IO.Path.Combine(folder, "Data0.txt"), "Size|HeadDia|HeadHeight|HoleLen|ChamferLen1|Dia|L|HeadType|SlotWidth|SlotDepth|SlotLength" & vbLf & "#ISO 2010,3" & vbLf &
-                             "M5|9.3|2.5|1|0|5|15|1.2|1|9.3 / 10" & vbLf & "M6|10|3|2|0|6|12|1.6|1|10 / 10" & vbLf & "M8|12|2|0|0.5|8|26|2|1|12 / 10" & vbLf)
+        Dim folder = IO.Path.Combine(data, "CadHost", "Fasteners", kindFolder)
+        Dim images = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData), "CadHost", "Fasteners", kindFolder, pictures, "Second")
+        IO.Directory.CreateDirectory(IO.Path.Combine(folder, pictures, "Second"))
+        IO.File.Copy(IO.Path.Combine(images, "Images0.jpg"), IO.Path.Combine(folder, pictures, "Second", "Images0.jpg"))
+        IO.File.WriteAllText(IO.Path.Combine(folder, "SubType.txt"), subType & vbLf)
+        IO.File.WriteAllText(IO.Path.Combine(folder, "SubTypeList.txt"), "#" & subType & vbLf & standard & vbLf)
+        IO.File.WriteAllText(IO.Path.Combine(folder, "Data0.txt"), columns & vbLf & "#" & standard & "," & lengthColumn & vbLf & String.Join(vbLf, rows) & vbLf)
         Dim saved = Environment.GetEnvironmentVariable("XDG_DATA_HOME")   ' the local application data folder
         Environment.SetEnvironmentVariable("XDG_DATA_HOME", data)
         Try
-            For row = 0 To 2
-                RunEvent("DralaNor.Fastener", "OnDragDrop", Nothing, PickKind(1), PickSize(row, 0))
+            For row = 0 To rows.Length - 1
+                RunEvent("DralaNor.Fastener", "OnDragDrop", Nothing, PickKind(kind), PickSize(row, 0))
             Next
         Finally
             Environment.SetEnvironmentVariable("XDG_DATA_HOME", saved)
             IO.Directory.Delete(data, True)
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub AScrewsSlotIsCutFromTheTopOfItsHead()
+        ' A size table of three screws, heads 15 (oval), 12 (fillister) and 26 (plain with shoulder).
+        InsertFromSizeTable(1, "Screws", "Cruciform Slot", "Slotted", "ISO 2010", 3,
+                            "Size|HeadDia|HeadHeight|HoleLen|ChamferLen1|Dia|L|HeadType|SlotWidth|SlotDepth|SlotLength",
+                            "M5|9.3|2.5|1|0|5|15|1.2|1|9.3 / 10", "M6|10|3|2|0|6|12|1.6|1|10 / 10", "M8|12|2|0|0.5|8|26|2|1|12 / 10")
 
         ' The slot (1 deep) reaches down from the head's top: 2.5, 3 and 0.5 + 2 + the 0.065 band.
         Dim slots = m_page.AllShapes().Where(Function(s) s.Name = "Recess").Select(Function(s) CDbl(s.Components(4)(1).Variable(3).Value) + 1)
@@ -305,25 +313,9 @@ Public Class FastenerJobTests
     <Fact>
     Public Sub CountersunkHeadsWithNibsTakeTheirConeAngleAndTrimTheNibsToTheHead()
         ' A size table of two bolts: heads 27 (countersunk with a nib) and 37 (countersunk with two nibs).
-        Dim data = IO.Path.Combine(IO.Path.GetTempPath(), "DralaNorTestsBolts")
-        Dim folder = IO.Path.Combine(data, "CadHost", "Fasteners", "Bolts")
-        Dim images = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData), "CadHost", "Fasteners", "Bolts", "Hexagon Head", "Second")
-        IO.Directory.CreateDirectory(IO.Path.Combine(folder, "Hexagon Head", "Second"))
-        IO.File.Copy(IO.Path.Combine(images, "Images0.jpg"), IO.Path.Combine(folder, "Hexagon Head", "Second", "Images0.jpg"))
-        IO.File.WriteAllText(IO.Path.Combine(folder, "SubType.txt"), "Hexagon Head" & vbLf)
-        IO.File.WriteAllText(IO.Path.Combine(folder, "SubTypeList.txt"), "#Hexagon Head" & vbLf & "NAS 6602" & vbLf)
-        IO.File.WriteAllText(IO.Path.Combine(folder, "Data0.txt"), "Size|HeadDia|HeadHeight|L|Dia|LenFst|Flag1|Flag2|Flag3|HeadType|DiaMid|HoleLen|HoleDia" & vbLf & "#NAS 6602,3" & vbLf &
-                             "M10|20|6|10|26|1|0|-1|27|16|3|4 / 40" & vbLf & "M10|20|6|10|26|1|0|-1|37|4|3|4 / 40" & vbLf)
-        Dim saved = Environment.GetEnvironmentVariable("XDG_DATA_HOME")   ' the local application data folder
-        Environment.SetEnvironmentVariable("XDG_DATA_HOME", data)
-        Try
-            For row = 0 To 1
-                RunEvent("DralaNor.Fastener", "OnDragDrop", Nothing, PickKind(0), PickSize(row, 0))
-            Next
-        Finally
-            Environment.SetEnvironmentVariable("XDG_DATA_HOME", saved)
-            IO.Directory.Delete(data, True)
-        End Try
+        InsertFromSizeTable(0, "Bolts", "Hexagon Head", "Hexagon Head", "NAS 6602", 3,
+                            "Size|HeadDia|HeadHeight|L|Dia|LenFst|Flag1|Flag2|Flag3|HeadType|DiaMid|HoleLen|HoleDia",
+                            "M10|20|6|10|26|1|0|-1|27|16|3|4 / 40", "M10|20|6|10|26|1|0|-1|37|4|3|4 / 40")
 
         ' Head 20 wide and 6 high on a bottom of 8.5 (0.85 of M10): a 90 degree cone reaches full width at 5.75.
         For Each cone In m_page.AllShapes().Where(Function(s) s.Name = "Counter Sunk2 Shape")
