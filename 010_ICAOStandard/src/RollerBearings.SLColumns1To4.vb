@@ -455,7 +455,7 @@ Partial Module RollerBearings
         dblDimensionsTable(2, i.Increment) = 225
         dblDimensionsTable(2, i.Increment) = 250
         dblDimensionsTable(2, i.Increment) = 250
-        dblDimensionsTable(2, i.Increment) = 0
+        dblDimensionsTable(2, i.Increment) = 300
         dblDimensionsTable(2, i.Increment) = 225
         dblDimensionsTable(2, i.Increment) = 225
         dblDimensionsTable(2, i.Increment) = 250
