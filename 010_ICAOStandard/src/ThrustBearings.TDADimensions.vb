@@ -127,7 +127,7 @@ Partial Module ThrustBearings
         dblDimensionsTable(2, I.Increment) = 190
         dblDimensionsTable(2, I.Increment) = 200
         dblDimensionsTable(2, I.Increment) = 215
-        dblDimensionsTable(2, I.Increment) = 150
+        dblDimensionsTable(2, I.Increment) = 250
         dblDimensionsTable(2, I.Increment) = 225
         dblDimensionsTable(2, I.Increment) = 240
         dblDimensionsTable(2, I.Increment) = 250

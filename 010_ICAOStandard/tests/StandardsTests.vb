@@ -112,6 +112,22 @@ Public Class StandardsTests
         Assert.True(exact)
     End Sub
 
+    ' A double-direction thrust bearing typed as in 026's dialog: bore 130, outside diameter 250,
+    ' height 140.
+    <Fact>
+    Public Sub Bearing_DoubleDirectionThrustTable()
+        Dim std As New BearingStandards With {
+            .TypeOfBearing = BearingStandards.BearingTypes.ThrustBearing,
+            .Bearing = BearingStandards.ThrustBearingTypes.TDA,
+            .BoreDiameter = 130, .OutsideDiameter = 250, .Thickness = 140}
+        std.SetDimensionsTable()
+        Dim exact As Boolean
+        Assert.Equal(154.0, std.GetDimension(BearingStandards.BearingDimensions.HR_DDR, exact))
+        Assert.True(exact)
+        ' The ball: (250 - 154) / 2 * 0.9.
+        Assert.Equal(43.2, std.GetDimension(BearingStandards.BearingDimensions.D5, exact), 9)
+    End Sub
+
     <Fact>
     Public Sub Fastener_EnglishTablesForTheHostLanguage()
         Dim std As New FastenerStandards
