@@ -27,10 +27,6 @@ Public Class dlgSettings
 
     Private Sub dlgSetting_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
         Try
-            'Save config dialogs position irrespective to current screen size
-            SaveSetting("IronPROXT-RevisionMgrSettings", "Dialog", "Top", Me.Top)
-            SaveSetting("IronPROXT-RevisionMgrSettings", "Dialog", "Left", Me.Left)
-
             Dim ScreenX As Integer = 0
             Dim ScreenY As Integer = 0
             Dim i As Integer
@@ -51,6 +47,10 @@ Public Class dlgSettings
             If Me.Top < My.Computer.Screen.Bounds.Y Then
                 Me.Top = My.Computer.Screen.Bounds.Y
             End If
+
+            'Save config dialogs position, brought back on screen above
+            SaveSetting("IronPROXT-RevisionMgrSettings", "Dialog", "Top", Me.Top)
+            SaveSetting("IronPROXT-RevisionMgrSettings", "Dialog", "Left", Me.Left)
         Catch ex As Exception
 
         End Try

@@ -186,6 +186,25 @@ Public Class RevisionJobTests
     End Sub
 
     <Fact>
+    Public Sub Settings_ClosedOutOfView_ReopensOnTheScreen()
+        Dim app As New CadHost.Application()
+        Load(app)
+        Dim dlg = Start(app)
+        ' Dragged past the right edge of every screen, then closed with OK.
+        Script("dlgSettings",
+               Sub(f) f.Left = Screen.AllScreens.Sum(Function(s) s.Bounds.Width) + 100,
+               Sub(f) Find(Of Button)(f, "btnOk").PerformClick())
+        Click(dlg, "ToolStripTree", "tsBtnBOMOptions")
+
+        Dim left As Integer = -1
+        Script("dlgSettings",
+               Sub(f) left = f.Left,
+               Sub(f) Find(Of Button)(f, "btnOk").PerformClick())
+        Click(dlg, "ToolStripTree", "tsBtnBOMOptions")
+        Assert.InRange(left, 0, Screen.PrimaryScreen.Bounds.Width - 1)
+    End Sub
+
+    <Fact>
     Public Sub ExportToExcel_WholeScene_WritesASheetPerElementWithRevisions()
         Dim app As New CadHost.Application()
         Dim page = Load(app)
