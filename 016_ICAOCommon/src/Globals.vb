@@ -28,11 +28,9 @@ Module Globals
     End Sub
 
     Public Function ObjectPtr(ByVal obj As Object) As IntPtr
-        ' Pinning needs an object of blittable data; any other object makes Alloc throw
-        ' ArgumentException.
-        Dim handle As System.Runtime.InteropServices.GCHandle = System.Runtime.InteropServices.GCHandle.Alloc(obj, Runtime.InteropServices.GCHandleType.Pinned)
-        ObjectPtr = handle.AddrOfPinnedObject
-        handle.Free()
+        ' The object's identity number from the runtime: it stays the same while the object lives,
+        ' also when the collector moves it, and needs no pin, which class instances do not allow.
+        ObjectPtr = New IntPtr(System.Runtime.CompilerServices.RuntimeHelpers.GetHashCode(obj))
     End Function
 
 End Module

@@ -131,6 +131,22 @@ Public Class ShapeJobTests
     End Sub
 
     <Fact>
+    Public Sub ICColumnSet_SortByAShapeColumn_GroupsTheRowsOfEachShape()
+        Dim app As New CadHost.Application()
+        Dim housing As Object = app.ActivePage.Shape.Shapes().Add(3)
+        Dim cover As Object = app.ActivePage.Shape.Shapes().Add(3)
+        Dim rows As New ICColumnSet
+        Dim shapes = rows.AddColumn(ICColumn.ICColumnTypes.ICColumnType_Object)
+        For Each shape In {housing, cover, housing}
+            rows.AddRow()
+            Assert.True(shapes.SetAt(rows.NumberOfRows, shape))
+        Next
+
+        Assert.True(rows.Sort(ICColumnSet.ICColumnSetSort.ICColumnSetSort_Ascending, 1))
+        Assert.Equal(2, rows.GetSpanInformation(1).Rows)
+    End Sub
+
+    <Fact>
     Public Sub ICTreeView_ListsTheShapesOfTheSceneWithTheirDepth()
         Dim app As New CadHost.Application()
         Dim page = app.ActivePage
