@@ -173,8 +173,7 @@ Partial Module Heads
         objUnitsTransform = New ICAOCommon.UnitUtils
 
         objUnitsTransform.Page = objParent.Page
-        ' One inch in page units: 25.4 on a millimetre page.
-        dblConvFactor = objUnitsTransform.ConvertUnits(Nothing, dblConvFactor, ICAOCommon.UnitUtils.ICUnit.eICInch, ICAOCommon.UnitUtils.ICUnit.eICLength)
+        dblConvFactor = objUnitsTransform.ConvertUnits(Nothing, dblConvFactor, ICAOCommon.UnitUtils.ICUnit.eICLength, ICAOCommon.UnitUtils.ICUnit.eICInch)
         objUnitsTransform = Nothing
 
         ShapePart = Spin(objParent)
@@ -202,8 +201,8 @@ Partial Module Heads
         ' ring just outside the flat width, which trims the nibs' ends. Flat 16 mm with height 3
         ' gives x 8..58.8, y 0..3.
         polyLine.SetStartPoint(dblFlatWidth / 2, 0)
-        polyLine.AddLineTo(dblFlatWidth / 2 + 2 * dblConvFactor, 0)
-        polyLine.AddLineTo(dblFlatWidth / 2 + 2 * dblConvFactor, dblNibHeight)
+        polyLine.AddLineTo(dblFlatWidth / 2 + 2 / dblConvFactor, 0)
+        polyLine.AddLineTo(dblFlatWidth / 2 + 2 / dblConvFactor, dblNibHeight)
         polyLine.AddLineTo(dblFlatWidth / 2, dblNibHeight)
         polyLine.AddLineTo(dblFlatWidth / 2, 0)
 
