@@ -400,7 +400,7 @@ Friend Class MySndDlg
                                 m_ScrewData.m_TotlLen = fNum1
                                 Data(6) = Data(6) - Data(2) - m_ScrewData.m_ChamferLen1
                                 flag = True
-                            ElseIf m_ScrewData.m_HeadType = 29 And IsExpreAppear = False Then
+                            ElseIf m_ScrewData.m_HeadType = 29 And flag = False Then
                                 fNum1 = fNum1 - Data(2)
                                 m_ScrewData.m_TotlLen = fNum1
                                 Data(6) = Data(6) - Data(2)
