@@ -197,7 +197,7 @@ Public Class FastenerJobTests
     ''' <summary>Inserts a fastener of each row of a size table of its own: the table (the column
     ''' names, then a row a line) of one standard of the kind's first subtype, put in the host's data
     ''' folder with that subtype's preview for the inserts.</summary>
-    Private Sub InsertFromSizeTable(kind As Integer, kindFolder As String, pictures As String, subType As String, standard As String, lengthColumn As Integer, columns As String, ParamArray rows() As String)
+    Private Sub InsertFromSizeTable(kind As Integer, kindFolder As String, pictures As String, subType As String, standard As String, columns As String, ParamArray rows() As String)
         Dim data = IO.Path.Combine(IO.Path.GetTempPath(), "DralaNorTestsData")
         Dim folder = IO.Path.Combine(data, "CadHost", "Fasteners", kindFolder)
         Dim images = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData), "CadHost", "Fasteners", kindFolder, pictures, "Second")
@@ -205,7 +205,7 @@ Public Class FastenerJobTests
         IO.File.Copy(IO.Path.Combine(images, "Images0.jpg"), IO.Path.Combine(folder, pictures, "Second", "Images0.jpg"))
         IO.File.WriteAllText(IO.Path.Combine(folder, "SubType.txt"), subType & vbLf)
         IO.File.WriteAllText(IO.Path.Combine(folder, "SubTypeList.txt"), "#" & subType & vbLf & standard & vbLf)
-        IO.File.WriteAllText(IO.Path.Combine(folder, "Data0.txt"), columns & vbLf & "#" & standard & "," & lengthColumn & vbLf & String.Join(vbLf, rows) & vbLf)
+        IO.File.WriteAllText(IO.Path.Combine(folder, "Data0.txt"), columns & vbLf & "#" & standard & "," & rows.Length & vbLf & String.Join(vbLf, rows) & vbLf)
         Dim saved = Environment.GetEnvironmentVariable("XDG_DATA_HOME")   ' the local application data folder
         Environment.SetEnvironmentVariable("XDG_DATA_HOME", data)
         Try
@@ -221,7 +221,7 @@ Public Class FastenerJobTests
     <Fact>
     Public Sub AScrewsSlotIsCutFromTheTopOfItsHead()
         ' A size table of three screws, heads 15 (oval), 12 (fillister) and 26 (plain with shoulder).
-        InsertFromSizeTable(1, "Screws", "Cruciform Slot", "Slotted", "ISO 2010", 3,
+        InsertFromSizeTable(1, "Screws", "Cruciform Slot", "Slotted", "ISO 2010",
                             "Size|HeadDia|HeadHeight|HoleLen|ChamferLen1|Dia|L|HeadType|SlotWidth|SlotDepth|SlotLength",
                             "M5|9.3|2.5|1|0|5|15|1.2|1|9.3 / 10", "M6|10|3|2|0|6|12|1.6|1|10 / 10", "M8|12|2|0|0.5|8|26|2|1|12 / 10")
 
@@ -313,7 +313,7 @@ Public Class FastenerJobTests
     <Fact>
     Public Sub CountersunkHeadsWithNibsTakeTheirConeAngleAndTrimTheNibsToTheHead()
         ' A size table of two bolts: heads 27 (countersunk with a nib) and 37 (countersunk with two nibs).
-        InsertFromSizeTable(0, "Bolts", "Hexagon Head", "Hexagon Head", "NAS 6602", 3,
+        InsertFromSizeTable(0, "Bolts", "Hexagon Head", "Hexagon Head", "NAS 6602",
                             "Size|HeadDia|HeadHeight|L|Dia|LenFst|Flag1|Flag2|Flag3|HeadType|DiaMid|HoleLen|HoleDia",
                             "M10|20|6|10|26|1|0|-1|27|16|3|4 / 40", "M10|20|6|10|26|1|0|-1|37|4|3|4 / 40")
 
@@ -327,6 +327,17 @@ Public Class FastenerJobTests
         Dim ring = m_page.AllShapes().Single(Function(s) s.Name = "Twonibs Reshape")
         Assert.Equal(CInt(DordaTra.EyeShapeOperationTypes.eyeShapeCut), CInt(ring.Components(14)(1).Variable(1).Value))
         Assert.Equal(10 + 2 * 25.4, CDbl(ring.Components(15)(1).Profile.Components(3)(1).Variable(1, 1).Value), 6)
+    End Sub
+
+    <Fact>
+    Public Sub ALargePlainScrewsLengthLosesItsHeadHeightOnce()
+        ' Head type 29 (large plain), head 2.5 high, 20 long; both thread lengths follow the length.
+        ' Two rows: the head type the length rule reads is the one the last OK kept.
+        InsertFromSizeTable(1, "Screws", "Cruciform Slot", "Plain", "ISO 1",
+                            "Size|HeadDia|HeadHeight|LenFst|LenEnd|Dia|L|HeadType",
+                            "M5|9.3|2.5|L|L|5|29 / 20", "M6|10|3|L|L|6|29 / 20")
+
+        Assert.EndsWith("M6x17", ShapesOf(New DralaNor.Screw().ClassID).Last().Name)   ' 20 less the head, 3, once
     End Sub
 
 End Class
