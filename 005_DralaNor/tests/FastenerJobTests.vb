@@ -331,7 +331,7 @@ Public Class FastenerJobTests
 
     <Fact>
     Public Sub ALargePlainScrewsLengthLosesItsHeadHeightOnce()
-        ' Head type 29 (large plain), head 2.5 high, 20 long; both thread lengths follow the length.
+        ' Head type 29 (large plain), heads 2.5 and 3 high, 20 long; both thread lengths follow the length.
         ' Two rows: the head type the length rule reads is the one the last OK kept.
         InsertFromSizeTable(1, "Screws", "Cruciform Slot", "Plain", "ISO 1",
                             "Size|HeadDia|HeadHeight|LenFst|LenEnd|Dia|L|HeadType",
