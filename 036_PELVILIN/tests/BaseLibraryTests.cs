@@ -1,5 +1,6 @@
 using System;
 using System.IO;
+using System.Linq;
 using System.Text;
 using PELVILIN.Common.DM.Objects;
 using PELVILIN.Common.Utils;
@@ -42,6 +43,17 @@ namespace PELVILIN.Tests
             DocReference backRef = Assert.Single(back.References);
             Assert.Equal("Bolt.ics", backRef.Child.DocName);
             Assert.Equal(1, backRef.ReferenceType);
+        }
+
+        [Fact]
+        public void MainItemsOfADocumentAreTheOtherEndsOfItsLinks()
+        {
+            DocItem doc = new DocItem { EntityId = "42" };
+            DocReferenceList references = new DocReferenceList();
+            references.Add(new DocReference { Parent = doc, Child = new DocItem { EntityId = "43" } });
+            references.Add(new DocReference { Parent = new DocItem { EntityId = "44" }, Child = doc });
+
+            Assert.Equal(new[] { "43", "44" }, references.GetMainItemList(true, "42").List.Select(item => item.EntityId));
         }
 
         [Fact]

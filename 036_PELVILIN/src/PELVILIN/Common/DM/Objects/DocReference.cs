@@ -115,7 +115,7 @@ namespace PELVILIN.Common.DM.Objects
                 {
                     if (bChild)
                     {
-                        if (StringUtil.StringLongEqual(reference.Parent.EntityId, docId, true))
+                        if (StringUtil.StringLongEqual(reference.Child.EntityId, docId, true))
                         {
                             children.Add(reference.Parent, true);
                         }
