@@ -40,9 +40,9 @@ public class MainFormTests : IDisposable
     }
 
     // A product's own uninstaller: records the code it was given, waits, exits with exitCode.
-    void Register(string code, string version, int exitCode = 0, int seconds = 0)
+    void Register(string code, string version, int exitCode = 0, int seconds = 0, string extension = ".exe")
     {
-        string exe = Path.Combine(dir, "uninst" + exitCode + ".exe");
+        string exe = Path.Combine(dir, "uninst" + exitCode + extension);
         File.WriteAllText(exe, "#!/bin/sh\necho \"$1\" >> \"" + Ran + "\"\nsleep " + seconds + "\nexit " + exitCode + "\n");
         Process.Start("chmod", "+x \"" + exe + "\"").WaitForExit();
         using (RegistryKey key = Registry.LocalMachine.CreateSubKey(UninstallKey + code))
@@ -89,11 +89,12 @@ public class MainFormTests : IDisposable
     }
 
     [Theory]
-    [InlineData(0, true)]
-    [InlineData(3, false)]
-    public void UninstallRunsTheUninstallStringAndReportsItsOutcome(int exitCode, bool success)
+    [InlineData(0, true, ".exe")]
+    [InlineData(3, false, ".exe")]
+    [InlineData(0, true, ".EXE")]
+    public void UninstallRunsTheUninstallStringAndReportsItsOutcome(int exitCode, bool success, string extension)
     {
-        Register(MainCode, "1.2.3", exitCode);
+        Register(MainCode, "1.2.3", exitCode, 0, extension);
         List<ProductControl> results = null;
         int step = 0;
         Run(form =>

@@ -435,7 +435,7 @@ namespace Uninstall.Utilities
 				szExe += "\"";
 			}
 
-			int index = unistallString.IndexOf(szExe);
+			int index = unistallString.IndexOf(szExe, StringComparison.OrdinalIgnoreCase);
 			if (index > -1)
 			{
 				string mainCmd = unistallString.Substring(0, index + szExe.Length);
