@@ -369,12 +369,12 @@ Module UIHelper
                         ' a height of 4 gives 1.
                         HoleVariables.Variable(1, VAR_CBORE_HEIGHT).Value = 0.25 * HoleVariables.Variable(1, VAR_HOLE_HEIGHT).Value
                     End If
-                    ' This keeps the counterbore diameter above its depth. With a depth of 1 and a
-                    ' diameter of 0.8, the diameter becomes 2.
+                    ' This keeps the counterbore diameter above the hole diameter. With a hole
+                    ' diameter of 1 and a counterbore diameter of 1, the diameter becomes 2.
                     If HoleVariables.Variable(1, VAR_CBORE_DIAMETER).Value <= _
-                          HoleVariables.Variable(1, VAR_CBORE_HEIGHT).Value Then
+                          HoleVariables.Variable(1, VAR_HOLE_DIAMETER).Value Then
                         HoleVariables.Variable(1, VAR_CBORE_DIAMETER).Value = _
-                        HoleVariables.Variable(1, VAR_CBORE_HEIGHT).Value * 2
+                        HoleVariables.Variable(1, VAR_HOLE_DIAMETER).Value * 2
                     End If
 
                     ' Set the c'sink angle.

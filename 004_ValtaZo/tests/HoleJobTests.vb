@@ -94,6 +94,14 @@ Public Class HoleJobTests
         Assert.Empty(m_hole.Components(7))               ' no thread finish
     End Sub
 
+    <Fact>
+    Public Sub ACounterboreChosenForTheSimpleHoleIsWiderThanTheHole()
+        RunEvent("Drop", [Step]("UIForm", Sub(d) Click(d, "pctCBored")), [Step]("UIForm", Sub(d) Click(d, "cmdOK")))
+
+        Assert.Equal(2.0, Var(11))                       ' counterbore
+        Assert.Equal(2.0, Var(3), 9)                     ' twice the 10 mm hole, not the hole's own diameter
+    End Sub
+
     <Theory>
     <InlineData("cmdCancel")>
     <InlineData("close box")>
