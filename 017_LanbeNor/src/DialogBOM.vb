@@ -84,7 +84,7 @@ Partial Friend Class DialogBOM
     Private Sub AssemblyTree_AfterLabelEdit(ByVal eventSender As Object, ByVal eventArgs As System.Windows.Forms.NodeLabelEditEventArgs) Handles AssemblyTree.AfterLabelEdit
         Dim Cancel As Boolean = eventArgs.CancelEdit
         Dim newName As String = eventArgs.Label
-        If CInt(Cancel) <= 0 Then
+        If (Not Cancel) And (newName <> "") Then
             'There is change of name
             UIHelper.changeNameToPart(newName)
         End If

@@ -256,6 +256,19 @@ Public Class BOMEditorTests
         Assert.Equal("P-310" & vbTab & "1" & vbTab & "Beam", rows(1))
     End Sub
 
+    ''' <summary>A rename of a part in the tree given up with Esc leaves the part its name.</summary>
+    <Fact>
+    Public Sub RenameCancelled_KeepsThePartsName()
+        Dim page = RunEditor(Sub(form, scene)
+                                 ClickNode(form, "Base")
+                                 Dim tree = Find(Of TreeView)(form, "AssemblyTree")
+                                 tree.SelectedNode.BeginEdit()
+                                 Dim box = tree.Controls.OfType(Of TextBox)().First()
+                                 GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(box, {New KeyEventArgs(Keys.Escape)})
+                             End Sub)
+        Assert.NotNull(page.FindShape("Base"))
+    End Sub
+
     ''' <summary>Isolating a part and closing the editor gives every shape its suppression from the
     ''' start again, also a part after an assembly's children.</summary>
     <Fact>
