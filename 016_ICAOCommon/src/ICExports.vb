@@ -164,9 +164,9 @@ Public Class ICExports
         On Error Resume Next
         ExcelApp = CreateObject("Excel.Application")
         If ((Err.Number = 0) And (ExcelApp IsNot Nothing)) Then
-            ' Turns normal error handling back on, so failures after Excel starts are raised and
-            ' not silently skipped.
-            On Error GoTo 0
+            ' A failure after Excel starts goes to QuitExcel, which quits Excel and then raises it
+            ' again, so it is not silently skipped.
+            On Error GoTo QuitExcel
             WkBooks = ExcelApp.Workbooks
             ExcelWkb = WkBooks.Add
             ExcelWkst = ExcelWkb.Worksheets.Add()
@@ -176,9 +176,11 @@ Public Class ICExports
             End If
 
             ExcelWkst.SaveAs(Filename)
-            ' Quits Excel so its process does not keep running after the export.
+QuitExcel:
+            ' Quits Excel so its process does not keep running after the export, also a failed one.
             ExcelApp.Quit()
             ExcelApp = Nothing
+            If Err.Number <> 0 Then Throw Err.GetException()
         Else
             MessageBox.Show(My.Resources.IDS_MB_EXCEL_NOT_INSTALLED, My.Resources.IDS_MB_EXPORT_BOM_TITLE, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End If
