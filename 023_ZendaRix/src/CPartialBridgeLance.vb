@@ -278,17 +278,19 @@ Public Class CPartialBridgeLance
                                       ByRef ValueOK As Boolean) Handles m_cForm.ValidateField
 
         Dim dTotalLength As Double
+        Dim dSideAngle As Double
         Dim bAngleOK As Boolean
         Dim sMessage As String
 
         sMessage = String.Empty
         ValueOK = True
 
-        ' Estimates the lance length from the page values, with AngleToDegreeRatio turning page
-        ' angle units into degrees before the degree-to-radian factor. The top angle passes only
-        ' when half the width exceeds that length times tan(top angle), which keeps the narrow
-        ' edge of the remove outline longer than zero.
-        dTotalLength = ExpressionServer.FieldValue(FIELD_LENGTH) + 2 * (ExpressionServer.FieldValue(FIELD_HEIGHT) / Tan(ExpressionServer.FieldValue(FIELD_SIDE_ANGLE) * m_cForm.AngleToDegreeRatio * 0.017453292519943278))
+        ' The lance length as GetTotalLength gives it, from the page values, with
+        ' AngleToDegreeRatio turning page angle units into degrees before the degree-to-radian
+        ' factor. The top angle passes only when half the width exceeds that length times
+        ' tan(top angle), which keeps the narrow edge of the remove outline longer than zero.
+        dSideAngle = ExpressionServer.FieldValue(FIELD_SIDE_ANGLE) * m_cForm.AngleToDegreeRatio * 0.017453292519943278
+        dTotalLength = (ExpressionServer.FieldValue(FIELD_HEIGHT) + m_cForm.SheetThickness * (1 - Cos(dSideAngle))) / Sin(dSideAngle) + ExpressionServer.FieldValue(FIELD_LENGTH) - m_cForm.SheetThickness * Sin(dSideAngle)
         bAngleOK = ExpressionServer.FieldValue(FIELD_WIDTH) / 2 > dTotalLength * Tan((ExpressionServer.FieldValue(FIELD_TOP_ANGLE) * m_cForm.AngleToDegreeRatio * 0.017453292519943278))
 
         Select Case Field

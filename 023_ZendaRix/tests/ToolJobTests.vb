@@ -294,4 +294,30 @@ Public Class ToolJobTests
         ' The far edge ends 10 * tan 30 in from each side: x = 10 - 5.774.
         Assert.Equal(10 - 10 * Math.Tan(Math.PI / 6), CDbl(Paths(app.ActivePage.FindShape("Disc")).Item(1).Variable(1, 2).Value), 9)
     End Sub
+
+    <Fact>
+    Public Sub PartialBridgeLanceTopAngleTooLargeForTheRealLength_IsRefused()
+        Messages.Clear()
+        Dim app = Scene("bridgelance.scene")
+        ' A 90 degree side wall 5 high on a 1 mm sheet makes the lance 10 + 5 = 15 long, so a top
+        ' angle of 40 pulls each long edge in by 15 * tan 40 = 12.6, more than half the width (10).
+        Dim t = FillAndOk("frmForming", Sub(f)
+                                            Dim box = Control(Of TextBox)(f, "_txtFields_3")
+                                            box.Focus()
+                                            box.Text = "40"
+                                            Control(Of RadioButton)(f, "optCustom").Focus()
+                                            ' OK refused leaves the dialog open: it is cancelled then.
+                                            Dim c As New Timer With {.Interval = 1500}
+                                            AddHandler c.Tick, Sub()
+                                                                   c.Stop()
+                                                                   If Not f.IsDisposed Then Control(Of Button)(f, "cmdCancel").PerformClick()
+                                                               End Sub
+                                            c.Start()
+                                        End Sub)
+        Run(app, "ZendaRix.CPartialBridgeLance", "Lance", "ISMForm_OnEdit")
+        t.Dispose()
+
+        Assert.Single(Messages)
+        Assert.Equal(20.0, app.ActivePage.FindShape("Lance").Components(64).Item(1).CurrentToolParams.GetValue(1, 4) * 180 / Math.PI, 9)
+    End Sub
 End Class
