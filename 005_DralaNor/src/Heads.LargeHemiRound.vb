@@ -120,7 +120,7 @@ Partial Module Heads
         tHoleNibPosition.dblZRot = tPosition.dblZRot
 
         CreateHemiRound(objParent, dblFlatWidth, dblHeadHeight, dblDia, dblBaseHeight, tNibPosition)
-        CreateNibSecond(objParent, dblNibWidth, dblHeadHeight, dblHoleLen, dblHoleDia, dblNibHeight, tHoleNibPosition)
+        CreateNibSecond(objParent, dblNibWidth, dblHeadHeight, dblHoleLen, dblHoleDia, UIHelper.m_BoltData.m_DiaEnd, tHoleNibPosition)
 
     End Function
 

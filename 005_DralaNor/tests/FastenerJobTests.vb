@@ -330,6 +330,17 @@ Public Class FastenerJobTests
     End Sub
 
     <Fact>
+    Public Sub AHemiRoundHeadsNibStandsOnTheBodysEndDiameter()
+        ' Head type 32 (hemi round with nib): the body's end section is 8 across, so the nib's base runs out to 4.
+        InsertFromSizeTable(0, "Bolts", "Hexagon Head", "Hexagon Head", "NAS 6604",
+                            "Size|HeadDia|HeadHeight|L|Dia|LenFst|Flag1|Flag2|Flag3|HeadType|DiaMid|HoleLen|HoleDia|DiaEnd|LenEnd",
+                            "M10|20|6|10|26|1|0|-1|32|16|3|4|8|5 / 40")
+
+        Dim nib = m_page.AllShapes().Single(Function(s) s.Name = "Nib Second Shape").Components(15)(1).Profile.Components(3)(1)
+        Assert.Equal("0,0 4,0", String.Join(" ", Points(nib).Split(" "c).Take(2)))
+    End Sub
+
+    <Fact>
     Public Sub ALargePlainScrewsLengthLosesItsHeadHeightOnce()
         ' Head type 29 (large plain), heads 2.5 and 3 high, 20 long; both thread lengths follow the length.
         ' Two rows: the head type the length rule reads is the one the last OK kept.
