@@ -283,12 +283,14 @@ Partial Module Heads
                 dblNeckGrip = 0.5
         End Select
 
-        Call CreateStrengthHemiRound(objParent, dblFlatWidth, dblHeadHeight, dblCarriageDia, _
+        newHeadData = CreateStrengthHemiRound(objParent, dblFlatWidth, dblHeadHeight, dblCarriageDia, _
             dblCarriageLen, dblHoleDia, dblNeckHeight, tPosition)
 
         ' The neck length is the hole length plus the grip allowance. For example, an M12 bolt
         ' with a hole length of 8 gives a neck of 8.5.
         Call CreateSquareNeck(objParent, dblHoleDia, dblCarriageLen + dblNeckGrip, tPosition)
+
+        Return newHeadData
 
     End Function
 #End Region

@@ -183,6 +183,13 @@ Partial Module Heads
         ' Update comes before ResetSizeBox so the size box fits the rebuilt geometry.
         objShape.Update()
         objShape.ResetSizeBox()
+
+        ' The head's top is its apex, dblNeckHeight + dblHeadHeight above the given position.
+        Dim tHeadData As typHeadData
+        tHeadData.dblHeadDiameter = dblFlatWidth
+        Shapes.SetPositionsEqual(tHeadData.tPositionAtTop, tNewPosition)
+        tHeadData.tPositionAtTop.dblZpos = tHeadData.tPositionAtTop.dblZpos + dblNeckHeight + dblHeadHeight
+        Return tHeadData
     End Function
 
 
