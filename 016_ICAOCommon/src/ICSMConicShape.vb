@@ -139,7 +139,7 @@ Imports DordaTra
 			m_objConicSC = m_objConic.Components(CType(104, EyeShapeComponentTypes)).Item(1)
 		End If
 		
-		m_objConicSC.SetAngle(200S, 0) 'Constant for Normal
+		m_objConicSC.SetAngle(200S, m_dblTurnAngle(1)) 'Constant for Normal
 		
 		If m_objConic.Components(CType(15, EyeShapeComponentTypes)).Count = 0 Then
 			objProfile = m_objConic.Components(CType(15, EyeShapeComponentTypes)).Add

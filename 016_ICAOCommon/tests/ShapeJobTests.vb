@@ -260,6 +260,17 @@ Public Class ShapeJobTests
     End Sub
 
     <Fact>
+    Public Sub ICSMConicShape_TurnsByTheAngleSetBeforeCreate()
+        Dim app As New CadHost.Application()
+        Dim part As Object = app.ActivePage.Shape.Shapes().Add(3)
+        Dim conic As New ICSMConicShape With {.Angle = Math.PI / 2}
+
+        Dim shape As Object = conic.Create(part)
+        conic.Finish()
+        Assert.Equal(Math.PI / 2, shape.Components(104).Item(1).Setting("Angle200"))
+    End Sub
+
+    <Fact>
     Public Sub ICSMCurvedStockShape_OnAPart_CreatesCurvedStockWithItsReferencePath()
         Dim app As New CadHost.Application()
         Dim part As Object = app.ActivePage.Shape.Shapes().Add(3)
