@@ -114,7 +114,7 @@ Public Class ICSMCurvedStockShape
         m_objPathSC = Nothing
         m_objCrvStkShapeHistory = Nothing
         m_objPart = Nothing
-        m_cPosition = Nothing
+        m_cPosition = New ICPosition
 
         'Set the width of the default cross section
         'to be modified

@@ -288,6 +288,18 @@ Public Class ShapeJobTests
     End Sub
 
     <Fact>
+    Public Sub ICSMCurvedStockShape_TakesThePositionGivenBeforeCreate()
+        Dim app As New CadHost.Application()
+        Dim part As Object = app.ActivePage.Shape.Shapes().Add(3)
+        Dim stock As New ICSMCurvedStockShape With {.UserName = "Stock", .Position = New ICPosition With {.PosX = 10, .RotZ = 1, .RotAngle = 90}}
+
+        Dim shape As Object = stock.Create(part)
+        stock.Finish()
+        Assert.Equal("Stock", shape.Name)
+        Assert.Equal({10.0, 1.0, 90.0}, {stock.Position.PosX, stock.Position.RotZ, stock.Position.RotAngle})
+    End Sub
+
+    <Fact>
     Public Sub SceneUtils_PathParentHistoryAndDelete()
         Dim app As New CadHost.Application()
         Dim utils As New SceneUtils
