@@ -44,7 +44,11 @@ Module Assembly
         End If
 
         ' Opening the writer creates or empties the chosen file before any tree is written.
-        Dim objWriter As System.IO.StreamWriter = New System.IO.StreamWriter(m_Assembly.strAssemblyFile)
+        Dim objWriter As System.IO.StreamWriter = Nothing
+        Try
+            objWriter = New System.IO.StreamWriter(m_Assembly.strAssemblyFile)
+        Catch
+        End Try
         If Not objWriter Is Nothing Then
             objWriter.Close()
         Else
