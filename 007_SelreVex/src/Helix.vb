@@ -486,7 +486,7 @@ Friend Module Helix
         Dim dblOldRotations As Double  'Rotations of the old data.
         Dim bRotsChanged As Boolean
         Dim bXSecChanged As Boolean
-        ' Holds its default False when passed to PositionSweepProfile and ChangeSweepCrossSection.
+        ' Holds its default False when passed to ChangeSweepCrossSection, which builds the section unreversed.
         ' It is set from DirectionReversed only just before ResetAnchorSweep.
         Dim privateLeftPosition As Boolean
 
@@ -525,7 +525,7 @@ Friend Module Helix
            cNewData.RadiusMeasuredTo <> cOldData.RadiusMeasuredTo Or _
            bXSecChanged Then
             'Set the X section position using the absolute anchor
-            PositionSweepProfile(cNewData, privateLeftPosition)
+            PositionSweepProfile(cNewData, cNewData.DirectionReversed)
             ' Cleared here and then set again by the cross-section block, which always runs
             ' because bXSecChanged is True. A repositioned sweep therefore always reaches
             ' UpdateHelix.

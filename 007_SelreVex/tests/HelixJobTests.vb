@@ -148,4 +148,40 @@ Public Class HelixJobTests
         Assert.Equal(0.0, CDbl(section.Variable(2).Value), 9)                      ' at the start, not 10 up
     End Sub
 
+    ''' <summary>A reversed sweep takes the custom section on the same side as an unreversed one (as
+    ''' its built-in sections do): only the section's turn differs.</summary>
+    <Fact>
+    Public Sub DblClick_SweepReversedWithCustomSection_PlacesTheSectionAsUnreversed()
+        Dim app As New CadHost.Application()
+        Dim helix = LoadHelix(app, "sweep.scene")
+        app.ActivePage.SelectItem(app.ActivePage.FindShape("Square"))
+        Script(Function()
+                   Dim dialog = OpenForm("UIForm")
+                   If dialog Is Nothing Then Return False
+                   Find(Of CheckBox)(dialog, "chkReverseHelixDirection").Checked = True
+                   Find(Of ComboBox)(dialog, "cboXSecTypes").SelectedIndex = 3       ' custom
+                   Find(Of Button)(dialog, "cmdOK").PerformClick()
+                   Return True
+               End Function)
+        Script(Function()
+                   Dim prompt = OpenForm("frmSelectionForm")
+                   If prompt Is Nothing OrElse Not Find(Of Button)(prompt, "cmdFinish").Enabled Then Return False
+                   Find(Of Button)(prompt, "cmdFinish").PerformClick()
+                   Return True
+               End Function)
+        CallEvent(app, helix, "DblClick")
+        Dim until = Now.AddSeconds(20)                      ' the prompt is modeless: serve it
+        Do While OpenForm("frmSelectionForm") IsNot Nothing AndAlso Now < until
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        Loop
+
+        Assert.Equal(1.0, Slot(helix, 11))                  ' reversed
+        Assert.Equal(3.0, Slot(helix, 6))                   ' custom
+        ' As unreversed: 2 * (radius 20 + the section's far edge 5 + its width 3), the section at the middle.
+        Assert.Equal(56.0, CDbl(helix.Components(1).Item(1).Variable(1).Value), 9)
+        Dim section = helix.Components(15).Item(1).Profile.Components(4).Item(1)
+        Assert.Equal(28.0, CDbl(section.Variable(3).Value), 9)
+    End Sub
+
 End Class
