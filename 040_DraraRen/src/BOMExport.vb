@@ -248,7 +248,7 @@ shared_function_Error:
                 If UCase(myLine) = "[HEADERNAMES_START]" Then
                     Do
                         myLine = fSourceText.ReadLine
-                        If UCase(myLine) <> "[HEADERNAMES_END]" Then
+                        If myLine IsNot Nothing AndAlso UCase(myLine) <> "[HEADERNAMES_END]" Then
                             ' Writes into the empty last slot, then adds a new empty one, keeping
                             ' the layout the export loops expect.
                             strHeaders(UBound(strHeaders)) = myLine
@@ -262,7 +262,7 @@ shared_function_Error:
                 If UCase(myLine) = "[BOMFIELDS_START]" Then
                     Do
                         myLine = fSourceText.ReadLine
-                        If UCase(myLine) <> "[BOMFIELDS_END]" Then
+                        If myLine IsNot Nothing AndAlso UCase(myLine) <> "[BOMFIELDS_END]" Then
                             Dim FieldName As String
                             Dim FieldFormat As String
                             Dim aString() As String
