@@ -141,7 +141,7 @@ Module BOMExport
                                                             digits = Val(Mid(fmt(i), 4))
                                                             d_int = Int(Val(cGrid.Rows(j).Cells.Item(k).Text))
                                                             d_dec = (Val(cGrid.Rows(j).Cells.Item(k).Text) - d_int) * 10 ^ digits
-                                                            ret = d_int & placeholder & d_dec
+                                                            ret = d_int & placeholder & d_dec.ToString(StrDup(digits, "0"))
 
                                                         Else
                                                             ret = cGrid.Rows(j).Cells.Item(k).Text
