@@ -936,8 +936,8 @@ shared_function_Error:
                         'scrivo i dati della cella
                         Dim myvalue As String = cGrid.Rows(row).Cells(cntCols).Text
 
-                        'If Dato numerico then sostituisci il carattere separatore decimale tecnico con quello richiesto dall'utente
-                        myvalue = myvalue.Replace(",", nomeFieldDecimalSeparator)
+                        'If Dato numerico (o testo, quando il separatore di campo è la virgola) then sostituisci il carattere separatore decimale tecnico con quello richiesto dall'utente
+                        If cGrid.DisplayLayout.Bands(0).Columns(cntCols).DataType Is GetType(Double) OrElse nomeChar = "," Then myvalue = myvalue.Replace(",", nomeFieldDecimalSeparator)
 
                         fBomFile.Write(myvalue)
 

@@ -333,6 +333,18 @@ Public Class BOMJobTests
     End Sub
 
     <Fact>
+    Public Sub CSVExport_DescriptionWithAComma_KeepsItsComma()
+        IO.File.WriteAllLines(IO.Path.Combine(m_strPrefs, "BOMConfigs", "Named.dat"), {"[Separator]", ";", "Code|1||%s|1", "Name|2||%s|0", "Qty|0||%i|0"})
+        m_page.FindShape("Plate").BOMDescription = "Plate, 10 mm"
+        Open()
+        Item(Of ToolStripComboBox)("tsComboConfig").SelectedItem = "Named"
+        CreateBOM("tsMenuItemBOM1")
+        Dim strFile As String = IO.Path.Combine(m_strPrefs, "frame.csv")
+        ClickWithFileDialog("tsExportToCSV", strFile)
+        Assert.Contains("P-1;Plate, 10 mm;1", IO.File.ReadAllLines(strFile))
+    End Sub
+
+    <Fact>
     Public Sub ExcelExport_ThenImportOfTheChangedWorkbook_WritesTheChangeToTheElement()
         CreateBOM("tsMenuItemBOM1")
         Dim strFile As String = IO.Path.Combine(m_strPrefs, "frame.xlsx")
