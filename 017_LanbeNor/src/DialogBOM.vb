@@ -100,6 +100,7 @@ Partial Friend Class DialogBOM
 
         'Reference node and suppressed node cannot be selected
         If (entryType = 1) Or (entryData > 0) Then
+            eventArgs.CancelEdit = True
         End If
     End Sub
     ''' <summary>

@@ -269,6 +269,22 @@ Public Class BOMEditorTests
         Assert.NotNull(page.FindShape("Base"))
     End Sub
 
+    ''' <summary>The node of a linked part's file opens no edit of its label, so the part is not
+    ''' renamed to what is typed there.</summary>
+    <Fact>
+    Public Sub RenameTheLinkedFileNode_IsRefused()
+        Dim page = RunEditor(Sub(form, scene)
+                                 ClickNode(form, Path.Combine(m_folder, "bracket.scene"))
+                                 Dim tree = Find(Of TreeView)(form, "AssemblyTree")
+                                 tree.SelectedNode.BeginEdit()
+                                 For Each box In tree.Controls.OfType(Of TextBox)().Where(Function(b) b.Visible).ToArray()
+                                     box.Text = "Renamed"
+                                     GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(box, {New KeyEventArgs(Keys.Enter)})
+                                 Next
+                             End Sub)
+        Assert.NotNull(page.FindShape("Bracket"))
+    End Sub
+
     ''' <summary>Isolating a part and closing the editor gives every shape its suppression from the
     ''' start again, also a part after an assembly's children.</summary>
     <Fact>
