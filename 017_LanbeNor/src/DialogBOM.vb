@@ -163,9 +163,9 @@ Partial Friend Class DialogBOM
 
     End Sub
     ''' <summary>
-    ''' Pending BOM and custom edits are saved before close. If ToolbarCMD item 0 (suppress all
-    ''' others) is still checked, everything is unsuppressed so the model does not stay suppressed
-    ''' after the dialog goes.
+    ''' Pending BOM, custom and document-property edits are saved before close. If ToolbarCMD
+    ''' item 0 (suppress all others) is still checked, everything is unsuppressed so the model
+    ''' does not stay suppressed after the dialog goes.
     ''' </summary>
     Private Sub DialogBOM_FormClosed(ByVal eventSender As Object, ByVal eventArgs As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
         If (bBOMDataChanged) Then
@@ -174,6 +174,10 @@ Partial Friend Class DialogBOM
 
         If (bCustomDataChanged) Then
             UIHelper.SaveCustomData()
+        End If
+
+        If (bDocPropertyChanged) Then
+            UIHelper.SaveDocProperties()
         End If
 
         If CType(Me.ToolbarCMD.Items(0), System.Windows.Forms.ToolStripButton).Checked Then
@@ -800,7 +804,8 @@ Partial Friend Class DialogBOM
 
     End Sub
     ''' <summary>
-    ''' In this form, AssemblyTree_Enter is where this flag leads to SaveDocProperties.
+    ''' In this form, AssemblyTree_Enter and DialogBOM_FormClosed are where this flag leads to
+    ''' SaveDocProperties.
     ''' </summary>
     Private Sub TxtDocProperty_TextChanged(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs) Handles TxtDocProperty.TextChanged
         If (m_bInitialzing) Then Exit Sub

@@ -165,6 +165,18 @@ Public Class BOMEditorTests
         Assert.Equal({"Revision=C", "Checked by=A. Rossi"}, Props(linked.CustomProperties))
     End Sub
 
+    ''' <summary>A document property edited just before the editor is closed is kept.</summary>
+    <Fact>
+    Public Sub EditDocPropertyThenClose_KeepsTheEdit()
+        Dim page = RunEditor(Sub(form, scene)
+                                 ClickNode(form, "Frame")
+                                 Dim grid = Find(Of DataGridView)(form, "GridDocProperty")
+                                 grid.CurrentCell = grid(1, 0)
+                                 Find(Of TextBox)(form, "TxtDocProperty").Text = "J. Smith Jr."
+                             End Sub)
+        Assert.Equal({"Author=J. Smith Jr."}, Props(page.CustomProperties))
+    End Sub
+
     <Fact>
     Public Sub IndentedBOMList_CountsEachPartNumberPerLevel_WithTotals()
         Dim rows As String() = Nothing
