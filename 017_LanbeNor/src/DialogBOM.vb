@@ -761,7 +761,7 @@ Partial Friend Class DialogBOM
         ' bInScroll keeps the text put into TxtDocProperty here from being written back into the
         ' grid. The bound check avoids reading past the last row.
         bInScroll = True
-        nRowIndex = Me.GridDocProperty.CurrentCell.RowIndex + Me.GridDocProperty.FirstDisplayedScrollingRowIndex
+        nRowIndex = Me.GridDocProperty.CurrentCell.RowIndex
         If nRowIndex < Me.GridDocProperty.RowCount Then Me.TxtDocProperty.Text = GetGridTextMatrix(Me.GridDocProperty, nRowIndex, Me.GridDocProperty.CurrentCell.ColumnIndex)
         bInScroll = False
 
