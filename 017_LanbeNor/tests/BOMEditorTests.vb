@@ -145,6 +145,21 @@ Public Class BOMEditorTests
         Assert.Equal(3.0, column.UserSetBOMQuantity)
     End Sub
 
+    ''' <summary>A click on the quantity row while "User qty" is off hides the editor that stood over
+    ''' another row.</summary>
+    <Fact>
+    Public Sub ClickOnTheQuantityRowWithoutUserQuantity_HidesTheEditor()
+        Dim visible As Boolean
+        RunEditor(Sub(form, scene)
+                      ClickNode(form, "Base")
+                      Dim grid = Find(Of DataGridView)(form, "GridBOM")
+                      grid.CurrentCell = grid(1, 0)
+                      grid.CurrentCell = grid(1, 2)
+                      visible = Find(Of TextBox)(form, "TxtBOM").Visible
+                  End Sub)
+        Assert.False(visible)
+    End Sub
+
     ''' <summary>The document properties of a linked part's file are saved to that file when another
     ''' node is chosen.</summary>
     <Fact>
