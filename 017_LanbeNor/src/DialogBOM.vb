@@ -754,6 +754,7 @@ Partial Friend Class DialogBOM
     Private Sub ComboCustom_SelectedIndexChanged(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs) Handles ComboCustom.SelectedIndexChanged
         If (m_bInitialzing) Then Exit Sub
         If (bInScroll) Then Exit Sub
+        If (Me.ComboCustom.SelectedItem Is Nothing) Then Exit Sub
 
         Me.GridCustomData.CurrentCell.Value = Me.ComboCustom.SelectedItem.ToString()
         bCustomDataChanged = True
