@@ -134,167 +134,167 @@ Partial Friend Module UIHelper
 			End If
 		ElseIf InStr(str_Renamed, "b15") > 0 Then
 			If InStr(str_Renamed, "*") > 0 Then
-				XRet = dPartLen - 22 - 6 * Sign(dPartLen, 125) / (dPartLen - 125)
+				XRet = dPartLen - 22 - 6 * Sign(dPartLen, 125.01) / (dPartLen - 125.01)
 			Else
-				XRet = 22 + 6 * Sign(dPartLen, 125) / (dPartLen - 125)
+				XRet = 22 + 6 * Sign(dPartLen, 125.01) / (dPartLen - 125.01)
 			End If
 		ElseIf InStr(str_Renamed, "b16") > 0 Then
 			If InStr(str_Renamed, "*") > 0 Then
-				XRet = dPartLen - 26 - 6 * Sign(dPartLen, 125) / (dPartLen - 125)
+				XRet = dPartLen - 26 - 6 * Sign(dPartLen, 125.01) / (dPartLen - 125.01)
 			Else
-				XRet = 26 + 6 * Sign(dPartLen, 125) / (dPartLen - 125)
+				XRet = 26 + 6 * Sign(dPartLen, 125.01) / (dPartLen - 125.01)
 			End If
 		ElseIf InStr(str_Renamed, "b17") > 0 Then
 			If InStr(str_Renamed, "*") > 0 Then
-				XRet = dPartLen - 30 - 6 * Sign(dPartLen, 125) / (dPartLen - 125)
+				XRet = dPartLen - 30 - 6 * Sign(dPartLen, 125.01) / (dPartLen - 125.01)
 			Else
-				XRet = 30 + 6 * Sign(dPartLen, 125) / (dPartLen - 125)
+				XRet = 30 + 6 * Sign(dPartLen, 125.01) / (dPartLen - 125.01)
 			End If
 		ElseIf InStr(str_Renamed, "b18") > 0 Then
 			If InStr(str_Renamed, "*") > 0 Then
-				XRet = dPartLen - 34 - 6 * Sign(dPartLen, 125) / (dPartLen - 125)
+				XRet = dPartLen - 34 - 6 * Sign(dPartLen, 125.01) / (dPartLen - 125.01)
 			Else
-				XRet = 34 + 6 * Sign(dPartLen, 125) / (dPartLen - 125)
+				XRet = 34 + 6 * Sign(dPartLen, 125.01) / (dPartLen - 125.01)
 			End If
 		ElseIf InStr(str_Renamed, "b19") > 0 Then
 			If InStr(str_Renamed, "*") > 0 Then
-				XRet = dPartLen - 38 - 6 * Sign(dPartLen, 125) / (dPartLen - 125)
+				XRet = dPartLen - 38 - 6 * Sign(dPartLen, 125.01) / (dPartLen - 125.01)
 			Else
-				XRet = 38 + 6 * Sign(dPartLen, 125) / (dPartLen - 125)
+				XRet = 38 + 6 * Sign(dPartLen, 125.01) / (dPartLen - 125.01)
 			End If
 		ElseIf InStr(str_Renamed, "b21") > 0 Then
 			If InStr(str_Renamed, "*") > 0 Then
-				XRet = dPartLen - 46 - 6 * Sign(dPartLen, 125) / (dPartLen - 125)
+				XRet = dPartLen - 46 - 6 * Sign(dPartLen, 125.01) / (dPartLen - 125.01)
 			Else
-				XRet = 46 + 6 * Sign(dPartLen, 125) / (dPartLen - 125)
+				XRet = 46 + 6 * Sign(dPartLen, 125.01) / (dPartLen - 125.01)
 			End If
 		ElseIf InStr(str_Renamed, "b22") > 0 Then
 			If InStr(str_Renamed, "*") > 0 Then
-				' From "b22" to "b39" a second term, weighted 13 with threshold 201, is applied
-				' after the term at 125 and in the same direction, so the "*" and plain results
+				' From "b22" to "b39" a second term, weighted 13 with threshold 200.99, is applied
+				' after the term at 125.01 and in the same direction, so the "*" and plain results
 				' still add up to dPartLen.
-				XRet = dPartLen - 16 - 6 * Sign(dPartLen, 125) / (dPartLen - 125)
-				XRet = XRet - 13 * Sign(dPartLen, 201) / (dPartLen - 201)
+				XRet = dPartLen - 16 - 6 * Sign(dPartLen, 125.01) / (dPartLen - 125.01)
+				XRet = XRet - 13 * Sign(dPartLen, 200.99) / (dPartLen - 200.99)
 			Else
-				XRet = 16 + 6 * Sign(dPartLen, 125) / (dPartLen - 125)
-				XRet = XRet + 13 * Sign(dPartLen, 201) / (dPartLen - 201)
+				XRet = 16 + 6 * Sign(dPartLen, 125.01) / (dPartLen - 125.01)
+				XRet = XRet + 13 * Sign(dPartLen, 200.99) / (dPartLen - 200.99)
 			End If
 		ElseIf InStr(str_Renamed, "b23") > 0 Then
 			If InStr(str_Renamed, "*") > 0 Then
-				XRet = dPartLen - 18 - 6 * Sign(dPartLen, 125) / (dPartLen - 125)
-				XRet = XRet - 13 * Sign(dPartLen, 201) / (dPartLen - 201)
+				XRet = dPartLen - 18 - 6 * Sign(dPartLen, 125.01) / (dPartLen - 125.01)
+				XRet = XRet - 13 * Sign(dPartLen, 200.99) / (dPartLen - 200.99)
 			Else
-				XRet = 18 + 6 * Sign(dPartLen, 125) / (dPartLen - 125)
-				XRet = XRet + 13 * Sign(dPartLen, 201) / (dPartLen - 201)
+				XRet = 18 + 6 * Sign(dPartLen, 125.01) / (dPartLen - 125.01)
+				XRet = XRet + 13 * Sign(dPartLen, 200.99) / (dPartLen - 200.99)
 			End If
 		ElseIf InStr(str_Renamed, "b26") > 0 Then
 			If InStr(str_Renamed, "*") > 0 Then
-				XRet = dPartLen - 22 - 6 * Sign(dPartLen, 125) / (dPartLen - 125)
-				XRet = XRet - 13 * Sign(dPartLen, 201) / (dPartLen - 201)
+				XRet = dPartLen - 22 - 6 * Sign(dPartLen, 125.01) / (dPartLen - 125.01)
+				XRet = XRet - 13 * Sign(dPartLen, 200.99) / (dPartLen - 200.99)
 			Else
-				XRet = 22 + 6 * Sign(dPartLen, 125) / (dPartLen - 125)
-				XRet = XRet + 13 * Sign(dPartLen, 201) / (dPartLen - 201)
+				XRet = 22 + 6 * Sign(dPartLen, 125.01) / (dPartLen - 125.01)
+				XRet = XRet + 13 * Sign(dPartLen, 200.99) / (dPartLen - 200.99)
 			End If
 		ElseIf InStr(str_Renamed, "b27") > 0 Then
 			If InStr(str_Renamed, "*") > 0 Then
-				XRet = dPartLen - 26 - 6 * Sign(dPartLen, 125) / (dPartLen - 125)
-				XRet = XRet - 13 * Sign(dPartLen, 201) / (dPartLen - 201)
+				XRet = dPartLen - 26 - 6 * Sign(dPartLen, 125.01) / (dPartLen - 125.01)
+				XRet = XRet - 13 * Sign(dPartLen, 200.99) / (dPartLen - 200.99)
 			Else
-				XRet = 26 + 6 * Sign(dPartLen, 125) / (dPartLen - 125)
-				XRet = XRet + 13 * Sign(dPartLen, 201) / (dPartLen - 201)
+				XRet = 26 + 6 * Sign(dPartLen, 125.01) / (dPartLen - 125.01)
+				XRet = XRet + 13 * Sign(dPartLen, 200.99) / (dPartLen - 200.99)
 			End If
 		ElseIf InStr(str_Renamed, "b28") > 0 Then
 			If InStr(str_Renamed, "*") > 0 Then
-				XRet = dPartLen - 30 - 6 * Sign(dPartLen, 125) / (dPartLen - 125)
-				XRet = XRet - 13 * Sign(dPartLen, 201) / (dPartLen - 201)
+				XRet = dPartLen - 30 - 6 * Sign(dPartLen, 125.01) / (dPartLen - 125.01)
+				XRet = XRet - 13 * Sign(dPartLen, 200.99) / (dPartLen - 200.99)
 			Else
-				XRet = 30 + 6 * Sign(dPartLen, 125) / (dPartLen - 125)
-				XRet = XRet + 13 * Sign(dPartLen, 201) / (dPartLen - 201)
+				XRet = 30 + 6 * Sign(dPartLen, 125.01) / (dPartLen - 125.01)
+				XRet = XRet + 13 * Sign(dPartLen, 200.99) / (dPartLen - 200.99)
 			End If
 		ElseIf InStr(str_Renamed, "b29") > 0 Then
 			If InStr(str_Renamed, "*") > 0 Then
-				XRet = dPartLen - 34 - 6 * Sign(dPartLen, 125) / (dPartLen - 125)
-				XRet = XRet - 13 * Sign(dPartLen, 201) / (dPartLen - 201)
+				XRet = dPartLen - 34 - 6 * Sign(dPartLen, 125.01) / (dPartLen - 125.01)
+				XRet = XRet - 13 * Sign(dPartLen, 200.99) / (dPartLen - 200.99)
 			Else
-				XRet = 34 + 6 * Sign(dPartLen, 125) / (dPartLen - 125)
-				XRet = XRet + 13 * Sign(dPartLen, 201) / (dPartLen - 201)
+				XRet = 34 + 6 * Sign(dPartLen, 125.01) / (dPartLen - 125.01)
+				XRet = XRet + 13 * Sign(dPartLen, 200.99) / (dPartLen - 200.99)
 			End If
 		ElseIf InStr(str_Renamed, "b31") > 0 Then
 			If InStr(str_Renamed, "*") > 0 Then
-				XRet = dPartLen - 38 - 6 * Sign(dPartLen, 125) / (dPartLen - 125)
-				XRet = XRet - 13 * Sign(dPartLen, 201) / (dPartLen - 201)
+				XRet = dPartLen - 38 - 6 * Sign(dPartLen, 125.01) / (dPartLen - 125.01)
+				XRet = XRet - 13 * Sign(dPartLen, 200.99) / (dPartLen - 200.99)
 			Else
-				XRet = 38 + 6 * Sign(dPartLen, 125) / (dPartLen - 125)
-				XRet = XRet + 13 * Sign(dPartLen, 201) / (dPartLen - 201)
+				XRet = 38 + 6 * Sign(dPartLen, 125.01) / (dPartLen - 125.01)
+				XRet = XRet + 13 * Sign(dPartLen, 200.99) / (dPartLen - 200.99)
 			End If
 		ElseIf InStr(str_Renamed, "b32") > 0 Then
 			If InStr(str_Renamed, "*") > 0 Then
-				XRet = dPartLen - 42 - 6 * Sign(dPartLen, 125) / (dPartLen - 125)
-				XRet = XRet - 13 * Sign(dPartLen, 201) / (dPartLen - 201)
+				XRet = dPartLen - 42 - 6 * Sign(dPartLen, 125.01) / (dPartLen - 125.01)
+				XRet = XRet - 13 * Sign(dPartLen, 200.99) / (dPartLen - 200.99)
 			Else
-				XRet = 42 + 6 * Sign(dPartLen, 125) / (dPartLen - 125)
-				XRet = XRet + 13 * Sign(dPartLen, 201) / (dPartLen - 201)
+				XRet = 42 + 6 * Sign(dPartLen, 125.01) / (dPartLen - 125.01)
+				XRet = XRet + 13 * Sign(dPartLen, 200.99) / (dPartLen - 200.99)
 			End If
 		ElseIf InStr(str_Renamed, "b33") > 0 Then
 			If InStr(str_Renamed, "*") > 0 Then
-				XRet = dPartLen - 46 - 6 * Sign(dPartLen, 125) / (dPartLen - 125)
-				XRet = XRet - 13 * Sign(dPartLen, 201) / (dPartLen - 201)
+				XRet = dPartLen - 46 - 6 * Sign(dPartLen, 125.01) / (dPartLen - 125.01)
+				XRet = XRet - 13 * Sign(dPartLen, 200.99) / (dPartLen - 200.99)
 			Else
-				XRet = 46 + 6 * Sign(dPartLen, 125) / (dPartLen - 125)
-				XRet = XRet + 13 * Sign(dPartLen, 201) / (dPartLen - 201)
+				XRet = 46 + 6 * Sign(dPartLen, 125.01) / (dPartLen - 125.01)
+				XRet = XRet + 13 * Sign(dPartLen, 200.99) / (dPartLen - 200.99)
 			End If
 		ElseIf InStr(str_Renamed, "b34") > 0 Then
 			If InStr(str_Renamed, "*") > 0 Then
-				XRet = dPartLen - 50 - 6 * Sign(dPartLen, 125) / (dPartLen - 125)
-				XRet = XRet - 13 * Sign(dPartLen, 201) / (dPartLen - 201)
+				XRet = dPartLen - 50 - 6 * Sign(dPartLen, 125.01) / (dPartLen - 125.01)
+				XRet = XRet - 13 * Sign(dPartLen, 200.99) / (dPartLen - 200.99)
 			Else
-				XRet = 50 + 6 * Sign(dPartLen, 125) / (dPartLen - 125)
-				XRet = XRet + 13 * Sign(dPartLen, 201) / (dPartLen - 201)
+				XRet = 50 + 6 * Sign(dPartLen, 125.01) / (dPartLen - 125.01)
+				XRet = XRet + 13 * Sign(dPartLen, 200.99) / (dPartLen - 200.99)
 			End If
 		ElseIf InStr(str_Renamed, "b35") > 0 Then
 			If InStr(str_Renamed, "*") > 0 Then
-				XRet = dPartLen - 54 - 6 * Sign(dPartLen, 125) / (dPartLen - 125)
-				XRet = XRet - 13 * Sign(dPartLen, 201) / (dPartLen - 201)
+				XRet = dPartLen - 54 - 6 * Sign(dPartLen, 125.01) / (dPartLen - 125.01)
+				XRet = XRet - 13 * Sign(dPartLen, 200.99) / (dPartLen - 200.99)
 			Else
-				XRet = 54 + 6 * Sign(dPartLen, 125) / (dPartLen - 125)
-				XRet = XRet + 13 * Sign(dPartLen, 201) / (dPartLen - 201)
+				XRet = 54 + 6 * Sign(dPartLen, 125.01) / (dPartLen - 125.01)
+				XRet = XRet + 13 * Sign(dPartLen, 200.99) / (dPartLen - 200.99)
 			End If
 		ElseIf InStr(str_Renamed, "b36") > 0 Then
 			If InStr(str_Renamed, "*") > 0 Then
-				XRet = dPartLen - 60 - 6 * Sign(dPartLen, 125) / (dPartLen - 125)
-				XRet = XRet - 13 * Sign(dPartLen, 201) / (dPartLen - 201)
+				XRet = dPartLen - 60 - 6 * Sign(dPartLen, 125.01) / (dPartLen - 125.01)
+				XRet = XRet - 13 * Sign(dPartLen, 200.99) / (dPartLen - 200.99)
 			Else
-				XRet = 60 + 6 * Sign(dPartLen, 125) / (dPartLen - 125)
-				XRet = XRet + 13 * Sign(dPartLen, 201) / (dPartLen - 201)
+				XRet = 60 + 6 * Sign(dPartLen, 125.01) / (dPartLen - 125.01)
+				XRet = XRet + 13 * Sign(dPartLen, 200.99) / (dPartLen - 200.99)
 			End If
 		ElseIf InStr(str_Renamed, "b37") > 0 Then
 			If InStr(str_Renamed, "*") > 0 Then
-				XRet = dPartLen - 66 - 6 * Sign(dPartLen, 125) / (dPartLen - 125)
-				XRet = XRet - 13 * Sign(dPartLen, 201) / (dPartLen - 201)
+				XRet = dPartLen - 66 - 6 * Sign(dPartLen, 125.01) / (dPartLen - 125.01)
+				XRet = XRet - 13 * Sign(dPartLen, 200.99) / (dPartLen - 200.99)
 			Else
-				XRet = 66 + 6 * Sign(dPartLen, 125) / (dPartLen - 125)
-				XRet = XRet + 13 * Sign(dPartLen, 201) / (dPartLen - 201)
+				XRet = 66 + 6 * Sign(dPartLen, 125.01) / (dPartLen - 125.01)
+				XRet = XRet + 13 * Sign(dPartLen, 200.99) / (dPartLen - 200.99)
 			End If
 		ElseIf InStr(str_Renamed, "b39") > 0 Then
 			If InStr(str_Renamed, "*") > 0 Then
-				XRet = dPartLen - 78 - 6 * Sign(dPartLen, 125) / (dPartLen - 125)
-				XRet = XRet - 13 * Sign(dPartLen, 201) / (dPartLen - 201)
+				XRet = dPartLen - 78 - 6 * Sign(dPartLen, 125.01) / (dPartLen - 125.01)
+				XRet = XRet - 13 * Sign(dPartLen, 200.99) / (dPartLen - 200.99)
 			Else
-				XRet = 78 + 6 * Sign(dPartLen, 125) / (dPartLen - 125)
-				XRet = XRet + 13 * Sign(dPartLen, 201) / (dPartLen - 201)
+				XRet = 78 + 6 * Sign(dPartLen, 125.01) / (dPartLen - 125.01)
+				XRet = XRet + 13 * Sign(dPartLen, 200.99) / (dPartLen - 200.99)
 			End If
 		ElseIf InStr(str_Renamed, "b40") > 0 Then
 			If InStr(str_Renamed, "*") > 0 Then
-				' "b40" and "b41" keep only the term at threshold 201.
-				XRet = dPartLen - 96 - 13 * Sign(dPartLen, 201) / (dPartLen - 201)
+				' "b40" and "b41" keep only the term at threshold 200.99.
+				XRet = dPartLen - 96 - 13 * Sign(dPartLen, 200.99) / (dPartLen - 200.99)
 			Else
-				XRet = 96 + 13 * Sign(dPartLen, 201) / (dPartLen - 201)
+				XRet = 96 + 13 * Sign(dPartLen, 200.99) / (dPartLen - 200.99)
 			End If
 		ElseIf InStr(str_Renamed, "b41") > 0 Then
 			If InStr(str_Renamed, "*") > 0 Then
-				XRet = dPartLen - 108 - 13 * Sign(dPartLen, 201) / (dPartLen - 201)
+				XRet = dPartLen - 108 - 13 * Sign(dPartLen, 200.99) / (dPartLen - 200.99)
 			Else
-				XRet = 108 + 13 * Sign(dPartLen, 201) / (dPartLen - 201)
+				XRet = 108 + 13 * Sign(dPartLen, 200.99) / (dPartLen - 200.99)
 			End If
 		ElseIf InStr(str_Renamed, "b42") > 0 Then
 			If InStr(str_Renamed, "*") > 0 Then

@@ -351,4 +351,17 @@ Public Class FastenerJobTests
         Assert.EndsWith("M6x17", ShapesOf(New DralaNor.Screw().ClassID).Last().Name)   ' 20 less the head, 3, once
     End Sub
 
+    <Fact>
+    Public Sub ABoltsThreadLengthRuleTakesItsBandAtAWholeNumberLimit()
+        ' Thread lengths by rule: b15 changes past 125 long, b22 also past 200. Lengths 125 and
+        ' 201, picked from the list, fall in the band up to 125 and in the band past 200.
+        InsertFromSizeTable(0, "Bolts", "Hexagon Head", "Hexagon Head", "GB/T 5782",
+                            "Size|HeadDia|HeadHeight|L|Dia|LenFst|Flag1|Flag2|Flag3|HeadType",
+                            "M8|13|5.3|8|b15|1|0|-1|1 / 125", "M5|8|3.5|5|b22|1|0|-1|1 / 201")
+
+        ' The stored fastener data ends with the first and the last section's lengths.
+        Dim lengths = Bolts().Select(Function(b) CStr(b.Components(DordaTra.EyeShapeComponentTypes.eyeScmVariables)(1).Variable(2, 14).Value).Split("|"c)(4))
+        Assert.Equal({"16", "35"}, lengths.ToArray())        ' 22 - 6, and 16 + 6 + 13
+    End Sub
+
 End Class
