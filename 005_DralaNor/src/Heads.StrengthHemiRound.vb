@@ -277,6 +277,7 @@ Partial Module Heads
 
         Call objVertex.AddLineTo(dblFlatWidth1, dblHeadHeight + (dblDiameter / 2))
 
+        Call Shapes.SetPosition(objShape, tPosition)
         Call objShape.Update()
         Call objShape.ResetSizeBox()
     End Function
