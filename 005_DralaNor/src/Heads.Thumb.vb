@@ -31,6 +31,7 @@ Partial Module Heads
 
         Dim tNewPos As typShapeOrientation
         Dim dblAngle90 As Double
+        Dim tHeadData As typHeadData
 
         Dim objUnitUtils As ICAOCommon.UnitUtils = New ICAOCommon.UnitUtils
 
@@ -193,6 +194,14 @@ Partial Module Heads
         objShape3.Update()
         objShape3.ResetSizeBox()
 
+        ' The head is the thumb width across, and its top is the shoulder plus the grip above the
+        ' given position.
+        With tHeadData
+            .dblHeadDiameter = dblThumbWidth
+            Call SetPositionsEqual(.tPositionAtTop, tPosition)
+            .tPositionAtTop.dblZpos = .tPositionAtTop.dblZpos + dblThumbHeight
+        End With
+        Return tHeadData
     End Function
 
 End Module
