@@ -196,7 +196,7 @@ Public Class FastenerJobTests
 
     ''' <summary>Inserts a fastener of each row of a size table of its own: the table (the column
     ''' names, then a row a line) of one standard of the kind's first subtype, put in the host's data
-    ''' folder with that subtype's preview for the inserts.</summary>
+    ''' folder with that subtype's preview for the inserts (a row with its length, where the table has one).</summary>
     Private Sub InsertFromSizeTable(kind As Integer, kindFolder As String, pictures As String, subType As String, standard As String, columns As String, ParamArray rows() As String)
         Dim data = IO.Path.Combine(IO.Path.GetTempPath(), "DralaNorTestsData")
         Dim folder = IO.Path.Combine(data, "CadHost", "Fasteners", kindFolder)
@@ -210,7 +210,7 @@ Public Class FastenerJobTests
         Environment.SetEnvironmentVariable("XDG_DATA_HOME", data)
         Try
             For row = 0 To rows.Length - 1
-                RunEvent("DralaNor.Fastener", "OnDragDrop", Nothing, PickKind(kind), PickSize(row, 0))
+                RunEvent("DralaNor.Fastener", "OnDragDrop", Nothing, PickKind(kind), If(columns.Split("|"c).Contains("L"), PickSize(row, 0), PickRow(row)))
             Next
         Finally
             Environment.SetEnvironmentVariable("XDG_DATA_HOME", saved)
@@ -362,6 +362,15 @@ Public Class FastenerJobTests
         ' The stored fastener data ends with the first and the last section's lengths.
         Dim lengths = Bolts().Select(Function(b) CStr(b.Components(DordaTra.EyeShapeComponentTypes.eyeScmVariables)(1).Variable(2, 14).Value).Split("|"c)(4))
         Assert.Equal({"16", "35"}, lengths.ToArray())        ' 22 - 6, and 16 + 6 + 13
+    End Sub
+
+    <Fact>
+    Public Sub ANutsDrilledHoleIsCutFromItsBody()
+        ' Nut type 18 (drilled hole in one face B): its threaded hole, m_H 3 across, is drilled into the side.
+        InsertFromSizeTable(2, "Nuts", "Hexagon", "Hexagon", "GB 1", "Size|DiaOfNut|Height|A|N|W|H|S|Type", "M8|16|6|4|2|1.5|3|2|18")
+
+        Dim hole = m_page.AllShapes().Single(Function(s) s.Name = "Nut Drilledholeinonefaceb")
+        Assert.Equal(CInt(DordaTra.EyeShapeOperationTypes.eyeShapeCut), CInt(hole.Components(14)(1).Variable(1).Value))
     End Sub
 
 End Class

@@ -1312,6 +1312,7 @@ namespace DordaTra
         eyeVariableOperationType = 1,
         eyeVarSolidOperation = 1,
         IC_MAT_COMPONENT_OPERATION = 1,
+        icSFV_extrusionType = 1,
         eVariableShapeMergeParameters = 2,
         eyeBodyVariableFilletTolerance = 3,
         eyeProfilePlaneOperation = 4,
@@ -1321,7 +1322,6 @@ namespace DordaTra
         eyeVariableShellType = 8,
         eyeVariableWallThickness = 9,
         IC_MAT_COMPONENT_SIZE_CSNUMBER = 10,
-        icSFV_extrusionType = 11,
         // 55: extrusion length (distance 1)
         eySolidDepth = 55,
         dblHEIGHT = 55,
