@@ -257,12 +257,7 @@ Partial Friend Class DialogBOM
     Private Sub GridBOM_CellEnter(ByVal eventSender As Object, ByVal eventArgs As System.Windows.Forms.DataGridViewCellEventArgs) Handles GridBOM.CellEnter
         ' Row 2 is editable only while ToolbarBOM item 6 is checked, since item 6 writes "1" or
         ' the computed marker into it. Column 0 holds the labels and never gets the editor.
-        If (Me.GridBOM.CurrentRow.Index = 2 And Not CType(Me.ToolbarBOM.Items(6), System.Windows.Forms.ToolStripButton).Checked) Then
-            TxtBOM.Visible = False
-            Return
-        End If
-
-        If (Me.GridBOM.CurrentCell.ColumnIndex = 0) Then
+        If (Me.GridBOM.CurrentRow.Index = 2 And Not CType(Me.ToolbarBOM.Items(6), System.Windows.Forms.ToolStripButton).Checked) Or (Me.GridBOM.CurrentCell.ColumnIndex = 0) Then
             TxtBOM.Visible = False
             Return
         End If
